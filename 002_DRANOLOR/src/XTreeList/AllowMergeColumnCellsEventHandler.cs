@@ -1,0 +1,4 @@
+namespace DRANOLOR.XTreeList
+{
+    public delegate void AllowMergeColumnCellsEventHandler(object sender, AllowMergeColumnCellsEventArgs e);
+}

@@ -1,0 +1,4 @@
+namespace DRANOLOR.XTreeList
+{
+    public delegate void AllowMergeRowCellsEventHandler(object sender, AllowMergeRowCellsEventArgs e);
+}

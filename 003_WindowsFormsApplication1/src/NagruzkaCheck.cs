@@ -1,0 +1,85 @@
+using System;
+using System.Windows.Forms;
+
+namespace WindowsFormsApplication1
+{
+    public partial class NagruzkaCheck : Form
+    {
+        public NagruzkaCheck()
+        {
+            InitializeComponent();
+            // Preselecting this option means one choice is already checked when the window opens,
+            // so Запуск opens a window without the user picking first.
+            radioNagrActions.Checked = true;
+        }
+
+        /// <summary>
+        /// Each click opens a new non-modal window. Repeated clicks open several copies side by
+        /// side.
+        /// </summary>
+        private void button1_Click(object sender, EventArgs e)
+        {
+            if (radioAnalysis.Checked)
+            {
+                Errors freeWork = new Errors();
+                freeWork.Show();
+            }
+            else if (radioNagrActions.Checked)
+            {
+                NagrOrigEvents freeWork = new NagrOrigEvents();
+                freeWork.Show();
+            }
+            else if (radioCheckPlans.Checked)
+            {
+                KafPlansCheck freeWork = new KafPlansCheck();
+                freeWork.Show();
+            }
+            else
+            {
+                MessageBox.Show("Выберите один из вариантов.", "Внимание!");
+            }
+        }
+
+        /// <summary>
+        /// Opens the user guide from the install folder recorded in the registry. Any failure
+        /// there, such as a missing key, falls through to the folder of the running executable.
+        /// </summary>
+        private void buttonInfo_Click(object sender, EventArgs e)
+        {
+            try
+            {
+                System.Diagnostics.Process myProc = new System.Diagnostics.Process();
+                string InstPath = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"SOFTWARE\WOW6432Node\DORVONOR Laboratory\Setup\", true).GetValue("InstallPath").ToString();
+                // Adds the separator only when missing, so "C:\App" and "C:\App\" both give
+                // "C:\App\Doc\ПроверкаНагрузки.docx".
+                if (InstPath.LastIndexOf(@"\") != InstPath.Length - 1)
+                {
+                    InstPath += "\\";
+                }
+                myProc.StartInfo.FileName = InstPath + @"Doc\ПроверкаНагрузки.docx";
+                // The .docx opens through its shell file association, not as an executable.
+                myProc.Start();
+            }
+            catch (Exception)
+            {
+                try
+                {
+                    System.Diagnostics.Process myProc = new System.Diagnostics.Process();
+                    // The substring keeps the last backslash, so the path already ends with "\"
+                    // and the check below changes nothing.
+                    string logDir = System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.Substring(0, System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.LastIndexOf(@"\") + 1);
+                    if (logDir.LastIndexOf(@"\") != logDir.Length - 1)
+                    {
+                        logDir += "\\";
+                    }
+                    myProc.StartInfo.FileName = logDir + @"Doc\ПроверкаНагрузки.docx";
+                    myProc.Start();
+                }
+                catch (Exception f)
+                {
+                    MessageBox.Show(f.Message, "Ошибка", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error);
+                }
+            }
+        }
+    }
+}

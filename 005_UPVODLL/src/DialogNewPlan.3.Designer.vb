@@ -1,0 +1,56 @@
+Partial Class DialogNewPlan
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmbTypeGYP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents numCountС As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents numCountS As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LabelCountS As System.Windows.Forms.Label
+    Friend WithEvents grbOST As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbHType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents rbGOS3pp As System.Windows.Forms.RadioButton
+    Friend WithEvents rbGOS3p As System.Windows.Forms.RadioButton
+    Friend WithEvents rbGOS3 As System.Windows.Forms.RadioButton
+    Friend WithEvents numCountIm As System.Windows.Forms.NumericUpDown
+    Friend WithEvents grbFormType As System.Windows.Forms.GroupBox
+    Friend WithEvents chkMilitary As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSO As System.Windows.Forms.CheckBox
+    Friend WithEvents rbOZ_VO As System.Windows.Forms.RadioButton
+    Friend WithEvents rbO_VO As System.Windows.Forms.RadioButton
+    Friend WithEvents rbZ_VO As System.Windows.Forms.RadioButton
+    Friend WithEvents LabelCountI As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbAssist As System.Windows.Forms.RadioButton
+    Friend WithEvents chkMagM3 As System.Windows.Forms.CheckBox
+    Friend WithEvents rbInt As System.Windows.Forms.RadioButton
+    Friend WithEvents rbAsp As System.Windows.Forms.RadioButton
+    Friend WithEvents rbBak As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMag As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSpec As System.Windows.Forms.RadioButton
+    Friend WithEvents rbOrd As System.Windows.Forms.RadioButton
+    Friend WithEvents StartDateEdit_SPO As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbTypeGYP_SPO As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents StartDateEdit_DPO As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmbTypeGYP_DPO As System.Windows.Forms.ComboBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents EndDateEdit_DPO As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbHTypeAsp As System.Windows.Forms.ComboBox
+    Friend WithEvents rbZEAsp As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHoursAsp As System.Windows.Forms.RadioButton
+    Friend WithEvents rb4plus As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSPO3pp As System.Windows.Forms.RadioButton
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents BaseEditSPO As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents chkImportWorksSPO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkImportWorksVO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkImportWorksDO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkImportWorksOO As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,55 @@
+Partial Class DialogPrint
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents chkPrintSelect As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintTitle As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCmpt As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPractices As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPivotTbl As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCD As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintNorms As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPreview As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents chkPrintGYP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCmptDistr As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintKP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintIGA As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCourses As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents chkPrintKaf As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGYPS_HideEmptyCourses As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintSpec As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintReduceTbl As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_Kafedra As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents numPrintCopy As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkTitleS_Facultet As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_Odobr As System.Windows.Forms.CheckBox
+    Friend WithEvents gbTitleSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkPrintPlan As System.Windows.Forms.CheckBox
+    Friend WithEvents grbScale As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents numWidthPlan As System.Windows.Forms.NumericUpDown
+    Friend WithEvents rbWidthPlan As System.Windows.Forms.RadioButton
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents numScalePlan As System.Windows.Forms.NumericUpDown
+    Friend WithEvents rbScalePlan As System.Windows.Forms.RadioButton
+    Friend WithEvents chkRowAlignLeft As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintFooter As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintNote As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_UchYear As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_HideVD As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCourseFIO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMilitary As System.Windows.Forms.CheckBox
+    Friend WithEvents chkNoExpandAllDetails As System.Windows.Forms.CheckBox
+    Friend WithEvents chkRedact As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPlan_HideСчитатьВПлане As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGYPS_PrintSesGr As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPivot_Note As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class DialogPrint
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents chkGYPS_HideSvod As System.Windows.Forms.CheckBox
+    Friend WithEvents gbGYP As System.Windows.Forms.GroupBox
+    Friend WithEvents chkGYPS_HideDays As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGYPS_HideEdu As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_HideGrPS As System.Windows.Forms.CheckBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents chkPrintReduce_HideOc As System.Windows.Forms.CheckBox
+    Friend WithEvents panelPAtt As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents panelCmptPS As System.Windows.Forms.Panel
+    Friend WithEvents chkPrintCmptPS As System.Windows.Forms.CheckBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents chkPrintCmptPS_HideEmpty As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents gbCourses As System.Windows.Forms.GroupBox
+    Friend WithEvents rbPrintSelectedCourses As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPrintNoEmptyCourses As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPrintAllCourses As System.Windows.Forms.RadioButton
+    Friend WithEvents chkCmbCourses As DevExpress.XtraEditors.CheckedComboBoxEdit
+    Friend WithEvents pPrint As System.Windows.Forms.Panel
+    Friend WithEvents pCopy As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents bPathForCopy As System.Windows.Forms.Button
+    Friend WithEvents txtPathForCopy As System.Windows.Forms.TextBox
+    Friend WithEvents txtPDFTitle As System.Windows.Forms.TextBox
+    Friend WithEvents lblPDFTitle As System.Windows.Forms.Label
+    Friend WithEvents bAddPDFTitle As System.Windows.Forms.Button
+    Friend WithEvents pPlan As System.Windows.Forms.Panel
+    Friend WithEvents chkPrintPlanSvod As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSavePath As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents chkAllProfil As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGYPS_HideContingent As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_Kvalif As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideDateTime As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideUserName As System.Windows.Forms.CheckBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents chkPrintNote_HideHeader As System.Windows.Forms.CheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents chkGYPS_HideSesWithoutDate As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_PrintPrefix As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintWeekInHeader As System.Windows.Forms.CheckBox
+    Friend WithEvents pPivotTbl As System.Windows.Forms.Panel
+    Friend WithEvents pPivotNote As System.Windows.Forms.Panel
+    Friend WithEvents chkPersonalGYP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintReduce_HideNotReduce As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_HidePS As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintCmptPS_OnlyVisible As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideDateTimeCourse As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideHeaderFooter As System.Windows.Forms.CheckBox
+End Class

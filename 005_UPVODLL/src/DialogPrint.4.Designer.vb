@@ -1,0 +1,59 @@
+Partial Class DialogPrint
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkGYPS_HideSvodDO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_DateUtv As System.Windows.Forms.CheckBox
+    Friend WithEvents chkRepeatIndex As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents chkPrintAuds As System.Windows.Forms.CheckBox
+    Friend WithEvents chkElectSign As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_YearBegin As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_SpecCode As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPSCmpt As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideVZWithoutHours As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGYPS_PrintSvodActiveCourse As System.Windows.Forms.CheckBox
+    Friend WithEvents pExcel As System.Windows.Forms.Panel
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents rbXLS As System.Windows.Forms.RadioButton
+    Friend WithEvents rbXLSX As System.Windows.Forms.RadioButton
+    Friend WithEvents chkTitleS_HideCheckVD As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_OdobrProtocol As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSetColorDiffPr As System.Windows.Forms.CheckBox
+    Friend WithEvents gbColontitle As System.Windows.Forms.GroupBox
+    Friend WithEvents chkPrintNIPartAttAsp2022 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnElectSignSettings As System.Windows.Forms.Button
+    Friend WithEvents pSPOProfInfo As System.Windows.Forms.Panel
+    Friend WithEvents cmbSPOProfInfoMode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents chkTitleS_Utv As System.Windows.Forms.CheckBox
+    Friend WithEvents pAsp2022 As System.Windows.Forms.Panel
+    Friend WithEvents chkPrintBasePartAttAsp2022 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents chkPrintPrPrep As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTitleS_Sogl As System.Windows.Forms.CheckBox
+    Friend WithEvents pPlSvod As System.Windows.Forms.Panel
+    Friend WithEvents chkPSvod_HideKaf As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintOPStruct As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkReadablePDF_GYP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkReadablePDF_Title As System.Windows.Forms.CheckBox
+    Friend WithEvents rbGYPS_PrintCoursesWithCont As System.Windows.Forms.CheckBox
+    Friend WithEvents rbGYPS_PrintActiveCourse As System.Windows.Forms.CheckBox
+    Friend WithEvents btnGYPSign As System.Windows.Forms.Button
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents chkPrintPlanEduPart As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPrintPlanNIPart As System.Windows.Forms.CheckBox
+    Friend WithEvents bPersGrSettings As System.Windows.Forms.Button
+    Friend WithEvents bEduPartSettings As System.Windows.Forms.Button
+    Friend WithEvents bNIRPartSettings As System.Windows.Forms.Button
+    Friend WithEvents pAspFGT2022 As System.Windows.Forms.Panel
+    Friend WithEvents GrHeadSettings As ucPrintHeaderSettings
+    Friend WithEvents EduPartSettings As ucPrintHeaderSettings
+    Friend WithEvents NIRPartSettings As ucPrintHeaderSettings
+    Friend WithEvents btnNIPartSign As System.Windows.Forms.Button
+    Friend WithEvents btnEduPartSign As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents chkGYPS_PrintNumCourse As System.Windows.Forms.CheckBox
+    Friend WithEvents gbPlanHideSettings As System.Windows.Forms.GroupBox
+
+End Class

@@ -1,0 +1,5 @@
+Partial Class frnMain
+    Inherits System.Windows.Forms.Form
+
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frnMain
+    Inherits System.Windows.Forms.Form
+
+End Class
