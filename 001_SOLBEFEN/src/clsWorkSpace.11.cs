@@ -8,12 +8,7 @@ using System.Xml;
 using FastReport;
 
 using System.Windows.Forms;
-using SOLBEFEN.DataSetELTARIO;
-using SOLBEFEN.DataSetELTARIO.dsELTARIOTableAdapters;
 
-using SOLBEFEN.wrks;
-using SOLBEFEN.Editor;
-using SOLBEFEN.Rep;
 using System.Data.SqlClient;
 using System.Security.Cryptography;
 

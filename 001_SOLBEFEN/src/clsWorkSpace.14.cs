@@ -2,12 +2,7 @@ using System;
 using System.Windows.Forms;
 using System.Data;
 using System.Xml;
-using ELTARIO;
-using ELTARIO.Windows;
-using ELTARIOSharedLib;
-using SOLBEFEN.Common.Dict;
 using SOLBEFEN.Plan;
-using MMISDBRVC;
 
 namespace SOLBEFEN
 {

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Linq;
 using System.Xml;
-using SOLBEFEN.Student;
 using SOLBEFEN.Plan;
 
 namespace SOLBEFEN

@@ -395,7 +395,7 @@ namespace SOLBEFEN
                         }
                     }
                 }
-                oldGrafString = oldGrafString + global::Global.GetSymbolsStr(key, eduf);
+                oldGrafString = oldGrafString + SOLBEFEN.Global.GetSymbolsStr(key, eduf);
             }
             return oldGrafString;
         }
@@ -432,7 +432,7 @@ namespace SOLBEFEN
                     // Any failure falls to the catch and yields 0. That includes no matching
                     // contingent row (index [0] on an empty array) and a value that does not unbox
                     // to int.
-                    return (int)global::Global.GetValueIsDBNull(this.plds.ПланыКонтингент.Select("КодПлана=" + this.PRow.Код + " AND IsNull(КодООП,0)=" + global::Global.GetValueIsDBNull(this.PRow.КодАктивногоООП) + " AND Курс=" + item)[0]["ЧислоОбучающихся"]);
+                    return (int)SOLBEFEN.Global.GetValueIsDBNull(this.plds.ПланыКонтингент.Select("КодПлана=" + this.PRow.Код + " AND IsNull(КодООП,0)=" + SOLBEFEN.Global.GetValueIsDBNull(this.PRow.КодАктивногоООП) + " AND Курс=" + item)[0]["ЧислоОбучающихся"]);
                 }
                 catch
                 {
@@ -515,7 +515,7 @@ namespace SOLBEFEN
             }
             // When incourse is false the semester is made absolute across the whole plan. Example:
             // course 4 with 2 semesters per course and in-course semester 2 gives 8.
-            return (((course - 1) * ((int)global::Global.GetValueIsDBNull(row["СеместровНаКурсе"]))) + semester);
+            return (((course - 1) * ((int)SOLBEFEN.Global.GetValueIsDBNull(row["СеместровНаКурсе"]))) + semester);
         }
         public int LastCourseGIA()
         {

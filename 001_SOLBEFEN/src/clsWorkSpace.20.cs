@@ -4,16 +4,10 @@ using System.Data;
 using RepDesigner = FastReport.Design.StandardDesigner.Designer;
 using FastReport.Controls;
 using FastReport;
-using MMIS_ServerMely;
-using MMIS;
-using MMIS.Isu;
-using MMIS.Salary;
 using System.Windows.Forms;
 using System.Security.Cryptography;
 using System.Xml.XPath;
-using MMIS.Isu.HTMLAPI;
 using System.Xml.Serialization;
-using gorsp;
 using System.Data.Common;
 
 

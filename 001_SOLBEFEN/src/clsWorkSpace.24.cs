@@ -9,7 +9,6 @@ using System.Drawing;
 using FastReport;
 using FastReport.Dialog;
 using FastReport.Table;
-using SOLBEFEN.dsSOLBEFENTableAdapters;
 using System.IO;
 using SOLBEFEN;
 

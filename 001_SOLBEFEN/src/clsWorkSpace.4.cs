@@ -8,7 +8,6 @@ using System.IO;
 using System.Data.SqlClient;
 using System.Windows.Forms;
 using System.Data.OleDb;
-using SOLBEFEN.Competence;
 using FastReport;
 using FastReport.Data;
 using static SOLBEFEN.Global;

@@ -794,6 +794,7 @@ namespace SOLBEFEN
                 if (row.ШифрКомпетенции.IndexOf(",") != -1)
                     row.ШифрКомпетенции = row.ШифрКомпетенции.Replace(",", ".");
             }
+            TrueStringCmptName(myds);
         }
 
         /// <summary>

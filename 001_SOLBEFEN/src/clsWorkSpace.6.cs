@@ -55,7 +55,7 @@ namespace SOLBEFEN
 
 
         //Перекодирование неправильно закодированнах компетенций
-        private void TrueStringCmpt(dsSOLBEFEN myds)
+        private void TrueStringCmptName(dsSOLBEFEN myds)
         {
             //Правильные наименования
             foreach (dsSOLBEFEN.ПланыКомпетенцииRow item in myds.ПланыКомпетенции.Select())
@@ -166,7 +166,7 @@ namespace SOLBEFEN
                 myds.ReadXml(xtr, XmlReadMode.IgnoreSchema);
                 // Reading the first plan's ТипГОСа throws when no Планы row was read. That
                 // exception is what signals a file of the wrong structure.
-                String s = myds.Планы[0].ТипГОСа;
+                String s = myds.Планы[0].ТипГОСа.ToString();
                 fs.Close();
             }
 

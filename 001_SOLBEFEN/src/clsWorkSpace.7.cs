@@ -1,5 +1,4 @@
 using SOLBEFEN.Plan;
-using SOLBEFEN.Plan.forms;
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -2,8 +2,6 @@ using System;
 using System.Linq;
 using System.Data;
 
-using SOLBEFEN.DB;
-using SOLBEFEN.CalX;
 using SOLBEFEN.Plan;
 using System.Collections.Generic;
 

@@ -178,7 +178,7 @@ namespace SOLBEFEN
         private string GetINContactR()
         {
             string res = "";
-            foreach (var it in plds.СправочникВидыРабот.Select())
+            foreach (dsSOLBEFEN.СправочникВидыРаботRow it in plds.СправочникВидыРабот.Select())
             {
                 if (!it.IsКонтактныйNull() && it.Контактный)
                     res += (res == "" ? "" : ", ") + it.Код.ToString();

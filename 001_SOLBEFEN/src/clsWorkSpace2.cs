@@ -6,10 +6,7 @@ using System.Linq;
 using System.Xml;
 using System.Data.Common;
 using SOLBEFEN.Plan;
-using SOLBEFEN.ModulWork;
 using FastReport;
-using SOLBEFEN.WorkGraph;
-using SOLBEFEN.Sbor;
 using System.Windows.Forms;
 
 

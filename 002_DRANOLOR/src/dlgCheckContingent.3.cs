@@ -51,7 +51,7 @@ namespace DRANOLOR
                 " or КодВидаРаботы=" + ((int)GlobalEnums.NameTypeRab.Курсовой_проект).ToString() + ")",
                 "Код");
         }
-        private string GetNameSpecWork(clsWorkSpace ws, int id, dsSOLBEFEN.ПланыРазбиенияRow dist)
+        private string GetNameSpecWork(clsWorkSpace ws, int id, dsSOLBEFEN.ПланыРазбиенияRow dist = null)
         {
             if (ws != null)
             {

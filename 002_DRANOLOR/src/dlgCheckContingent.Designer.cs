@@ -3,8 +3,6 @@ namespace DRANOLOR {
     using System.Windows.Forms;
     using System.ComponentModel;
     using System.Collections.Generic;
-    using FastReport.Data;
-    using FastReport.Design.StandardDesigner;
     using DevExpress.XtraEditors;
     using DevExpress.XtraEditors.Controls;
     using DevExpress.XtraSplashScreen;

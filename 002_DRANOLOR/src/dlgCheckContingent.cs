@@ -427,6 +427,7 @@ namespace DRANOLOR
         }
     }
 
+#if DUPLICATE_CHECKPARAM // a second, shorter CheckParam; the build uses the fuller CheckParam.cs
     /// <summary>
     /// Holds all dialog settings, with field names grouped by tab prefix: General, Practice, GIA,
     /// KP and Spec. It is passed into and returned from the dialog so the choices carry over
@@ -455,4 +456,5 @@ namespace DRANOLOR
         public DataTable GIA_dtNorms;
         public bool Spec_chkContingentSpec;
     }
+#endif
 }

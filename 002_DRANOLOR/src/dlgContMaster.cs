@@ -174,7 +174,7 @@ namespace DRANOLOR
             // only the intake plan to the curriculum.
             ws.MakeContEquals(cnt_dek, profile, byfact);
             // The comparison is rebuilt into res, so the grid shows the state after the update.
-            ws.IsContEquals(cnt_dek, profile, out res, true);
+            ws.IsContEquals(cnt_dek, profile, ref res, true);
             RunDesigner();
         }
 

@@ -71,7 +71,7 @@ namespace DRANOLOR
             this.ucSoglas1 = new DRANOLOR.ucSoglas();
             this.ucPreem1 = new DRANOLOR.ucontrols.Preem.ucPreem();
             this.ucProfStd1 = new DRANOLOR.ucProfStd();
-            this.ucHBDiscs1 = new DRANOLOR.ucHBDiscsT();
+            this.ucHBDiscs1 = new DRANOLOR.ucHBDiscs();
             this.ucRPDRole = new DRANOLOR.ucRPDRole();
             this.RoleEditor = new DRANOLOR.Login.ucRoleEditor();
             this.ucImport = new DRANOLOR.ucImport();
@@ -783,7 +783,7 @@ namespace DRANOLOR
         private DevExpress.XtraNavBar.NavBarItem iMovePl;
         private DevExpress.XtraNavBar.NavBarItem iPlansBase;
         private DevExpress.XtraNavBar.NavBarItem hDiscs;
-        private ucHBDiscsT ucHBDiscs1;
+        private ucHBDiscs ucHBDiscs1;
         private DevExpress.XtraNavBar.NavBarItem hProfStd;
         private ucProfStd ucProfStd1;
         private DevExpress.XtraNavBar.NavBarItem iPlPreemNew;

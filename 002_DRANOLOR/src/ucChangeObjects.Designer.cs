@@ -675,7 +675,7 @@ namespace DRANOLOR
                             if (t1.IsКодТипРаботNull() || t2.IsКодТипРаботNull() || t1.КодТипРабот == 8 || t2.КодТипРабот == 8 || t1.КодТипРабот == 7 || t2.КодТипРабот == 7)
                                 if (t1["КодТипРабот"].ToString() != t2["КодТипРабот"].ToString())
                                 {
-                                    MessageBox.Show(string.Format("Обнаружено условие замены вида работ на форму контроля, что может привести к повреждению данных. Условие пропущено!", o.ObjectName1, o.ObjectName2), "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                                    MessageBox.Show(string.Format("Обнаружено условие замены вида работ на форму контроля, что может привести к повреждению данных. Условие пропущено!", dr["ObjectName1"], dr["ObjectName2"]), "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                     dr["State"] = 1;
                                     continue;
                                 }

@@ -4,7 +4,6 @@ using System.Data;
 using System.Data.SqlClient;
 using DevExpress.XtraEditors;
 using SOLBEFEN;
-using SOLBEFEN.dsSOLBEFENTableAdapters;
 using DevExpress.XtraGrid.Columns;
 using DevExpress.Data;
 using DevExpress.XtraBars;

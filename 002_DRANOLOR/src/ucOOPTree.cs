@@ -6,10 +6,8 @@ using System.Data.OleDb;
 using System.Drawing;
 using System.Windows.Forms;
 
-using SOLBEFEN.Orders;
 using SOLBEFEN;
 using DevExpress.XtraEditors;
-using SOLBEFEN.EducPlan;
 using SOLBEFEN.Plan;
 
 namespace DRANOLOR

@@ -1475,6 +1475,8 @@ namespace DRANOLOR
             // ImageList1
             // 
             this.ImageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("ImageList1.ImageStream")));
+            // The image strip is not kept in the .resx (it holds no binary data): blank images stand in for it.
+            for (int i = this.ImageList1.Images.Count; i < 2; i++) this.ImageList1.Images.Add(new System.Drawing.Bitmap(16, 16));
             this.ImageList1.TransparentColor = System.Drawing.Color.Transparent;
             this.ImageList1.Images.SetKeyName(0, "lock_open.png");
             this.ImageList1.Images.SetKeyName(1, "show.png");

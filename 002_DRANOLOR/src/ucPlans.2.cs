@@ -8,14 +8,12 @@ using DevExpress.XtraEditors.Controls;
 using DevExpress.XtraGrid.Views.Base;
 using DevExpress.Utils;
 using SOLBEFEN;
-using SOLBEFEN.dsSOLBEFENTableAdapters;
 using DevExpress.XtraEditors;
 using DevExpress.XtraNavBar;
 using DevExpress.XtraEditors.ViewInfo;
 using DevExpress.XtraEditors.Drawing;
 using DevExpress.Skins;
 using System.Drawing.Drawing2D;
-using DevExpress.XtraEditors.Designer;
 using DevExpress.XtraBars;
 
 

@@ -528,6 +528,8 @@ namespace DRANOLOR
             // ImageList1
             // 
             this.ImageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("ImageList1.ImageStream")));
+            // The image strip is not kept in the .resx (it holds no binary data): blank images stand in for it.
+            for (int i = this.ImageList1.Images.Count; i < 4; i++) this.ImageList1.Images.Add(new System.Drawing.Bitmap(16, 16));
             this.ImageList1.TransparentColor = System.Drawing.Color.Transparent;
             this.ImageList1.Images.SetKeyName(0, "control_equalizer_blue.png");
             this.ImageList1.Images.SetKeyName(1, "site.png");
@@ -1063,5 +1065,83 @@ namespace DRANOLOR
             this.ResumeLayout(false);
 
         }
+
+        private System.ComponentModel.IContainer components = null;
+        private DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit OOPItemEdit;
+        private DevExpress.XtraGrid.GridControl gcPlan;
+        private DevExpress.XtraGrid.Views.Grid.GridView gvPlan;
+        private DevExpress.XtraGrid.Columns.GridColumn clPlStatus;
+        private DevExpress.XtraGrid.Columns.GridColumn cSelect;
+        private DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit repositoryItemCheckEdit1;
+        private DevExpress.XtraGrid.Columns.GridColumn NamePlanCol;
+        private DevExpress.XtraGrid.Columns.GridColumn clOST;
+        private DevExpress.XtraGrid.Columns.GridColumn CodeOopCol;
+        private DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit CodeOOPItemEdit;
+        private DevExpress.XtraGrid.Columns.GridColumn OopCol;
+        private DevExpress.XtraGrid.Columns.GridColumn clProfile;
+        private DevExpress.XtraGrid.Columns.GridColumn UserNameCol;
+        private DevExpress.XtraGrid.Columns.GridColumn DateSaveCol;
+        private DevExpress.XtraEditors.Repository.RepositoryItemTextEdit DateTimeItemEdit;
+        private DevExpress.XtraGrid.Columns.GridColumn clFaculty;
+        private DevExpress.XtraGrid.Columns.GridColumn clKafedra;
+        private DevExpress.XtraGrid.Columns.GridColumn clBeginYear;
+        private DevExpress.XtraGrid.Columns.GridColumn clYear;
+        private DevExpress.XtraGrid.Columns.GridColumn clHideRPD;
+        private DevExpress.XtraGrid.Columns.GridColumn clHideSite;
+        private DevExpress.XtraGrid.Columns.GridColumn clWithTracks;
+        private DevExpress.XtraGrid.Columns.GridColumn clProfileCount;
+        private DevExpress.XtraGrid.Columns.GridColumn gridColumn1;
+        private DevExpress.XtraGrid.Columns.GridColumn clEduForm;
+        private System.Windows.Forms.ImageList ImageList1;
+        private DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit UserItemEdit;
+        private System.Windows.Forms.ToolStrip tsMenu;
+        private System.Windows.Forms.ToolStripButton tsbSelectAllFiltered;
+        private System.Windows.Forms.ToolStripButton tsbUnSelectAll;
+        private System.Windows.Forms.ToolStripSeparator toolStripSeparator2;
+        private System.Windows.Forms.ToolStripButton tsbSelectSel;
+        private System.Windows.Forms.ToolStripButton tsbUnSelectSel;
+        private System.Windows.Forms.ToolStripSeparator toolStripSeparator1;
+        private System.Windows.Forms.ToolStripButton bDelete;
+        private System.Windows.Forms.ToolStripButton tsbClearAuthor;
+        private System.Windows.Forms.ToolStripButton tsbRename;
+        private System.Windows.Forms.ToolStripDropDownButton tsddbLock;
+        private System.Windows.Forms.ToolStripMenuItem tsmiSetLockInPlan;
+        private System.Windows.Forms.ToolStripMenuItem tsbUnlockPlans;
+        private System.Windows.Forms.ToolStripButton tsbDuplicatePlan;
+        private System.Windows.Forms.ToolStripDropDownButton tsbReplace;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReplaceFromDB;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReplaceFromFile;
+        private System.Windows.Forms.ToolStripMenuItem tsmiChangeObjects;
+        private System.Windows.Forms.ToolStripMenuItem tsmiUpdateOldStruct;
+        private System.Windows.Forms.ToolStripDropDownButton tsddChangeStatus;
+        private System.Windows.Forms.ToolStripDropDownButton tsddbVisibility;
+        private System.Windows.Forms.ToolStripMenuItem tsmiHideRPD;
+        private System.Windows.Forms.ToolStripMenuItem tsmiHideSite;
+        private System.Windows.Forms.ToolStripDropDownButton tsddbReports;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportOOP2024;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportOOP2020;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportKadr;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportNRuk;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportPractic;
+        private System.Windows.Forms.ToolStripMenuItem tsmiReportMTOD;
+        private System.Windows.Forms.ToolStripMenuItem tsmiGetRPD;
+        private System.Windows.Forms.ToolStripMenuItem tsmiRepIndicatorsOBSARO;
+        private System.Windows.Forms.ToolStripButton tsbCheckContingent;
+        private System.Windows.Forms.ToolStripButton tsbDistrContingent;
+        private System.Windows.Forms.ToolStripDropDownButton tsddbTransformPlan;
+        private System.Windows.Forms.ToolStripMenuItem tsmiFilterPlans;
+        private System.Windows.Forms.ToolStripMenuItem tsmiStartTransform;
+        private System.Windows.Forms.ToolStripSeparator toolStripSeparator3;
+        private System.Windows.Forms.ToolStripButton tsbSaveToFile;
+        private System.Windows.Forms.ToolStripButton tsbLoadFromDB;
+        private System.Windows.Forms.ToolStripButton tsbSaveList;
+        private System.Windows.Forms.ToolStripSeparator toolStripSeparator4;
+        private System.Windows.Forms.ToolStripProgressBar tsProgress;
+        private DRANOLOR.ucFilter Filter;
+        private DRANOLOR.ucChangeObjects ucChangeObjects1;
+        private System.Windows.Forms.SplitContainer splitContainer1;
+        private System.Windows.Forms.Panel pLoading;
+        private System.Windows.Forms.Label label1;
+        private System.Windows.Forms.PictureBox pictureBox2;
     }
 }

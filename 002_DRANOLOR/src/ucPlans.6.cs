@@ -2,9 +2,7 @@ using System.Windows.Forms;
 using System.Data;
 
 using SOLBEFEN;
-using MMIMsgBox = SOLBEFEN.MsgBox;
 
-using DRANOLOR.CommonTreatment;
 using DevExpress.XtraTreeList;
 
 using DevExpress.XtraEditors.Controls;

@@ -9,7 +9,6 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
-using DRANOLOR.Support;
 using System.IO;
 
 namespace DRANOLOR

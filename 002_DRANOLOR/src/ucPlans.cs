@@ -5,30 +5,21 @@ using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
 using SOLBEFEN;
-using SOLBEFEN.PlCheckContingent;
 using DevExpress.XtraEditors;
 using DevExpress.XtraEditors.Repository;
 using DevExpress.XtraGrid.Columns;
 using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraEditors.Controls;
 using DevExpress.XtraPrinting;
-using DBReports;
-using SOLBEFEN.NagruzkaDistrib;
-using SOLBEFEN.RasspisanieZanyatiy;
-using SOLBEFEN.NagruzkaStudents;
-using SOLBEFEN.Tehrasp;
 
 namespace DRANOLOR
 {
     public partial class ucPlans : UserControl
     {
-        public delegate void SendFocusedRow();
         public SendFocusedRow GetFocusedRow;
 
-        public delegate void ContingentOperationHandle(int op);
         public ContingentOperationHandle RunContingentOperation;
 
-        public delegate void KeyDwn(char ch);
         public KeyDwn AfterKeyDown;
 
         public List<int> DeletedObjects { get; private set; } = new List<int>();

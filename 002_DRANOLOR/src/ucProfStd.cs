@@ -4,7 +4,6 @@ using System.Data.SqlClient;
 using System.Windows.Forms;
 using DevExpress.XtraTreeList;
 using SOLBEFEN;
-using SOLBEFEN.dsSOLBEFENTableAdapters;
 using System.Drawing;
 using System.Data;
 using DevExpress.XtraTreeList.Nodes;

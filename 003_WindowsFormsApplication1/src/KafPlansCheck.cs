@@ -954,6 +954,7 @@ namespace WindowsFormsApplication1
                     // The layout file is loaded from the current working directory. A missing file
                     // throws, and the message box shows the error.
                     rxKafCheck.LoadLayout("XtraReportKafCheck.repx");
+                    rxKafCheck.DataSource = ForKafs.dtTestedKafs;
                     // Filters the shared layout to one rule by its name in lsParams. The name must
                     // match exactly the tag given to CheckKafsOp, except that surrounding spaces
                     // are trimmed.

@@ -194,7 +194,7 @@ namespace WindowsFormsApplication1
         }
 
         // Загрузка таблицы с параметрами запроса
-        private static DataTable LoadTable(string query, params SqlParameter[] parameters)
+        public static DataTable LoadTable(string query, params SqlParameter[] parameters)
         {
             DataTable dt = new DataTable();
             SqlConnection connection = new SqlConnection(ConnectionString());

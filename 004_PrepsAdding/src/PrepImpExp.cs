@@ -6,6 +6,7 @@ using System.Linq;
 using System.Reflection.Emit;
 using System.Text.RegularExpressions;
 using System.Windows.Forms;
+using ClosedXML.Excel;
 
 namespace PrepsAdding
 {
@@ -283,6 +284,57 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
                 currYear = DateTime.Now.Year.ToString() + "-" + (DateTime.Now.Year + 1).ToString();
             }
             return currYear;
+        }
+
+        /// <summary>
+        /// Лист 1 книги Excel (преподаватели) в таблицу: названия столбцов из первой строки
+        /// </summary>
+        public static DataTable LoadEDUFromExcel(string path)
+        {
+            return LoadSheet(path, 1, new string[] { "Фамилия", "Имя", "Отчество", "ДатаРождения", "Стаж общий", "Стаж научно-педагогический",
+                "Условия привлечения", "Должность", "Подразделение", "Ставок", "Вид образования", "Специальность", "Квалификация",
+                "Организация", "ОбрДата", "ОбрНомер" });
+        }
+
+        /// <summary>
+        /// Лист 2 книги Excel (ДПО) в таблицу: названия столбцов из первой строки
+        /// </summary>
+        public static DataTable LoadDPOFromExcel(string path)
+        {
+            return LoadSheet(path, 2, new string[] { "Фамилия", "Имя", "Отчество", "ДатаРождения", "Тема", "Вид образования",
+                "Дата выдачи", "Часов", "Номер документа", "Учреждение", "Вид документа" });
+        }
+
+        /// <summary>
+        /// Every row below the header becomes a row (the second header row too, which the caller
+        /// deletes). Dates stay DateTime, everything else is text; a column the import always
+        /// reads must be there.
+        /// </summary>
+        private static DataTable LoadSheet(string path, int sheet, string[] required)
+        {
+            DataTable dt = new DataTable();
+            using (XLWorkbook wb = new XLWorkbook(path))
+            {
+                IXLRange range = wb.Worksheet(sheet).RangeUsed();
+                foreach (IXLCell cell in range.FirstRow().Cells())
+                    dt.Columns.Add(cell.GetString().Trim(), typeof(object));
+                foreach (string col in required)
+                {
+                    if (dt.Columns.IndexOf(col) == -1)
+                        throw new Exception("На листе " + sheet + " файла нет столбца \"" + col + "\"");
+                }
+                foreach (IXLRangeRow row in range.Rows().Skip(1))
+                {
+                    DataRow dr = dt.NewRow();
+                    for (int i = 0; i < dt.Columns.Count; i++)
+                    {
+                        XLCellValue value = row.Cell(i + 1).Value;
+                        dr[i] = value.IsDateTime ? (object)value.GetDateTime() : value.ToString();
+                    }
+                    dt.Rows.Add(dr);
+                }
+            }
+            return dt;
         }
 
         /// <summary>

@@ -6,7 +6,7 @@ using System.Windows.Forms;
 using DevExpress.XtraEditors;
 using DevExpress.XtraGrid.Columns;
 using DevExpress.XtraGrid.Views.Grid;
-using Excel = Microsoft.Office.Interop.Excel;
+using Excel = ClosedXML.Excel;
 
 namespace PrepsAdding
 {
@@ -58,6 +58,40 @@ namespace PrepsAdding
         private void buttonExport_Click(object sender, EventArgs e)
         {
             ExportPreps();
+        }
+
+        /// <summary>
+        /// Выгрузка таблицы преподавателей в книгу Excel
+        /// </summary>
+        private void ExportPreps()
+        {
+            try
+            {
+                SaveFileDialog saveFile = new SaveFileDialog();
+                saveFile.Filter = "Книга Excel (*.xlsx)|*.xlsx";
+                saveFile.FileName = "Преподаватели.xlsx";
+                if (saveFile.ShowDialog() == DialogResult.OK)
+                {
+                    ExportPreps((System.Data.DataTable)gridControlPreps.DataSource, saveFile.FileName);
+                    MessageBox.Show("Готово!", "Экспорт", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+                }
+            }
+            catch (Exception ex)
+            {
+                MessageBox.Show(ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error);
+            }
+        }
+
+        /// <summary>
+        /// One sheet: a header row of column names, then one row per teacher row.
+        /// </summary>
+        internal static void ExportPreps(System.Data.DataTable dtPreps, string path)
+        {
+            using (Excel.XLWorkbook wb = new Excel.XLWorkbook())
+            {
+                wb.Worksheets.Add(dtPreps, "Преподаватели");
+                wb.SaveAs(path);
+            }
         }
 
 

@@ -114,6 +114,8 @@ namespace PrepsAdding
                     Application.Run(new PrepAdd());
                 if (starth == 2)
                     Application.Run(new PrepFromExcel());
+                if (starth == 3)
+                    Application.Run(new PrepToExcel());
             }
             catch (Exception ex)
             {

@@ -5,7 +5,6 @@ Imports SOLBEFEN
 
 Partial Public Class CGDPivotTbl
 
-    Public ClFL As Integer
 
     ''' <summary>
     ''' Adds the percentage summary rows under the plan: lectures, interactive, mandatory part,

@@ -9,12 +9,6 @@ Imports System.Drawing
 
 
 Partial Public Class CGDPivotTbl
-    Private Rw3H54ex As Integer
-    Private Rw3H54gosex As Integer
-    Private Rw3H32_TO As Integer
-    Private Rw3H32N_TO As Integer
-    Private Rw3H32NPhysCult As Integer
-    Private Rw3H32_BlocksItogo As Integer
 
 
     ''' <summary>

@@ -20,12 +20,6 @@ Imports DevExpress.Utils.Drawing
 
 Partial Public Class CGDPlanModule
 
-    Public ReadOnly Property MainGrid() As BandedGridView
-        Get
-            MainGrid = FMainGrid
-        End Get
-    End Property
-
     Private Sub FMainGrid_ShownEditor(ByVal sender As Object, ByVal e As System.EventArgs) Handles FMainGrid.ShownEditor, _
                                                                                                    FGridChild1.ShownEditor, _
                                                                                                    FGridChild2.ShownEditor, _

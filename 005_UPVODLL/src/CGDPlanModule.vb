@@ -9,7 +9,6 @@ Partial Public Class CGDPlanModule
 #Region "Variables Declaration"
 
     Private time_tic As Long
-    Private Scrolling As Boolean
 
     '
     Public CHinZET As Integer

@@ -2,7 +2,7 @@ Imports SOLBEFEN
 Imports SOLBEFEN.Global
 
 Partial Public Class CPlanModule
-    Inherits CMModule
+    Inherits CModule
 
 #Region "Элементы"
 #End Region

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports SOLBEFEN.Global
 
 Partial Public Class CPlanModule
-    Inherits Component
+    Inherits CModule
 
     Public Function ZETItogC123(Optional ByVal C As Integer = 0, Optional ByVal Im As Integer = 0, Optional ByVal isPereatt As Boolean = False) As Decimal
         Dim HItog As Decimal = 0

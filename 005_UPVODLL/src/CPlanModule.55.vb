@@ -7,7 +7,6 @@ Imports Devart.Data.Oracle
 #End If
 
 Partial Public Class CPlanModule
-    Private fRUP As CRUP
 
     ''' <summary>
     ''' Adds each semester's ZET, weeks and days of practice rows of this type into the first type-6

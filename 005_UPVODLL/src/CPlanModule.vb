@@ -79,7 +79,7 @@ Partial Public Class CPlanModule
         End Get
     End Property
 
-    Default Public ReadOnly Property Table(ByVal index As Integer) As DataTable
+    Default Public Overrides ReadOnly Property Table(ByVal index As Integer) As DataTable
         Get
             ' Level tables are named by level number, from 1 to CountLevel. A name with no
             ' matching table yields Nothing.

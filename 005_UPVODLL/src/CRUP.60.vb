@@ -32,7 +32,6 @@ Imports DevExpress.XtraRichEdit.API.Native
 Imports System.Xml.Serialization
 Partial Public Class CRUP
 
-    Delegate Sub ProgressUpd(ByVal incr As Integer, ByVal text As String)
 
     Sub FillTableTaskAndObjForVDObl()
         ' The Obl column is added only once, so repeated calls reuse it. Its expression takes

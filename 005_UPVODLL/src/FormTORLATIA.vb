@@ -57,5 +57,4 @@ Partial Public Class FormTORLATIA
     Friend WithEvents TextBox5 As TextBox
     Friend WithEvents bEdit As Button
 
-    Private sFN As String
 End Class

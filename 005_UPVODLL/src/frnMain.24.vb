@@ -343,9 +343,6 @@ Partial Public Class frnMain
         End If
     End Sub
 
-    Private Sub MergeCells(sender As Object, e As EventArgs) Handles tsbMerge.Click
-    End Sub
-
     Private Sub btnAddModulesForVD_Click(sender As Object, e As EventArgs) Handles btnAddModulesForVD.Click
         ' Grid updates are suspended during the bulk add, so the grid refreshes once at the end.
         DesRUP.DPlanModule.MainGrid.BeginDataUpdate()

@@ -1,11 +1,9 @@
-using ELTARIO.Data;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
 using System.Windows.Forms;
-using static SOLBEFEN.rupHTPanel;
 
 namespace SOLBEFEN.Plan
 {

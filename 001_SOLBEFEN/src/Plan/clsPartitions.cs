@@ -1,8 +1,5 @@
-using ELTARIO;
-using ELTARIO.Data;
 using System.Data.SqlClient;
 using System.Windows.Forms;
-using static SOLBEFEN.rupHTPanel;
 
 namespace SOLBEFEN.Plan
 {

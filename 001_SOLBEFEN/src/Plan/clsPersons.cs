@@ -1,8 +1,6 @@
 using System;
 using System.Data.SqlClient;
 using System.Windows.Forms;
-using ELTARIO;
-using ELTARIO.Data;
 
 // ReSharper disable once CheckNamespace
 namespace SOLBEFEN.Plan

@@ -16,6 +16,7 @@ namespace SOLBEFEN.Plan {
 			var cnn = Global.cnn;
 			var da1 = new SqlDataAdapter(Global.GetSelectCommand(plds.СправочникВидыПрактик),cnn);
 			da1.Fill(plds.СправочникВидыПрактик);
+			plds.СправочникВидыПрактик.DefaultView.RowFilter = "";
 
 		}
 		internal static bool Save(dsSOLBEFEN plds, ref string tname, bool delete, SqlConnection cnn = null,

@@ -1,5 +1,3 @@
-using ELTARIO;
-using ELTARIO.Data;
 using System.Data.SqlClient;
 
 namespace SOLBEFEN.Plan

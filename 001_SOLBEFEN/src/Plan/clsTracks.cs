@@ -1,4 +1,3 @@
-using ELTARIO.Data;
 using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;

@@ -22,7 +22,7 @@ namespace DRANOLOR.Preem
             // A null pairing is replaced with an empty one, so the click handlers can assign plans
             // without null checks.
             if (Podstanovka == null)
-                this.Podstanovka = new DRANOLOR.classes.clsPodstanovka(null, null);
+                this.Podstanovka = new DRANOLOR.classes.clsPodstanovka((SOLBEFEN.clsWorkSpace)null, null);
             PrintPlansInfo();
         }
         public DRANOLOR.classes.clsPodstanovka Podstanovka { get; private set; }

@@ -69,6 +69,8 @@ namespace DRANOLOR.ucontrols
             // ImageList1
             // 
             this.ImageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("ImageList1.ImageStream")));
+            // The image strip is not kept in the .resx (it holds no binary data): blank images stand in for it.
+            for (int i = this.ImageList1.Images.Count; i < 3; i++) this.ImageList1.Images.Add(new System.Drawing.Bitmap(16, 16));
             this.ImageList1.TransparentColor = System.Drawing.Color.Transparent;
             this.ImageList1.Images.SetKeyName(0, "Sum.png");
             this.ImageList1.Images.SetKeyName(1, "SumNo.png");

@@ -1,5 +1,4 @@
 Imports UPVODLL
-Namespace Global.DORNELIX
 Partial Public Class CGDPlanModule
 
     Private Sub SetWidth(cl As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn, w As Integer)
@@ -15,4 +14,3 @@ Partial Public Class CGDPlanModule
     End Sub
 
 End Class
-End Namespace

@@ -25,13 +25,8 @@ Imports DevExpress.XtraTreeList
 Imports DevExpress.Spreadsheet
 
 
-Namespace Global.DORNELIX
 Partial Module Main
 
-    Public sngZoomKoeff As Single
-    Public sngZoomKoeffHF As Single
-    Public curFontSize As Single
-    Public newFontSize As Single
     'уменьшаем, увеличиваем шрифт и заголовки в Grid
     Public Function ZoomFontInGridView(ByRef GW As GridView, ByVal Delta As Single, _
                                        Optional ByRef GW1 As GridView = Nothing, _
@@ -122,4 +117,3 @@ Partial Module Main
 
     End Function
 End Module
-End Namespace

@@ -15,7 +15,6 @@ Imports VB = Microsoft.VisualBasic
 Imports DevExpress.XtraSpreadsheet
 Imports System.Drawing
 Imports DevExpress.XtraCharts
-Namespace Global.DORNELIX
 Partial Module Main
     ''Font size
 #Region "Set Appearances"
@@ -145,4 +144,3 @@ Partial Module Main
 #End Region
 
 End Module
-End Namespace

@@ -1,5 +1,4 @@
 Imports UPVODLL
-Namespace Global.DORNELIX
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSHeet
     Inherits System.Windows.Forms.Form
@@ -101,4 +100,3 @@ Partial Class frmSHeet
     Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports UPVODLL
-Namespace Global.DORNELIX
 Public Class frmSHeet
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         SpreadsheetControl1.Document.Worksheets.ActiveWorksheet.MergeCells(SpreadsheetControl1.Document.Worksheets.ActiveWorksheet.Selection)
@@ -19,4 +18,3 @@ Public Class frmSHeet
         MessageBox.Show(SpreadsheetControl1.Document.Worksheets.ActiveWorksheet.SelectedCell.ColumnWidth)
     End Sub
 End Class
-End Namespace

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Windows.Forms;
 using SOLBEFEN;
-using SOLBEFEN.dsSOLBEFENTableAdapters;
 using DevExpress;
 using DRANOLOR.forms._Spec;
 using DRANOLOR.ucontrols._Spec;

@@ -30,7 +30,7 @@ namespace DRANOLOR.ucontrols.Preem
         {
             this.splitContainer1 = new System.Windows.Forms.SplitContainer();
             this.splitContainer2 = new System.Windows.Forms.SplitContainer();
-            this.ucPlans1 = new DRANOLOR.ucontrols.Preem.ucPlans();
+            this.ucPlans1 = new DRANOLOR.ucPlans();
             this.ucCheckParam1 = new DRANOLOR.ucontrols.Preem.ucCheckParam();
             this.tlPreem = new DevExpress.XtraTreeList.TreeList();
             this.treeListColumn1 = new DevExpress.XtraTreeList.Columns.TreeListColumn();

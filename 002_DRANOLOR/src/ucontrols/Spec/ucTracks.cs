@@ -5,7 +5,6 @@ using System.Windows.Forms;
 using DRANOLOR.forms.Spec;
 using DevExpress.XtraGrid.Views.Base;
 using DevExpress.XtraGrid.Columns;
-using SOLBEFEN.DataSets;
 using DevExpress.XtraEditors;
 using DevExpress.XtraEditors.Controls;
 using DRANOLOR.forms._Spec;

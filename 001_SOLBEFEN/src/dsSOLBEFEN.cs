@@ -1,0 +1,9 @@
+namespace SOLBEFEN
+{
+    // The part of the typed DataSet kept beside dsSOLBEFEN.xsd; the generated part comes from the .xsd at build time.
+    public partial class dsSOLBEFEN
+    {
+        /// <summary>Codes of ПланыСтроки.ТипОбъекта (СправочникТипОбъекта) that callers name.</summary>
+        public enum ТипыОбъектовПлана { Раздел_плана = 1 }
+    }
+}

@@ -1,0 +1,40 @@
+using Microsoft.Win32;
+
+namespace DRANOLOR
+{
+    /// <summary>
+    /// Общие значения для программ, использующих DRANOLOR.
+    /// </summary>
+    public static class Main
+    {
+        /// <summary>Число из значения поля; DBNull и пустое значение дают 0</summary>
+        public static float GetValueIsDBNull(object value)
+        {
+            return (float)SOLBEFEN.Global.GetValueIsDBNull(value);
+        }
+
+        /// <summary>Строка из значения поля; DBNull дает пустую строку</summary>
+        public static string GetStrValueIsDBNull(object value)
+        {
+            return SOLBEFEN.Global.GetStrValueIsDBNull(value);
+        }
+
+        /// <summary>Тип установленного пакета из раздела зарегистрированного пользователя (HKLM)</summary>
+        public static string PackType
+        {
+            get
+            {
+                int nUser = 0;
+                using (RegistryKey key = Registry.LocalMachine.OpenSubKey(@"Software\MM&IS Laboratory\Setup\User"))
+                {
+                    if (key != null) int.TryParse(key.GetValue("UserNumber", 0).ToString(), out nUser);
+                }
+                if (nUser <= 0) return "";
+                using (RegistryKey key = Registry.LocalMachine.OpenSubKey(@"Software\MM&IS Laboratory\Setup\Users\" + nUser.ToString()))
+                {
+                    return key == null ? "" : key.GetValue("PackType", "").ToString();
+                }
+            }
+        }
+    }
+}

@@ -1,0 +1,31 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' Base of CPlanModule: the plan's level tables ("СтрокиПлана_Уровень1" … "СтрокиПлана_УровеньN" in
+''' CRUP.myPlanDS), reached by level number.
+''' </summary>
+Public MustInherit Class CModule
+    Inherits Component
+
+    Public MustOverride ReadOnly Property Table(ByVal index As Integer) As DataTable
+
+    Public ReadOnly Property Item(ByVal index As Integer) As DataTable
+        Get
+            Item = Table(index)
+        End Get
+    End Property
+
+    Public ReadOnly Property Rows(ByVal index As Integer) As DataTable
+        Get
+            Rows = Table(index)
+        End Get
+    End Property
+
+    ''' <summary>The row with this ID in the level table, or Nothing.</summary>
+    Public ReadOnly Property Row(ByVal index As Integer, ByVal vID As Integer) As DataRow
+        Get
+            Row = Table(index).Rows.Find(vID)
+        End Get
+    End Property
+
+End Class
