@@ -25,7 +25,6 @@ namespace SOLBEFEN
         /// <summary>Базу планов нужно обновить после перемещения планов.</summary>
         public static bool need_update_plbase = false;
 
-        public enum GetWorkType { ФормаОтчетности = 7 }
 
         #endregion
 

@@ -29,6 +29,6 @@ namespace SOLBEFEN
         public enum ActivityTypes { ВКР = 1, ГосЭкзамен = 2 }
         public enum LoadCommissionTypes { ГЭ = 1 }
         public enum SpecFacTypes { Элективные_дисциплины = 1 }
-        public enum GetWorkType { ФормаОтчетности = 1 }
+        public enum GetWorkType { ФормаОтчетности = 7 }
     }
 }

@@ -171,9 +171,6 @@ namespace SOLBEFEN
             var r = plds.ВыбранныеВидыРабот.NewВыбранныеВидыРаботRow();
             r.КодПлана = planId;
             r.КодВидаРабот = work;
-            var vr = plds.СправочникВидыРабот.FindByКод(work);
-            if (vr != null && !vr.IsНазваниеNull())
-                r.ВидРаботы = vr.Название;
             plds.ВыбранныеВидыРабот.AddВыбранныеВидыРаботRow(r);
         }
 

@@ -285,5 +285,35 @@ namespace DRANOLOR
                 System.Diagnostics.Process.Start(path, args);
             }
         }
+
+        /// <summary>Номер зарегистрированного пользователя (организации) пакета (HKLM ...\Setup\User, UserNumber); "" - нет регистрации</summary>
+        public static string GetIndividualNumber()
+        {
+            using (Microsoft.Win32.RegistryKey key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"Software\MM&IS Laboratory\Setup\User"))
+            {
+                return key == null ? "" : Convert.ToString(key.GetValue("UserNumber", ""));
+            }
+        }
+
+        /// <summary>Установлен ли справочник компонентов освоения компетенций (вместо индикаторов) - пакет ZENNORIO</summary>
+        public static bool IsZENNORIO()
+        {
+            return Main.PackType.IndexOf("ZENNORIO", StringComparison.OrdinalIgnoreCase) >= 0;
+        }
+
+        /// <summary>Условие отбора уровней образования по умолчанию: строки с названием вида плана</summary>
+        public static string DefFilterУровень_Образования()
+        {
+            return "ВидПлана is not null AND ВидПлана <> ''";
+        }
+
+        /// <summary>
+        /// Регистрационные данные пакета (UsНомер.rar) создаёт служба лицензирования; в этой сборке она
+        /// представлена заглушкой, которая всегда отказывает.
+        /// </summary>
+        public static void RegistrationPacket()
+        {
+            MessageBox.Show("Служба регистрации недоступна: регистрационные данные не созданы.", "Регистрация", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+        }
     }
 }

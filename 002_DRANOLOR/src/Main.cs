@@ -8,7 +8,7 @@ namespace DRANOLOR
     public static class Main
     {
         /// <summary>Число из значения поля; DBNull и пустое значение дают 0</summary>
-        public static float GetValueIsDBNull(object value)
+        public static float GetValueIsDBNull(this object value)
         {
             return (float)SOLBEFEN.Global.GetValueIsDBNull(value);
         }

@@ -81,15 +81,15 @@ namespace DRANOLOR
             view.DefaultView.RowFilter = text == "" ? "" : "Дисциплина LIKE '%" + text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "%'";
         }
 
-        /// <summary>Отмеченные дисциплины, а без отметок - выделенные строки</summary>
+        /// <summary>Отмеченные дисциплины (при множественном выборе) или выделенная строка</summary>
         public IEnumerable<dsSOLBEFEN.ПланыДисциплиныRow> SelectedDisc
         {
             get
             {
                 grid.EndEdit();
-                var ids = view.Rows.Cast<DataRow>().Where(r => !r.IsNull("Select") && (bool)r["Select"]).Select(r => (int)r["Код"]).ToList();
-                if (ids.Count == 0)
-                    ids = grid.SelectedRows.Cast<DataGridViewRow>().Select(r => (int)((DataRowView)r.DataBoundItem)["Код"]).ToList();
+                var ids = multiselect
+                    ? view.Rows.Cast<DataRow>().Where(r => !r.IsNull("Select") && (bool)r["Select"]).Select(r => (int)r["Код"]).ToList()
+                    : grid.SelectedRows.Cast<DataGridViewRow>().Select(r => (int)((DataRowView)r.DataBoundItem)["Код"]).ToList();
                 return ids.Select(id => (dsSOLBEFEN.ПланыДисциплиныRow)discs.Select("Код = " + id)[0]);
             }
         }

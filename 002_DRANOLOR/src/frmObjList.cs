@@ -107,15 +107,13 @@ namespace DRANOLOR
             }
         }
 
-        /// <summary>Отмеченные записи, а без отметок - выделенные строки; null, если ничего не выбрано</summary>
+        /// <summary>Отмеченные записи (для роли) или выделенная строка; null, если ничего не выбрано</summary>
         public DataRow[] GetObject()
         {
             grid.EndEdit();
             DataRow[] rows = UsObjects != null
                 ? data.Rows.Cast<DataRow>().Where(r => !r.IsNull("Select") && (bool)r["Select"]).ToArray()
-                : new DataRow[0];
-            if (rows.Length == 0)
-                rows = grid.SelectedRows.Cast<DataGridViewRow>().Select(r => (r.DataBoundItem as DataRowView)?.Row).Where(r => r != null).ToArray();
+                : grid.SelectedRows.Cast<DataGridViewRow>().Select(r => (r.DataBoundItem as DataRowView)?.Row).Where(r => r != null).ToArray();
             return rows.Length == 0 ? null : rows;
         }
     }

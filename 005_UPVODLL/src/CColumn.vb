@@ -103,6 +103,24 @@ Public Class CColumn
         End Set
     End Property
 
+    ''' <summary>
+    ''' The work kind's Аудиторный flag, held in IsAud (see Main.GetColumnVZColl).
+    ''' </summary>
+    Public Sub SetInAuditory(ByVal value As Boolean)
+        fIsAud = value
+    End Sub
+
+    ''' <summary>
+    ''' The work kind's Контактный flag. A column keeps no contact flag of its own: the contact
+    ''' totals are built from СправочникВидыРабот, which the caller has already changed.
+    ''' </summary>
+    Public Sub SetInContact(ByVal value As Boolean)
+    End Sub
+
+    Public Sub SetInter(ByVal value As Boolean)
+        fHasInter = value
+    End Sub
+
     Public Property IsVisible() As Boolean
         Get
             Return fIsVisible

@@ -99,7 +99,7 @@ Public Class CGDKaf
 
 	Public Sub Print(Optional ByVal flagPreview As Boolean = True, Optional ByVal CopyT As Integer = 0, Optional ByVal fileSheetName As String = "")
 		Dim PrLink As PrintableComponentLink = GetPrintableComponentLink
-		Dim strCaption As String = "СПИСОК КАФЕДР     " & RUP.strInfo
+		Dim strCaption As String = "СПИСОК КАФЕДР     " & RUP.RUPInfoForPrint(False, True)
 
 		' The header and footer are filled first, then emptied when the settings ask to hide them.
 		Dim phf As PageHeaderFooter = TryCast(PrLink.PageHeaderFooter, PageHeaderFooter)

@@ -195,6 +195,16 @@ Public Class CPlan
             Return Nothing
         End Get
     End Property
+
+    Public ReadOnly Property ControlDic(ByVal CtrlCode As Integer) As CControlType
+        Get
+            Return GetCtrl(CtrlCode)
+        End Get
+    End Property
+
+    Public Function GetControl(ByVal CtrlCode As Integer) As CControlType
+        Return GetCtrl(CtrlCode)
+    End Function
     ''' <summary>
     ''' Таблица соотвествия выбранных видов занятий и коллекции видов занятий
     ''' </summary>

@@ -158,6 +158,21 @@ Public Class CWeekItem
         End Get
     End Property
 
+    ''' <summary>
+    ''' The cell of day ind (from 1), as Symbol.
+    ''' </summary>
+    Public ReadOnly Property Day(ByVal ind As Integer) As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow
+        Get
+            Day = Symbol(ind)
+        End Get
+    End Property
+
+    Public ReadOnly Property Item(ByVal ind As Integer) As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow
+        Get
+            Item = Symbol(ind)
+        End Get
+    End Property
+
     Public WriteOnly Property AddSymbol(ByVal ind As Integer, Optional ByVal sym As Integer = -1, Optional ByVal upd As Boolean = True) As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow
         Set(value As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow)
             Try

@@ -157,6 +157,23 @@ Module Constants
         IndWithDist = 2
     End Enum
 
+    ''' <summary>
+    ''' Level codes of Планы.КодУровняОбразования as CRUP.EduForm reads them (EduSpec 1, EduBak 2,
+    ''' EduMag 3, EduSPO 4, EduNPO 6, EduAsp 7, EduOrd 10, EduInt 11, EduAssist 12). SPO is the
+    ''' "по профессии" level (former NPO), SPOAppend the "по специальности" one.
+    ''' </summary>
+    Public Enum EduForm
+        Specialist = 1
+        Bakalavr = 2
+        Magistr = 3
+        SPOAppend = 4
+        SPO = 6
+        Aspirant = 7
+        Ordinatura = 10
+        Internatura = 11
+        Asistent = 12
+    End Enum
+
     Public Enum TypeViewIndex '01.06.2011
         WithZero = 0
         WithoutZero = 1

@@ -2,6 +2,15 @@ Imports System.Data.SqlClient
 
 Public Class cVidZan
 
+    ''' <summary>
+    ''' Work kinds with a fixed code: midH is the hours column that takes the remainder of the total
+    ''' ("Часов"), ALL the total hours of an object.
+    ''' </summary>
+    Public Enum cVZType
+        midH = 107
+        ALL = 1000
+    End Enum
+
     Dim i_ID As Integer = 0
     Dim iType_ID As Integer = 0
     Dim s_name As String = ""

@@ -92,6 +92,8 @@ namespace DevExpress.Spreadsheet
         public void SetValue(object value) => Value = CellValue.FromObject(value);
         public string Formula { get => sheet.Data(TopRowIndex, LeftColumnIndex, false)?.Formula ?? ""; set { foreach (var c in All()) sheet.Data(c.RowIndex, c.ColumnIndex, true).Formula = value; } }
         public string DisplayText => Value.ToString();
+        public double ColumnWidth { get => sheet.Columns[LeftColumnIndex].Width; set { for (int c = LeftColumnIndex; c <= Math.Min(RightColumnIndex, LeftColumnIndex + 1000); c++) sheet.Columns[c].Width = value; } }
+        public double RowHeight { get => sheet.Rows[TopRowIndex].Height; set { for (int r = TopRowIndex; r <= Math.Min(BottomRowIndex, TopRowIndex + 10000); r++) sheet.Rows[r].Height = value; } }
         public string NumberFormat { get => First.NumberFormat; set => Apply(f => f.NumberFormat = value); }
         public SpreadsheetFont Font => new SpreadsheetFont(this);
         public Fill Fill => new Fill(this);
@@ -124,7 +126,6 @@ namespace DevExpress.Spreadsheet
         internal Row(Worksheet sheet, int index) : base(sheet, index, 0, index, Worksheet.MaxColumns - 1) { }
         public int Index => TopRowIndex;
         public double Height { get => sheet.rowHeights.TryGetValue(Index, out var h) ? h : 20; set => sheet.rowHeights[Index] = value; }
-        public double RowHeight { get => Height; set => Height = value; }
         public bool Visible { get; set; } = true;
         /// <summary>Fits the height to the lines of the row's tallest text.</summary>
         public void AutoFit() => Height = 20 * Math.Max(1, Existing().Select(c => c.DisplayText.Split('\n').Length).DefaultIfEmpty(1).Max());
@@ -139,7 +140,6 @@ namespace DevExpress.Spreadsheet
         public double Width { get => sheet.columnWidths.TryGetValue(Index, out var w) ? w : 64; set => sheet.columnWidths[Index] = value; }
         public int WidthInPixels { get => (int)Width; set => Width = value; }
         public double WidthInCharacters { get => Width / 7; set => Width = value * 7; }
-        public double ColumnWidth { get => Width; set => Width = value; }
         public bool Visible { get; set; } = true;
         public void AutoFit() => Width = 7 * Math.Max(8, Existing().Select(c => c.DisplayText.Length).DefaultIfEmpty(8).Max());
         public void Delete() => sheet.RemoveColumns(Index, 1);
@@ -277,6 +277,16 @@ namespace DevExpress.Spreadsheet
         public bool ShowGridlines { get; set; } = true;
         public int Zoom { get; set; } = 100;
     }
+    public partial class HeaderFooter { public string Left { get; set; } public string Center { get; set; } public string Right { get; set; } }
+    public partial class WorksheetHeaderFooterOptions
+    {
+        public bool DifferentFirst { get; set; }
+        public bool DifferentOddEven { get; set; }
+        public HeaderFooter FirstHeader { get; } = new HeaderFooter();
+        public HeaderFooter FirstFooter { get; } = new HeaderFooter();
+        public HeaderFooter OddHeader { get; } = new HeaderFooter();
+        public HeaderFooter OddFooter { get; } = new HeaderFooter();
+    }
     public partial class WorksheetPrintOptions
     {
         public bool CenterHorizontally { get; set; }
@@ -314,6 +324,12 @@ namespace DevExpress.Spreadsheet
         public PictureCollection Pictures { get; } = new PictureCollection();
         public WorksheetView ActiveView { get; } = new WorksheetView();
         public WorksheetPrintOptions PrintOptions { get; } = new WorksheetPrintOptions();
+        public WorksheetHeaderFooterOptions HeaderFooterOptions { get; } = new WorksheetHeaderFooterOptions();
+        CellRange selection;
+        public CellRange Selection { get => selection ?? Cell(0, 0); set => selection = value; }
+        public Cell SelectedCell => Cell(Selection.TopRowIndex, Selection.LeftColumnIndex);
+        public void MergeCells(CellRange range) => range.Merge();
+        public void UnMergeCells(CellRange range) => range.UnMerge();
         public Cell this[int row, int column] => Cell(row, column);
         public CellRange this[string reference] => Parse(reference);
         public CellRange GetUsedRange() => new CellRange(this, 0, 0, Math.Max(0, Rows.LastUsedIndex), Math.Max(0, Columns.LastUsedIndex));

@@ -114,19 +114,12 @@ namespace DevExpress.XtraBars
         public new void AddRange(IEnumerable<LinkPersistInfo> infos) { foreach (var i in infos) Add(i); }
     }
 
-    public partial class BarItemAppearance
-    {
-        public Font Font { get; set; }
-        public Color ForeColor { get; set; }
-        public Color BackColor { get; set; }
-        public DevExpress.Utils.AppearanceOptions Options { get; } = new DevExpress.Utils.AppearanceOptions();
-    }
     public partial class BarItemAppearances
     {
-        public BarItemAppearance Normal { get; } = new BarItemAppearance();
-        public BarItemAppearance Hovered { get; } = new BarItemAppearance();
-        public BarItemAppearance Pressed { get; } = new BarItemAppearance();
-        public BarItemAppearance Disabled { get; } = new BarItemAppearance();
+        public DevExpress.Utils.AppearanceObject Normal { get; } = new DevExpress.Utils.AppearanceObject();
+        public DevExpress.Utils.AppearanceObject Hovered { get; } = new DevExpress.Utils.AppearanceObject();
+        public DevExpress.Utils.AppearanceObject Pressed { get; } = new DevExpress.Utils.AppearanceObject();
+        public DevExpress.Utils.AppearanceObject Disabled { get; } = new DevExpress.Utils.AppearanceObject();
     }
 
     /// <summary>An item of a bar or menu; each link of it shows as a tool strip item.</summary>
@@ -237,6 +230,7 @@ namespace DevExpress.XtraBars
         object editValue;
         public DevExpress.XtraEditors.Repository.RepositoryItem Edit { get; set; }
         public int EditWidth { get; set; }
+        public bool AutoFillWidth { get; set; }
         public DevExpress.Utils.HorzAlignment CaptionAlignment { get; set; }
         public Size Size { get; set; }
         public DevExpress.XtraEditors.Controls.BorderStyles Border { get; set; }
@@ -272,6 +266,7 @@ namespace DevExpress.XtraBars
         public BarMenuAppearance MenuAppearance { get; } = new BarMenuAppearance();
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
         public void AddItems(BarItem[] items) => ItemLinks.AddRange(items);
+        public void ClearLinks() => ItemLinks.Clear();
         void ILinksOwner.LinksChanged() { foreach (var t in shown.OfType<ToolStripDropDownItem>()) Fill(t); }
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
         {
@@ -282,7 +277,7 @@ namespace DevExpress.XtraBars
         }
         void Fill(ToolStripDropDownItem t) { t.DropDownItems.Clear(); BarManager.FillStrip(t.DropDownItems, ItemLinks, true); }
     }
-    public partial class BarMenuAppearance { public BarItemAppearance Menu { get; } = new BarItemAppearance(); }
+    public partial class BarMenuAppearance { public DevExpress.Utils.AppearanceObject Menu { get; } = new DevExpress.Utils.AppearanceObject(); }
 
     public partial class BarLinkContainerItem : BarSubItem { }
 

@@ -580,3 +580,17 @@ namespace DevExpress.XtraEditors.Controls
     }
     public delegate void PopupFilterEventHandler(object sender, PopupFilterEventArgs e);
 }
+
+namespace DevExpress.XtraEditors.Controls
+{
+    using System.Windows.Forms;
+
+    /// <summary>An item of a checked list about to change its state.</summary>
+    public partial class ItemCheckEventArgs : EventArgs
+    {
+        public ItemCheckEventArgs(int index, CheckState state) { Index = index; State = state; }
+        public int Index { get; }
+        public CheckState State { get; set; }
+    }
+    public delegate void ItemCheckEventHandler(object sender, ItemCheckEventArgs e);
+}

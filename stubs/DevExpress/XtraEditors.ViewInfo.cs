@@ -56,3 +56,43 @@ namespace DevExpress.XtraEditors.Repository
         public virtual BaseEditPainter CreatePainter() => new BaseEditPainter();
     }
 }
+
+namespace DevExpress.XtraEditors.ViewInfo
+{
+    public partial class CheckEditViewInfo : BaseEditViewInfo
+    {
+        public CheckEditViewInfo(RepositoryItem item) : base(item) { }
+    }
+}
+
+namespace DevExpress.XtraEditors.Drawing
+{
+    using System.Windows.Forms;
+
+    /// <summary>Draws a check box, ticked when the view info's value is the checked value.</summary>
+    public partial class CheckEditPainter : BaseEditPainter
+    {
+        public override void Draw(ControlGraphicsInfoArgs info)
+        {
+            var item = info.ViewInfo.Item as RepositoryItemCheckEdit;
+            object v = info.ViewInfo.EditValue;
+            bool on = v is bool b ? b : item != null && v != null && System.Convert.ToString(v) == System.Convert.ToString(item.ValueChecked);
+            int s = System.Math.Min(13, System.Math.Min(info.Bounds.Width, info.Bounds.Height));
+            if (s <= 0) return;
+            var r = new Rectangle(info.Bounds.X + (info.Bounds.Width - s) / 2, info.Bounds.Y + (info.Bounds.Height - s) / 2, s, s);
+            ControlPaint.DrawCheckBox(info.Graphics, r, on ? ButtonState.Checked | ButtonState.Flat : ButtonState.Normal | ButtonState.Flat);
+        }
+    }
+}
+
+namespace DevExpress.XtraEditors.Repository
+{
+    using DevExpress.XtraEditors.Drawing;
+    using DevExpress.XtraEditors.ViewInfo;
+
+    public partial class RepositoryItemCheckEdit
+    {
+        public override BaseEditViewInfo CreateViewInfo() => new CheckEditViewInfo(this);
+        public override BaseEditPainter CreatePainter() => new CheckEditPainter();
+    }
+}

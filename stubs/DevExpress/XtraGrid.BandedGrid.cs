@@ -15,6 +15,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         protected override string ViewName => "BandedGridView";
         public GridBandCollection Bands { get; }
         public override GridColumn CreateColumnInstance() => new BandedGridColumn();
+        public event BandHeaderCustomDrawEventHandler CustomDrawBandHeader;
     }
 
     public partial class AdvBandedGridView : BandedGridView

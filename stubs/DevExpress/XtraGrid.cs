@@ -373,9 +373,10 @@ namespace DevExpress.XtraGrid
         }
         static string Csv(string s) => s.IndexOfAny(new[] { ';', '"', '\n', '\r' }) >= 0 ? "\"" + s.Replace("\"", "\"\"") + "\"" : s;
         static string Html(string s) => System.Net.WebUtility.HtmlEncode(s ?? "");
-        internal string ToHtml() => "<html><head><meta charset=\"utf-8\"></head><body><table border=\"1\">\n"
+        internal string ToHtmlTable() => "<table border=\"1\">\n"
             + string.Join("\n", Table(true).Select((r, i) => "<tr>" + string.Concat(r.Select(x => (i == 0 ? "<th>" : "<td>") + Html(x) + (i == 0 ? "</th>" : "</td>"))) + "</tr>"))
-            + "\n</table></body></html>\n";
+            + "\n</table>";
+        internal string ToHtml() => "<html><head><meta charset=\"utf-8\"></head><body>" + ToHtmlTable() + "</body></html>\n";
         internal string ToText() => string.Join(Environment.NewLine, Table(true).Select(r => string.Join("\t", r))) + Environment.NewLine;
 
         public void ExportToCsv(string filePath) => File.WriteAllText(filePath, string.Join("\r\n", Table(true).Select(r => string.Join(";", r.Select(Csv)))) + "\r\n", Encoding.UTF8);
@@ -383,9 +384,9 @@ namespace DevExpress.XtraGrid
         public void ExportToHtml(string filePath) => File.WriteAllText(filePath, ToHtml(), Encoding.UTF8);
         public void ExportToXls(string filePath) => ExportToHtml(filePath);
         public void ExportToXlsx(string filePath) => ExportToHtml(filePath);
-        public void ExportToPdf(string filePath) => ExportToText(filePath);
-        public void ExportToRtf(string filePath) => ExportToText(filePath);
-        public void ShowPrintPreview() => DevExpress.XtraPrinting.PrintPreview.Show(Name, ToText());
+        public void ExportToPdf(string filePath) => File.WriteAllText(filePath, MainView.PrintText(), Encoding.UTF8);
+        public void ExportToRtf(string filePath) => ExportToPdf(filePath);
+        public void ShowPrintPreview() => DevExpress.XtraPrinting.PrintPreview.Show(Name, MainView.PrintText());
         public void ShowRibbonPrintPreview() => ShowPrintPreview();
         public void Print() => ShowPrintPreview();
     }

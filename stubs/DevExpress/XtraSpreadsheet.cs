@@ -18,6 +18,14 @@ namespace DevExpress.XtraSpreadsheet
     public partial class SpreadsheetControl : DataGridView
     {
         public SpreadsheetControl() { ReadOnly = true; AllowUserToAddRows = false; RowHeadersVisible = false; }
+        /// <summary>The grid's selected cells become the active sheet's selection.</summary>
+        protected override void OnSelectionChanged(EventArgs e)
+        {
+            base.OnSelectionChanged(e);
+            var cells = SelectedCells.Cast<DataGridViewCell>().ToList();
+            if (cells.Count == 0 || ActiveWorksheet == null) return;
+            ActiveWorksheet.Selection = ActiveWorksheet.Range.FromLTRB(cells.Min(c => c.ColumnIndex), cells.Min(c => c.RowIndex), cells.Max(c => c.ColumnIndex), cells.Max(c => c.RowIndex));
+        }
         public Workbook Document { get; } = new Workbook();
         public SpreadsheetControlOptions Options { get; } = new SpreadsheetControlOptions();
         public Worksheet ActiveWorksheet => Document.Worksheets.ActiveWorksheet;

@@ -398,6 +398,11 @@ namespace DevExpress.XtraTreeList
         public int RowHeight { get; set; } = -1;
         public ScrollVisibility HorzScrollVisibility { get; set; }
         public ShowButtonModeEnum ShowButtonMode { get; set; }
+        public int TopVisibleNodeIndex
+        {
+            get => base.TopNode?.Tag is TreeListNode n ? GetVisibleIndexByNode(n) : 0;
+            set { var v = GetNodeByVisibleIndex(value)?.view; if (v != null) base.TopNode = v; }
+        }
         public ScrollVisibility VertScrollVisibility { get; set; }
         public object RootValue { get; set; } = 0;
         public string KeyFieldName { get; set; } = "ID";
@@ -1092,6 +1097,7 @@ namespace DevExpress.XtraTreeList.Columns
         }
         public int SortIndex { get; set; } = -1;
         public SortOrder SortOrder { get; set; }
+        public DevExpress.XtraGrid.ColumnSortMode SortMode { get; set; }
         public DevExpress.XtraTreeList.Data.UnboundColumnType UnboundType { get; set; }
         public string UnboundExpression { get; set; }
         public Type ColumnType { get; set; }
@@ -1142,7 +1148,8 @@ namespace DevExpress.XtraTreeList.Columns
         public int VisibleIndex { get; set; }
         public FixedStyle Fixed { get; set; }
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
-        public TreeListBandCollection Children { get; } = new TreeListBandCollection(null);
+        public TreeListBandCollection Bands { get; } = new TreeListBandCollection(null);
+        public TreeListBandCollection Children => Bands;
         public TreeListBandColumnCollection Columns { get; }
         public TreeListBand() { Columns = new TreeListBandColumnCollection(this); }
         public TreeListBandOptions OptionsBand { get; } = new TreeListBandOptions();

@@ -15,6 +15,7 @@ namespace FastReport
     internal class PreparedTable
     {
         public readonly List<List<Tuple<string, int, int>>> Rows = new List<List<Tuple<string, int, int>>>();
+        public Table.TableBase Source;
     }
 
     internal class ReportRenderer
@@ -44,6 +45,7 @@ namespace FastReport
             switch (b)
             {
                 case DataBand db when db.DataSource != null:
+                    if (db.DataSource.rows.Count == 0) break;
                     if (db.Header != null) Render(db.Header);
                     foreach (object row in db.DataSource.rows.ToList())
                     {
@@ -55,7 +57,10 @@ namespace FastReport
                     if (db.Footer != null) Render(db.Footer);
                     break;
                 case TableBase t:
-                    output.Add(Table(t));
+                    // A table printed again by the next row of its data band goes on in the same table.
+                    PreparedTable pt = Table(t);
+                    if (output.Count > 0 && output[output.Count - 1] is PreparedTable last && last.Source == t) last.Rows.AddRange(pt.Rows);
+                    else output.Add(pt);
                     break;
                 case TextObjectBase tx:
                     string s = Text(tx);
@@ -70,7 +75,7 @@ namespace FastReport
 
         private PreparedTable Table(TableBase t)
         {
-            var res = new PreparedTable();
+            var res = new PreparedTable { Source = t };
             var cols = Enumerable.Range(0, t.Columns.Count).Where(i => t.Columns[i].Visible).ToList();
             var covered = new HashSet<long>();
             for (int r = 0; r < t.Rows.Count; r++)

@@ -226,8 +226,19 @@ namespace FlexCell
 
         internal void Redraw() { if (autoRedraw) Invalidate(); }
 
+        private int[] rowTop, colLeft; // offsets of each row and column (hidden ones take no room), made again after a change
+
+        private void MakeOffsets()
+        {
+            if (rowTop != null) return;
+            rowTop = new int[rows.Count + 1]; colLeft = new int[cols.Count + 1];
+            for (int r = 0; r < rows.Count; r++) rowTop[r + 1] = rowTop[r] + (rows[r].visible ? rows[r].height : 0);
+            for (int c = 0; c < cols.Count; c++) colLeft[c + 1] = colLeft[c] + (cols[c].visible ? cols[c].width : 0);
+        }
+
         internal void Relayout()
         {
+            rowTop = colLeft = null;
             if (!autoRedraw) return;
             AutoScrollMinSize = new Size(cols.Where(c => c.visible).Sum(c => c.width), rows.Where(r => r.visible).Sum(r => r.height));
             Invalidate();
@@ -236,17 +247,16 @@ namespace FlexCell
         private int FixedHeight() => rows.Take(FixedRows).Where(r => r.visible).Sum(r => r.height);
         private int FixedWidth() => cols.Take(FixedCols).Where(c => c.visible).Sum(c => c.width);
 
-        private int ColX(int col) => cols.Take(col).Where(c => c.visible).Sum(c => c.width) + (col >= FixedCols ? AutoScrollPosition.X : 0);
-        private int RowY(int row) => rows.Take(row).Where(r => r.visible).Sum(r => r.height) + (row >= FixedRows ? AutoScrollPosition.Y : 0);
+        private int ColX(int col) { MakeOffsets(); return colLeft[Math.Min(col, cols.Count)] + (col >= FixedCols ? AutoScrollPosition.X : 0); }
+        private int RowY(int row) { MakeOffsets(); return rowTop[Math.Min(row, rows.Count)] + (row >= FixedRows ? AutoScrollPosition.Y : 0); }
 
         internal Rectangle CellBounds(int row, int col)
         {
             Rectangle? m = MergeOf(row, col);
             int r1 = m?.Y ?? row, c1 = m?.X ?? col, r2 = m.HasValue ? m.Value.Bottom - 1 : row, c2 = m.HasValue ? m.Value.Right - 1 : col;
             if (r2 >= rows.Count || c2 >= cols.Count) return Rectangle.Empty;
-            int w = Enumerable.Range(c1, c2 - c1 + 1).Where(c => cols[c].visible).Sum(c => cols[c].width);
-            int h = Enumerable.Range(r1, r2 - r1 + 1).Where(r => rows[r].visible).Sum(r => rows[r].height);
-            return new Rectangle(ColX(c1), RowY(r1), w, h);
+            MakeOffsets();
+            return new Rectangle(ColX(c1), RowY(r1), colLeft[c2 + 1] - colLeft[c1], rowTop[r2 + 1] - rowTop[r1]);
         }
 
         private int RowAt(int y)
@@ -293,10 +303,10 @@ namespace FlexCell
             var done = new HashSet<long>();
             for (int r = 0; r < rows.Count; r++)
             {
-                if (!rows[r].visible) continue;
+                if (!rows[r].visible || r >= FixedRows && (RowY(r) > e.ClipRectangle.Bottom || RowY(r + 1) < e.ClipRectangle.Top - 2000)) continue;
                 for (int c = 0; c < cols.Count; c++)
                 {
-                    if (!cols[c].visible) continue;
+                    if (!cols[c].visible || c >= FixedCols && (ColX(c) > e.ClipRectangle.Right || ColX(c + 1) < e.ClipRectangle.Left - 2000)) continue;
                     Rectangle? m = MergeOf(r, c);
                     int r0 = m?.Y ?? r, c0 = m?.X ?? c;
                     if (!done.Add(Key(r0, c0))) continue;
@@ -513,7 +523,8 @@ namespace FlexCell
             foreach (XElement r in root.Elements("Row")) { rows[i].height = (int)r.Attribute("H"); rows[i++].visible = (bool)r.Attribute("V"); }
             foreach (XElement m in root.Elements("Merge")) SetMerge((int)m.Attribute("R1"), (int)m.Attribute("C1"), (int)m.Attribute("R2"), (int)m.Attribute("C2"), true);
             foreach (XElement c in root.Elements("Cell")) RawCell((int)c.Attribute("R"), (int)c.Attribute("C")).text = c.Value;
-            AutoRedraw = redraw;
+            autoRedraw = redraw;
+            Relayout();
             return true;
         }
 
