@@ -400,6 +400,12 @@ namespace SOLBEFEN
             return GetMyLocation;
         }
 
+        /// <summary>Сетевая папка общей установки (реестр); не задана - "".</summary>
+        public static string GetNetPath()
+        {
+            return GetRegistryVolume("NetPath");
+        }
+
         /// <summary>Параметры подключения для запуска программ комплекса: " -s сервер -d база".</summary>
         public static string GetDefUpVOParam()
         {

@@ -55,7 +55,16 @@ namespace SOLBEFEN
         public enum CmptSource { FGOS = 1, POOP = 2, OOrg = 3, ОО = 3 }
         public enum CmptVid { Required = 1, ОБЯЗАТЕЛЬНАЯ = 1, Recommend = 2, РЕКОМЕНДУЕМАЯ = 2 }
         public enum DataStatus { Unchanged = 0, Added = 1, Modified = 2, Deleted = 3 }
-        public enum LogTypes { Plan = 1, Units = 2, Hours = 3, Cmpt = 4 }
+        /// <summary>Коды типов изменений журнала (из таблицы Типы_Изменений, см. clsLogTypes).</summary>
+        public static class LogTypes
+        {
+            static clsLogTypes types;
+            static clsLogTypes T { get { return types ?? (types = new clsLogTypes()); } }
+            public static int Plan { get { return T.Plan; } }
+            public static int Units { get { return T.Units; } }
+            public static int Hours { get { return T.Hours; } }
+            public static int Cmpt { get { return T.Cmpt; } }
+        }
     }
 
     /// <summary>Уровень образования плана (КодУровняОбразования), см. Global.GetEduFormDefName.</summary>
@@ -114,12 +123,12 @@ namespace SOLBEFEN
     public enum StudyTypeHoursIds { Аудиторные = 1 }
     public enum PrefixTypes { LevelView = 1 }
 
-    /// <summary>Виды работ ГИА в старой базе.</summary>
+    /// <summary>Виды работ ГИА (коды 52-61 СправочникВидыРабот).</summary>
     public enum TypesWorksPlan
     {
-        ГосударственнаяАтестация = 52, ПодготовкаКГИА = 53, ПроведениеINIICyda = 54, ОсновнойГосударственныйЭкзамен = 56,
-        МеждисциплинарныйИГОСЭКFinalЭкзамен = 57, МеждисциплинарныйСПОFinalЭкзамен = 58, ЭкзаменINIVCyda = 59,
-        ЭкзаменVCyda = 60, ЭкзаменVICyda = 61, ЭкзаменVIICyda = 62
+        ГосударственнаяАтестация = 52, ПодготовкаКГИА = 53, ПроведениеINIICyda = 54, МеждисциплинарныйИГОСЭКFinalЭкзамен = 55,
+        ЭкзаменINIVCyda = 56, ЭкзаменVCyda = 57, МеждисциплинарныйСПОFinalЭкзамен = 58, ЭкзаменVICyda = 59,
+        ЭкзаменVIICyda = 60, ОсновнойГосударственныйЭкзамен = 61
     }
 
     /// <summary>Коды справочников под именами модуля графика и нагрузки.</summary>

@@ -213,8 +213,7 @@ namespace SOLBEFEN
             var res = new List<clsLogData>();
             if (ws.PRow == null)
                 return res;
-            var types = new clsLogTypes();
-            res.Add(new clsLogData(ws.PRow.Код, types.Plan, replaced ? "Восстановление плана" : "Сохранение плана",
+            res.Add(new clsLogData(ws.PRow.Код, LogTypes.Plan, replaced ? "Восстановление плана" : "Сохранение плана",
                 ws.PRow.IsИмяФайлаNull() ? "" : ws.PRow.ИмяФайла, ws.PRow.Код, ws.PRow));
             return res;
         }
@@ -250,6 +249,15 @@ namespace SOLBEFEN
         {
             foreach (DataTable t in PSTables(ds))
                 UseHandbookLocal(t, FillDT(GetSelectCommand(t)), true);
+        }
+
+        /// <summary>Профстандарты базы в новом наборе.</summary>
+        public static dsSOLBEFEN ImportPSFromDB()
+        {
+            var ds = new dsSOLBEFEN();
+            ds.EnforceConstraints = false;
+            ImportPSFromDB(ds);
+            return ds;
         }
 
         public static void ImportPSFromDB(clsWorkSpace ws)
@@ -291,6 +299,11 @@ namespace SOLBEFEN
                     if (!RowContains(r, t))
                         t.ImportRow(r);
             }
+        }
+
+        public static void ImportPSFromMDB_Diff(dsSOLBEFEN ds, int mode)
+        {
+            ImportPSFromMDB_Diff(ds, "", mode);
         }
 
         /// <summary>Профстандарты из локальной базы file; all - с заменой имеющихся.</summary>

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
 using System.Linq;
 using System.Xml;
@@ -141,8 +142,8 @@ namespace SOLBEFEN
         }
 
         /// <summary>Распределение часов (ПланыРазбиения) записи часов idHours по кафедре и комиссии.</summary>
-        public void AddDistr(int idHours, int kaf, int stud, float normStud, float normStudWeek, float normGr, float normGrWeek,
-            int weeks, int days, bool sum, int commission = 0, string name = "")
+        public void AddDistr(int idHours, int kaf = 0, int stud = 0, float normStud = 0, float normStudWeek = 0, float normGr = 0, float normGrWeek = 0,
+            int weeks = 0, int days = 0, bool sum = false, int commission = 0, string name = "")
         {
             if (idHours == 0)
                 return;
@@ -197,6 +198,61 @@ namespace SOLBEFEN
         }
 
         #endregion
+
+        /// <summary>Планы по условию отбора (без подчиненных таблиц).</summary>
+        public List<clsPlans> loadAllPlans(string query = "")
+        {
+            return loadAllPlans(query, false);
+        }
+
+        /// <summary>Строка ГИА плана для профиля (0 - активного); exceptID - кроме этой строки.</summary>
+        private dsSOLBEFEN.ПланыСтрокиRow GetGIAUnit(int profile, int exceptID)
+        {
+            string prof = profile != 0 ? "КодООП = " + profile
+                : "(КодООП is null or КодООП = " + Global.GetValueIsDBNull(PRow?["КодООП"]) + ")";
+            var sel = plds.ПланыСтроки.Select((exceptID != 0 ? "Код <> " + exceptID + " AND " : "")
+                + "ТипОбъекта = " + (int)Global.Граф.ИтоговаяГосА + " AND Дисциплина <> '' AND " + prof);
+            return sel.FirstOrDefault() as dsSOLBEFEN.ПланыСтрокиRow;
+        }
+
+        /// <summary>Первая запись распределения часов ГИА плана для профиля; нет - null.</summary>
+        public dsSOLBEFEN.ПланыРазбиенияRow GetGIARow(int profile, int exceptID)
+        {
+            var unit = GetGIAUnit(profile, exceptID);
+            if (unit == null)
+                return null;
+            return unit.GetПланыНовыеЧасыRows().Where(h => h.RowState != DataRowState.Deleted)
+                .SelectMany(h => h.GetПланыРазбиенияRows()).FirstOrDefault(r => r.RowState != DataRowState.Deleted);
+        }
+
+        /// <summary>
+        /// Член комиссии ГИА: распределение часов вида работ work (0 - член комиссии) комиссии типа
+        /// tcomis с номером ncomis; dh - образец записи распределения; kaf - кафедра. Ошибка - текстом.
+        /// </summary>
+        public string AddMemberGIA(int tcomis, int ncomis, int work, int profile, dsSOLBEFEN.ПланыРазбиенияRow dh, int kaf = 0)
+        {
+            var unit = GetGIAUnit(profile, 0);
+            if (unit == null)
+                return "В плане нет государственной итоговой аттестации";
+            if (work == 0)
+                work = (int)TypesWorksPlan.ЭкзаменVCyda;
+            var h = plds.ПланыНовыеЧасы.Select("КодОбъекта = " + unit.Код + " AND КодВидаРаботы = " + work + " AND ТипКомиссии = '" + tcomis + "'")
+                .FirstOrDefault() as dsSOLBEFEN.ПланыНовыеЧасыRow;
+            if (h == null)
+            {
+                h = AddHoursRow(unit.Код, 0, 0, 0, work, 1, 0, false);
+                h["ТипКомиссии"] = tcomis;
+            }
+            var r = plds.ПланыРазбиения.NewПланыРазбиенияRow();
+            if (dh != null)
+                Global.ImportDataRow(dh, r, new[] { "КодПланыНовыеЧасы", "НомерКомиссии" }, false);
+            r.КодПланыНовыеЧасы = h.Код;
+            r.НомерКомиссии = ncomis;
+            if (kaf != 0 && plds.Кафедры.FindByКод(kaf) != null)
+                r.КодКафедры = kaf;
+            plds.ПланыРазбиения.AddПланыРазбиенияRow(r);
+            return "";
+        }
 
         #region Компетенции
 

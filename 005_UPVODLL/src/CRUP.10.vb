@@ -8,8 +8,8 @@ Partial Public Class CRUP
     ''' signatory blocks and discipline tables, then shows it. Nothing is saved; the template is
     ''' read fresh on every call.
     ''' </summary>
-    Public Sub CreateFReportProtokol()
-        Dim PathDocument As String = CorPath("Dat\ProtokolReport.frx")
+    Public Sub CreateFReportProtokol(Optional ByVal sTemplate As String = "Dat\ProtokolReport.frx")
+        Dim PathDocument As String = CorPath(sTemplate)
         ' Without the template there is nothing to fill, so the user is told the full path and the
         ' method stops.
         If Not System.IO.File.Exists(PathDocument) Then

@@ -30,6 +30,7 @@ namespace DevExpress.Utils
         public bool UseImage { get; set; }
         public bool UseTextOptions { get; set; }
         public bool UseBorderColor { get; set; }
+        public bool HighPriority { get; set; }
     }
 
     /// <summary>Colours, font and text layout of a visual element.</summary>
@@ -42,6 +43,8 @@ namespace DevExpress.Utils
         public Font Font { get; set; }
         public Image Image { get; set; }
         public System.Drawing.Drawing2D.LinearGradientMode GradientMode { get; set; }
+        /// <summary>A style added to the font (e.g. Strikeout).</summary>
+        public FontStyle FontStyleDelta { get; set; }
         public TextOptions TextOptions { get; } = new TextOptions();
         public AppearanceOptions Options { get; } = new AppearanceOptions();
         public void Assign(AppearanceObject a)
@@ -131,6 +134,7 @@ namespace DevExpress.Utils
         public void SetSuperTip(Control control, SuperToolTip superTip) => tip.SetToolTip(control, superTip?.ToString());
         public void SetToolTip(Control control, string text) => tip.SetToolTip(control, text);
         public void SetAllowHtmlText(Control control, DefaultBoolean value) { }
+        public void SetTitle(Control control, string title) { }
         public void ShowHint(string text, Point location) => tip.Show(text, Form.ActiveForm ?? new Form(), Form.ActiveForm?.PointToClient(location) ?? location, tip.AutoPopDelay);
         public void HideHint() { foreach (Form f in Application.OpenForms) tip.Hide(f); }
         /// <summary>Asks GetActiveObjectInfo what to show for a point of a control, and shows it.</summary>

@@ -258,11 +258,13 @@ namespace DevExpress.XtraEditors.Repository
             Items.Clear();
             foreach (var row in list) Items.Add(new CheckedListBoxItem(Field(row, ValueMember), Convert.ToString(Field(row, DisplayMember))));
         }
-        internal object GetCheckedValue() => string.Join(SeparatorChar + " ", Items.Where(i => i.CheckState == CheckState.Checked).Select(i => Convert.ToString(i.Value)));
+        internal object GetCheckedValue() => EditValueType == EditValueTypeCollection.List ? (object)Items.GetCheckedValues()
+            : string.Join(SeparatorChar + " ", Items.Where(i => i.CheckState == CheckState.Checked).Select(i => Convert.ToString(i.Value)));
         internal void SetCheckedFromValue(object value)
         {
             FillFromDataSource();
-            var parts = Convert.ToString(value ?? "").Split(SeparatorChar).Select(p => p.Trim()).Where(p => p != "").ToList();
+            var parts = value is IEnumerable e && !(value is string) ? e.Cast<object>().Select(Convert.ToString).ToList()
+                : Convert.ToString(value ?? "").Split(SeparatorChar).Select(p => p.Trim()).Where(p => p != "").ToList();
             foreach (var i in Items) i.CheckState = parts.Contains(Convert.ToString(i.Value)) ? CheckState.Checked : CheckState.Unchecked;
         }
         public override string GetDisplayText(object editValue)
@@ -502,6 +504,7 @@ namespace DevExpress.XtraEditors.Repository
     }
     public partial class RepositoryItemTextEdit
     {
+        public bool ValidateOnEnterKey { get; set; }
         public string NullValuePrompt { get; set; } = "";
         public bool NullValuePromptShowForEmptyValue { get; set; }
         public DefaultBoolean AllowNullInput { get; set; }
@@ -517,6 +520,17 @@ namespace DevExpress.XtraEditors.Repository
         public Size PopupFormMinSize { get; set; }
         public Size PopupFormSize { get; set; }
         public object GetDataSourceRowByKeyValue(object keyValue) => GetRowByKeyValue(keyValue);
+        public AppearanceObject AppearanceDropDownHeader { get; } = new AppearanceObject();
+        public int AutoSearchColumnIndex { get; set; }
+        public int BestFitRowCount { get; set; }
+        public bool PopupSizeable { get; set; } = true;
+        public bool ShowLines { get; set; } = true;
+        public DefaultBoolean AcceptEditorTextAsNewValue { get; set; }
+        public SearchMode SearchMode { get; set; }
+        public event EventHandler Popup;
+        public event ClosedEventHandler Closed;
+        internal void RaisePopup(object sender) => Popup?.Invoke(sender, EventArgs.Empty);
+        internal void RaiseClosed(object sender, ClosedEventArgs e) => Closed?.Invoke(sender, e);
         public object GetDataSourceValue(string fieldName, int rowIndex) { var l = ListOf(DataSource); return l != null && rowIndex >= 0 && rowIndex < l.Count ? Field(l[rowIndex], fieldName) : null; }
         public object GetKeyValueByDisplayText(string displayText)
         {
@@ -537,6 +551,8 @@ namespace DevExpress.XtraEditors.Repository
     }
     public partial class RepositoryItemDateEdit
     {
+        public DefaultBoolean CalendarTimeEditing { get; set; }
+        public RepositoryItemTimeEdit VistaTimeProperties { get; } = new RepositoryItemTimeEdit();
         public RepositoryItemTimeEdit CalendarTimeProperties { get; } = new RepositoryItemTimeEdit();
     }
     public partial class RepositoryItemPictureEdit
@@ -551,10 +567,14 @@ namespace DevExpress.XtraEditors.Repository
     }
     public partial class RepositoryItemProgressBar
     {
+        public Color StartColor { get; set; }
+        public Color EndColor { get; set; }
+        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
         public bool PercentView { get; set; } = true;
     }
     public partial class RepositoryItemRichTextEdit
     {
+        public RichTextEditScrollbarOptions OptionsVerticalScrollbar { get; } = new RichTextEditScrollbarOptions();
         public DevExpress.XtraRichEdit.DocumentFormat DocumentFormat { get; set; }
         public bool ShowCaretInReadOnly { get; set; }
     }
@@ -562,6 +582,7 @@ namespace DevExpress.XtraEditors.Repository
 
 namespace DevExpress.XtraEditors.Controls
 {
+    public enum SearchMode { AutoComplete, AutoFilter, OnlyInPopup, AutoSearch }
     public enum PictureSizeMode { Clip, Stretch, Zoom, StretchHorizontal, StretchVertical, Squeeze }
 
     /// <summary>Text typed into a look-up that matches no item; Handled=true keeps it.</summary>
@@ -593,4 +614,56 @@ namespace DevExpress.XtraEditors.Controls
         public CheckState State { get; set; }
     }
     public delegate void ItemCheckEventHandler(object sender, ItemCheckEventArgs e);
+}
+
+namespace DevExpress.XtraEditors.Repository
+{
+    using System.Linq;
+    using DevExpress.Utils;
+    using DevExpress.XtraEditors.Controls;
+
+    public enum EditValueTypeCollection { CSV, List }
+    public partial class RichTextEditScrollbarOptions { public DevExpress.XtraRichEdit.RichEditScrollbarVisibility Visibility { get; set; } }
+
+    public partial class RepositoryItemMemoEdit
+    {
+        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
+    }
+    public partial class RepositoryItemMemoExEdit
+    {
+        public EditorButtonCollection Buttons { get; } = new EditorButtonCollection();
+    }
+    public partial class RepositoryItemImageComboBox
+    {
+        public HorzAlignment GlyphAlignment { get; set; }
+    }
+    public partial class RepositoryItemCheckEdit
+    {
+        public bool AllowGrayed { get; set; }
+        public bool Enabled { get; set; } = true;
+        public bool IsRadioButton => CheckStyle == CheckStyles.Radio;
+    }
+    public partial class RepositoryItemCheckedComboBoxEdit
+    {
+        public bool AllowMultiSelect { get; set; }
+        public string SelectAllItemCaption { get; set; } = "(Выделить все)";
+        public bool SelectAllItemVisible { get; set; } = true;
+        public bool SynchronizeEditValueWithCheckedItems { get; set; } = true;
+        /// <summary>CSV: the value is the checked values joined by SeparatorChar; List: a list of them.</summary>
+        public EditValueTypeCollection EditValueType { get; set; }
+    }
+}
+
+namespace DevExpress.XtraEditors.Controls
+{
+    using System.Linq;
+
+    public partial class CheckedListBoxItem
+    {
+        public object Tag { get; set; }
+    }
+    public partial class CheckedListBoxItemCollection
+    {
+        public List<object> GetCheckedValues() => this.Where(i => i.CheckState == System.Windows.Forms.CheckState.Checked).Select(i => i.Value).ToList();
+    }
 }

@@ -15,6 +15,8 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         protected override string ViewName => "BandedGridView";
         public GridBandCollection Bands { get; }
         public override GridColumn CreateColumnInstance() => new BandedGridColumn();
+        protected override GridColumnCollection CreateColumnCollection() => new BandedGridColumnCollection(this);
+        public new BandedGridColumnCollection Columns => (BandedGridColumnCollection)base.Columns;
         public event BandHeaderCustomDrawEventHandler CustomDrawBandHeader;
     }
 
@@ -29,7 +31,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
     public partial class BandedGridColumn : GridColumn
     {
         GridBand ownerBand;
-        public GridBand OwnerBand
+        public override GridBand OwnerBand
         {
             get => ownerBand;
             set { if (ownerBand == value) return; ownerBand?.Columns.RemoveOnly(this); ownerBand = value; if (value != null && !value.Columns.Contains(this)) value.Columns.AddOnly(this); }
@@ -42,7 +44,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
     /// <summary>A band: a caption over a group of columns, possibly with child bands.</summary>
     public partial class GridBand
     {
-        public GridBand() { Children = new GridBandCollection(null, this); Columns = new BandedGridColumnCollection(this); }
+        public GridBand() { Children = new GridBandCollection(null, this); Columns = new GridBandColumnCollection(this); }
         public string Name { get; set; } = "";
         public string Caption { get; set; } = "";
         public bool Visible { get; set; } = true;
@@ -58,9 +60,11 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public bool HasChildren => Children.Count > 0;
         public object Tag { get; set; }
         public GridBand ParentBand { get; internal set; }
+        public int BandLevel => ParentBand == null ? 0 : ParentBand.BandLevel + 1;
+        public int Index => ParentBand != null ? ParentBand.Children.IndexOf(this) : View?.Bands.IndexOf(this) ?? -1;
         public BandedGridView View { get; internal set; }
         public GridBandCollection Children { get; }
-        public BandedGridColumnCollection Columns { get; }
+        public GridBandColumnCollection Columns { get; }
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
         public override string ToString() => Caption;
     }
@@ -87,16 +91,32 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public bool ShowInCustomizationForm { get; set; } = true;
     }
 
-    public partial class BandedGridColumnCollection : List<BandedGridColumn>
+    public partial class GridBandColumnCollection : List<BandedGridColumn>
     {
         public int VisibleColumnCount => this.Count(c => c.Visible);
         public BandedGridColumn this[string fieldName] => this.FirstOrDefault(c => c.FieldName == fieldName);
         readonly GridBand band;
-        public BandedGridColumnCollection(GridBand band) { this.band = band; }
+        public GridBandColumnCollection(GridBand band) { this.band = band; }
         internal void AddOnly(BandedGridColumn c) => base.Add(c);
         internal void RemoveOnly(BandedGridColumn c) => base.Remove(c);
         public new void Add(BandedGridColumn c) { c.OwnerBand = band; }
         public void AddRange(BandedGridColumn[] columns) { foreach (var c in columns) Add(c); }
         public new void Remove(BandedGridColumn c) { if (c.OwnerBand == band) c.OwnerBand = null; }
+    }
+}
+
+namespace DevExpress.XtraGrid.Views.BandedGrid
+{
+    /// <summary>The columns of a banded view, typed as banded columns.</summary>
+    public partial class BandedGridColumnCollection : GridColumnCollection
+    {
+        public BandedGridColumnCollection(BandedGridView view) : base(view) { }
+        public new BandedGridColumn this[int index] => (BandedGridColumn)base[index];
+        public new BandedGridColumn this[string fieldName] => ColumnByFieldName(fieldName) as BandedGridColumn;
+        public new BandedGridColumn ColumnByFieldName(string fieldName) => base.ColumnByFieldName(fieldName) as BandedGridColumn;
+        public new BandedGridColumn ColumnByName(string name) => base.ColumnByName(name) as BandedGridColumn;
+        public new BandedGridColumn AddField(string fieldName) => (BandedGridColumn)base.AddField(fieldName);
+        public new BandedGridColumn AddVisible(string fieldName) => (BandedGridColumn)base.AddVisible(fieldName);
+        public new BandedGridColumn AddVisible(string fieldName, string caption) => (BandedGridColumn)base.AddVisible(fieldName, caption);
     }
 }

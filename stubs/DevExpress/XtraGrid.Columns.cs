@@ -68,6 +68,37 @@ namespace DevExpress.XtraGrid.Columns
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public ShowButtonModeEnum ShowButtonMode { get; set; }
         public GridColumnSummaryItemCollection Summary { get; }
+        public GridColumnSummaryItem SummaryItem => Summary.Count > 0 ? Summary[0] : Summary.Add(new GridColumnSummaryItem());
+        /// <summary>This column's filter in its view (Empty when none).</summary>
+        public ColumnFilterInfo FilterInfo
+        {
+            get => View?.ActiveFilter.Get(this) ?? ColumnFilterInfo.Empty;
+            set => View?.ActiveFilter.Add(this, value);
+        }
+        public Type ColumnType
+        {
+            get
+            {
+                var t = View?.DataTableInternal;
+                if (t != null && t.Columns.Contains(FieldName)) return t.Columns[FieldName].DataType;
+                switch (UnboundType) { case UnboundColumnType.Integer: return typeof(int); case UnboundColumnType.Decimal: return typeof(decimal); case UnboundColumnType.DateTime: return typeof(DateTime); case UnboundColumnType.Boolean: return typeof(bool); case UnboundColumnType.String: return typeof(string); }
+                return typeof(object);
+            }
+        }
+        /// <summary>Widens the column to its longest shown text.</summary>
+        public void BestFit()
+        {
+            if (View == null) return;
+            using (var g = System.Drawing.Graphics.FromImage(new System.Drawing.Bitmap(1, 1)))
+            {
+                var f = AppearanceCell.Font ?? System.Drawing.SystemFonts.DefaultFont;
+                float w = g.MeasureString(Caption, f).Width;
+                for (int i = 0; i < View.DataRowCount; i++) w = Math.Max(w, g.MeasureString(View.GetRowCellDisplayText(i, this), f).Width);
+                Width = (int)w + 12;
+            }
+            View.OnColumnsChanged();
+        }
+        public virtual DevExpress.XtraGrid.Views.BandedGrid.GridBand OwnerBand { get => null; set { } }
         public UnboundColumnType UnboundType { get; set; }
         public string UnboundExpression { get; set; } = "";
 
@@ -132,6 +163,8 @@ namespace DevExpress.XtraGrid.Columns
     {
         readonly ColumnView view;
         public GridColumnSortInfoCollection(ColumnView view) { this.view = view; }
+        public void ClearAndAddRange(GridColumnSortInfo[] infos) { Clear(); AddRange(infos); }
+        public void ClearAndAddRange(GridColumnSortInfo[] infos, int groupCount) { Clear(); AddRange(infos); if (view is DevExpress.XtraGrid.Views.Grid.GridView g) g.GroupCount = groupCount; }
         public GridColumnSortInfo Add(GridColumn column, ColumnSortOrder sortOrder) { var i = new GridColumnSortInfo(column, sortOrder); AddRange(new[] { i }); return i; }
         public void AddRange(GridColumnSortInfo[] infos)
         {
@@ -159,4 +192,45 @@ namespace DevExpress.XtraGrid
     public enum ColumnFilterMode { Value, DisplayText }
     public enum ColumnSortMode { Default, Value, DisplayText, Custom }
     public enum ColumnGroupInterval { Default, Value, Date, DateMonth, DateYear, DateRange, Alphabetical, DisplayText }
+}
+
+namespace DevExpress.XtraGrid.Columns
+{
+    /// <summary>A column's filter: criteria text and its shown form.</summary>
+    public partial class ColumnFilterInfo
+    {
+        public static readonly ColumnFilterInfo Empty = new ColumnFilterInfo("");
+        public ColumnFilterInfo() : this("") { }
+        public ColumnFilterInfo(string filterString) : this(filterString, "") { }
+        public ColumnFilterInfo(string filterString, string displayText) { FilterString = filterString ?? ""; DisplayText = displayText ?? ""; }
+        public string FilterString { get; }
+        public string DisplayText { get; }
+        public override string ToString() => FilterString;
+    }
+}
+
+namespace DevExpress.XtraGrid.Views.Base
+{
+    using DevExpress.XtraGrid.Columns;
+
+    /// <summary>A view's column filters.</summary>
+    public partial class ViewFilter
+    {
+        readonly ColumnView view;
+        readonly Dictionary<GridColumn, ColumnFilterInfo> filters = new Dictionary<GridColumn, ColumnFilterInfo>();
+        public ViewFilter(ColumnView view) { this.view = view; }
+        internal List<ColumnFilterInfo> ColumnFilters => filters.Values.Where(f => !string.IsNullOrEmpty(f.FilterString)).ToList();
+        internal ColumnFilterInfo Get(GridColumn c) => filters.TryGetValue(c, out var f) ? f : null;
+        internal void ClearColumns() => filters.Clear();
+        public void Add(GridColumn column, ColumnFilterInfo filter)
+        {
+            if (filter == null || string.IsNullOrEmpty(filter.FilterString)) filters.Remove(column); else filters[column] = filter;
+            view.OnFilterChanged();
+        }
+        public void Remove(GridColumn column) { filters.Remove(column); view.OnFilterChanged(); }
+        public void Clear() { view.ActiveFilterString = ""; }
+        public int Count => filters.Count;
+        public string Expression => view.ActiveFilterString;
+        public string NonColumnFilter { get => view.ActiveFilterString; set => view.ActiveFilterString = value; }
+    }
 }

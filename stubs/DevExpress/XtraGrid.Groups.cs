@@ -242,6 +242,7 @@ namespace DevExpress.Data
         public object TotalValue { get; set; }
         public bool TotalValueReady { get; set; }
         public int GroupRowHandle { get; set; }
+        public int GroupLevel { get; set; }
     }
     public delegate void CustomSummaryEventHandler(object sender, CustomSummaryEventArgs e);
 }

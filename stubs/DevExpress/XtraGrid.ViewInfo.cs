@@ -72,10 +72,13 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public bool InColumnPanel => InColumn || HitTest == GridHitTest.ColumnPanel;
         public bool InFooter => HitTest == GridHitTest.Footer;
         public bool IsValid => HitTest != GridHitTest.None;
+        public DevExpress.XtraGrid.Drawing.FooterCellInfoArgs FooterCell { get; internal set; }
     }
 
     public partial class GridRowInfo : ObjectInfoArgs
     {
+        public bool IsGroupRow => RowHandle < 0;
+        public GridViewInfo ViewInfo { get; internal set; }
         public GridRowInfo(int rowHandle, int level) { RowHandle = rowHandle; Level = level; }
         public int RowHandle { get; }
         public int Level { get; }
@@ -104,7 +107,21 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public object CellValue { get; set; }
         public string DisplayText { get; set; } = "";
         public DevExpress.XtraEditors.ViewInfo.BaseEditViewInfo ViewInfo { get; set; }
+        public Rectangle CellButtonRect { get; set; }
         internal override string PaintText => DisplayText;
+    }
+
+    public partial class GridWidthCalculator
+    {
+        public GridWidthCalculator(GridViewInfo info) { Objects = new GridWidthObjects(info); }
+        public GridWidthObjects Objects { get; }
+    }
+    public partial class GridWidthObjects
+    {
+        readonly GridViewInfo info;
+        public GridWidthObjects(GridViewInfo info) { this.info = info; }
+        public int TotalVisibleWidth => info.View.VisibleColumns.Sum(c => c.Width);
+        public int TotalFixedWidth => info.View.VisibleColumns.Where(c => c.Fixed != FixedStyle.None).Sum(c => c.Width);
     }
 
     public partial class GridViewRects
@@ -114,6 +131,10 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public Rectangle Rows { get; set; }
         public Rectangle ColumnPanel { get; set; }
         public Rectangle Footer { get; set; }
+        public Rectangle FixedLeft { get; set; }
+        public Rectangle FixedRight { get; set; }
+        public int IndicatorWidth { get; set; }
+        public int ColumnPanelWidth { get; set; }
     }
 
     public partial class GridColumnsInfo : List<GridColumnInfoArgs>
@@ -143,6 +164,10 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             if (g == null) return;
             ViewRects.Bounds = ViewRects.Client = g.ClientRectangle;
             ViewRects.ColumnPanel = new Rectangle(0, 0, g.ClientSize.Width, g.ColumnHeadersVisible ? g.ColumnHeadersHeight : 0);
+            ViewRects.IndicatorWidth = g.RowHeadersVisible ? g.RowHeadersWidth : 0;
+            ViewRects.FixedLeft = new Rectangle(ViewRects.IndicatorWidth, 0, 0, g.ClientSize.Height);
+            ViewRects.FixedRight = new Rectangle(g.ClientSize.Width, 0, 0, g.ClientSize.Height);
+            ViewRects.ColumnPanelWidth = g.Columns.GetColumnsWidth(DataGridViewElementStates.Visible);
             ViewRects.Rows = new Rectangle(0, ViewRects.ColumnPanel.Bottom, g.ClientSize.Width, Math.Max(0, g.ClientSize.Height - ViewRects.ColumnPanel.Height));
             foreach (DataGridViewColumn dc in g.Columns)
                 if (dc.Tag is GridColumn c)
@@ -160,12 +185,15 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
                     ? new GridGroupRowInfo(h, View.GetRowLevel(h)) { Column = View.GroupedColumns.ElementAtOrDefault(View.GetRowLevel(h)), GroupText = View.GetGroupRowDisplayText(h), GroupValueText = Convert.ToString(View.GetGroupRowValue(h)), EditValue = View.GetGroupRowValue(h), ButtonBounds = new Rectangle(rr.X + (g.RowHeadersVisible ? g.RowHeadersWidth : 0), rr.Y, 14, rr.Height) }
                     : new GridDataRowInfo(h, View.GetRowLevel(h));
                 ri.Bounds = rr;
+                ri.ViewInfo = this;
                 ri.Appearance = View.Appearance.Row;
                 foreach (var ci in ColumnsInfo)
                     ri.Cells.Add(new GridCellInfo(ri, ci.Column) { Bounds = new Rectangle(ci.Bounds.X, rr.Y, ci.Bounds.Width, rr.Height), CellValue = View.GetRowCellValue(h, ci.Column), DisplayText = View.IsDataRow(h) ? View.GetRowCellDisplayText(h, ci.Column) : "" });
                 RowsInfo.Add(ri);
             }
         }
+        /// <summary>Widths of the shown columns.</summary>
+        public GridWidthCalculator WidthCalculator => new GridWidthCalculator(this);
         public GridRowInfo GetGridRowInfo(int rowHandle) => RowsInfo.FirstOrDefault(r => r.RowHandle == rowHandle);
         public GridCellInfo GetGridCellInfo(int rowHandle, GridColumn column) => GetGridRowInfo(rowHandle)?.Cells.FirstOrDefault(c => c.Column == column);
         public GridColumn GetNearestColumn(Point p)

@@ -29,6 +29,9 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void BeginInit() { }
         public virtual void EndInit() { }
         public virtual void RefreshData() { }
+        public virtual int FocusedRowHandle { get => GridControl.InvalidRowHandle; set { } }
+        public virtual DataRow GetFocusedDataRow() => null;
+        public virtual DevExpress.XtraGrid.Views.Base.ViewInfo.BaseViewInfo GetViewInfo() => new DevExpress.XtraGrid.Views.Base.ViewInfo.BaseViewInfo(this);
         internal virtual void OnGridControlChanged() { }
         internal virtual void OnDataSourceChanged() { }
         public event EventHandler Click;
@@ -66,10 +69,12 @@ namespace DevExpress.XtraGrid.Views.Base
         readonly Dictionary<object, Dictionary<string, object>> unboundValues = new Dictionary<object, Dictionary<string, object>>();
         internal bool InGridSync;
 
-        public ColumnView() { Columns = new GridColumnCollection(this); SortInfo = new GridColumnSortInfoCollection(this); }
+        public ColumnView() { Columns = CreateColumnCollection(); SortInfo = new GridColumnSortInfoCollection(this); ActiveFilter = new ViewFilter(this); }
+        protected virtual GridColumnCollection CreateColumnCollection() => new GridColumnCollection(this);
         public ColumnView(GridControl grid) : this() { GridControl = grid; }
 
         public GridColumnCollection Columns { get; }
+        internal DataTable DataTableInternal => table;
         public GridColumnSortInfoCollection SortInfo { get; }
         public GridFormatRuleCollection FormatRules { get; } = new GridFormatRuleCollection();
         public StyleFormatConditionCollection FormatConditions { get; } = new StyleFormatConditionCollection();
@@ -138,7 +143,7 @@ namespace DevExpress.XtraGrid.Views.Base
             rows = new List<object>();
             if (baseList == null) { FixFocus(); return; }
             HashSet<DataRow> pass = null;
-            string crit = ActiveFilterEnabled ? CriteriaToRowFilter.Translate(activeFilter) : "";
+            string crit = ActiveFilterEnabled ? CriteriaToRowFilter.Translate(ActiveFilterString) : "";
             if (crit != "" && table != null)
             {
                 try { pass = new HashSet<DataRow>(new DataView(table, crit, "", DataViewRowState.CurrentRows).Cast<DataRowView>().Select(r => r.Row)); }
@@ -250,7 +255,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public object GetRow(int rowHandle) { EnsureRows(); return rowHandle >= 0 && rowHandle < rows.Count ? rows[rowHandle] : null; }
         public DataRow GetDataRow(int rowHandle) => (GetRow(rowHandle) as DataRowView)?.Row;
         public object GetFocusedRow() => GetRow(FocusedRowHandle);
-        public DataRow GetFocusedDataRow() => GetDataRow(FocusedRowHandle);
+        public override DataRow GetFocusedDataRow() => GetDataRow(FocusedRowHandle);
 
         public object GetRowCellValue(int rowHandle, string fieldName) { var r = GetRow(rowHandle); return r == null ? null : GetValue(r, fieldName); }
         public object GetRowCellValue(int rowHandle, GridColumn column) => column == null ? null : GetRowCellValue(rowHandle, column.FieldName);
@@ -310,15 +315,22 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         // ---------- filter ----------
+        /// <summary>The whole filter: the set criteria and every column filter, joined by And.</summary>
         public string ActiveFilterString
         {
-            get => activeFilter;
-            set { activeFilter = value ?? ""; dirty = true; ColumnFilterChanged?.Invoke(this, EventArgs.Empty); GridControl?.RequestSync(); }
+            get
+            {
+                var parts = new[] { activeFilter }.Concat(ActiveFilter.ColumnFilters.Select(f => f.FilterString)).Where(f => !string.IsNullOrWhiteSpace(f)).ToList();
+                return parts.Count == 1 ? parts[0] : string.Join(" And ", parts.Select(p => "(" + p + ")"));
+            }
+            set { activeFilter = value ?? ""; ActiveFilter.ClearColumns(); OnFilterChanged(); }
         }
+        public ViewFilter ActiveFilter { get; }
+        internal void OnFilterChanged() { dirty = true; ColumnFilterChanged?.Invoke(this, EventArgs.Empty); GridControl?.RequestSync(); }
         public void ClearColumnsFilter() => ActiveFilterString = "";
 
         // ---------- focus ----------
-        public int FocusedRowHandle
+        public override int FocusedRowHandle
         {
             get { EnsureRows(); return focusedRowHandle; }
             set { EnsureRows(); SetFocus(value, false); GridControl?.RequestSync(); }
@@ -550,6 +562,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public GridColumn Column { get; }
         public Graphics Graphics { get; }
         public DevExpress.Utils.Drawing.GraphicsCache Cache => new DevExpress.Utils.Drawing.GraphicsCache(Graphics);
+        public object Cell { get; internal set; }
         public Rectangle Bounds { get; }
         public AppearanceObject Appearance { get; }
         public object CellValue { get; }
@@ -583,6 +596,10 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool SplitCellPreviewAcrossPages { get; set; }
         public bool UsePrintStyles { get; set; } = true;
         public bool PrintBandHeader { get; set; } = true;
+        public bool PrintFilterInfo { get; set; }
+        public bool PrintHorzLines { get; set; } = true;
+        public bool PrintVertLines { get; set; } = true;
+        public bool PrintSelectedRowsOnly { get; set; }
     }
     public partial class GridOptionsDetail
     {
@@ -591,6 +608,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool EnableMasterViewMode { get; set; } = true;
         public bool ShowDetailTabs { get; set; } = true;
         public bool SmartDetailExpand { get; set; } = true;
+        public DetailExpandButtonMode SmartDetailExpandButtonMode { get; set; }
     }
     public partial class GridOptionsNavigation
     {
@@ -648,6 +666,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         public AppearanceObject SelectedRow { get; } = new AppearanceObject();
         public AppearanceObject TopNewRow { get; } = new AppearanceObject();
         public AppearanceObject VertLine { get; } = new AppearanceObject();
+        public AppearanceObject ViewCaption { get; } = new AppearanceObject();
+        public void BeginUpdate() { }
+        public void EndUpdate() { }
     }
     public partial class GridViewPrintAppearances
     {
@@ -699,8 +720,19 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool EnableAppearanceHideSelection { get; set; } = true;
     }
 
+    public enum DetailExpandButtonMode { Default, AlwaysEnabled, CheckAllDetails, CheckDefaultDetail }
+    public partial class GridOptionsMenu
+    {
+        public bool EnableColumnMenu { get; set; } = true;
+        public bool EnableGroupPanelMenu { get; set; } = true;
+        public bool EnableFooterMenu { get; set; } = true;
+        public bool EnableGroupRowMenu { get; set; }
+        public bool ShowAutoFilterRowItem { get; set; } = true;
+    }
     public partial class GridOptionsBehavior
     {
+        public DefaultBoolean AllowAddRows { get; set; }
+        public DefaultBoolean AllowDeleteRows { get; set; }
         public DefaultBoolean AllowFixedGroups { get; set; }
         public bool AutoExpandAllGroups { get; set; }
         public EditorShowMode EditorShowMode { get; set; }
@@ -727,6 +759,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GridOptionsCustomization OptionsCustomization { get; } = new GridOptionsCustomization();
         public GridOptionsFilter OptionsFilter { get; } = new GridOptionsFilter();
         public GridOptionsFind OptionsFind { get; } = new GridOptionsFind();
+        public GridOptionsMenu OptionsMenu { get; } = new GridOptionsMenu();
+        public GridViewAppearances PaintAppearance => Appearance;
         public GridViewAppearances Appearance { get; } = new GridViewAppearances();
         public GridViewPrintAppearances AppearancePrint { get; } = new GridViewPrintAppearances();
         public DrawFocusRectStyle FocusRectStyle { get; set; }
@@ -755,6 +789,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         internal bool RaiseCustomDrawCell(int rowHandle, GridColumn column, Graphics g, Rectangle bounds, AppearanceObject app, string text)
         {
             var e = new RowCellCustomDrawEventArgs(rowHandle, column, g, bounds, app, GetRowCellValue(rowHandle, column), text);
+            e.Cell = new DevExpress.XtraGrid.Views.Grid.ViewInfo.GridCellInfo(new DevExpress.XtraGrid.Views.Grid.ViewInfo.GridDataRowInfo(rowHandle, GetRowLevel(rowHandle)), column) { Bounds = bounds, CellValue = e.CellValue, DisplayText = text };
             CustomDrawCell?.Invoke(this, e);
             return e.Handled;
         }
@@ -917,5 +952,52 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GroupSummarySortInfo Add(GridSummaryItem item, DevExpress.Data.ColumnSortOrder sortOrder, DevExpress.XtraGrid.Columns.GridColumn groupColumn)
         { var i = new GroupSummarySortInfo(item, groupColumn, sortOrder); Add(i); return i; }
         public GroupSummarySortInfo Add(GridSummaryItem item, DevExpress.Data.ColumnSortOrder sortOrder) => Add(item, sortOrder, null);
+    }
+}
+
+namespace DevExpress.XtraGrid.Views.Grid
+{
+    using System.Windows.Forms;
+    using DevExpress.XtraGrid.Columns;
+    using DevExpress.XtraGrid.Views.Base;
+
+    public partial class GridView
+    {
+        public string GroupPanelText { get; set; } = "";
+        public int BandPanelRowHeight { get; set; } = -1;
+        public string FindFilterText { get; set; } = "";
+        public bool IsFindPanelVisible => false;
+        public bool IsVisible => GridControl != null && GridControl.Visible;
+        public Padding UserCellPadding { get; set; }
+        public int LeftCoord
+        {
+            get => GridControl?.Grid.HorizontalScrollingOffset ?? 0;
+            set { if (GridControl != null) GridControl.Grid.HorizontalScrollingOffset = Math.Max(0, value); }
+        }
+        public bool IsLastRow => FocusedRowHandle == GetVisibleRowHandle(RowCount - 1);
+        public GridColumn GetVisibleColumn(int visibleIndex) { var v = VisibleColumns; return visibleIndex >= 0 && visibleIndex < v.Count ? v[visibleIndex] : null; }
+        public void InvalidateColumnHeader(GridColumn column) => GridControl?.Grid.Invalidate();
+        public void RefreshEditor(bool updateEditorValue) => GridControl?.Grid.RefreshEdit();
+        public void ShowEditorByMouse() => ShowEditor();
+        public void BeginSummaryUpdate() { }
+        public void EndSummaryUpdate() => UpdateTotalSummary();
+        public string GetRelationName(int rowHandle, int relationIndex) => "";
+        public BaseView GetVisibleDetailView(int rowHandle) => null;
+
+        // ---------- cell selection: a selected cell is kept as (row, column) ----------
+        readonly HashSet<Tuple<int, GridColumn>> selectedCells = new HashSet<Tuple<int, GridColumn>>();
+        public void SelectCell(int rowHandle, GridColumn column) { selectedCells.Add(Tuple.Create(rowHandle, column)); InvalidateRow(rowHandle); }
+        public void UnselectCell(int rowHandle, GridColumn column) { selectedCells.Remove(Tuple.Create(rowHandle, column)); InvalidateRow(rowHandle); }
+        public bool IsCellSelected(int rowHandle, GridColumn column) => selectedCells.Contains(Tuple.Create(rowHandle, column)) || (IsRowSelected(rowHandle) && OptionsSelection.MultiSelectMode != GridMultiSelectMode.CellSelect);
+
+        public void ExportToXls(string filePath) => GridControl?.ExportToXls(filePath);
+        public void ExportToXlsx(string filePath) => GridControl?.ExportToXlsx(filePath);
+        public void ExportToXlsx(string filePath, DevExpress.XtraPrinting.XlsxExportOptions options) => GridControl?.ExportToXlsx(filePath);
+        public void ExportToXls(string filePath, DevExpress.XtraPrinting.XlsExportOptions options) => GridControl?.ExportToXls(filePath);
+        public void ExportToPdf(string filePath) => GridControl?.ExportToPdf(filePath);
+        public void ExportToHtml(string filePath) => GridControl?.ExportToHtml(filePath);
+        public void ExportToCsv(string filePath) => GridControl?.ExportToCsv(filePath);
+        public void ShowPrintPreview() => GridControl?.ShowPrintPreview();
+        public void Print() => GridControl?.Print();
     }
 }

@@ -156,6 +156,7 @@ namespace DevExpress.XtraTreeList
         public Graphics Graphics { get; }
         public Rectangle Bounds { get; }
         public Rectangle EditViewInfoBounds => Bounds;
+        public DevExpress.Utils.Drawing.GraphicsCache Cache => new DevExpress.Utils.Drawing.GraphicsCache(Graphics);
         public bool Handled { get; set; }
         public bool Focused { get; set; }
         public bool Selected { get; set; }
@@ -355,6 +356,8 @@ namespace DevExpress.XtraTreeList
         TreeListColumn focusedColumn;
         TreeListOptionsView optionsView;
         TreeListViewInfo viewInfo;
+        /// <summary>Read by callers through reflection, as DevExpress keeps it.</summary>
+        readonly Scrolling.ScrollInfo scrollInfo;
 
         public TreeList()
         {
@@ -365,6 +368,7 @@ namespace DevExpress.XtraTreeList
             FilterConditions = new FilterConditionCollection(this);
             HideSelection = false;
             FullRowSelect = true;
+            scrollInfo = new Scrolling.ScrollInfo(this);
         }
 
         #region properties
@@ -644,6 +648,7 @@ namespace DevExpress.XtraTreeList
         public int GetNodeIndex(TreeListNode node) => node?.owner?.IndexOf(node) ?? -1;
         public int GetVisibleIndexByNode(TreeListNode node) => VisibleNodes().ToList().IndexOf(node);
         public TreeListNode GetNodeByVisibleIndex(int index) { var v = VisibleNodes().ToList(); return index >= 0 && index < v.Count ? v[index] : null; }
+        internal int VisibleRowCount => VisibleNodes().Count();
         IEnumerable<TreeListNode> VisibleNodes() => Walk(Nodes).Where(n => n.Visible && (n.ParentNode == null || n.ParentNode.IsShown()));
         public TreeListNode FindNodeByID(int nodeID) => Walk(Nodes).FirstOrDefault(n => n.Id == nodeID);
         public TreeListNode FindNodeByKeyID(object keyID) => Walk(Nodes).FirstOrDefault(n => FilterCondition.Same(n.record != null ? ReadField(n.record, KeyFieldName) : n.GetValue(KeyFieldName), keyID));
@@ -1027,6 +1032,19 @@ namespace DevExpress.XtraTreeList.Nodes
         }
         public IEnumerator<TreeListNode> GetEnumerator() => list.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => list.GetEnumerator();
+    }
+}
+
+namespace DevExpress.XtraTreeList.Scrolling
+{
+    /// <summary>Whether the tree's vertical scroll bar shows (more visible rows than fit) and its size.</summary>
+    public partial class ScrollInfo
+    {
+        readonly TreeList tree;
+        public ScrollInfo(TreeList tree) { this.tree = tree; }
+        public bool VScrollVisible => tree.VisibleRowCount > tree.VisibleCount;
+        public bool HScrollVisible => false;
+        public Rectangle VScroll => new Rectangle(tree.Width - SystemInformation.VerticalScrollBarWidth, 0, SystemInformation.VerticalScrollBarWidth, tree.Height);
     }
 }
 

@@ -52,6 +52,10 @@ namespace FastReport
                 if (e.Name.LocalName == "Dictionary") FrxReader.ReadDictionary(Dictionary, e);
                 else if (e.Name.LocalName.EndsWith("Page") || e.Name.LocalName == "UnknownObject") AddChild(FrxReader.ReadObject(e));
             }
+            // Data bands name their data source.
+            foreach (XElement e in root.Descendants().Where(x => x.Attribute("DataSource") != null))
+                if (FindObject((string)e.Attribute("Name") ?? "") is DataBand band)
+                    band.DataSource = GetDataSource((string)e.Attribute("DataSource"));
         }
 
         public void LoadFromString(string frx)
@@ -80,7 +84,7 @@ namespace FastReport
 
         private void Register(string name, IEnumerable<object> rows)
         {
-            DataSourceBase ds = Dictionary.DataSources.FindByName(name);
+            DataSourceBase ds = Dictionary.DataSources.FirstOrDefault(d => d.ReferenceName == name) ?? Dictionary.DataSources.FindByName(name);
             if (ds == null) { ds = new TableDataSource { Name = name, ReferenceName = name, Alias = name }; Dictionary.DataSources.Add(ds); }
             ds.SetRows(rows);
         }
