@@ -67,68 +67,93 @@ namespace SOLBEFEN
         }
     }
 
-    /// <summary>Уровень образования плана (КодУровняОбразования), см. Global.GetEduFormDefName.</summary>
-    public enum EducationLevel
+    /// <summary>Коды справочников, которые части рабочей области называют без имени класса.</summary>
+    public partial class clsWorkSpace
     {
-        Специалитет = 1, Бакалавриат = 2, Магистратура = 3, СПО = 4, НПО = 6, Аспирантура = 7,
-        СтоматологияБакалавр = 8, ФармацияМагистр = 9, Ординатура = 10, Ассистентура = 11, Интернатура = 12, ДПО = 13, Прочее = 105
-    }
-
-    /// <summary>Справочники базы.</summary>
-    public static class DataBase
-    {
-        public enum EducationLevel
+        /// <summary>Справочники базы.</summary>
+        public static class DataBase
         {
-            Бакалавриат = SOLBEFEN.EducationLevel.Бакалавриат, Магистратура = SOLBEFEN.EducationLevel.Магистратура,
-            Специалитет = SOLBEFEN.EducationLevel.Специалитет, Прочее = SOLBEFEN.EducationLevel.Прочее,
-            СтоматологияБакалавр = SOLBEFEN.EducationLevel.СтоматологияБакалавр, ФармацияМагистр = SOLBEFEN.EducationLevel.ФармацияМагистр
+            /// <summary>Уровень образования плана (КодУровняОбразования), см. Global.GetEduFormDefName.</summary>
+            public enum EducationLevel
+            {
+                Специалитет = 1, Бакалавриат = 2, Магистратура = 3, СПО = 4, НПО = 6, Аспирантура = 7,
+                СтоматологияБакалавр = 8, ФармацияМагистр = 9, Ординатура = 10, Ассистентура = 11, Интернатура = 12, ДПО = 13, Прочее = 105
+            }
         }
-    }
 
-    public enum Levels { VO = 2, SPOPP = 4, SPOPK = 6 }
+        public enum Levels { VO = 2, SPOPP = 4, SPOPK = 6 }
 
-    /// <summary>Тип объекта строки плана (ТипОбъекта) под именами разных частей программы.</summary>
-    public enum TypeObject { Модуль = 1, Физкультура = 2, Практика = 3, Модуль_ДВ = 5, Итоговая_аттестация = 6 }
-    public enum enTypeObject { Theme = 2, Practice = 3, StateExams = 6 }
-    public enum TypeObj { ПДисциплина = 2, ПДисциплинаВЧ = 5 }
-    public enum TypeModule { PM = 1, Practice = 3 }
-    public enum ModuleType { Discipline = 2 }
-    public enum TypeWork { Practice = 51 }
-    public enum EduFormat { Практика = 3, ПрактикаБезЗЕ = 31, ПрактикаВНедели = 32 }
+        /// <summary>Тип объекта строки плана (ТипОбъекта) под именами разных частей программы.</summary>
+        public enum TypeObject { Модуль = 1, Физкультура = 2, Практика = 3, Модуль_ДВ = 5, Итоговая_аттестация = 6 }
+        public enum enTypeObject { Theme = 2, Practice = 3, StateExams = 6 }
+        public enum TypeObj { ПДисциплина = 2, ПДисциплинаВЧ = 5 }
+        public enum TypeModule { PM = 1, Practice = 3 }
+        public enum ModuleType { Discipline = 2 }
+        public enum TypeWork { Practice = 51 }
+        public enum EduFormat { Практика = 3, ПрактикаБезЗЕ = 31, ПрактикаВНедели = 32 }
 
-    /// <summary>Вид объекта (ВидОбъекта).</summary>
-    public enum VidObject { ОД = 1, ДВ = 2, ДВФТД = 3 }
-    public enum ViewSubject { Дисциплина = 1, ДисциплинаРаздела = 4 }
-    public enum TypeView { FaceAndHome = 0, Practice = 5, ResearchWork = 6, AllAttestations = 7 }
+        /// <summary>Вид объекта (ВидОбъекта).</summary>
+        public enum VidObject { ОД = 1, ДВ = 2, ДВФТД = 3 }
+        public enum ViewSubject { Дисциплина = 1, ДисциплинаРаздела = 4 }
+        public enum TypeView { FaceAndHome = 0, Practice = 5, ResearchWork = 6, AllAttestations = 7 }
 
-    /// <summary>Тип блока (ТипБлока) при импорте.</summary>
-    public enum TypeBlock { Block1 = 1, Block2 = 2, Block3 = 3 }
-    public enum TypeOldBlock { ПрочиеДисциплины = 0, ВыбранныеДисциплины = 2, Практика = 3, ГосЭкзамен = 6, БлокРаботы = 7 }
-    public enum cycleDisciplines { Базовая = 1, Вариативная = 2 }
-    public enum typeDiscСycle { Vobor = 2, Fizcult = 3, FVcycle = 4, Gia = 6, VcycleAspir = 7, FVcycleAspir = 8 }
-    public enum typeCmpt { All = 0, Common = 1, Professional = 3, UK = 5 }
+        /// <summary>Тип блока (ТипБлока) при импорте.</summary>
+        public enum TypeBlock { Block1 = 1, Block2 = 2, Block3 = 3 }
+        public enum TypeOldBlock { ПрочиеДисциплины = 0, ВыбранныеДисциплины = 2, Практика = 3, ГосЭкзамен = 6, БлокРаботы = 7 }
+        public enum cycleDisciplines { Базовая = 1, Вариативная = 2 }
+        public enum typeDiscСycle { Vobor = 2, Fizcult = 3, FVcycle = 4, Gia = 6, VcycleAspir = 7, FVcycleAspir = 8 }
+        public enum typeCmpt { All = 0, Common = 1, Professional = 3, UK = 5 }
 
-    /// <summary>Виды работ (коды СправочникВидыРабот) при импорте.</summary>
-    public enum enWorkType { Ex = 1, Z = 2, Dz = 3, Practice = 51, GeEx = 56, GePrEx = 55, GeVKR = 52, GePrVKR = 53, PrU = 101, PrP = 103, PrD = 102 }
-    public enum enDeyatType { StateExams = 8, PracticeNotUse = 0 }
-    public enum enBlockCode { Variant = 2, PracticD = 3, StateExams = 6 }
-    public enum enBlockType { Discipline = 0, Variant = 2 }
-    public enum enBlockNomer { First = 1 }
-    public enum enLineNomer { First = 1, Second = 2 }
-    public enum enEducForm { Inter = 2 }
-    public enum enDisciplSubType { Qualification = 12 }
-    public enum TypeHour { Nagruz = 1 }
-    public enum Work { K_Prakt = 103 }
-    public enum StudyForm { Ochn = 1, Zaochn = 2, Vechern = 3 }
-    public enum StudyTypeHoursIds { Аудиторные = 1 }
-    public enum PrefixTypes { LevelView = 1 }
+        /// <summary>Виды работ (коды СправочникВидыРабот) при импорте.</summary>
+        public enum enWorkType { Ex = 1, Z = 2, Dz = 3, Practice = 51, GeEx = 56, GePrEx = 55, GeVKR = 52, GePrVKR = 53, PrU = 101, PrP = 103, PrD = 102 }
+        public enum enDeyatType { StateExams = 8, PracticeNotUse = 0 }
+        public enum enBlockCode { Variant = 2, PracticD = 3, StateExams = 6 }
+        public enum enBlockType { Discipline = 0, Variant = 2 }
+        public enum enBlockNomer { First = 1 }
+        public enum enLineNomer { First = 1, Second = 2 }
+        public enum enEducForm { Inter = 2 }
+        public enum enDisciplSubType { Qualification = 12 }
+        public enum TypeHour { Nagruz = 1 }
+        public enum Work { K_Prakt = 103 }
+        public enum StudyForm { Ochn = 1, Zaochn = 2, Vechern = 3 }
+        public enum StudyTypeHoursIds { Аудиторные = 1 }
+        public enum PrefixTypes { LevelView = 1 }
 
-    /// <summary>Виды работ ГИА (коды 52-61 СправочникВидыРабот).</summary>
-    public enum TypesWorksPlan
-    {
-        ГосударственнаяАтестация = 52, ПодготовкаКГИА = 53, ПроведениеINIICyda = 54, МеждисциплинарныйИГОСЭКFinalЭкзамен = 55,
-        ЭкзаменINIVCyda = 56, ЭкзаменVCyda = 57, МеждисциплинарныйСПОFinalЭкзамен = 58, ЭкзаменVICyda = 59,
-        ЭкзаменVIICyda = 60, ОсновнойГосударственныйЭкзамен = 61
+        /// <summary>Виды работ ГИА (коды 52-61 СправочникВидыРабот).</summary>
+        public enum TypesWorksPlan
+        {
+            ГосударственнаяАтестация = 52, ПодготовкаКГИА = 53, ПроведениеINIICyda = 54, МеждисциплинарныйИГОСЭКFinalЭкзамен = 55,
+            ЭкзаменINIVCyda = 56, ЭкзаменVCyda = 57, МеждисциплинарныйСПОFinalЭкзамен = 58, ЭкзаменVICyda = 59,
+            ЭкзаменVIICyda = 60, ОсновнойГосударственныйЭкзамен = 61
+        }
+
+        /// <summary>Коды файлов планов старого формата (XML ELTARIO).</summary>
+        public static class ELTARIO_Types
+        {
+            /// <summary>Тип часов / вид работ.</summary>
+            public enum wtType { mizclassroomLessons = 1, mizTrainingLessons = 1, mizIntLessons = 2, mizDistanse = 4, mizPracticHours = 1, mizCredits = 50 }
+            /// <summary>Формы контроля (коды видов работ).</summary>
+            public enum otContrl { mizExam = 1, mizCredit = 2, mizCreditWMark = 3, mizKPExam = 4, mizKRExam = 5, mizControlHours = 6, mizTakeHome = 7, mizMark = 8, mizEssay = 9, mizRefer = 10 }
+            public enum loadType { mizLoad = 1, mizPlan = 6 }
+            public enum PlanForm { plan_Day = 1, plan_Distance = 2, plan_Evening = 3 }
+            /// <summary>Вид объекта (ВидОбъекта).</summary>
+            public enum oType { mizLinearDis = 2, mizCourses = 4 }
+            /// <summary>Тип объекта (ТипОбъекта).</summary>
+            public enum otType { mizBlock = 1, mizBlockPractic = 3, mizBlockCompDiscs = 5 }
+            public enum lType { Take = 1 }
+        }
+
+        /// <summary>Константы видов блоков файлов ELTARIO (ТипБлока, КодУровняОбразования).</summary>
+        public static class clsELTARIO
+        {
+            public const int nKindCycle = 1;
+            public const int nKindPart = 2;
+            public const int nKindDiscGsek = 3;
+            public const int nKindDiscProf = 4;
+            public const int nKindFacult = 5;
+            public const int nKindCharateristikFizkult = 6;
+            public const int nEDU_LEV_BSRB = 2;
+        }
     }
 
     /// <summary>Коды справочников под именами модуля графика и нагрузки.</summary>
@@ -145,33 +170,5 @@ namespace SOLBEFEN
         public enum EduForm { eduForm_bak = 2 }
         /// <summary>Часов в неделе и в дне (академических).</summary>
         public enum VuzConst { Academhours = 54, DayAcademhours = 9 }
-    }
-
-    /// <summary>Коды файлов планов старого формата (XML ELTARIO).</summary>
-    public static class ELTARIO_Types
-    {
-        /// <summary>Тип часов / вид работ.</summary>
-        public enum wtType { mizclassroomLessons = 1, mizTrainingLessons = 1, mizIntLessons = 2, mizDistanse = 4, mizPracticHours = 1, mizCredits = 50 }
-        /// <summary>Формы контроля (коды видов работ).</summary>
-        public enum otContrl { mizExam = 1, mizCredit = 2, mizCreditWMark = 3, mizKPExam = 4, mizKRExam = 5, mizControlHours = 6, mizTakeHome = 7, mizMark = 8, mizEssay = 9, mizRefer = 10 }
-        public enum loadType { mizLoad = 1, mizPlan = 6 }
-        public enum PlanForm { plan_Day = 1, plan_Distance = 2, plan_Evening = 3 }
-        /// <summary>Вид объекта (ВидОбъекта).</summary>
-        public enum oType { mizLinearDis = 2, mizCourses = 4 }
-        /// <summary>Тип объекта (ТипОбъекта).</summary>
-        public enum otType { mizBlock = 1, mizBlockPractic = 3, mizBlockCompDiscs = 5 }
-        public enum lType { Take = 1 }
-    }
-
-    /// <summary>Константы видов блоков файлов ELTARIO (ТипБлока, КодУровняОбразования).</summary>
-    public static class clsELTARIO
-    {
-        public const int nKindCycle = 1;
-        public const int nKindPart = 2;
-        public const int nKindDiscGsek = 3;
-        public const int nKindDiscProf = 4;
-        public const int nKindFacult = 5;
-        public const int nKindCharateristikFizkult = 6;
-        public const int nEDU_LEV_BSRB = 1;
     }
 }

@@ -127,7 +127,7 @@ namespace SOLBEFEN
         /// </summary>
         public static void AsCopy(dsSOLBEFEN ds, int min_id)
         {
-            foreach (DataTable t in GetTablesForPlan(ds))
+            foreach (DataTable t in PlanOwnTables(ds))
             {
                 DataColumn key = t.PrimaryKey.Length == 1 && t.PrimaryKey[0].DataType == typeof(int) ? t.PrimaryKey[0] : null;
                 int next = Math.Min(min_id, MinID(ds, t.TableName, key == null ? t.Columns[0].ColumnName : key.ColumnName) + 1) - 1;
@@ -144,7 +144,7 @@ namespace SOLBEFEN
         /// <summary>Помечает все записи таблиц плана удаленными (запись удалит план).</summary>
         public static void AsDelete(dsSOLBEFEN ds)
         {
-            foreach (DataTable t in GetTablesForPlan(ds).Reverse())
+            foreach (DataTable t in Enumerable.Reverse(PlanOwnTables(ds)))
                 foreach (DataRow r in t.Select())
                 {
                     r.AcceptChanges();

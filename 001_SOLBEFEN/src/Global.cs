@@ -189,7 +189,7 @@ namespace SOLBEFEN
         /// <summary>Старый код типа плана (КодТипаПлана) в код уровня образования (коды совпадают; 0 - бакалавриат).</summary>
         public static int EduFormOldToNew(int old)
         {
-            return old == 0 ? (int)EducationLevel.Бакалавриат : old;
+            return old == 0 ? (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат : old;
         }
 
         /// <summary>Ступень образования по уровню: 3 - высшее, 2 - СПО, 1 - НПО, 4 - ДПО и обучение, 5 - общее.</summary>
@@ -197,10 +197,10 @@ namespace SOLBEFEN
         {
             switch (eduLevel)
             {
-                case (int)EducationLevel.СПО: return 2;
-                case (int)EducationLevel.НПО: return 1;
-                case (int)EducationLevel.ДПО:
-                case (int)EducationLevel.Прочее: return 4;
+                case (int)clsWorkSpace.DataBase.EducationLevel.СПО: return 2;
+                case (int)clsWorkSpace.DataBase.EducationLevel.НПО: return 1;
+                case (int)clsWorkSpace.DataBase.EducationLevel.ДПО:
+                case (int)clsWorkSpace.DataBase.EducationLevel.Прочее: return 4;
                 case 101: case 102: case 103: case 104: return 5;
                 default: return 3;
             }

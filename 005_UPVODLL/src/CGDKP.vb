@@ -264,7 +264,7 @@ Public Class CGDKP
         End Select
     End Sub
 
-    Private Sub fGrid_ShowingEditor(sender As Object, e As ComponentModel.CancelEventArgs) Handles fGrid.ShowingEditor
+    Private Sub fGrid_ShowingEditor(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles fGrid.ShowingEditor
         Dim view As GridView = TryCast(sender, GridView)
         Dim row As System.Data.DataRow = view.GetFocusedDataRow()
         If view.FocusedColumn.FieldName <> "КодКафедры" And view.FocusedColumn.FieldName <> "КоличествоСтудентов" Then Exit Sub

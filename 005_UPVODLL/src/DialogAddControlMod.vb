@@ -106,7 +106,7 @@ Public Class DialogAddControlMod
     ''' <param name="vID">ID формы контроля</param>
     ''' <returns>Возвращает объект CColumn</returns>
     ''' <remarks></remarks>
-    Default Private ReadOnly Property ContrIm(ByVal vID As String) As CColumn
+    Private ReadOnly Property ContrIm(ByVal vID As String) As CColumn
         Get
             ' Throws when vID is not a key in ContrImColl.
             Return Me.ContrImColl.Item(vID)

@@ -40,7 +40,10 @@ namespace DevExpress.Utils
         public Color BackColor2 { get; set; }
         public Color ForeColor { get; set; }
         public Color BorderColor { get; set; }
-        public Font Font { get; set; }
+        Font font;
+        /// <summary>The set font, or the default font when none is set.</summary>
+        public Font Font { get => font ?? SystemFonts.DefaultFont; set => font = value; }
+        internal bool HasFont => font != null;
         public Image Image { get; set; }
         public System.Drawing.Drawing2D.LinearGradientMode GradientMode { get; set; }
         /// <summary>A style added to the font (e.g. Strikeout).</summary>
@@ -51,9 +54,9 @@ namespace DevExpress.Utils
         {
             if (a == null) return;
             BackColor = a.BackColor; BackColor2 = a.BackColor2; ForeColor = a.ForeColor; BorderColor = a.BorderColor;
-            Font = a.Font; Image = a.Image; TextOptions.Assign(a.TextOptions);
+            font = a.font; Image = a.Image; TextOptions.Assign(a.TextOptions);
         }
-        public void Reset() { BackColor = BackColor2 = ForeColor = BorderColor = Color.Empty; Font = null; Image = null; }
+        public void Reset() { BackColor = BackColor2 = ForeColor = BorderColor = Color.Empty; font = null; Image = null; }
     }
 
     /// <summary>Display format of a value: a .NET format string applied by type.</summary>
@@ -135,6 +138,7 @@ namespace DevExpress.Utils
         public void SetToolTip(Control control, string text) => tip.SetToolTip(control, text);
         public void SetAllowHtmlText(Control control, DefaultBoolean value) { }
         public void SetTitle(Control control, string title) { }
+        public void ShowHint(string text) => ShowHint(text, Control.MousePosition);
         public void ShowHint(string text, Point location) => tip.Show(text, Form.ActiveForm ?? new Form(), Form.ActiveForm?.PointToClient(location) ?? location, tip.AutoPopDelay);
         public void HideHint() { foreach (Form f in Application.OpenForms) tip.Hide(f); }
         /// <summary>Asks GetActiveObjectInfo what to show for a point of a control, and shows it.</summary>
@@ -164,6 +168,7 @@ namespace DevExpress.Utils
     public partial class OptionsColumnFilter
     {
         public DevExpress.XtraGrid.Columns.AutoFilterCondition AutoFilterCondition { get; set; }
+        public DefaultBoolean FilterBySortField { get; set; }
         public bool AllowFilter { get; set; } = true;
         public bool AllowAutoFilter { get; set; } = true;
     }
@@ -216,9 +221,13 @@ namespace DevExpress.Utils
         public void FillRectangle(GraphicsCache cache, Rectangle bounds) { using (var b = GetBackBrush(cache)) cache.Graphics.FillRectangle(b, bounds); }
         public void DrawString(GraphicsCache cache, string text, Rectangle bounds)
         {
-            using (var b = GetForeBrush(cache)) cache.Graphics.DrawString(text ?? "", Font ?? SystemFonts.DefaultFont, b, bounds);
+            using (var b = GetForeBrush(cache)) cache.Graphics.DrawString(text ?? "", Font, b, bounds);
         }
-        public Font GetFont() => Font ?? SystemFonts.DefaultFont;
+        public void DrawString(DevExpress.Utils.Drawing.GraphicsCache cache, string text, Rectangle bounds, Font font, StringFormat format)
+        {
+            using (var b = GetForeBrush(cache)) cache.Graphics.DrawString(text ?? "", font ?? Font, b, bounds, format);
+        }
+        public Font GetFont() => Font;
     }
 }
 
@@ -297,5 +306,6 @@ namespace DevExpress.Utils
     public partial class AppearanceObject
     {
         public void DrawBackground(DevExpress.Utils.Drawing.GraphicsCache cache, Rectangle bounds) => FillRectangle(cache, bounds);
+        public void DrawBackground(Graphics graphics, DevExpress.Utils.Drawing.GraphicsCache cache, Rectangle bounds) => FillRectangle(cache, bounds);
     }
 }

@@ -238,14 +238,27 @@ namespace DevExpress.XtraBars
         public object EditValue { get => editValue; set { if (Equals(editValue, value)) return; editValue = value; foreach (var t in shown) Update(t); EditValueChanged?.Invoke(this, EventArgs.Empty); } }
         public event EventHandler EditValueChanged;
         public event EventHandler ShownEditor, HiddenEditor;
+        /// <summary>A check editor shows as a button that toggles EditValue; other editors as a read-only text of EditValue.</summary>
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
         {
+            if (Edit is DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit)
+            {
+                var b = new ToolStripButton { CheckOnClick = true };
+                b.CheckedChanged += (s, e) => EditValue = b.Checked;
+                return b;
+            }
             var box = new ToolStripTextBox();
             box.ReadOnly = true;
             return box;
         }
         internal override void Update(ToolStripItem t)
         {
+            if (t is ToolStripButton b)
+            {
+                base.Update(t);
+                b.Checked = EditValue is bool v && v;
+                return;
+            }
             t.Enabled = Enabled;
             t.Visible = Visibility != BarItemVisibility.Never && Visibility != BarItemVisibility.OnlyInCustomizing;
             t.ToolTipText = Caption;
@@ -346,14 +359,13 @@ namespace DevExpress.XtraBars
     public partial class BarDockControls : List<BarDockControl> { }
 
     /// <summary>Keeps the bars and items of a form; on EndInit it puts each bar's tool strip in its dock control.</summary>
-    public partial class BarManager : Component, ISupportInitialize
+    public partial class BarManager : DevExpress.XtraEditors.Container.ComponentEditorContainer, ISupportInitialize
     {
         public BarManager() { Bars = new Bars(this); Items = new BarItems(this); }
         public BarManager(IContainer container) : this() { container?.Add(this); }
         public Bars Bars { get; }
         public BarItems Items { get; }
         public BarDockControls DockControls { get; } = new BarDockControls();
-        public DevExpress.XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new DevExpress.XtraEditors.Repository.RepositoryItemCollection();
         public Control Form { get; set; }
         public int MaxItemId { get; set; }
         public Bar MainMenu { get; set; }

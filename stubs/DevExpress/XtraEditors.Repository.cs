@@ -667,3 +667,14 @@ namespace DevExpress.XtraEditors.Controls
         public List<object> GetCheckedValues() => this.Where(i => i.CheckState == System.Windows.Forms.CheckState.Checked).Select(i => i.Value).ToList();
     }
 }
+
+namespace DevExpress.XtraEditors.Container
+{
+    using System.ComponentModel;
+
+    /// <summary>A component that keeps repository items for its editors.</summary>
+    public partial class ComponentEditorContainer : Component
+    {
+        public DevExpress.XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new DevExpress.XtraEditors.Repository.RepositoryItemCollection();
+    }
+}

@@ -91,7 +91,7 @@ namespace DevExpress.XtraGrid.Columns
             if (View == null) return;
             using (var g = System.Drawing.Graphics.FromImage(new System.Drawing.Bitmap(1, 1)))
             {
-                var f = AppearanceCell.Font ?? System.Drawing.SystemFonts.DefaultFont;
+                var f = AppearanceCell.Font;
                 float w = g.MeasureString(Caption, f).Width;
                 for (int i = 0; i < View.DataRowCount; i++) w = Math.Max(w, g.MeasureString(View.GetRowCellDisplayText(i, this), f).Width);
                 Width = (int)w + 12;
@@ -183,6 +183,8 @@ namespace DevExpress.XtraGrid.Columns
         public int ActiveCount => this.Count(s => s.SummaryType != SummaryItemType.None);
         public new GridColumnSummaryItem Add(GridColumnSummaryItem s) { s.Column = column; base.Add(s); return s; }
         public GridColumnSummaryItem Add(SummaryItemType type, string fieldName, string format) => Add(new GridColumnSummaryItem(type, fieldName, format));
+        public GridColumnSummaryItem Add(SummaryItemType type, string fieldName) => Add(new GridColumnSummaryItem(type, fieldName, ""));
+        public GridColumnSummaryItem Add(SummaryItemType type) => Add(new GridColumnSummaryItem(type, column.FieldName, ""));
         public void AddRange(GridSummaryItem[] items) { foreach (var s in items) { if (s is GridColumnSummaryItem c) Add(c); } }
     }
 }

@@ -28,7 +28,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public ObjectInfoArgs Info { get; }
         public Rectangle Bounds => Info.Bounds;
         public AppearanceObject Appearance { get; }
-        public ObjectPainter Painter { get; } = new ObjectPainter();
+        public ObjectPainter Painter { get; internal set; } = new ObjectPainter();
         public bool Handled { get; set; }
     }
     public delegate void RowObjectCustomDrawEventHandler(object sender, RowObjectCustomDrawEventArgs e);
@@ -197,5 +197,21 @@ namespace DevExpress.Utils.Drawing
             e.Appearance.FillRectangle(e.Cache, e.Bounds);
             e.Appearance.DrawString(e.Cache, e.PaintText, e.Bounds);
         }
+    }
+}
+
+namespace DevExpress.XtraGrid.Drawing
+{
+    /// <summary>Painters of a grid's parts.</summary>
+    public partial class GridElementsPainter
+    {
+        public ObjectPainter GroupRow { get; } = new ObjectPainter();
+        public ObjectPainter Column { get; } = new ObjectPainter();
+        public ObjectPainter FooterCell { get; } = new ObjectPainter();
+    }
+    /// <summary>Draws a group row: its background and group text.</summary>
+    public partial class GridGroupRowPainter : ObjectPainter
+    {
+        public GridElementsPainter ElementsPainter { get; } = new GridElementsPainter();
     }
 }

@@ -53,7 +53,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             var info = new GridGroupRowInfo(rowHandle, GetRowLevel(rowHandle)) { Bounds = bounds, GroupText = GetGroupRowDisplayText(rowHandle), EditValue = GetGroupRowValue(rowHandle), GroupValueText = Convert.ToString(GetGroupRowValue(rowHandle)) };
             var cache = new GraphicsCache(g);
             info.Cache = cache; info.Appearance = Appearance.GroupRow;
-            var e = new RowObjectCustomDrawEventArgs(cache, rowHandle, info, Appearance.GroupRow);
+            var e = new RowObjectCustomDrawEventArgs(cache, rowHandle, info, Appearance.GroupRow) { Painter = new DevExpress.XtraGrid.Drawing.GridGroupRowPainter() };
             CustomDrawGroupRow(this, e);
             return e.Handled;
         }

@@ -124,6 +124,11 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public int TotalFixedWidth => info.View.VisibleColumns.Where(c => c.Fixed != FixedStyle.None).Sum(c => c.Width);
     }
 
+    public partial class GridMergedCellInfo : GridCellInfo
+    {
+        public GridMergedCellInfo(GridRowInfo row, GridColumn column) : base(row, column) { }
+    }
+
     public partial class GridViewRects
     {
         public Rectangle Bounds { get; set; }
@@ -195,6 +200,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         /// <summary>Widths of the shown columns.</summary>
         public GridWidthCalculator WidthCalculator => new GridWidthCalculator(this);
         public GridRowInfo GetGridRowInfo(int rowHandle) => RowsInfo.FirstOrDefault(r => r.RowHandle == rowHandle);
+        public GridCellInfo GetGridCellInfo(GridHitInfo hitInfo) => hitInfo == null ? null : GetGridCellInfo(hitInfo.RowHandle, hitInfo.Column);
         public GridCellInfo GetGridCellInfo(int rowHandle, GridColumn column) => GetGridRowInfo(rowHandle)?.Cells.FirstOrDefault(c => c.Column == column);
         public GridColumn GetNearestColumn(Point p)
         {
@@ -203,6 +209,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             return (hit ?? ColumnsInfo.OrderBy(c => Math.Min(Math.Abs(p.X - c.Bounds.Left), Math.Abs(p.X - c.Bounds.Right))).First()).Column;
         }
         public int GetColumnLeftCoord(GridColumn column) => ColumnsInfo[column]?.Bounds.Left ?? 0;
+        public int CalcRealViewHeight(Rectangle viewRect, bool calcDetails) => CalcRealViewHeight(viewRect);
         public int CalcRealViewHeight(Rectangle viewRect)
         {
             var g = Grid;
@@ -297,14 +304,17 @@ namespace DevExpress.XtraGrid.Views.Grid
 
     public partial class GridView
     {
-        BaseViewInfo viewInfo;
-        /// <summary>The view's layout as currently shown.</summary>
-        public BaseViewInfo GetViewInfo()
+        bool registeredInfo;
+        /// <summary>The view's layout as currently shown (made by the grid's registrator for this view kind).</summary>
+        public override BaseViewInfo GetViewInfo()
         {
-            if (viewInfo == null)
-                viewInfo = GridControl?.AvailableViews[ViewName]?.CreateViewInfo(this) is GridViewInfo vi ? vi : CreateDefaultViewInfo();
-            viewInfo.Calc();
-            return viewInfo;
+            if (!registeredInfo && GridControl != null)
+            {
+                registeredInfo = true;
+                if (GridControl.AvailableViews[ViewName]?.CreateViewInfo(this) is GridViewInfo vi) fViewInfo = vi;
+            }
+            fViewInfo.Calc();
+            return fViewInfo;
         }
         internal virtual GridViewInfo CreateDefaultViewInfo() => new GridViewInfo(this);
         public GridHitInfo CalcHitInfo(Point pt) => ((GridViewInfo)GetViewInfo()).CalcHitInfo(pt);
@@ -412,5 +422,37 @@ namespace DevExpress.XtraGrid.Menu
         public GridViewMenu() { }
         public GridViewMenu(GridView view) { View = view; }
         public GridView View { get; }
+    }
+}
+
+namespace DevExpress.XtraGrid.Scrolling
+{
+    using System.Windows.Forms;
+
+    /// <summary>The grid's scroll bars: whether each shows and its size.</summary>
+    public partial class ScrollInfo
+    {
+        readonly BaseView view;
+        public ScrollInfo(BaseView view) { this.view = view; }
+        ScrollBar Bar<T>() where T : ScrollBar => view.GridControl?.Grid.Controls.OfType<T>().FirstOrDefault();
+        public bool HScrollVisible => Bar<HScrollBar>()?.Visible ?? false;
+        public bool VScrollVisible => Bar<VScrollBar>()?.Visible ?? false;
+        public Rectangle HScrollRect => Bar<HScrollBar>()?.Bounds ?? new Rectangle(0, 0, 0, SystemInformation.HorizontalScrollBarHeight);
+        public int HScrollSize => HScrollRect.Height;
+        public int VScrollSize => Bar<VScrollBar>()?.Width ?? SystemInformation.VerticalScrollBarWidth;
+    }
+}
+
+namespace DevExpress.XtraGrid.Views.Grid
+{
+    using DevExpress.XtraGrid.Scrolling;
+
+    public partial class GridView
+    {
+        // The layout and scroll state, also read by reflection under these names.
+        internal GridViewInfo fViewInfo;
+        internal ScrollInfo fScrollInfo;
+        ScrollInfo scrollInfo;
+        void InitInfo() { fViewInfo = CreateDefaultViewInfo(); scrollInfo = fScrollInfo = new ScrollInfo(this); }
     }
 }

@@ -450,7 +450,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (from.Options.UseBackColor || !from.BackColor.IsEmpty) to.BackColor = from.BackColor;
             if (from.Options.UseForeColor || !from.ForeColor.IsEmpty) to.ForeColor = from.ForeColor;
-            if (from.Font != null) to.Font = from.Font;
+            if (from.HasFont) to.Font = from.Font;
+            if (from.FontStyleDelta != FontStyle.Regular) to.FontStyleDelta |= from.FontStyleDelta;
         }
 
         /// <summary>Whether a row meets a criteria expression.</summary>
@@ -637,8 +638,10 @@ namespace DevExpress.XtraGrid.Views.Grid
     }
 
     /// <summary>The named appearances of a grid view's parts.</summary>
-    public partial class GridViewAppearances
+    public partial class GridViewAppearances : IEnumerable<AppearanceObject>
     {
+        public IEnumerator<AppearanceObject> GetEnumerator() => GetType().GetProperties().Where(p => p.PropertyType == typeof(AppearanceObject)).Select(p => (AppearanceObject)p.GetValue(this)).GetEnumerator();
+        System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() => GetEnumerator();
         public AppearanceObject BandPanel { get; } = new AppearanceObject();
         public AppearanceObject BandPanelBackground { get; } = new AppearanceObject();
         public AppearanceObject ColumnFilterButton { get; } = new AppearanceObject();
@@ -747,8 +750,8 @@ namespace DevExpress.XtraGrid.Views.Grid
     public partial class GridView : ColumnView
     {
         int groupCount;
-        public GridView() { }
-        public GridView(GridControl ownerGrid) : base(ownerGrid) { }
+        public GridView() { InitInfo(); }
+        public GridView(GridControl ownerGrid) : base(ownerGrid) { InitInfo(); }
         protected override string ViewName => "GridView";
         public GridOptionsView OptionsView { get; } = new GridOptionsView();
         public GridOptionsSelection OptionsSelection { get; } = new GridOptionsSelection();
@@ -988,6 +991,14 @@ namespace DevExpress.XtraGrid.Views.Grid
         readonly HashSet<Tuple<int, GridColumn>> selectedCells = new HashSet<Tuple<int, GridColumn>>();
         public void SelectCell(int rowHandle, GridColumn column) { selectedCells.Add(Tuple.Create(rowHandle, column)); InvalidateRow(rowHandle); }
         public void UnselectCell(int rowHandle, GridColumn column) { selectedCells.Remove(Tuple.Create(rowHandle, column)); InvalidateRow(rowHandle); }
+        public void SelectCells(int startRowHandle, GridColumn startColumn, int endRowHandle, GridColumn endColumn)
+        {
+            var cols = VisibleColumns;
+            int c1 = cols.IndexOf(startColumn), c2 = cols.IndexOf(endColumn);
+            for (int r = Math.Min(startRowHandle, endRowHandle); r <= Math.Max(startRowHandle, endRowHandle); r++)
+                for (int c = Math.Min(c1, c2); c <= Math.Max(c1, c2) && c >= 0; c++) SelectCell(r, cols[c]);
+        }
+        public GroupFooterShowMode GroupFooterShowMode { get => OptionsView.GroupFooterShowMode; set => OptionsView.GroupFooterShowMode = value; }
         public bool IsCellSelected(int rowHandle, GridColumn column) => selectedCells.Contains(Tuple.Create(rowHandle, column)) || (IsRowSelected(rowHandle) && OptionsSelection.MultiSelectMode != GridMultiSelectMode.CellSelect);
 
         public void ExportToXls(string filePath) => GridControl?.ExportToXls(filePath);

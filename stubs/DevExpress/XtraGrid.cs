@@ -115,6 +115,7 @@ namespace DevExpress.XtraGrid
             }
         }
         public BaseView DefaultView => MainView;
+        public BaseView GetViewAt(Point point) => ClientRectangle.Contains(point) ? MainView : null;
         public BaseView FocusedView { get => MainView; set { } }
         public ViewRepositoryCollection ViewCollection { get; }
         public ViewRepositoryCollection Views => ViewCollection;
@@ -274,7 +275,8 @@ namespace DevExpress.XtraGrid
             var a = v.GetCellAppearance(h, c);
             if (!a.BackColor.IsEmpty) e.CellStyle.BackColor = a.BackColor;
             if (!a.ForeColor.IsEmpty) e.CellStyle.ForeColor = a.ForeColor;
-            if (a.Font != null) e.CellStyle.Font = a.Font;
+            if (a.HasFont) e.CellStyle.Font = a.Font;
+            if (a.FontStyleDelta != FontStyle.Regular) e.CellStyle.Font = new Font(e.CellStyle.Font ?? Grid.Font, (e.CellStyle.Font ?? Grid.Font).Style | a.FontStyleDelta);
             var ha = a.TextOptions.HAlignment != HorzAlignment.Default ? a.TextOptions.HAlignment : c.AppearanceCell.TextOptions.HAlignment;
             if (ha == HorzAlignment.Center) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
             else if (ha == HorzAlignment.Far) e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;

@@ -64,7 +64,11 @@ namespace DevExpress.XtraPrinting
         public bool ExportHyperlinks { get; set; } = true;
     }
     public partial class XlsExportOptionsEx : XlsExportOptions { public DevExpress.Export.ExportType ExportType { get; set; } }
-    public partial class XlsxExportOptionsEx : XlsxExportOptions { public DevExpress.Export.ExportType ExportType { get; set; } }
+    public partial class XlsxExportOptionsEx : XlsxExportOptions
+    {
+        public DevExpress.Export.ExportType ExportType { get; set; }
+        public event DevExpress.Export.CustomizeCellEventHandler CustomizeCell;
+    }
     public partial class ExportOptions
     {
         public XlsExportOptions Xls { get; } = new XlsExportOptions();
@@ -79,10 +83,9 @@ namespace DevExpress.XtraPrinting
     }
 
     /// <summary>Holds links and the document they build.</summary>
-    public partial class PrintingSystem : Component
+    public partial class PrintingSystemBase : Component
     {
-        public PrintingSystem() { }
-        public PrintingSystem(IContainer container) { container?.Add(this); }
+        public PrintingSystemBase() { }
         public PrintingDocument Document { get; } = new PrintingDocument();
         public ExportOptions ExportOptions { get; } = new ExportOptions();
         public LinkCollection Links { get; } = new LinkCollection();
@@ -91,7 +94,11 @@ namespace DevExpress.XtraPrinting
         public void ShowPrintDialog() => PrintPreview.Show(Document.Name, Text);
         public void PreviewFormEx_Show() => PrintPreview.Show(Document.Name, Text);
     }
-    public partial class PrintingSystemBase : PrintingSystem { }
+    public partial class PrintingSystem : PrintingSystemBase
+    {
+        public PrintingSystem() { }
+        public PrintingSystem(IContainer container) { container?.Add(this); }
+    }
 
     public partial class LinkCollection : List<LinkBase>
     {
@@ -102,10 +109,11 @@ namespace DevExpress.XtraPrinting
     /// <summary>A printable part of a document; its text is built on CreateDocument.</summary>
     public partial class LinkBase : Component
     {
-        PrintingSystem ps;
+        PrintingSystemBase ps;
         public LinkBase() { }
-        public LinkBase(PrintingSystem ps) { PrintingSystem = ps; }
-        public PrintingSystem PrintingSystem { get => ps ?? (ps = new PrintingSystem()); set { ps = value; if (value != null && !value.Links.Contains(this)) value.Links.Add(this); } }
+        public LinkBase(PrintingSystemBase ps) { PrintingSystem = ps; }
+        public PrintingSystemBase PrintingSystem { get => ps ?? (ps = new PrintingSystem()); set { ps = value; if (value != null && !value.Links.Contains(this)) value.Links.Add(this); } }
+        public PrintingSystemBase PrintingSystemBase { get => PrintingSystem; set => PrintingSystem = value; }
         public bool Landscape { get; set; }
         public PaperKind PaperKind { get; set; } = PaperKind.A4;
         public Margins Margins { get; set; } = new Margins(100, 100, 100, 100);
@@ -146,16 +154,18 @@ namespace DevExpress.XtraPrinting
             using (var box = new RichTextBox()) { try { box.Rtf = rtf; return box.Text; } catch (Exception) { return rtf; } }
         }
         public virtual void CreateDocument() => BuildText();
-        public void CreateDocument(PrintingSystem ps) { PrintingSystem = ps; CreateDocument(); }
+        public void CreateDocument(PrintingSystemBase ps) { PrintingSystem = ps; CreateDocument(); }
         public void ShowPreview() => ShowPreviewDialog();
         public void ShowPreviewDialog() { CreateDocument(); PrintPreview.ShowDialog(null, PrintingSystem.Document.Name, DocumentText); }
         public void ShowPreviewDialog(IWin32Window owner) { CreateDocument(); PrintPreview.ShowDialog(owner, PrintingSystem.Document.Name, DocumentText); }
         public void ShowRibbonPreviewDialog(object lookAndFeel) => ShowPreviewDialog();
+        public void ShowPreviewDialog(IWin32Window owner, DevExpress.LookAndFeel.UserLookAndFeel lookAndFeel) => ShowPreviewDialog(owner);
         public void Print() => ShowPreviewDialog();
         public void Print(string printerName) => ShowPreviewDialog();
         public void PrintDlg() => ShowPreviewDialog();
         public void ExportToPdf(string path) { CreateDocument(); File.WriteAllText(path, DocumentText, Encoding.UTF8); }
         public void ExportToText(string path) => ExportToPdf(path);
+        public void ExportToDocx(string path) => ExportToPdf(path);
         public void ExportToRtf(string path) => ExportToPdf(path);
         /// <summary>Writes an HTML table that spreadsheet programs open.</summary>
         public void ExportToXls(string path) { CreateDocument(); File.WriteAllText(path, "<html><head><meta charset=\"utf-8\"></head><body>" + BodyHtml() + "</body></html>", Encoding.UTF8); }
@@ -169,14 +179,14 @@ namespace DevExpress.XtraPrinting
     public partial class Link : LinkBase
     {
         public Link() { }
-        public Link(PrintingSystem ps) : base(ps) { }
+        public Link(PrintingSystemBase ps) : base(ps) { }
     }
 
     /// <summary>Prints a component (grid, tree list...) as its plain text.</summary>
     public partial class PrintableComponentLink : LinkBase
     {
         public PrintableComponentLink() { }
-        public PrintableComponentLink(PrintingSystem ps) : base(ps) { }
+        public PrintableComponentLink(PrintingSystemBase ps) : base(ps) { }
         public PrintableComponentLink(IContainer container) { container?.Add(this); }
         public object Component { get; set; }
         protected override string BodyText() => Component is IPlainTextPrintable p ? p.GetPrintText() : (Component as Control)?.Text ?? "";
@@ -187,10 +197,14 @@ namespace DevExpress.XtraPrinting
     /// <summary>Shows a link's document.</summary>
     public partial class PrintTool : IDisposable
     {
-        public PrintTool(PrintingSystem ps) { PrintingSystem = ps; }
-        public PrintingSystem PrintingSystem { get; }
-        public void ShowPreview() => PrintPreview.Show(PrintingSystem.Document.Name, PrintingSystem.Text);
-        public void ShowPreviewDialog() => PrintPreview.ShowDialog(null, PrintingSystem.Document.Name, PrintingSystem.Text);
+        public PrintTool(PrintingSystemBase ps) { PrintingSystem = ps; }
+        public PrintingSystemBase PrintingSystem { get; }
+        /// <summary>The preview window (shown by ShowPreview/ShowPreviewDialog).</summary>
+        public DevExpress.XtraPrinting.Preview.PrintPreviewFormExBase PreviewForm => previewForm ?? (previewForm = new DevExpress.XtraPrinting.Preview.PrintPreviewFormExBase());
+        DevExpress.XtraPrinting.Preview.PrintPreviewFormExBase previewForm;
+        public void ShowPreview() => ShowPreviewDialog();
+        public void ShowPreviewDialog() { PreviewForm.SetText(PrintingSystem.Document.Name, PrintingSystem.Text); PreviewForm.ShowDialog(); }
+        public void ShowPreviewDialog(IWin32Window owner, DevExpress.LookAndFeel.UserLookAndFeel lookAndFeel) { PreviewForm.SetText(PrintingSystem.Document.Name, PrintingSystem.Text); PreviewForm.ShowDialog(owner); }
         public void Print() => ShowPreviewDialog();
         public void Dispose() { }
     }
@@ -204,9 +218,22 @@ namespace DevExpress.XtraPrintingLinks
     public partial class CompositeLink : LinkBase
     {
         public CompositeLink() { }
-        public CompositeLink(PrintingSystem ps) : base(ps) { }
+        public CompositeLink(PrintingSystemBase ps) : base(ps) { }
         public LinkCollection Links { get; } = new LinkCollection();
         protected override string BodyText() => string.Join(Environment.NewLine + "\f" + Environment.NewLine, Links.Select(l => l.BuildText()));
         internal override string BodyHtml() => string.Concat(Links.Select(l => { l.BuildText(); return l.BodyHtml(); }));
+    }
+}
+
+namespace DevExpress.XtraPrinting.Preview
+{
+    /// <summary>The print preview window: the document's text.</summary>
+    public partial class PrintPreviewFormExBase : Form
+    {
+        readonly TextBox box = new TextBox { Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, Dock = DockStyle.Fill, Font = new Font(FontFamily.GenericMonospace, 9f) };
+        public PrintPreviewFormExBase() { Width = 900; Height = 700; Controls.Add(box); }
+        public DevExpress.XtraBars.BarManager PrintBarManager { get; } = new DevExpress.XtraBars.BarManager();
+        public Control PrintControl => box;
+        internal void SetText(string title, string text) { Text = string.IsNullOrEmpty(title) ? "Предварительный просмотр" : title; box.Text = text; }
     }
 }

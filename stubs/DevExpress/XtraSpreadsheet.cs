@@ -13,7 +13,12 @@ namespace DevExpress.XtraSpreadsheet
         public SpreadsheetImportEncodingOptions Csv { get; } = new SpreadsheetImportEncodingOptions();
         public SpreadsheetImportEncodingOptions Txt { get; } = new SpreadsheetImportEncodingOptions();
     }
-    public partial class SpreadsheetControlOptions { public SpreadsheetImportOptions Import { get; } = new SpreadsheetImportOptions(); }
+    public partial class SpreadsheetPrintOptions { public bool PrintPlaceholders { get; set; } }
+    public partial class SpreadsheetControlOptions
+    {
+        public SpreadsheetImportOptions Import { get; } = new SpreadsheetImportOptions();
+        public SpreadsheetPrintOptions Print { get; } = new SpreadsheetPrintOptions();
+    }
 
     public partial class SpreadsheetControl : DataGridView
     {

@@ -499,7 +499,7 @@ namespace DevExpress.XtraTreeList
             if (record == null || string.IsNullOrEmpty(field)) return null;
             switch (record)
             {
-                case DataRowView rv: return rv.Row.RowState == DataRowState.Detached || rv.Row.Table.Columns.Contains(field) ? (rv.Row.Table.Columns.Contains(field) ? rv[field] : null) : null;
+                case DataRowView rv: return rv.Row.Table.Columns.Contains(field) ? rv[field] : null;
                 case DataRow r: return r.RowState != DataRowState.Deleted && r.Table.Columns.Contains(field) ? r[field] : null;
             }
             var p = TypeDescriptor.GetProperties(record).Find(field, true);
@@ -595,8 +595,6 @@ namespace DevExpress.XtraTreeList
             }
         }
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode) => AppendNode(nodeData, parentNode, null);
-        public TreeListNode AppendNode(object nodeData, int parentNodeId) => AppendNode(nodeData, FindNodeByID(parentNodeId), null);
-        public TreeListNode AppendNode(object nodeData, int parentNodeId, object tag) => AppendNode(nodeData, FindNodeByID(parentNodeId), tag);
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode, CheckState checkState) { var n = AppendNode(nodeData, parentNode, null); n.CheckState = checkState; return n; }
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode, object tag)
         {
@@ -707,8 +705,6 @@ namespace DevExpress.XtraTreeList
                 n.filtered = conds.Any(c => !c.Visible && c.Matches(n)) && !conds.Any(c => c.Visible && c.Matches(n));
             }
         }
-        internal bool Locked => lockCount > 0 || loadingData || IsHandleCreatedNeeded;
-        bool IsHandleCreatedNeeded => false;
         internal void RebuildView()
         {
             if (lockCount > 0 || loadingData) return;
@@ -722,6 +718,24 @@ namespace DevExpress.XtraTreeList
                 AddViews(base.Nodes, Nodes);
                 base.SelectedNode = focusedNode?.view;
                 base.EndUpdate();
+            }
+            finally { syncing = false; }
+        }
+        /// <summary>Puts a node just added to its owner into the view, before the next shown sibling.</summary>
+        internal void ShowNode(TreeListNodes owner, TreeListNode n)
+        {
+            if (!n.Visible) return;
+            var target = owner.ParentNode == null ? base.Nodes : owner.ParentNode.view.Nodes;
+            int index = owner.TakeWhile(x => x != n).Count(x => x.view != null);
+            syncing = true;
+            try
+            {
+                var v = new TreeNode { Tag = n };
+                n.view = v;
+                n.UpdateView();
+                AddViews(v.Nodes, n.Nodes);
+                target.Insert(Math.Min(index, target.Count), v);
+                if (n.expanded) v.Expand();
             }
             finally { syncing = false; }
         }
@@ -1022,7 +1036,7 @@ namespace DevExpress.XtraTreeList.Nodes
             n.owner = this;
             list.Insert(index, n);
             if (TreeList == null || !TreeList.InView) return;
-            if (ParentNode == null || ParentNode.view != null) TreeList.RebuildView();
+            if (ParentNode == null || ParentNode.view != null) TreeList.ShowNode(this, n);
         }
         internal void RemoveNode(TreeListNode n)
         {
@@ -1153,7 +1167,7 @@ namespace DevExpress.XtraTreeList.Columns
         public void AddRange(TreeListColumn[] columns) { foreach (var c in columns) { c.owner = this; List.Add(c); } TreeList?.RebuildView(); }
         public void Remove(TreeListColumn c) => List.Remove(c);
         public bool Contains(TreeListColumn c) => List.Contains(c);
-        public new IEnumerator<TreeListColumn> GetEnumerator() => List.Cast<TreeListColumn>().GetEnumerator();
+        public new IEnumerator<TreeListColumn> GetEnumerator() => InnerList.Cast<TreeListColumn>().GetEnumerator();
     }
 
     public partial class TreeListBand : Component

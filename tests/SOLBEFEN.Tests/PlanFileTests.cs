@@ -12,17 +12,21 @@ namespace SOLBEFEN.Tests
         [Fact]
         public void SaveToFile_LoadFromFile_KeepsRows()
         {
-            var ws = new clsWorkSpace(true, (int)EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
+            var ws = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
             var p = ws.plds.Планы.NewПланыRow();
             p.ИмяФайла = "test";
             p.УчебныйГод = "2024-2025";
-            p.КодУровняОбразования = (int)EducationLevel.Бакалавриат;
+            p.КодУровняОбразования = (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат;
             p.ТипГОСа = 3.5f;
             p.СеместровНаКурсе = 2;
             p.ЧислоКурсов = 4;
             p.ЧислоСессий = 0;
             p.КодФормыОбучения = 1;
             p.НомерВерсииПриложения = 40223;
+            var g = ws.plds.ПланыНовыеГрафики.NewПланыНовыеГрафикиRow();
+            g.КоличествоЧастейВНеделе = 1;
+            ws.plds.ПланыНовыеГрафики.AddПланыНовыеГрафикиRow(g);
+            p.КодГрафика = g.Код;
             ws.plds.Планы.AddПланыRow(p);
             var vz = ws.plds.ВыбранныеВидыРабот.NewВыбранныеВидыРаботRow();
             vz.КодПлана = p.Код;
@@ -48,7 +52,11 @@ namespace SOLBEFEN.Tests
             try
             {
                 Assert.True(ws.SaveToFile(file));
-                var ws2 = new clsWorkSpace(true, (int)EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
+                var info = new RUPInfo(file, null, false, false);
+                Assert.False(info.FError, info.Message);
+                Assert.Equal((int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, info.EduForm);
+                Assert.Equal("2024-2025", info.Year);
+                var ws2 = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
                 ws2.LoadFromFile(file);
                 Assert.Equal("2024-2025", ws2.PRow.УчебныйГод);
                 Assert.Equal(new[] { "Математика", "Физика" }, ws2.plds.ПланыСтроки.Select(r => r.Дисциплина).OrderBy(s => s).ToArray());
