@@ -338,7 +338,7 @@ Partial Public Class CGDGyp
                 ' record 2.
                 If r = LastARow Then IndexEnd = (fGrid.Selection.LastRow - vCRow) \ Step1
                 If IndexBeg > 0 And IndexEnd > 0 Then
-                    Dim vWeekLol As CRecord
+                    Dim vWeekLol As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow
                     Dim dm As SOLBEFEN.dsSOLBEFEN.HideElementGYPRow
                     For i As Integer = IndexBeg To IndexEnd
                         vWeekLol = myGYP.Item(vCourse).Item(vImestr).Item(vWeek).Item(i)

@@ -20,7 +20,7 @@ Namespace My
         ''' </summary>
         Protected Overrides Function OnStartup(ByVal e As ApplicationServices.StartupEventArgs) As Boolean
             If e.CommandLine.Count > 0 Then
-                UPVODLL.Main.file_name = e.CommandLine(0)
+                UPVODLL.Main.file_name = IO.Path.GetFullPath(e.CommandLine(0))
             Else
                 Using start As New UPVODLL.SplashScreenStart()
                     start.ShowDialog()

@@ -1,11 +1,5 @@
-// Stands in for DevExpress Skins: skin registration, kept as a no-op (WinForms draws its own look).
+// Stands in for DevExpress Skins: the code only imports the namespace; the skin manager class holds it.
 namespace DevExpress.Skins
 {
-    public partial class SkinManager
-    {
-        public static SkinManager Default { get; } = new SkinManager();
-        public static void EnableFormSkins() { }
-        public static void EnableMdiFormSkins() { }
-        public void RegisterAssembly(System.Reflection.Assembly assembly) { }
-    }
+    public partial class SkinManager { }
 }

@@ -17,7 +17,6 @@ namespace DevExpress.Spreadsheet
     public enum SpreadsheetHorizontalAlignment { General, Left, Center, Right, Fill, Justify, CenterContinuous, Distributed }
     public enum SpreadsheetVerticalAlignment { Top, Center, Bottom, Justify, Distributed }
     public enum BorderLineStyle { None, Thin, Medium, Dashed, Dotted, Thick, Double, Hair, MediumDashed, DashDot, MediumDashDot, DashDotDot, MediumDashDotDot, SlantDashDot }
-    public enum UnderlineType { None, Single, Double, SingleAccounting, DoubleAccounting }
 
     /// <summary>A cell value: empty, a number, text, a boolean or a date.</summary>
     public partial class CellValue
@@ -34,21 +33,16 @@ namespace DevExpress.Spreadsheet
         public static implicit operator CellValue(DateTime v) => FromObject(v);
         public bool IsEmpty => value == null || value as string == "";
         public bool IsNumeric => value is double;
-        public bool IsText => value is string;
-        public bool IsBoolean => value is bool;
         public bool IsDateTime => value is DateTime;
-        public double NumericValue => value is double d ? d : 0;
         public string TextValue => value as string;
         public bool BooleanValue => value is bool b && b;
-        public DateTime DateTimeValue => value is DateTime d ? d : DateTime.MinValue;
-        public object ToObject() => value;
         public override string ToString() => value == null ? "" : value is double d ? d.ToString() : value.ToString();
     }
 
     /// <summary>The format of one cell.</summary>
     internal class CellFormat
     {
-        public string FontName; public double FontSize = 11; public bool Bold, Italic, Strike; public Color FontColor; public UnderlineType Underline;
+        public double FontSize = 11; public bool Bold; public Color FontColor;
         public Color BackColor, PatternColor; public FillType FillType; public PatternType PatternType;
         public SpreadsheetHorizontalAlignment HAlign; public SpreadsheetVerticalAlignment VAlign = SpreadsheetVerticalAlignment.Bottom;
         public bool WrapText, ShrinkToFit; public int Rotation, Indent;
@@ -105,11 +99,6 @@ namespace DevExpress.Spreadsheet
         public void Merge() { sheet.merged.RemoveAll(m => m.Intersects(this)); if (RowCount * ColumnCount > 1) sheet.merged.Add(this); }
         public void UnMerge() => sheet.merged.RemoveAll(m => m.Intersects(this));
         public void Clear() { foreach (var c in Existing()) sheet.cells.Remove(Tuple.Create(c.RowIndex, c.ColumnIndex)); UnMerge(); }
-        public void ClearContents() { foreach (var c in Existing()) { var d = sheet.Data(c.RowIndex, c.ColumnIndex, true); d.Value = CellValue.Empty; d.Formula = null; } }
-        public void ClearFormats() { foreach (var c in Existing()) sheet.Data(c.RowIndex, c.ColumnIndex, true).Format = null; }
-        public void AutoFitColumns() { }
-        public void AutoFitRows() { }
-        public string GetReferenceA1() => Worksheet.A1(TopRowIndex, LeftColumnIndex) + (RowCount * ColumnCount > 1 ? ":" + Worksheet.A1(BottomRowIndex, RightColumnIndex) : "");
         public IEnumerator<Cell> GetEnumerator() => All().GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
@@ -139,7 +128,6 @@ namespace DevExpress.Spreadsheet
         public int Index => LeftColumnIndex;
         public double Width { get => sheet.columnWidths.TryGetValue(Index, out var w) ? w : 64; set => sheet.columnWidths[Index] = value; }
         public int WidthInPixels { get => (int)Width; set => Width = value; }
-        public double WidthInCharacters { get => Width / 7; set => Width = value * 7; }
         public bool Visible { get; set; } = true;
         public void AutoFit() => Width = 7 * Math.Max(8, Existing().Select(c => c.DisplayText.Length).DefaultIfEmpty(8).Max());
         public void Delete() => sheet.RemoveColumns(Index, 1);
@@ -191,18 +179,9 @@ namespace DevExpress.Spreadsheet
     {
         readonly CellRange r;
         internal SpreadsheetFont(CellRange r) { this.r = r; }
-        public string Name { get => r.First.FontName; set => r.Apply(f => f.FontName = value); }
         public double Size { get => r.First.FontSize; set => r.Apply(f => f.FontSize = value); }
         public bool Bold { get => r.First.Bold; set => r.Apply(f => f.Bold = value); }
-        public bool Italic { get => r.First.Italic; set => r.Apply(f => f.Italic = value); }
-        public bool Strikethrough { get => r.First.Strike; set => r.Apply(f => f.Strike = value); }
         public Color Color { get => r.First.FontColor; set => r.Apply(f => f.FontColor = value); }
-        public UnderlineType UnderlineType { get => r.First.Underline; set => r.Apply(f => f.Underline = value); }
-        public FontStyle FontStyle
-        {
-            get => (Bold ? FontStyle.Bold : 0) | (Italic ? FontStyle.Italic : 0) | (Strikethrough ? FontStyle.Strikeout : 0);
-            set { Bold = value.HasFlag(FontStyle.Bold); Italic = value.HasFlag(FontStyle.Italic); Strikethrough = value.HasFlag(FontStyle.Strikeout); }
-        }
     }
     public partial class GradientStopCollection : List<KeyValuePair<double, Color>>
     {
@@ -242,12 +221,7 @@ namespace DevExpress.Spreadsheet
         readonly CellRange r;
         internal Borders(CellRange r) { this.r = r; }
         public Border LeftBorder => new Border(r, 0);
-        public Border TopBorder => new Border(r, 1);
-        public Border RightBorder => new Border(r, 2);
-        public Border BottomBorder => new Border(r, 3);
         public void SetAllBorders(Color color, BorderLineStyle style) => r.Apply(f => { for (int i = 0; i < 4; i++) { f.BorderStyle[i] = style; f.BorderColor[i] = color; } });
-        public void SetOutsideBorders(Color color, BorderLineStyle style) => SetAllBorders(color, style);
-        public void RemoveBorders() => SetAllBorders(Color.Empty, BorderLineStyle.None);
     }
     #endregion
 
@@ -281,11 +255,8 @@ namespace DevExpress.Spreadsheet
     public partial class WorksheetHeaderFooterOptions
     {
         public bool DifferentFirst { get; set; }
-        public bool DifferentOddEven { get; set; }
         public HeaderFooter FirstHeader { get; } = new HeaderFooter();
         public HeaderFooter FirstFooter { get; } = new HeaderFooter();
-        public HeaderFooter OddHeader { get; } = new HeaderFooter();
-        public HeaderFooter OddFooter { get; } = new HeaderFooter();
     }
     public partial class WorksheetPrintOptions
     {
@@ -293,7 +264,6 @@ namespace DevExpress.Spreadsheet
         public bool CenterVertically { get; set; }
         public bool FitToPage { get; set; }
         public int FitToWidth { get; set; } = 1;
-        public int FitToHeight { get; set; } = 1;
         public bool PrintGridlines { get; set; }
         public int Scale { get; set; } = 100;
     }
@@ -332,8 +302,6 @@ namespace DevExpress.Spreadsheet
         public void UnMergeCells(CellRange range) => range.UnMerge();
         public Cell this[int row, int column] => Cell(row, column);
         public CellRange this[string reference] => Parse(reference);
-        public CellRange GetUsedRange() => new CellRange(this, 0, 0, Math.Max(0, Rows.LastUsedIndex), Math.Max(0, Columns.LastUsedIndex));
-        public CellRange GetDataRange() => GetUsedRange();
         public void Clear(CellRange range) => range.Clear();
 
         internal Cell Cell(int row, int column) => new Cell(this, row, column);
@@ -425,9 +393,7 @@ namespace DevExpress.Spreadsheet
         void ExportToPdf(string fileName);
         void BeginUpdate();
         void EndUpdate();
-        void CreateNewDocument();
         void AddService(Type serviceType, object serviceInstance);
-        object GetService(Type serviceType);
     }
 
     /// <summary>
@@ -442,7 +408,6 @@ namespace DevExpress.Spreadsheet
         public string Options { get; set; }
         public void BeginUpdate() { }
         public void EndUpdate() { }
-        public void CreateNewDocument() { Worksheets.list.Clear(); Worksheets.Add(); }
         public bool LoadDocument(string fileName) => LoadDocument(fileName, DocumentFormat.Undefined);
         public bool LoadDocument(string fileName, DocumentFormat format)
         {
@@ -479,7 +444,6 @@ namespace DevExpress.Spreadsheet
         }
         readonly Dictionary<Type, object> services = new Dictionary<Type, object>();
         public void AddService(Type serviceType, object serviceInstance) => services[serviceType] = serviceInstance;
-        public object GetService(Type serviceType) => services.TryGetValue(serviceType, out var s) ? s : null;
         public void Dispose() { }
     }
 }

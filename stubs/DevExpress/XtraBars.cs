@@ -38,7 +38,6 @@ namespace DevExpress.XtraBars
         public Image Image { get; set; }
         public Image LargeImage { get; set; }
         public int ImageIndex { get; set; } = -1;
-        public int LargeImageIndex { get; set; } = -1;
     }
 
     /// <summary>One place an item is shown (a bar, a sub menu or a popup menu).</summary>
@@ -93,16 +92,15 @@ namespace DevExpress.XtraBars
         public LinkPersistInfo() { }
         public LinkPersistInfo(BarItem item) { Item = item; }
         public LinkPersistInfo(BarItem item, bool beginGroup) { Item = item; BeginGroup = beginGroup; }
-        public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, BarItemPaintStyle paintStyle) { Item = item; UserDefine = userDefine; PaintStyle = paintStyle; }
+        public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, BarItemPaintStyle paintStyle) { Item = item; PaintStyle = paintStyle; }
         public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, string keyTip, bool beginGroup, bool mostRecentlyUsed, bool visible, int width)
-        { Item = item; UserDefine = userDefine; BeginGroup = beginGroup; Visible = visible; Width = width; }
+        { Item = item; BeginGroup = beginGroup; Visible = visible; Width = width; }
         public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, string keyTip, bool beginGroup, bool mostRecentlyUsed, bool visible, int width, object editWidth, BarItemPaintStyle paintStyle)
             : this(userDefine, item, keyTip, beginGroup, mostRecentlyUsed, visible, width) { PaintStyle = paintStyle; }
         public BarItem Item { get; set; }
         public bool BeginGroup { get; set; }
         public bool Visible { get; set; } = true;
         public int Width { get; set; }
-        public BarLinkUserDefines UserDefine { get; set; }
         public BarItemPaintStyle PaintStyle { get; set; }
     }
 
@@ -117,7 +115,6 @@ namespace DevExpress.XtraBars
     public partial class BarItemAppearances
     {
         public DevExpress.Utils.AppearanceObject Normal { get; } = new DevExpress.Utils.AppearanceObject();
-        public DevExpress.Utils.AppearanceObject Hovered { get; } = new DevExpress.Utils.AppearanceObject();
         public DevExpress.Utils.AppearanceObject Pressed { get; } = new DevExpress.Utils.AppearanceObject();
         public DevExpress.Utils.AppearanceObject Disabled { get; } = new DevExpress.Utils.AppearanceObject();
     }
@@ -141,7 +138,6 @@ namespace DevExpress.XtraBars
         public BarItemPaintStyle PaintStyle { get; set; }
         public BarItemImageOptions ImageOptions { get; } = new BarItemImageOptions();
         public Image Glyph { get => ImageOptions.Image; set => ImageOptions.Image = value; }
-        public Image LargeGlyph { get => ImageOptions.LargeImage; set => ImageOptions.LargeImage = value; }
         public int ImageIndex { get => ImageOptions.ImageIndex; set => ImageOptions.ImageIndex = value; }
         public BarShortcut ItemShortcut { get; set; }
         public string ShortcutKeyDisplayString { get; set; }
@@ -153,7 +149,6 @@ namespace DevExpress.XtraBars
         public IList<BarItemLink> Links => links;
         public event ItemClickEventHandler ItemClick;
 
-        public void PerformClick() => OnClick(links.FirstOrDefault());
         protected internal virtual void OnClick(BarItemLink link)
         {
             ItemClick?.Invoke(this, new ItemClickEventArgs(this, link));
@@ -188,16 +183,12 @@ namespace DevExpress.XtraBars
     {
         public BarButtonItem() { }
         public BarButtonItem(BarManager manager, string caption) { Manager = manager; Caption = caption; manager?.Items.Add(this); }
-        public BarButtonStyle ButtonStyle { get; set; }
         public bool ActAsDropDown { get; set; }
         public bool Down { get; set; }
-        public PopupMenu DropDownControl { get; set; }
     }
-    public enum BarButtonStyle { Default, Check, DropDown, CheckDropDown }
 
     public partial class BarStaticItem : BarItem
     {
-        public StringAlignment TextAlignment { get; set; }
         public bool AutoSize { get; set; }
         public DevExpress.XtraEditors.Controls.BorderStyles Border { get; set; }
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu) { var t = new ToolStripLabel(); t.Click += (s, e) => OnClick(link); return t; }
@@ -212,7 +203,6 @@ namespace DevExpress.XtraBars
         public bool BindableChecked { get => Checked; set => Checked = value; }
         public int GroupIndex { get; set; }
         public bool CloseSubMenuOnClick { get; set; } = true;
-        public bool AllowAllUp { get; set; }
         public event ItemClickEventHandler CheckedChanged;
         protected internal override void OnClick(BarItemLink link) { Checked = !Checked; base.OnClick(link); }
         internal override void Update(ToolStripItem t)
@@ -237,7 +227,6 @@ namespace DevExpress.XtraBars
         public int EditHeight { get; set; }
         public object EditValue { get => editValue; set { if (Equals(editValue, value)) return; editValue = value; foreach (var t in shown) Update(t); EditValueChanged?.Invoke(this, EventArgs.Empty); } }
         public event EventHandler EditValueChanged;
-        public event EventHandler ShownEditor, HiddenEditor;
         /// <summary>A check editor shows as a button that toggles EditValue; other editors as a read-only text of EditValue.</summary>
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
         {
@@ -276,9 +265,7 @@ namespace DevExpress.XtraBars
         public LinksInfo LinksPersistInfo { get; }
         public event EventHandler Popup;
         public int PopupMinWidth { get; set; }
-        public BarMenuAppearance MenuAppearance { get; } = new BarMenuAppearance();
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) => ItemLinks.AddRange(items);
         public void ClearLinks() => ItemLinks.Clear();
         void ILinksOwner.LinksChanged() { foreach (var t in shown.OfType<ToolStripDropDownItem>()) Fill(t); }
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
@@ -303,10 +290,7 @@ namespace DevExpress.XtraBars
         public bool RotateWhenVertical { get; set; } = true;
         public bool MultiLine { get; set; }
         public bool AllowDelete { get; set; }
-        public bool DisableClose { get; set; }
         public bool DisableCustomization { get; set; }
-        public bool DrawSizeGrip { get; set; }
-        public bool AutoPopupMode { get; set; }
         public bool Hidden { get; set; }
         public bool AllowRename { get; set; }
     }
@@ -336,7 +320,6 @@ namespace DevExpress.XtraBars
         public StandaloneBarDockControl StandaloneBarDockControl { get; set; }
         public bool Visible { get => visible; set { visible = value; if (strip != null) strip.Visible = value; } }
         public void AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) => ItemLinks.AddRange(items);
         void ILinksOwner.LinksChanged() { if (strip != null) { strip.Items.Clear(); BarManager.FillStrip(strip.Items, ItemLinks, strip is MenuStrip); } }
     }
 
@@ -372,9 +355,7 @@ namespace DevExpress.XtraBars
         public Bar StatusBar { get; set; }
         public bool AllowCustomization { get; set; } = true;
         public bool AllowQuickCustomization { get; set; } = true;
-        public bool AllowShowToolbarsPopup { get; set; } = true;
         public object Images { get; set; }
-        public object LargeImages { get; set; }
         public DevExpress.Utils.ToolTipController ToolTipController { get; set; }
         public event ItemClickEventHandler ItemClick;
         internal void RaiseItemClick(BarItem item, BarItemLink link) => ItemClick?.Invoke(this, new ItemClickEventArgs(item, link));
@@ -435,24 +416,17 @@ namespace DevExpress.XtraBars
         public string Name { get; set; }
         public BarItemLinkCollection ItemLinks { get; }
         public LinksInfo LinksPersistInfo { get; }
-        public event CancelEventHandler BeforePopup;
-        public event EventHandler Popup, CloseUp;
+        public event EventHandler Popup;
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) => ItemLinks.AddRange(items);
         void ILinksOwner.LinksChanged() { }
         public void ShowPopup(Point screenPoint) => ShowPopup(Manager, screenPoint);
         public void ShowPopup(BarManager manager, Point screenPoint)
         {
-            var c = new CancelEventArgs();
-            BeforePopup?.Invoke(this, c);
-            if (c.Cancel) return;
             var menu = new ContextMenuStrip();
             BarManager.FillStrip(menu.Items, ItemLinks, true);
-            menu.Closed += (s, e) => CloseUp?.Invoke(this, EventArgs.Empty);
             Popup?.Invoke(this, EventArgs.Empty);
             menu.Show(screenPoint);
         }
-        public void HidePopup() { }
     }
 }
 

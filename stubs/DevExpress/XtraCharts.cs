@@ -41,7 +41,6 @@ namespace DevExpress.XtraCharts
     {
         public bool LineVisible { get; set; }
         public bool Visible { get; set; } = true;
-        public string TextPattern { get; set; }
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -67,7 +66,6 @@ namespace DevExpress.XtraCharts
     public partial class Series : ISupportInitialize
     {
         public Series() { }
-        public Series(string name, ViewType viewType) { Name = name; }
         public string Name { get; set; }
         public bool Visible { get; set; } = true;
         public bool ShowInLegend { get; set; } = true;
@@ -79,7 +77,6 @@ namespace DevExpress.XtraCharts
         public void BeginInit() { }
         public void EndInit() { }
     }
-    public enum ViewType { Bar, StackedBar, SideBySideStackedBar, Line, Pie }
     public partial class SeriesCollection : List<Series> { }
     public partial class SeriesTemplate { public SeriesLabelBase Label { get; set; } public SeriesViewBase View { get; set; } }
 

@@ -260,17 +260,21 @@ namespace DevExpress.XtraEditors.Repository
         }
         internal object GetCheckedValue() => EditValueType == EditValueTypeCollection.List ? (object)Items.GetCheckedValues()
             : string.Join(SeparatorChar + " ", Items.Where(i => i.CheckState == CheckState.Checked).Select(i => Convert.ToString(i.Value)));
+        List<string> ValuesOf(object value) => value is IEnumerable e && !(value is string) ? e.Cast<object>().Select(Convert.ToString).ToList()
+            : Convert.ToString(value ?? "").Split(SeparatorChar).Select(p => p.Trim()).Where(p => p != "").ToList();
         internal void SetCheckedFromValue(object value)
         {
             FillFromDataSource();
-            var parts = value is IEnumerable e && !(value is string) ? e.Cast<object>().Select(Convert.ToString).ToList()
-                : Convert.ToString(value ?? "").Split(SeparatorChar).Select(p => p.Trim()).Where(p => p != "").ToList();
+            var parts = ValuesOf(value);
             foreach (var i in Items) i.CheckState = parts.Contains(Convert.ToString(i.Value)) ? CheckState.Checked : CheckState.Unchecked;
         }
+        /// <summary>The descriptions of the items whose values the edit value holds.</summary>
         public override string GetDisplayText(object editValue)
         {
-            SetCheckedFromValue(editValue);
-            return string.Join(SeparatorChar + " ", Items.Where(i => i.CheckState == CheckState.Checked).Select(i => i.ToString()));
+            FillFromDataSource();
+            var parts = ValuesOf(editValue);
+            var shown = Items.Where(i => parts.Contains(Convert.ToString(i.Value))).Select(i => i.ToString()).ToList();
+            return ApplyCustomDisplayText(editValue, shown.Count > 0 || Items.Count > 0 ? string.Join(SeparatorChar + " ", shown) : string.Join(SeparatorChar + " ", parts));
         }
         public CheckedListBoxItemCollection GetItems() => Items;
     }
@@ -349,18 +353,31 @@ namespace DevExpress.XtraEditors.Controls
         public CheckedListBoxItem(object value, string description) { Value = value; Description = description; }
         public CheckedListBoxItem(object value, bool isChecked) { Value = value; CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; }
         public CheckedListBoxItem(object value, string description, CheckState checkState) : this(value, description) { CheckState = checkState; }
+        CheckState checkState;
+        string description;
         public object Value { get; set; }
-        public string Description { get; set; }
-        public CheckState CheckState { get; set; }
+        public string Description { get => description; set { description = value; Changed?.Invoke(); } }
+        public CheckState CheckState { get => checkState; set { if (checkState == value) return; checkState = value; Changed?.Invoke(); } }
         public bool Enabled { get; set; } = true;
+        internal event Action Changed;
         public override string ToString() => Description ?? Convert.ToString(Value);
     }
+    /// <summary>Checked-list items; owners are told when items or their states change.</summary>
     public partial class CheckedListBoxItemCollection : List<CheckedListBoxItem>
     {
-        public void AddRange(CheckedListBoxItem[] items) => base.AddRange(items);
-        public CheckedListBoxItem Add(object value) { var i = value as CheckedListBoxItem ?? new CheckedListBoxItem(value); base.Add(i); return i; }
-        public CheckedListBoxItem Add(object value, string description) { var i = new CheckedListBoxItem(value, description); base.Add(i); return i; }
-        public CheckedListBoxItem Add(object value, bool isChecked) { var i = new CheckedListBoxItem(value, isChecked); base.Add(i); return i; }
+        internal event Action Changed;
+        void Notify() => Changed?.Invoke();
+        CheckedListBoxItem Put(CheckedListBoxItem i) { base.Add(i); i.Changed += Notify; Notify(); return i; }
+        public new void Add(CheckedListBoxItem item) => Put(item);
+        public void AddRange(CheckedListBoxItem[] items) { foreach (var i in items) { base.Add(i); i.Changed += Notify; } Notify(); }
+        public CheckedListBoxItem Add(object value) => Put(value as CheckedListBoxItem ?? new CheckedListBoxItem(value));
+        public CheckedListBoxItem Add(object value, string description) => Put(new CheckedListBoxItem(value, description));
+        public CheckedListBoxItem Add(object value, bool isChecked) => Put(new CheckedListBoxItem(value, isChecked));
+        public CheckedListBoxItem Add(object value, string description, CheckState checkState, bool enabled) => Put(new CheckedListBoxItem(value, description, checkState) { Enabled = enabled });
+        public CheckedListBoxItem Add(object value, CheckState checkState, bool enabled) => Put(new CheckedListBoxItem(value, null, checkState) { Enabled = enabled });
+        public new void Clear() { foreach (var i in this) i.Changed -= Notify; base.Clear(); Notify(); }
+        public new bool Remove(CheckedListBoxItem item) { item.Changed -= Notify; bool r = base.Remove(item); Notify(); return r; }
+        public new void RemoveAt(int index) { this[index].Changed -= Notify; base.RemoveAt(index); Notify(); }
         public CheckedListBoxItem this[object value] => this.FirstOrDefault(i => Equals(i.Value, value));
         public void BeginUpdate() { }
         public void EndUpdate() { }
@@ -552,8 +569,9 @@ namespace DevExpress.XtraEditors.Repository
     public partial class RepositoryItemDateEdit
     {
         public DefaultBoolean CalendarTimeEditing { get; set; }
-        public RepositoryItemTimeEdit VistaTimeProperties { get; } = new RepositoryItemTimeEdit();
-        public RepositoryItemTimeEdit CalendarTimeProperties { get; } = new RepositoryItemTimeEdit();
+        RepositoryItemTimeEdit vistaTime, calendarTime;
+        public RepositoryItemTimeEdit VistaTimeProperties => vistaTime ?? (vistaTime = new RepositoryItemTimeEdit());
+        public RepositoryItemTimeEdit CalendarTimeProperties => calendarTime ?? (calendarTime = new RepositoryItemTimeEdit());
     }
     public partial class RepositoryItemPictureEdit
     {

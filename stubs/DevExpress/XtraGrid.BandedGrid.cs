@@ -111,7 +111,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
     public partial class BandedGridColumnCollection : GridColumnCollection
     {
         public BandedGridColumnCollection(BandedGridView view) : base(view) { }
-        public new BandedGridColumn this[int index] => (BandedGridColumn)base[index];
+        public new BandedGridColumn this[int index] => base[index] as BandedGridColumn;
         public new BandedGridColumn this[string fieldName] => ColumnByFieldName(fieldName) as BandedGridColumn;
         public new BandedGridColumn ColumnByFieldName(string fieldName) => base.ColumnByFieldName(fieldName) as BandedGridColumn;
         public new BandedGridColumn ColumnByName(string name) => base.ColumnByName(name) as BandedGridColumn;

@@ -288,6 +288,14 @@ namespace DevExpress.XtraGrid.Views.BandedGrid.ViewInfo
     public partial class BandedGridViewInfo : GridViewInfo
     {
         public BandedGridViewInfo(DevExpress.XtraGrid.Views.BandedGrid.BandedGridView view) : base(view) { }
+        /// <summary>Band headers: each band spans its shown columns.</summary>
+        public GridBandInfoArgs BandsInfo(DevExpress.XtraGrid.Views.BandedGrid.GridBand band)
+        {
+            var cols = ColumnsInfo.Where(c => (c.Column as DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn)?.OwnerBand is var b && b != null && (b == band || IsUnder(b, band))).ToList();
+            var r = cols.Count == 0 ? Rectangle.Empty : Rectangle.FromLTRB(cols.Min(c => c.Bounds.Left), 0, cols.Max(c => c.Bounds.Right), ViewRects.ColumnPanel.Height);
+            return new GridBandInfoArgs(band) { Bounds = r, Appearance = band?.AppearanceHeader ?? new AppearanceObject() };
+        }
+        static bool IsUnder(DevExpress.XtraGrid.Views.BandedGrid.GridBand b, DevExpress.XtraGrid.Views.BandedGrid.GridBand parent) { for (var p = b.ParentBand; p != null; p = p.ParentBand) if (p == parent) return true; return false; }
         protected override GridHitInfo CreateHitInfo() => new BandedGridHitInfo();
         public override GridHitInfo CalcHitInfo(Point pt)
         {

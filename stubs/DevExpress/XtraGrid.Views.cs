@@ -477,12 +477,22 @@ namespace DevExpress.XtraGrid.Views.Base
         public event ValidateRowEventHandler ValidateRow;
         public event InitNewRowEventHandler InitNewRow;
         internal void RaiseCellValueChanging(int h, GridColumn c, object v) => CellValueChanging?.Invoke(this, new CellValueChangedEventArgs(h, c, v));
-        internal bool RaiseValidateRow(int h)
+        internal bool RaiseValidateRow(int h) => RaiseValidateRow(h, out _);
+        internal bool RaiseValidateRow(int h, out string error)
         {
+            error = "";
             if (ValidateRow == null) return true;
             var e = new ValidateRowEventArgs(h, GetRow(h));
             ValidateRow(this, e);
+            error = e.ErrorText;
             return e.Valid;
+        }
+        internal bool UpdateCurrentRowAt(int h, out string error)
+        {
+            if (!RaiseValidateRow(h, out error)) return false;
+            GetDataRow(h)?.EndEdit();
+            RowUpdated?.Invoke(this, new RowObjectEventArgs(h, GetRow(h)));
+            return true;
         }
         public event DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler ValidatingEditor;
         internal void RaiseValidatingEditor(DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs e) => ValidatingEditor?.Invoke(this, e);
@@ -882,9 +892,7 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             CloseEditor();
             int h = FocusedRowHandle;
-            if (IsDataRow(h) && !RaiseValidateRow(h)) return false;
-            if (IsDataRow(h)) { GetDataRow(h)?.EndEdit(); RowUpdated?.Invoke(this, new RowObjectEventArgs(h, GetRow(h))); }
-            return true;
+            return !IsDataRow(h) || UpdateCurrentRowAt(h, out _);
         }
         public void CancelUpdateCurrentRow() { GridControl?.Grid.CancelEdit(); GetDataRow(FocusedRowHandle)?.CancelEdit(); RefreshData(); }
         public event RowObjectEventHandler RowUpdated;

@@ -55,6 +55,7 @@ namespace DevExpress.XtraGrid
             Grid.CurrentCellChanged += OnCurrentCellChanged;
             Grid.CellClick += OnCellClick;
             Grid.CellBeginEdit += OnCellBeginEdit;
+            Grid.RowValidating += OnRowValidating;
             Grid.ColumnHeaderMouseClick += OnHeaderClick;
             Grid.SelectionChanged += OnSelectionChanged;
             Grid.DataError += (s, e) => e.ThrowException = false;
@@ -65,7 +66,7 @@ namespace DevExpress.XtraGrid
             Grid.KeyDown += (s, e) => { OnKeyDown(e); View?.RaiseKeyDown(e); };
             Grid.KeyUp += (s, e) => { OnKeyUp(e); View?.RaiseKeyUp(e); };
             Grid.KeyPress += (s, e) => { OnKeyPress(e); View?.RaiseKeyPress(e); };
-            Grid.MouseMove += (s, e) => { OnMouseMove(e); View?.RaiseMouseMove(e); };
+            Grid.MouseMove += (s, e) => { OnMouseMove(e); View?.RaiseMouseMove(e); HoverTip(e.Location); };
             Grid.MouseWheel += (s, e) => { OnMouseWheel(e); View?.RaiseMouseWheel(e); };
             Grid.Scroll += (s, e) =>
             {
@@ -124,6 +125,16 @@ namespace DevExpress.XtraGrid
         public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
         public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
         public DevExpress.Utils.ToolTipController ToolTipController { get; set; }
+        Timer tipTimer;
+        Point tipPoint;
+        /// <summary>After the mouse rests on the grid, the tooltip controller is asked what to show there.</summary>
+        void HoverTip(Point p)
+        {
+            if (ToolTipController == null) return;
+            tipPoint = p;
+            if (tipTimer == null) { tipTimer = new Timer { Interval = 500 }; tipTimer.Tick += (s, e) => { tipTimer.Stop(); ToolTipController?.ShowFor(this, tipPoint); }; }
+            tipTimer.Stop(); tipTimer.Start();
+        }
         public bool IsFocused => ContainsFocus;
         public GridLevelNode LevelTree { get; } = new GridLevelNode();
         public bool ShowOnlyPredefinedDetails { get; set; }
@@ -191,7 +202,7 @@ namespace DevExpress.XtraGrid
                         dc.FillWeight = Math.Max(c.Width, 20);
                         dc.Tag = c;
                         dc.SortMode = DataGridViewColumnSortMode.Programmatic;
-                        dc.ReadOnly = !v.IsEditable(c) || c.ColumnEdit is RepositoryItemLookUpEditBase;
+                        dc.ReadOnly = !v.IsEditable(c) || IsListEditor(c.ColumnEdit);
                         Grid.Columns.Add(dc);
                     }
                     shownColumns = cols;
@@ -258,6 +269,18 @@ namespace DevExpress.XtraGrid
             if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
             v.RaiseCellValueChanging(h, c, ve.Value);
             v.SetRowCellValue(h, c, ve.Value);
+            editedRow = h;
+        }
+
+        int editedRow = InvalidRowHandle;
+        /// <summary>Leaving a row the user edited: ValidateRow decides whether the row may be left.</summary>
+        void OnRowValidating(object sender, DataGridViewCellCancelEventArgs e)
+        {
+            var v = View;
+            int h = HandleAt(e.RowIndex);
+            if (v == null || h != editedRow) return;
+            if (!v.UpdateCurrentRowAt(h, out string error)) { e.Cancel = true; if (!string.IsNullOrEmpty(error)) MessageBox.Show(error); }
+            else editedRow = InvalidRowHandle;
         }
 
         void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
@@ -333,12 +356,48 @@ namespace DevExpress.XtraGrid
                 Grid.InvalidateRow(e.RowIndex);
                 return;
             }
+            if (c != null && IsListEditor(c.ColumnEdit) && v.IsEditable(c) && v.IsDataRow(h))
+            {
+                v.FocusedRowHandle = h;
+                v.FocusedColumn = c;
+                if (v.RaiseShowingEditor()) ShowListEditor(v, h, c, Grid.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, false));
+                return;
+            }
             if (Grid.Columns[e.ColumnIndex] is DataGridViewButtonColumn)
             {
                 v.FocusedRowHandle = h;
                 v.FocusedColumn = c;
                 v.RaiseButtonClick(h, c);
             }
+        }
+
+        static bool IsListEditor(RepositoryItem item) => item is RepositoryItemLookUpEditBase || item is RepositoryItemComboBox;
+
+        /// <summary>A cell with a look-up or combo editor: its choices in a drop-down menu; a choice sets the cell value.</summary>
+        void ShowListEditor(ColumnView v, int rowHandle, GridColumn c, Rectangle cell)
+        {
+            var menu = new ContextMenuStrip();
+            void Add(string text, object value)
+            {
+                var item = new ToolStripMenuItem(text) { Tag = value };
+                item.Click += (s, e) =>
+                {
+                    var ve = new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(value);
+                    v.RaiseValidatingEditor(ve);
+                    if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
+                    v.RaiseCellValueChanging(rowHandle, c, ve.Value);
+                    v.SetRowCellValue(rowHandle, c, ve.Value);
+                };
+                menu.Items.Add(item);
+            }
+            if (c.ColumnEdit is RepositoryItemLookUpEditBase lk)
+            {
+                var list = RepositoryItemLookUpEditBase.ListOf(lk.DataSource);
+                if (list != null) foreach (var row in list) Add(Convert.ToString(RepositoryItemLookUpEditBase.Field(row, lk.DisplayMember)), RepositoryItemLookUpEditBase.Field(row, lk.ValueMember));
+            }
+            else if (c.ColumnEdit is RepositoryItemImageComboBox ic) foreach (var i in ic.Items) Add(i.Description, i.Value);
+            else if (c.ColumnEdit is RepositoryItemComboBox cb) foreach (var i in cb.Items) Add(Convert.ToString(i), i);
+            if (menu.Items.Count > 0) menu.Show(Grid, new Point(cell.Left, cell.Bottom));
         }
 
         void OnCellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
@@ -411,6 +470,7 @@ namespace DevExpress.XtraGrid
         public string FieldName { get; set; } = "";
         public string DisplayFormat { get; set; } = "";
         public object Tag { get; set; }
+        public int Index => (this as GridColumnSummaryItem)?.Column?.Summary.IndexOf((GridColumnSummaryItem)this) ?? View?.GroupSummary.IndexOf(this as GridGroupSummaryItem) ?? -1;
         internal ColumnView view;
         internal virtual ColumnView View => view;
 

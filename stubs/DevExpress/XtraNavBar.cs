@@ -22,8 +22,6 @@ namespace DevExpress.XtraNavBar
     {
         public Image SmallImage { get; set; }
         public Image LargeImage { get; set; }
-        public int SmallImageIndex { get; set; } = -1;
-        public int LargeImageIndex { get; set; } = -1;
     }
 
     /// <summary>Base of groups and items: caption, visibility and images; changes redraw the control.</summary>
@@ -48,10 +46,9 @@ namespace DevExpress.XtraNavBar
     {
         public NavBarItem() { }
         public NavBarItem(string caption) { Caption = caption; }
-        public event NavBarLinkEventHandler LinkClicked, LinkPressed;
+        public event NavBarLinkEventHandler LinkClicked;
         internal void RaiseClicked(NavBarItemLink link)
         {
-            LinkPressed?.Invoke(this, new NavBarLinkEventArgs(link));
             LinkClicked?.Invoke(this, new NavBarLinkEventArgs(link));
         }
     }
@@ -63,14 +60,13 @@ namespace DevExpress.XtraNavBar
         public NavBarGroup Group { get; internal set; }
         public string Caption => Item.Caption;
         public bool Visible => Item.Visible;
-        public void PerformClick() => Group?.NavBar?.Click(this);
     }
 
     public partial class NavLinkCollection : List<NavBarItemLink>
     {
         readonly NavBarGroup group;
         internal NavLinkCollection(NavBarGroup group) { this.group = group; }
-        public new void Add(NavBarItemLink link) { link.Group = group; base.Add(link); group.NavBar?.Rebuild(); }
+        public new void Add(NavBarItemLink link) { link.Group = group; base.Add(link); group.navBar?.Rebuild(); }
         public NavBarItemLink Add(NavBarItem item) { var l = new NavBarItemLink(item); Add(l); return l; }
         public new void AddRange(IEnumerable<NavBarItemLink> links) { foreach (var l in links) Add(l); }
     }
@@ -82,10 +78,7 @@ namespace DevExpress.XtraNavBar
         public NavBarGroup(string caption) : this() { Caption = caption; }
         public NavLinkCollection ItemLinks { get; }
         public bool Expanded { get => expanded; set { expanded = value; navBar?.Rebuild(); } }
-        public NavBarControl NavBar => navBar;
-        public NavBarGroupStyle GroupStyle { get; set; }
     }
-    public enum NavBarGroupStyle { Default, LargeIconsText, SmallIconsText, LargeIconsList, SmallIconsList, ControlContainer }
 
     public partial class NavGroupCollection : List<NavBarGroup>
     {
@@ -103,7 +96,7 @@ namespace DevExpress.XtraNavBar
         public NavBarItem Add() { var i = new NavBarItem(); Add(i); return i; }
         public new void AddRange(IEnumerable<NavBarItem> items) { foreach (var i in items) Add(i); }
     }
-    public partial class OptionsNavPane { public int ExpandedWidth { get; set; } public bool ShowOverflowPanel { get; set; } = true; public bool ShowExpandButton { get; set; } = true; }
+    public partial class OptionsNavPane { public int ExpandedWidth { get; set; } }
 
     /// <summary>Shows each visible group as a caption (click to fold) with its visible items as link labels.</summary>
     public partial class NavBarControl : Panel, ISupportInitialize
@@ -113,21 +106,17 @@ namespace DevExpress.XtraNavBar
         public NavGroupCollection Groups { get; }
         public NavItemCollection Items { get; }
         public NavBarGroup ActiveGroup { get; set; }
-        public NavBarItemLink SelectedLink { get; set; }
         public LinkSelectionModeType LinkSelectionMode { get; set; }
         public NavBarViewKind PaintStyleKind { get; set; }
-        public string PaintStyleName { get; set; }
         public bool StoreDefaultPaintStyleName { get; set; }
         public OptionsNavPane OptionsNavPane { get; } = new OptionsNavPane();
-        public event NavBarLinkEventHandler LinkClicked, LinkPressed;
+        public event NavBarLinkEventHandler LinkClicked;
         public void BeginInit() => initCount++;
         public void EndInit() { initCount--; Rebuild(); }
 
         internal void Click(NavBarItemLink link)
         {
-            if (LinkSelectionMode != LinkSelectionModeType.None) SelectedLink = link;
             link.Item.RaiseClicked(link);
-            LinkPressed?.Invoke(this, new NavBarLinkEventArgs(link));
             LinkClicked?.Invoke(this, new NavBarLinkEventArgs(link));
         }
 

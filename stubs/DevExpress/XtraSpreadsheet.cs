@@ -39,7 +39,6 @@ namespace DevExpress.XtraSpreadsheet
         public void SaveDocument(string fileName) => Document.SaveDocument(fileName);
         public void SaveDocument(string fileName, DocumentFormat format) => Document.SaveDocument(fileName, format);
         public void ExportToPdf(string fileName) => Document.ExportToPdf(fileName);
-        public void CreateNewDocument() { Document.CreateNewDocument(); ShowSheet(); }
         public void BeginUpdate() { }
         public void EndUpdate() => ShowSheet();
         /// <summary>Fills the grid with the active sheet's used cells.</summary>

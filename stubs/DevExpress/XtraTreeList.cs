@@ -21,8 +21,6 @@ namespace DevExpress.XtraTreeList
     public enum ScrollVisibility { Never, Always, Auto }
     public enum DrawFocusRectStyle { None, CellFocus, RowFocus, RowFullFocus }
     public enum HitInfoType { None, Cell, Column, Button, Empty, RowIndicator, Row, ColumnEdge, StateImage, SelectImage }
-    public enum TreeListMultiSelectMode { RowSelect, CellSelect }
-    public enum TreeListEditorShowMode { Default, MouseDown, MouseUp, Click, MouseDownFocused, DoubleClick }
 
     /// <summary>A node filter: nodes whose value matches are hidden, or kept when Visible is true.</summary>
     public partial class FilterCondition
@@ -97,18 +95,6 @@ namespace DevExpress.XtraTreeList
         public TreeListNode Node { get; protected set; }
     }
     public delegate void NodeEventHandler(object sender, NodeEventArgs e);
-    public partial class CheckNodeEventArgs : NodeEventArgs
-    {
-        public CheckNodeEventArgs(TreeListNode node, CheckState prev, CheckState state) : base(node) { PrevState = prev; State = state; }
-        public CheckState PrevState { get; }
-        public CheckState State { get; set; }
-        public bool CanCheck { get; set; } = true;
-    }
-    public delegate void CheckNodeEventHandler(object sender, CheckNodeEventArgs e);
-    public partial class BeforeExpandEventArgs : NodeEventArgs { public BeforeExpandEventArgs(TreeListNode n) : base(n) { } public bool CanExpand { get; set; } = true; }
-    public delegate void BeforeExpandEventHandler(object sender, BeforeExpandEventArgs e);
-    public partial class BeforeCollapseEventArgs : NodeEventArgs { public BeforeCollapseEventArgs(TreeListNode n) : base(n) { } public bool CanCollapse { get; set; } = true; }
-    public delegate void BeforeCollapseEventHandler(object sender, BeforeCollapseEventArgs e);
     public partial class FocusedNodeChangedEventArgs : NodeEventArgs
     {
         public FocusedNodeChangedEventArgs(TreeListNode oldNode, TreeListNode node) : base(node) { OldNode = oldNode; }
@@ -124,7 +110,6 @@ namespace DevExpress.XtraTreeList
     {
         public CellValueChangedEventArgs(TreeListColumn column, TreeListNode node, object value) : base(column, node) { Value = value; }
         public object Value { get; set; }
-        public bool ChangedByUser { get; internal set; }
     }
     public delegate void CellValueChangedEventHandler(object sender, CellValueChangedEventArgs e);
     public partial class CustomColumnDisplayTextEventArgs : EventArgs
@@ -155,7 +140,6 @@ namespace DevExpress.XtraTreeList
         public AppearanceObject Appearance { get; }
         public Graphics Graphics { get; }
         public Rectangle Bounds { get; }
-        public Rectangle EditViewInfoBounds => Bounds;
         public DevExpress.Utils.Drawing.GraphicsCache Cache => new DevExpress.Utils.Drawing.GraphicsCache(Graphics);
         public bool Handled { get; set; }
         public bool Focused { get; set; }
@@ -209,7 +193,6 @@ namespace DevExpress.XtraTreeList
         public HitInfoType HitInfoType { get; internal set; }
         public TreeListNode Node { get; internal set; }
         public TreeListColumn Column { get; internal set; }
-        public Point MousePoint { get; internal set; }
         public bool InRow => Node != null;
         public bool InRowCell => Node != null && HitInfoType == HitInfoType.Cell;
     }
@@ -235,9 +218,7 @@ namespace DevExpress.XtraTreeList
         public AppearanceObject TreeLine { get; } = new AppearanceObject();
         public AppearanceObject BandPanel { get; } = new AppearanceObject();
         public AppearanceObject Caption { get; } = new AppearanceObject();
-        public AppearanceObject CustomizationFormHint { get; } = new AppearanceObject();
         public AppearanceObject FixedLine { get; } = new AppearanceObject();
-        public AppearanceObject SelectedRowUnfocused { get; } = new AppearanceObject();
         public AppearanceObject Lines { get; } = new AppearanceObject();
     }
     public partial class TreeListOptionsBehavior
@@ -250,39 +231,25 @@ namespace DevExpress.XtraTreeList
         public bool AllowIncrementalSearch { get; set; }
         public bool AutoMoveRowFocus { get; set; }
         public bool EnableFiltering { get; set; }
-        public bool ImmediateEditor { get; set; } = true;
         public bool ReadOnly { get; set; }
-        public bool AllowRecursiveNodeChecking { get; set; }
-        public bool AutoChangeParent { get; set; } = true;
-        public bool CloseEditorOnLostFocus { get; set; } = true;
-        public bool ResizeNodes { get; set; } = true;
-        public bool ShowToolTips { get; set; } = true;
-        public bool KeepSelectedOnClick { get; set; } = true;
-        public TreeListEditorShowMode EditorShowMode { get; set; }
     }
     public partial class TreeListOptionsSelection
     {
         public bool EnableAppearanceFocusedCell { get; set; } = true;
         public bool EnableAppearanceFocusedRow { get; set; } = true;
         public bool MultiSelect { get; set; }
-        public TreeListMultiSelectMode MultiSelectMode { get; set; }
         public bool SelectNodesOnRightClick { get; set; }
-        public bool InvertSelection { get; set; }
-        public bool UseIndicatorForSelection { get; set; }
     }
     public partial class TreeListOptionsNavigation
     {
         public bool AutoFocusNewNode { get; set; }
         public bool AutoMoveRowFocus { get; set; }
         public bool EnterMovesNextColumn { get; set; }
-        public bool UseTabKey { get; set; }
     }
     public partial class TreeListOptionsFind
     {
         public bool AllowIncrementalSearch { get; set; }
         public bool ExpandNodesOnIncrementalSearch { get; set; }
-        public bool AlwaysVisible { get; set; }
-        public bool AllowFindPanel { get; set; }
     }
     public partial class TreeListOptionsPrint
     {
@@ -297,7 +264,6 @@ namespace DevExpress.XtraTreeList
         public bool PrintHorzLines { get; set; } = true;
         public bool PrintVertLines { get; set; } = true;
         public bool PrintPreview { get; set; }
-        public bool PrintRowFooterSummary { get; set; }
         public bool AutoWidth { get; set; } = true;
         public bool UsePrintStyles { get; set; }
         public bool ShowPrintExportProgress { get; set; }
@@ -310,15 +276,12 @@ namespace DevExpress.XtraTreeList
         public bool AllowSort { get; set; } = true;
         public bool AllowBandMoving { get; set; } = true;
         public bool AllowBandResizing { get; set; } = true;
-        public bool AllowQuickHideColumns { get; set; } = true;
     }
     public partial class TreeListOptionsMenu
     {
         public bool EnableColumnMenu { get; set; } = true;
         public bool EnableFooterMenu { get; set; } = true;
-        public bool EnableNodeMenu { get; set; } = true;
     }
-    public partial class TreeListOptionsScrollAnnotations { public DefaultBoolean ShowSelectedRows { get; set; } }
     #endregion
 
     /// <summary>The selected nodes (in single select, the focused node).</summary>
@@ -329,14 +292,13 @@ namespace DevExpress.XtraTreeList
         internal TreeListMultiSelection(TreeList tree) { this.tree = tree; }
         public int Count => list.Count;
         public TreeListNode this[int index] => list[index];
-        public void Add(TreeListNode node) { if (node != null && !list.Contains(node)) { if (!tree.OptionsSelection.MultiSelect) list.Clear(); list.Add(node); tree.RaiseSelectionChanged(); } }
+        public void Add(TreeListNode node) { if (node != null && !list.Contains(node)) { if (!tree.OptionsSelection.MultiSelect) list.Clear(); list.Add(node); } }
         public void Add(IEnumerable nodes) { foreach (TreeListNode n in nodes) Add(n); }
-        public void Remove(TreeListNode node) { if (list.Remove(node)) tree.RaiseSelectionChanged(); }
-        public void Clear() { if (list.Count == 0) return; list.Clear(); tree.RaiseSelectionChanged(); }
-        public void Set(TreeListNode node) { list.Clear(); if (node != null) list.Add(node); tree.RaiseSelectionChanged(); }
+        public void Remove(TreeListNode node) => list.Remove(node);
+        public void Clear() => list.Clear();
+        public void Set(TreeListNode node) { list.Clear(); if (node != null) list.Add(node); }
         public bool Contains(TreeListNode node) => list.Contains(node);
         public int IndexOf(TreeListNode node) => list.IndexOf(node);
-        public TreeListNode LastSelectedNode => list.LastOrDefault();
         public IEnumerator<TreeListNode> GetEnumerator() => list.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => list.GetEnumerator();
     }
@@ -346,7 +308,7 @@ namespace DevExpress.XtraTreeList
     /// and node values read and write the rows. Unbound: nodes are appended with their values. Shown as a TreeView whose
     /// node texts are the visible columns' display texts.
     /// </summary>
-    public partial class TreeList : TreeView, ISupportInitialize
+    public partial class TreeList : TreeView, ISupportInitialize, DevExpress.XtraPrinting.IPlainTextPrintable
     {
         object dataSource;
         IBindingList boundList;
@@ -395,8 +357,6 @@ namespace DevExpress.XtraTreeList
         protected virtual TreeListViewInfo CreateViewInfo() => new TreeListViewInfo(this);
         protected virtual TreeListPrinter CreatePrinter() => new TreeListPrinter(this);
         public ToolTipController ToolTipController { get; set; }
-        public object StateImageList { get; set; }
-        public object SelectImageList { get; set; }
         public int TreeLevelWidth { get; set; } = 18;
         public int ColumnPanelRowHeight { get; set; } = -1;
         public int RowHeight { get; set; } = -1;
@@ -411,15 +371,9 @@ namespace DevExpress.XtraTreeList
         public object RootValue { get; set; } = 0;
         public string KeyFieldName { get; set; } = "ID";
         public string ParentFieldName { get; set; } = "ParentID";
-        public string PreviewFieldName { get; set; } = "";
-        public string ImageIndexFieldName { get; set; } = "ImageIndex";
-        public string CheckBoxFieldName { get; set; } = "";
         public string DataMember { get; set; } = "";
-        public bool IsUnboundMode => dataSource == null;
-        public int AllNodesCount => Walk(Nodes).Count();
         public List<TreeListColumn> VisibleColumns => Columns.Visible.ToList();
         public DevExpress.XtraEditors.BaseEdit ActiveEditor => null;
-        public bool IsLoading => loadingData;
 
         public object DataSource
         {
@@ -459,24 +413,19 @@ namespace DevExpress.XtraTreeList
         #region events
         public event FocusedNodeChangedEventHandler FocusedNodeChanged;
         public event FocusedColumnChangedEventHandler FocusedColumnChanged;
-        public event NodeEventHandler AfterCheckNode, AfterFocusNode, NodeChanged, SelectionChanged;
-        public event CheckNodeEventHandler BeforeCheckNode;
+        public event NodeEventHandler AfterCheckNode;
         public new event NodeEventHandler AfterExpand, AfterCollapse;
-        public new event BeforeExpandEventHandler BeforeExpand;
-        public new event BeforeCollapseEventHandler BeforeCollapse;
         public event CellValueChangedEventHandler CellValueChanged, CellValueChanging;
         public event CustomColumnDisplayTextEventHandler CustomColumnDisplayText;
         public event GetCustomNodeCellStyleEventHandler NodeCellStyle;
         public event CustomDrawNodeCellEventHandler CustomDrawNodeCell;
-        public event GetNodeDisplayValueEventHandler CustomNodeCellEdit, GetNodeDisplayValue;
-        public event GetStateImageEventHandler GetStateImage, GetSelectImage;
+        public event GetStateImageEventHandler GetStateImage;
+        public event GetNodeDisplayValueEventHandler GetNodeDisplayValue;
         public event CalcNodeHeightEventHandler CalcNodeHeight;
         public event AfterDragNodeEventHandler AfterDragNode;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
         public event CancelEventHandler ShowingEditor;
-        public event EventHandler ShownEditor, HiddenEditor;
         public event DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler ValidatingEditor;
-        internal void RaiseSelectionChanged() => SelectionChanged?.Invoke(this, new NodeEventArgs(FocusedNode));
         #endregion
 
         #region data
@@ -581,7 +530,6 @@ namespace DevExpress.XtraTreeList
         public object GetDataRecordByNode(TreeListNode node) => node?.record;
         public DataRow GetDataRow(int nodeID) => GetDataRow(FindNodeByID(nodeID));
         public DataRow GetDataRow(TreeListNode node) => node?.record is DataRowView rv ? rv.Row : node?.record as DataRow;
-        public TreeListNode GetNodeByDataRecord(object record) => Walk(Nodes).FirstOrDefault(n => Equals(n.record, record));
         #endregion
 
         #region nodes
@@ -614,8 +562,6 @@ namespace DevExpress.XtraTreeList
             if (lockCount > 0) lockCount--;
             if (lockCount == 0) { ApplyFilter(); RebuildView(); if (focusedNode != null && focusedNode.TreeList != this) FocusedNode = null; }
         }
-        public void LockReloadNodes() => lockCount++;
-        public void UnlockReloadNodes() => EndUpdate();
         public void ClearNodes() { Nodes.Clear(); Selection.list.Clear(); FocusedNode = null; }
         public void DeleteNode(TreeListNode node)
         {
@@ -652,25 +598,16 @@ namespace DevExpress.XtraTreeList
         public TreeListNode FindNodeByKeyID(object keyID) => Walk(Nodes).FirstOrDefault(n => FilterCondition.Same(n.record != null ? ReadField(n.record, KeyFieldName) : n.GetValue(KeyFieldName), keyID));
         public TreeListNode FindNodeByFieldValue(string fieldName, object cellValue) => Walk(Nodes).FirstOrDefault(n => FilterCondition.Same(n.GetValue(fieldName), cellValue));
         public TreeListNode FindNode(Predicate<TreeListNode> match) => Walk(Nodes).FirstOrDefault(n => match(n));
-        public List<TreeListNode> GetNodeList() => Walk(Nodes).ToList();
         public List<TreeListNode> GetAllCheckedNodes() => Walk(Nodes).Where(n => n.Checked).ToList();
         public void CheckAll() { foreach (var n in Walk(Nodes)) n.Checked = true; }
-        public void UncheckAll() { foreach (var n in Walk(Nodes)) n.Checked = false; }
-        public void SetNodeCheckState(TreeListNode node, CheckState state) { if (node != null) node.CheckState = state; }
-        public void SetNodeCheckState(TreeListNode node, CheckState state, bool recursive) { if (node == null) return; node.CheckState = state; if (recursive) foreach (var c in Walk(node.Nodes)) c.CheckState = state; }
         public new void ExpandAll() { foreach (var n in Walk(Nodes)) n.expanded = true; RebuildView(); }
         public new void CollapseAll() { foreach (var n in Walk(Nodes)) n.expanded = false; RebuildView(); }
         public void MoveFirst() => FocusedNode = VisibleNodes().FirstOrDefault();
-        public void MoveLast() => FocusedNode = VisibleNodes().LastOrDefault();
         public void MoveNext() { int i = GetVisibleIndexByNode(FocusedNode); var n = GetNodeByVisibleIndex(i + 1); if (n != null) FocusedNode = n; }
-        public void MovePrev() { int i = GetVisibleIndexByNode(FocusedNode); var n = GetNodeByVisibleIndex(i - 1); if (n != null) FocusedNode = n; }
         public void SetFocusedNode(TreeListNode node) => FocusedNode = node;
-        public void SelectNode(TreeListNode node) => Selection.Add(node);
-        public void UnselectNode(TreeListNode node) => Selection.Remove(node);
         public void SelectAll() { foreach (var n in VisibleNodes()) Selection.Add(n); }
         public object GetFocusedRowCellValue(object column) => FocusedNode?.GetValue(column);
         public void SetFocusedRowCellValue(object column, object value) => FocusedNode?.SetValue(column, value);
-        public string GetFocusedDisplayText() => FocusedNode?.GetDisplayText(FocusedColumn);
         public object GetRowCellValue(TreeListNode node, object column) => node?.GetValue(column);
         public void SetRowCellValue(TreeListNode node, object column, object value) => node?.SetValue(column, value);
         public string GetRowCellDisplayText(TreeListNode node, object column) => node?.GetDisplayText(column) ?? "";
@@ -682,6 +619,12 @@ namespace DevExpress.XtraTreeList
         internal string DisplayText(TreeListNode node, TreeListColumn column)
         {
             object v = node.GetValue(column);
+            if (GetNodeDisplayValue != null)
+            {
+                var d = new GetNodeDisplayValueEventArgs(column, node) { Value = v };
+                GetNodeDisplayValue(this, d);
+                v = d.Value;
+            }
             string text = column?.ColumnEdit is DevExpress.XtraEditors.Repository.RepositoryItem ri && !(v == null || v is DBNull) ? ri.DisplayFormat.GetDisplayText(v) : column?.Format.GetDisplayText(v) ?? Convert.ToString(v);
             if (CustomColumnDisplayText != null)
             {
@@ -767,17 +710,12 @@ namespace DevExpress.XtraTreeList
             }
         }
         public override void Refresh() { ApplyFilter(); RebuildView(); base.Refresh(); }
-        public void RefreshNode(TreeListNode node) => node?.UpdateView();
         public void LayoutChanged() => RebuildView();
         public void ForceInitialize() { }
-        public void BestFitColumns() { }
-        public void BestFitColumns(bool applyAutoWidth) { }
         public void CloseEditor() { }
         public void ShowEditor() { var c = new CancelEventArgs(); ShowingEditor?.Invoke(this, c); }
         public void HideEditor() { }
-        public void PostEditor() { }
         public void EndCurrentEdit() { }
-        public void CancelCurrentEdit() { }
         public void BeginInit() { }
         public void EndInit() { RebuildView(); }
         public void ExportToXlsx(string filePath) => Export(filePath);
@@ -786,7 +724,6 @@ namespace DevExpress.XtraTreeList
         public void ExportToXls(string filePath, object options) => Export(filePath);
         public void ExportToHtml(string filePath) => Export(filePath);
         public void ExportToPdf(string filePath) => Export(filePath);
-        public void ExportToCsv(string filePath) => Export(filePath);
         /// <summary>Writes the visible columns and nodes as tab separated text, indented by level.</summary>
         void Export(string filePath)
         {
@@ -795,12 +732,27 @@ namespace DevExpress.XtraTreeList
             foreach (var n in VisibleNodes()) lines.Add(new string(' ', 2 * n.Level) + string.Join("\t", cols.Select(c => DisplayText(n, c))));
             System.IO.File.WriteAllLines(filePath, lines);
         }
-        public void ShowPrintPreview() => DevExpress.XtraPrinting.PrintPreview.Show(Name, CreatePrinter().Print());
-        public void ShowRibbonPrintPreview() => ShowPrintPreview();
+        /// <summary>A printing link prints the tree through its printer: one line per node.</summary>
+        string DevExpress.XtraPrinting.IPlainTextPrintable.GetPrintText() => CreatePrinter().Print();
+        string DevExpress.XtraPrinting.IPlainTextPrintable.GetHtmlTable()
+        {
+            var enc = (Func<string, string>)System.Net.WebUtility.HtmlEncode;
+            var cols = Columns.Visible.ToList();
+            var sb = new System.Text.StringBuilder("<table border=\"1\"><tr>");
+            foreach (var c in cols) sb.Append("<th>").Append(enc(c.GetCaption())).Append("</th>");
+            sb.Append("</tr>");
+            foreach (var n in VisibleNodes())
+            {
+                sb.Append("<tr>");
+                foreach (var c in cols) sb.Append("<td>").Append(c == cols[0] ? new string('\u00a0', 2 * n.Level) : "").Append(enc(DisplayText(n, c))).Append("</td>");
+                sb.Append("</tr>");
+            }
+            return sb.Append("</table>").ToString();
+        }
 
         public TreeListHitInfo CalcHitInfo(Point point)
         {
-            var hit = new TreeListHitInfo { MousePoint = point };
+            var hit = new TreeListHitInfo();
             var v = GetNodeAt(point);
             if (v?.Tag is TreeListNode n) { hit.Node = n; hit.HitInfoType = HitInfoType.Cell; hit.Column = FocusedColumn; }
             else hit.HitInfoType = HitInfoType.Empty;
@@ -812,14 +764,6 @@ namespace DevExpress.XtraTreeList
             base.OnAfterSelect(e);
             if (!syncing && e.Node?.Tag is TreeListNode n) { syncing = true; try { FocusedNode = n; } finally { syncing = false; } }
         }
-        protected override void OnBeforeCheck(TreeViewCancelEventArgs e)
-        {
-            base.OnBeforeCheck(e);
-            if (syncing || !(e.Node?.Tag is TreeListNode n)) return;
-            var a = new CheckNodeEventArgs(n, n.CheckState, n.Checked ? CheckState.Unchecked : CheckState.Checked);
-            BeforeCheckNode?.Invoke(this, a);
-            e.Cancel = !a.CanCheck;
-        }
         protected override void OnAfterCheck(TreeViewEventArgs e)
         {
             base.OnAfterCheck(e);
@@ -827,22 +771,10 @@ namespace DevExpress.XtraTreeList
             n.checkState = e.Node.Checked ? CheckState.Checked : CheckState.Unchecked;
             AfterCheckNode?.Invoke(this, new NodeEventArgs(n));
         }
-        protected override void OnBeforeExpand(TreeViewCancelEventArgs e)
-        {
-            base.OnBeforeExpand(e);
-            if (syncing || !(e.Node?.Tag is TreeListNode n)) return;
-            var a = new BeforeExpandEventArgs(n); BeforeExpand?.Invoke(this, a); e.Cancel = !a.CanExpand;
-        }
         protected override void OnAfterExpand(TreeViewEventArgs e)
         {
             base.OnAfterExpand(e);
             if (e.Node?.Tag is TreeListNode n) { n.expanded = true; if (!syncing) AfterExpand?.Invoke(this, new NodeEventArgs(n)); }
-        }
-        protected override void OnBeforeCollapse(TreeViewCancelEventArgs e)
-        {
-            base.OnBeforeCollapse(e);
-            if (syncing || !(e.Node?.Tag is TreeListNode n)) return;
-            var a = new BeforeCollapseEventArgs(n); BeforeCollapse?.Invoke(this, a); e.Cancel = !a.CanCollapse;
         }
         protected override void OnAfterCollapse(TreeViewEventArgs e)
         {
@@ -872,21 +804,12 @@ namespace DevExpress.XtraTreeList
         public bool AutoWidth { get; set; } = true;
         public bool ShowIndicator { get; set; } = true;
         public bool ShowColumns { get; set; } = true;
-        public bool ShowHorzLines { get; set; } = true;
-        public bool ShowVertLines { get; set; } = true;
-        public bool ShowRoot { get; set; } = true;
-        public bool ShowButtons { get; set; } = true;
         public bool ShowFocusedFrame { get; set; } = true;
-        public bool ShowPreview { get; set; }
-        public bool ShowSummaryFooter { get; set; }
-        public bool ShowBandsMode { get; set; }
         public bool ShowFilterPanelMode { get; set; }
         public bool AutoCalcPreviewLineCount { get; set; }
         public bool EnableAppearanceEvenRow { get; set; }
         public bool EnableAppearanceOddRow { get; set; }
         public bool ShowAutoFilterRow { get; set; }
-        public bool ShowTreeLines { get; set; } = true;
-        public bool ShowHierarchyIndentationLines { get; set; } = true;
         public bool AllowHtmlDrawHeaders { get; set; }
         public TreeListBestFitNodes BestFitNodes { get; set; }
         public DrawFocusRectStyle FocusRectStyle { get; set; }
@@ -926,9 +849,6 @@ namespace DevExpress.XtraTreeList.Nodes
         public TreeListNode PrevNode { get { int i = owner?.IndexOf(this) ?? -1; return i > 0 ? owner[i - 1] : null; } }
         public TreeListNode NextNode { get { int i = owner?.IndexOf(this) ?? -1; return i >= 0 && i < owner.Count - 1 ? owner[i + 1] : null; } }
         public TreeListNode FirstNode => Nodes.FirstNode;
-        public TreeListNode LastNode => Nodes.LastNode;
-        public TreeListNode PrevVisibleNode { get { int i = treeList.GetVisibleIndexByNode(this); return treeList.GetNodeByVisibleIndex(i - 1); } }
-        public TreeListNode NextVisibleNode { get { int i = treeList.GetVisibleIndexByNode(this); return i < 0 ? null : treeList.GetNodeByVisibleIndex(i + 1); } }
         public int Index => owner?.IndexOf(this) ?? -1;
         public bool Visible { get => visible && !filtered; set { visible = value; treeList?.RebuildView(); } }
         internal bool IsShown() => Visible && expanded && (ParentNode == null || ParentNode.IsShown());
@@ -963,7 +883,6 @@ namespace DevExpress.XtraTreeList.Nodes
         }
         public bool Focused => treeList.FocusedNode == this;
         public bool HasAsParent(TreeListNode node) { for (var p = ParentNode; p != null; p = p.ParentNode) if (p == node) return true; return false; }
-        public bool HasAsChild(TreeListNode node) => node != null && node.HasAsParent(this);
         public object Data => record;
 
         TreeListColumn Column(object column)
@@ -1019,7 +938,6 @@ namespace DevExpress.XtraTreeList.Nodes
         public int Count => list.Count;
         public TreeListNode this[int index] => list[index];
         public TreeListNode FirstNode => list.FirstOrDefault();
-        public TreeListNode LastNode => list.LastOrDefault();
         public TreeListNode Add(object nodeData) => TreeList.AppendNode(nodeData, ParentNode);
         public int IndexOf(TreeListNode node) => list.IndexOf(node);
         public bool Contains(TreeListNode node) => list.Contains(node);
@@ -1070,7 +988,6 @@ namespace DevExpress.XtraTreeList.Nodes.Operations
     {
         public abstract void Execute(TreeListNode node);
         public virtual bool NeedsVisitChildren(TreeListNode node) => true;
-        public virtual bool CanContinueIteration(TreeListNode node) => true;
     }
 }
 
@@ -1094,9 +1011,7 @@ namespace DevExpress.XtraTreeList.Columns
         public bool ReadOnly { get; set; }
         public bool ShowInCustomizationForm { get; set; } = true;
         public bool ShowCaption { get; set; } = true;
-        public bool AllowMoveToCustomizationForm { get; set; } = true;
         public bool ShowInExpressionEditor { get; set; } = true;
-        public bool Printable { get; set; } = true;
         public DefaultBoolean AllowIncrementalSearch { get; set; }
         public DefaultBoolean AllowMerge { get; set; }
     }
@@ -1155,15 +1070,12 @@ namespace DevExpress.XtraTreeList.Columns
         public TreeList TreeList { get; }
         public TreeListColumn this[int index] => (TreeListColumn)List[index];
         public TreeListColumn this[string fieldName] => this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase));
-        public TreeListColumn ColumnByFieldName(string fieldName) => this[fieldName];
         public TreeListColumn ColumnByName(string name) => this.FirstOrDefault(c => c.Name == name);
         internal IEnumerable<TreeListColumn> Visible => this.Where(c => c.Visible).OrderBy(c => c.VisibleIndex);
         public int IndexOf(TreeListColumn c) => List.IndexOf(c);
         public TreeListColumn Add() { var c = new TreeListColumn(); Add(c); return c; }
         public void Add(TreeListColumn c) { c.owner = this; List.Add(c); TreeList?.RebuildView(); }
         public TreeListColumn AddField(string fieldName) { var c = Add(); c.FieldName = fieldName; return c; }
-        public TreeListColumn AddVisible(string fieldName) { var c = AddField(fieldName); c.Visible = true; return c; }
-        public TreeListColumn AddVisible(string fieldName, string caption) { var c = AddVisible(fieldName); c.Caption = caption; return c; }
         public void AddRange(TreeListColumn[] columns) { foreach (var c in columns) { c.owner = this; List.Add(c); } TreeList?.RebuildView(); }
         public void Remove(TreeListColumn c) => List.Remove(c);
         public bool Contains(TreeListColumn c) => List.Contains(c);
@@ -1332,7 +1244,7 @@ namespace DevExpress.XtraTreeList.Printing
         {
             foreach (var n in nodes.ToList())
             {
-                op.Execute(n);
+                if (n.Visible) op.Execute(n);
                 if (op.NeedsVisitChildren(n)) Visit(op, n.Nodes);
             }
         }

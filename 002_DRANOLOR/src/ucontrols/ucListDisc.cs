@@ -191,7 +191,8 @@ namespace DRANOLOR.ucontrols
             this.tList.Columns["Дисциплина"].VisibleIndex = visibleIndex;
             foreach (dsSOLBEFEN.СправочникВидыРаботRow kindRow2 in ws.plds.СправочникВидыРабот.Select("КодТипРабот =" + 7))
             {
-                if (this.tList.Columns[kindRow2.Аббревиатура].Visible)
+                // Kinds without hours in the plan have no column (see above).
+                if (this.tList.Columns[kindRow2.Аббревиатура]?.Visible == true)
                 {
                     visibleIndex++;
                     this.tList.Columns[kindRow2.Аббревиатура].VisibleIndex = visibleIndex;

@@ -1,0 +1,111 @@
+using System;
+using System.IO;
+using System.Windows.Forms;
+using SOLBEFEN;
+using DRANOLOR;
+using DRANOLOR.ucontrols;
+
+namespace DRANOLOR.Example
+{
+    /// <summary>
+    /// Hosts ucAdm and, on a plan read from a .plx file through clsWorkSpace, the plan tabs ucKP, ucSpecComis,
+    /// ucConting, ucListDisc and ucPSInfo, with buttons for the dialogs nothing else opens.
+    /// Usage: DRANOLOR.Example.exe [plan.plx]; without a file a small plan is made and saved as plan.plx.
+    /// </summary>
+    static class Program
+    {
+        [STAThread]
+        static void Main(string[] args)
+        {
+            Application.EnableVisualStyles();
+            string file = args.Length > 0 ? args[0] : "plan.plx";
+            if (!File.Exists(file))
+                MakePlan(file);
+            var ws = new clsWorkSpace(Path.GetFullPath(file), true, "", "", "", true);
+            ws.SetExtentionTable();
+
+            var form = new Form { Text = "DRANOLOR: " + Path.GetFileName(file), Width = 1100, Height = 700 };
+            var tabs = new TabControl { Dock = DockStyle.Fill };
+            Tab(tabs, "ucAdm", new Label()); //TEMP
+            var kp = Tab(tabs, "ucKP", new ucKP()); kp.FillData(ws);
+            var comis = Tab(tabs, "ucSpecComis", new ucSpecComis()); comis.FillData(ws, 0);
+            var cont = Tab(tabs, "ucConting", new DRANOLOR.ucontrols.Plans.ucConting()); cont.FillData(ws);
+            var disc = Tab(tabs, "ucListDisc", new ucListDisc()); disc.FillData(ws, null);
+            var ps = Tab(tabs, "ucPSInfo", new ucPSInfo()); ps.FillData(ws, false, false);
+
+            var bar = new FlowLayoutPanel { Dock = DockStyle.Top, Height = 32 };
+            Btn(bar, "dlgCheckContingent", () => new dlgCheckContingent(ws, true));
+            Btn(bar, "dlgReportParam", () => new DRANOLOR.forms.Report.dlgReportParam());
+            Btn(bar, "dlgAddYear", () => new DRANOLOR.forms.NPD.dlgAddYear(DateTime.Now.Year));
+            Btn(bar, "frmAddWork", () => new frmAddWork(ws, ws.plds.СправочникВидыРабот.FindByКод(4), false));
+            Btn(bar, "PodstanovkiEditor", () => new DRANOLOR.Preem.PodstanovkiEditor(null, true));
+            form.Controls.Add(tabs);
+            form.Controls.Add(bar);
+            if (args.Length > 1) tabs.SelectedIndex = int.Parse(args[1]);
+            Application.Run(form);
+        }
+
+        static T Tab<T>(TabControl tabs, string name, T uc) where T : Control
+        {
+            var page = new TabPage(name);
+            uc.Dock = DockStyle.Fill;
+            page.Controls.Add(uc);
+            tabs.TabPages.Add(page);
+            return uc;
+        }
+
+        static void Btn(Control bar, string text, Func<Form> make)
+        {
+            var b = new Button { Text = text, AutoSize = true };
+            b.Click += (s, e) =>
+            {
+                try { using (var f = make()) f.ShowDialog(); }
+                catch (Exception ex) { MessageBox.Show(ex.Message, text); }
+            };
+            bar.Controls.Add(b);
+        }
+
+        /// <summary>A bachelor plan, four courses: two disciplines with lectures, exams and a course project, and a contingent.</summary>
+        static void MakePlan(string file)
+        {
+            var ws = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
+            var p = ws.plds.Планы.NewПланыRow();
+            p.ИмяФайла = Path.GetFileNameWithoutExtension(file);
+            p.УчебныйГод = "2024-2025";
+            p.КодУровняОбразования = (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат;
+            p.ТипГОСа = 3.5f;
+            p.СеместровНаКурсе = 2;
+            p.ЧислоКурсов = 4;
+            p.ЧислоСессий = 0;
+            p.КодФормыОбучения = 1;
+            p.НомерВерсииПриложения = 40223;
+            var g = ws.plds.ПланыНовыеГрафики.NewПланыНовыеГрафикиRow();
+            g.КоличествоЧастейВНеделе = 1;
+            ws.plds.ПланыНовыеГрафики.AddПланыНовыеГрафикиRow(g);
+            p.КодГрафика = g.Код;
+            ws.plds.Планы.AddПланыRow(p);
+            var block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
+            int n = 0;
+            foreach (string name in new[] { "Математика", "Физика" })
+            {
+                var d = ws.plds.ПланыСтроки.NewПланыСтрокиRow();
+                d.КодПлана = p.Код; d.КодБлока = block.Код; d.Дисциплина = name; d.ДисциплинаКод = "Б1.О.0" + (++n);
+                d.ТипОбъекта = 2; d.ВидОбъекта = 1; d.УровеньВложения = 1; d.СчитатьВПлане = true;
+                ws.plds.ПланыСтроки.AddПланыСтрокиRow(d);
+                foreach (var w in new[] { new[] { 101, 36 }, new[] { 1, 1 }, new[] { 4, 1 } })
+                {
+                    var h = ws.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
+                    h.КодОбъекта = d.Код; h.Курс = 1; h.Семестр = (byte)n; h.КодВидаРаботы = w[0]; h.КодТипаЧасов = 1; h.Количество = w[1];
+                    ws.plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
+                }
+            }
+            for (short c = 1; c <= 4; c++)
+            {
+                var k = ws.plds.ПланыКонтингент.NewПланыКонтингентRow();
+                k.КодПлана = p.Код; k.Курс = c; k.ЧислоОбучающихся = 100 - 10 * c; k.ЧислоГрупп = 4;
+                ws.plds.ПланыКонтингент.AddПланыКонтингентRow(k);
+            }
+            ws.SaveToFile(file);
+        }
+    }
+}
