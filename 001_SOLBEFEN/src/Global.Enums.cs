@@ -5,8 +5,9 @@ namespace SOLBEFEN
     /// заполнения справочников по умолчанию (clsWorkSpace.2.cs) и сравнения в коде:
     /// виды работ (СправочникВидыРабот) 1-11, 49 - формы контроля, 50 ЗЕТ, 51 недели, 52-61 ГИА,
     /// 101-142 - занятия, 1000 итого; тип объекта строки плана (ТипОбъекта) 1 модуль, 2 дисциплина,
-    /// 3 практика, 4 НИР, 5 модуль по выбору, 6 ГИА; тип часов 1-6; вид деятельности графика
-    /// (vInfo.vidD) 1 теория, 2 сессия, 3 практика, 8 ГИА, 11 факультатив, 12 ВКР, 13 каникулы.
+    /// 3 практика, 4 контроль, 5 модуль по выбору, 6 ГИА; тип часов 1-6; вид деятельности графика
+    /// (vInfo.vidD, символы графика CGYP части 005) 1 теория, 3 сессия "Э", 4 уч. практика "У", 5 практика "П",
+    /// 7 ВКР "Д", 11 ГИА "Г", 12 каникулы "К", 13 неделя отсутствует "=", 14 резерв "Р", 18 НИР "Н".
     /// </summary>
     public partial class Global
     {
@@ -16,7 +17,7 @@ namespace SOLBEFEN
         public enum ВидРаботы
         {
             ПланЗЭТ = 50, ПланНеделиДни = 51, Самостоятельноечасы = 107, Аудиторныечасы = 142, ВсегоЧасов = 1000,
-            ПрактикаСтудентов = 3, ГИАМагистров = 8, УчебПрактика = 15, НИРиДИссертацией = 17, ДиссертацияАспиранты = 18,
+            ПрактикаСтудентов = 3, ГИАМагистров = 8, УчебПрактика = 15, НИРиДИссертацией = 17, ДиссертацияАспиранты = 7,
             ПодготовкаКЗащитеДиссер = 19, Подготовка_и_защита_итоговой_государственной_аттестации_2_ОДе_на_Д3_Б3 = 26
         }
 
@@ -25,7 +26,7 @@ namespace SOLBEFEN
         public enum ОбъектыПлана { Модуль = 1, Дисциплина = 2, Практика = 3, НИР = 4, ВыпускнаяКвалификационнаяРабота = 6 }
 
         /// <summary>Тип блока (ТипБлока).</summary>
-        public enum ТипБлока { Обычный = 0, Цикл = 1, Вариативный = 2, ОсобГруппа = 3, Вариативная_часть_цикла = 4, Блок_уровня_специализации = 5, БлокМ = 6 }
+        public enum ТипБлока { Обычный = 1, Цикл = 1, ОсобГруппа = 2, Вариативный = 3, Вариативная_часть_цикла = 3, Блок_уровня_специализации = 5, БлокМ = 6 }
 
         /// <summary>Вид объекта строки плана (ВидОбъекта).</summary>
         public enum Фолдер { Дисциплина = 1, ДисциплинаПоВыбору = 2, Факультатив = 3 }
@@ -94,7 +95,7 @@ namespace SOLBEFEN
 
         /// <summary>Вид объекта (ВидОбъекта).</summary>
         public enum VidObject { ОД = 1, ДВ = 2, ДВФТД = 3 }
-        public enum ViewSubject { Дисциплина = 1, ДисциплинаРаздела = 4 }
+        public enum ViewSubject { Дисциплина = 2, ДисциплинаРаздела = 1 }
         public enum TypeView { FaceAndHome = 0, Practice = 5, ResearchWork = 6, AllAttestations = 7 }
 
         /// <summary>Тип блока (ТипБлока) при импорте.</summary>
@@ -106,7 +107,7 @@ namespace SOLBEFEN
 
         /// <summary>Виды работ (коды СправочникВидыРабот) при импорте.</summary>
         public enum enWorkType { Ex = 1, Z = 2, Dz = 3, Practice = 51, GeEx = 56, GePrEx = 55, GeVKR = 52, GePrVKR = 53, PrU = 101, PrP = 103, PrD = 102 }
-        public enum enDeyatType { StateExams = 8, PracticeNotUse = 0 }
+        public enum enDeyatType { StateExams = 11, PracticeNotUse = 0 }
         public enum enBlockCode { Variant = 2, PracticD = 3, StateExams = 6 }
         public enum enBlockType { Discipline = 0, Variant = 2 }
         public enum enBlockNomer { First = 1 }
@@ -160,7 +161,7 @@ namespace SOLBEFEN
     public static class vInfo
     {
         /// <summary>Вид деятельности графика (КодВидаДеятельности).</summary>
-        public enum vidD { Theory = 1, Session = 2, Practic = 3, Consult = 4, GIA = 8, VUIT = 12, Reserv = 14 }
+        public enum vidD { Theory = 1, Session = 3, Practic = 5, Consult = 4, GIA = 11, VUIT = 7, Reserv = 14 }
         public enum vidWork { vrSt = 49, Practic = 51, PracticRassred = 142, Consult = 55 }
         public enum vidType { Hours = 100, Days = 1000 }
         public enum hourType { Auditory = 1, Lections = 2, DistrStudy = 4, Preparing_labwork = 5 }

@@ -368,7 +368,7 @@ namespace SOLBEFEN
         public static int GetSymbolsCode(string sym, int eduLevel, bool mil)
         {
             foreach (var kv in graphSymbols)
-                if (kv.Value == (sym ?? "").ToUpper())
+                if (kv.Value.ToUpper() == (sym ?? "").ToUpper())
                     return kv.Key;
             return -2;
         }
@@ -382,8 +382,8 @@ namespace SOLBEFEN
 
         static readonly Dictionary<int, string> graphSymbols = new Dictionary<int, string>
         {
-            {(int)vInfo.vidD.Theory, ""}, {(int)vInfo.vidD.Session, "Э"}, {(int)vInfo.vidD.Practic, "П"}, {(int)vInfo.vidD.Consult, "Н"},
-            {(int)vInfo.vidD.GIA, "Г"}, {11, "Ф"}, {(int)vInfo.vidD.VUIT, "Д"}, {13, "К"}, {(int)vInfo.vidD.Reserv, "Р"}, {26, "В"}, {15, "У"}
+            {(int)vInfo.vidD.Theory, ""}, {(int)vInfo.vidD.Session, "Э"}, {4, "У"}, {(int)vInfo.vidD.Practic, "П"}, {18, "Н"}, {45, "Пд"}, {49, "ПА"},
+            {(int)vInfo.vidD.VUIT, "Д"}, {8, "Дп"}, {(int)vInfo.vidD.GIA, "Г"}, {50, "Гп"}, {43, "С"}, {12, "К"}, {(int)vInfo.vidD.Reserv, "Р"}, {15, "*"}, {13, "="}
         };
 
         /// <summary>Строка поля перегрузки компетенций для запросов к локальной базе.</summary>

@@ -88,6 +88,18 @@ Public Class CCourse
         End Get
     End Property
 
+    Public ReadOnly Property Item(ByVal i As Integer) As CImestr
+        Get
+            Return IMestr(i)
+        End Get
+    End Property
+
+    Public ReadOnly Property Row(ByVal i As Integer) As CImestr
+        Get
+            Return IMestr(i)
+        End Get
+    End Property
+
     Public ReadOnly Property ParentGYP() As CGYP
         Get
             Return fGYP

@@ -177,7 +177,7 @@ Partial Public Class CGDGyp
                     With fGrid.Cell(firstbodyRow, nStart)
                         .Alignment = FlexCell.AlignmentEnum.CenterCenter
                         .FontSize = 8
-                        .Text = myGYP.RUP.get_NameSession(cc, ss2, False)
+                        .Text = myGYP.RUP.NameSession(cc, ss2, False)
                     End With
                     fGrid.Range(DurRow, nStart, DurRow, nStart + D - 1).Merge()
                     With fGrid.Cell(DurRow, nStart)

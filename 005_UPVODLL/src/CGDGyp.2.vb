@@ -507,7 +507,7 @@ Partial Public Class CGDGyp
                 gr.Cell(1, (i - 1) * CountS * 2 + j).Alignment = AlignmentEnum.CenterCenter
                 gr.Cell(1, (i - 1) * CountS * 2 + j).FontSize = 8
                 ' название сессии 
-                gr.Cell(1, (i - 1) * CountS * 2 + j).Text = myGYP.RUP.get_NameSession(i, (j + 1) \ 2, False)
+                gr.Cell(1, (i - 1) * CountS * 2 + j).Text = myGYP.RUP.NameSession(i, (j + 1) \ 2, False)
                 ' строка "Продолжительность"
                 gr.Range(PeriodSesRow, (i - 1) * CountS * 2 + j, PeriodSesRow, (i - 1) * CountS * 2 + j + 1).Merge()
                 gr.Cell(PeriodSesRow, (i - 1) * CountS * 2 + j).Alignment = AlignmentEnum.CenterCenter

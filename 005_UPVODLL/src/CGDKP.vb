@@ -79,7 +79,7 @@ Public Class CGDKP
     End Property
 
     Public Sub FillData()
-        Dim myForm As CGD_RUP = PDes.Form
+        Dim myForm As frnMain = PDes.Form
         With myForm.RepositoryItemLookUpEditKP_KR
             .DataSource = myPlanMod.RUP.PlanDS.СправочникВидыРабот
             .DisplayMember = myPlanMod.RUP.PlanDS.СправочникВидыРабот.АббревиатураColumn.ColumnName

@@ -446,7 +446,7 @@ Public Class CGDNIRAsp
         Dim p As DevExpress.XtraPrinting.PrintableComponentLink = Main.GetPrintableComponentLink
         AddHandler p.CreateReportHeaderArea, AddressOf PCL_CreateReportHeaderArea
         AddHandler p.CreateReportFooterArea, AddressOf PCL_CreateReportFooterArea
-        Dim doc_num As String = "План научной деятельности  " & Me.RUP.get_RUPInfoForPrint(False, True)
+        Dim doc_num As String = "План научной деятельности  " & Me.RUP.RUPInfoForPrint(False, True)
         Dim hf As DevExpress.XtraPrinting.PageHeaderFooter = TryCast(p.PageHeaderFooter, DevExpress.XtraPrinting.PageHeaderFooter)
         Main.FillPageHeaderFooter(hf, RUP, CopyT, doc_num, "", "")
 

@@ -19,4 +19,20 @@ Partial Public Class CGDPlanCourse
         ShowMode(isFullView)
     End Sub
 
+    ''' <summary>
+    ''' Department columns follow CRUP.FlagVisibleKaf; ShowMode lays them out.
+    ''' </summary>
+    Public Sub ChangeVisibleKaf()
+        ShowMode(isFullView)
+    End Sub
+
+    ''' <summary>
+    ''' The course sheet of a MINOTIX plan: the grid already carries the MINOTIX layout
+    ''' (RunDesigner with flagForMINOTIX), so it prints as Print does.
+    ''' </summary>
+    Public Sub PrintForMINOTIX(Optional ByVal flagPreview As Boolean = True, Optional ByVal CopyT As Integer = 0, Optional ByVal fileSheetName As String = "")
+        Print(flagPreview, CopyT, fileSheetName)
+    End Sub
+
+
 End Class

@@ -292,6 +292,21 @@ Public Class CGYP
         End Get
     End Property
 
+    Public ReadOnly Property Item(ByVal num As Integer) As CCourse
+        Get
+            Return Course(num)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The schedule cell of day d in week w of term i of course c.
+    ''' </summary>
+    Default Public ReadOnly Property Course(ByVal c As Integer, ByVal i As Integer, ByVal w As Integer, ByVal d As Integer) As ПланыГрафикиЯчейкиRow
+        Get
+            Return Course(c)(i)(w)(d)
+        End Get
+    End Property
+
     Public ReadOnly Property EduForm() As Integer
         Get
             Return fRUP.EduForm

@@ -62,6 +62,12 @@ Public Class CImestr
         End Get
     End Property
 
+    Public ReadOnly Property Item(ByVal i As Integer) As CWeekItem
+        Get
+            Return Week(i)
+        End Get
+    End Property
+
 
     Public ReadOnly Property WeekByNum(num As Integer) As CWeekItem
         Get

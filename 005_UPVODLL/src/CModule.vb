@@ -15,6 +15,24 @@ Public MustInherit Class CModule
         End Get
     End Property
 
+    Public ReadOnly Property tablePlanModule(ByVal index As Integer) As DataTable
+        Get
+            tablePlanModule = Table(index)
+        End Get
+    End Property
+
+    Public ReadOnly Property Plans(ByVal index As Integer) As DataTable
+        Get
+            Plans = Table(index)
+        End Get
+    End Property
+
+    Public ReadOnly Property LevelColl(ByVal index As Integer) As DataTable
+        Get
+            LevelColl = Table(index)
+        End Get
+    End Property
+
     Public ReadOnly Property Rows(ByVal index As Integer) As DataTable
         Get
             Rows = Table(index)

@@ -120,6 +120,12 @@ Public Class CParamMng
             End Try
         End Get
     End Property
+
+    Public ReadOnly Property Item(ByVal vKey As String) As CParamItem
+        Get
+            Return Param(vKey)
+        End Get
+    End Property
     ''' <summary>Свойство, возвращает внутреннюю коллекцию параметров</summary>
     Public ReadOnly Property ParamColl() As Collection
         Get

@@ -196,6 +196,12 @@ Public Class CPlan
         End Get
     End Property
 
+    Public ReadOnly Property Item(ByVal CtrlCode As Integer) As CControlType
+        Get
+            Return GetCtrl(CtrlCode)
+        End Get
+    End Property
+
     Public ReadOnly Property ControlDic(ByVal CtrlCode As Integer) As CControlType
         Get
             Return GetCtrl(CtrlCode)

@@ -36,4 +36,53 @@ Partial Public Class CRUP
         Return r(vColumn)
     End Function
 
+    ' Members of the plan's module, schedule and work kinds that CRUP pieces call directly.
+
+    Public Function ZETFullItog(Optional ByVal C As Integer = 0, Optional ByVal Im As Integer = 0, Optional ByVal isPereatt As Boolean = False, Optional ByVal isET As Boolean = False) As Decimal
+        Return ModulPlan.ZETFullItog(C, Im, isPereatt, isET)
+    End Function
+
+    Public Function ZETBlockItog(ByVal vIDBlock As Long, Optional ByVal C As Integer = 0, Optional ByVal Im As Integer = 0, Optional ByVal isPereatt As Boolean = False, Optional ByVal isET As Boolean = False) As Decimal
+        Return ModulPlan.ZETBlockItog(vIDBlock, C, Im, isPereatt, isET)
+    End Function
+
+    Public ReadOnly Property ColumnsVZColl() As Collection
+        Get
+            Return ModulPlan.ColumnsVZColl
+        End Get
+    End Property
+
+    Public ReadOnly Property CollVZ() As Collection
+        Get
+            Return Plan.CollVZ
+        End Get
+    End Property
+
+    Public ReadOnly Property CollVZInSes() As cVidZan()
+        Get
+            Return Plan.CollVZInSes
+        End Get
+    End Property
+
+    Public ReadOnly Property GetVZ(ByVal VZtype As Integer) As cVidZan
+        Get
+            Return Plan.GetVZ(VZtype)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The term of study for the OPOP texts, as SrokForOPOP with month names in full.
+    ''' </summary>
+    Private Function SrokNiceVELVALIO(ByVal vSrokYears As Integer, ByVal vSrokMonth As Integer) As String
+        Return SrokForOPOP(vSrokYears, vSrokMonth, Nothing, True)
+    End Function
+
+    ''' <summary>
+    ''' Table cells of the OPOP templates take the KSU cell style.
+    ''' </summary>
+    Private Sub OpCellVELVALIO(ByRef cell As FastReport.Table.TableCell)
+        OpCellKSU(cell)
+    End Sub
+
+
 End Class

@@ -237,8 +237,8 @@ Partial Public Class CRUP
                 DetailGiA = True
             End If
 
-            set_DinIGA(False, True)
-            set_GinIGA(False, True)
+            DinIGA(False) = True
+            GinIGA(False) = True
             PlanParamRow.TypeHours = bHoursType
 
             ' A new plan records the running application version as both its creation and its

@@ -134,6 +134,8 @@ Module Constants
         Adapt = 1
         Online = 2
         AdaptOnline = 3
+        Adaptation = 1
+        Adaptation_Online = 3
     End Enum
 
     ''' <summary>

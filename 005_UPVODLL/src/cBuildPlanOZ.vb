@@ -123,6 +123,38 @@ Partial Public Class cBuildPlanOZ
         End Get
     End Property
 
+    ' The built plan's members InfoAboutPractAndIGA and the part-time rules use directly.
+
+    Private ReadOnly Property PlanDS() As dsSOLBEFEN
+        Get
+            Return RUPNew.PlanDS
+        End Get
+    End Property
+
+    Private ReadOnly Property MyPlanRow() As dsSOLBEFEN.ПланыRow
+        Get
+            Return RUPNew.MyPlanRow
+        End Get
+    End Property
+
+    Private ReadOnly Property GYP() As CGYP
+        Get
+            Return RUPNew.GYP
+        End Get
+    End Property
+
+    Private ReadOnly Property ModulPlan() As CPlanModule
+        Get
+            Return RUPNew.ModulPlan
+        End Get
+    End Property
+
+    Private ReadOnly Property DetailGiA() As Boolean
+        Get
+            Return RUPNew.DetailGiA
+        End Get
+    End Property
+
     Public ReadOnly Property RUPNew() As CRUP
         Get
             Return FRUPNew
@@ -266,6 +298,12 @@ Partial Public Class cBuildPlanOZ
             Return DTableOZ.Select("IsPhizk=true and VidObject<>" & 3 & " and IsNull(IDProfil,0)=" & vIDProfil)
         End Get
 
+    End Property
+
+    Public ReadOnly Property Item(ByVal vIDProfil As Integer) As DataRow()
+        Get
+            Return DPhizRows(vIDProfil)
+        End Get
     End Property
 
     Public ReadOnly Property DiscRows(ByVal vIDProfil As Integer, Optional ByVal IsWithoutB As Boolean = False, Optional ByVal isOnlyDiffPr As Boolean = False) As DataRow()

@@ -53,6 +53,99 @@ Partial Public Class cGlobalCheck
         End Get
     End Property
 
+    Public ReadOnly Property PlanDS() As dsSOLBEFEN
+        Get
+            Return FRup.PlanDS
+        End Get
+    End Property
+
+    Public ReadOnly Property DPlanModule() As CGDPlanModule
+        Get
+            Return DesRup.DPlanModule
+        End Get
+    End Property
+
+    Private ReadOnly Property CountC() As Integer
+        Get
+            Return FRup.CountC
+        End Get
+    End Property
+
+    Private ReadOnly Property OST() As Single
+        Get
+            Return FRup.OST
+        End Get
+    End Property
+
+    Private ReadOnly Property EduSPO3p() As Boolean
+        Get
+            Return FRup.EduSPO3p
+        End Get
+    End Property
+
+    Private ReadOnly Property EduSPO3pp() As Boolean
+        Get
+            Return FRup.EduSPO3pp
+        End Get
+    End Property
+
+    Private ReadOnly Property LastCourse() As Integer
+        Get
+            Return ModulPlan.LastCourse
+        End Get
+    End Property
+
+    Private Function DefFilterOOPCode(Optional ByVal AttrName As String = "КодООП", Optional ByVal ProfilID As Integer = 0) As String
+        Return FRup.DefFilterOOPCode(AttrName, ProfilID)
+    End Function
+
+    ''' <summary>
+    ''' "день", "дня" or "дней" for n days.
+    ''' </summary>
+    Private Function DayNice(ByVal n As Integer) As String
+        Dim n100 As Integer = Math.Abs(n) Mod 100, n10 As Integer = Math.Abs(n) Mod 10
+        If n100 >= 11 AndAlso n100 <= 14 Then Return "дней"
+        If n10 = 1 Then Return "день"
+        If n10 >= 2 AndAlso n10 <= 4 Then Return "дня"
+        Return "дней"
+    End Function
+
+    ''' <summary>
+    ''' True when a block of the settings tree (or one below it) is ticked for the hours check.
+    ''' </summary>
+    Private Function HasCheckedNode(ByVal nodes As DevExpress.XtraTreeList.Nodes.TreeListNodes) As Boolean
+        For Each node As DevExpress.XtraTreeList.Nodes.TreeListNode In nodes
+            If node.Checked OrElse HasCheckedNode(node.Nodes) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' For each ticked block: its credits and classroom hours against ЗЕТмин/ЗЕТмакс and
+    ''' АудМин/АудМакс of ПланыЦиклы (0 = no bound); a message per deviation goes to list.
+    ''' </summary>
+    Private Sub CheckBlockHours(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode, ByVal list As List(Of String))
+        If node.Checked Then
+            Dim blk As dsSOLBEFEN.ПланыЦиклыRow = FRup.PlanDS.ПланыЦиклы.FindByКод(CInt(node.GetValue("Код")))
+            If blk IsNot Nothing Then
+                Dim name As String = GetStrValueIsDBNull(blk("Идентификатор")) & " " & GetStrValueIsDBNull(blk("Цикл"))
+                Dim zet As Decimal = ModulPlan.ZETBlockItog(blk.Код)
+                Dim zmin As Decimal = GetValueIsDBNull(blk("ЗЕТмин")), zmax As Decimal = GetValueIsDBNull(blk("ЗЕТмакс"))
+                If (zmin > 0 AndAlso zet < zmin) OrElse (zmax > 0 AndAlso zet > zmax) Then
+                    list.Add(name & ": " & zet & " з.е., норма " & zmin & "–" & zmax)
+                End If
+                Dim aud As Decimal = ModulPlan.HoursBlockAud(blk.Код)
+                Dim amin As Decimal = GetValueIsDBNull(blk("АудМин")), amax As Decimal = GetValueIsDBNull(blk("АудМакс"))
+                If (amin > 0 AndAlso aud < amin) OrElse (amax > 0 AndAlso aud > amax) Then
+                    list.Add(name & ": " & aud & " ауд. ч., норма " & amin & "–" & amax)
+                End If
+            End If
+        End If
+        For Each child As DevExpress.XtraTreeList.Nodes.TreeListNode In node.Nodes
+            CheckBlockHours(child, list)
+        Next
+    End Sub
+
     ''' <summary>
     ''' This is Nothing until Proverka_IntOrd has run.
     ''' </summary>
@@ -192,6 +285,53 @@ Partial Public Class cGlobalCheck
             If vConn Is Nothing AndAlso conn IsNot Nothing Then conn.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Standards after 3.5: every competence of the standard (Cmpt.КодКомпетенции) must be in the
+    ''' plan and formed by at least one discipline. Writes the deviation and one "Компетенция" per
+    ''' competence that is not; True when there is none.
+    ''' </summary>
+    Public Function CheckKompetenceNew(ByRef ResultXml As XmlTextWriter, ByVal Cmpt As DataTable, ByRef flOshib As Boolean, ByVal idProf As Integer) As Boolean
+        Dim missing As New List(Of String)
+        Dim filter As String = "КодРодителя Is null And КодПлана=" & FRup.MyPlanRow.Код & " And (IsNull(КодООП,0)=0 Or IsNull(КодООП,0)=" & idProf & " Or IsNull(КодООП,0)=" & GetValueIsDBNull(FRup.MyPlanRow("КодООП")) & ")"
+        For Each r As DataRow In Cmpt.Rows
+            Dim code As String = GetStrValueIsDBNull(r("КодКомпетенции")).Trim
+            If code = "" OrElse missing.Contains(code) Then Continue For
+            Dim found As Boolean = False
+            For Each pc As dsSOLBEFEN.ПланыКомпетенцииRow In FRup.PlanDS.ПланыКомпетенции.Select(filter)
+                If GetStrValueIsDBNull(pc("ШифрКомпетенции")).Replace(" ", "").ToUpper = code.Replace(" ", "").ToUpper Then
+                    found = FRup.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & pc.Код).Length > 0
+                    Exit For
+                End If
+            Next
+            If Not found Then missing.Add(code)
+        Next
+        If missing.Count = 0 Then Return True
+        ResultXml.WriteAttributeString("Отклонение", "1")
+        bBench = False
+        flOshib = True
+        For Each code As String In missing
+            ResultXml.WriteStartElement("Компетенция")
+            ResultXml.WriteAttributeString("Название", code)
+            ResultXml.WriteAttributeString("Отсутствие", "0")
+            ResultXml.WriteEndElement()
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The number of disciplines linked to the competence that have hours (КодВидаРаботы 1000) in
+    ''' course C and term S (0 = any).
+    ''' </summary>
+    Public Function IsEmptyCmpt(ByVal cmpt As dsSOLBEFEN.ПланыКомпетенцииRow, ByVal C As Integer, ByVal S As Integer) As Integer
+        Dim n As Integer = 0
+        For Each link As DataRow In FRup.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & cmpt.Код)
+            Dim f As String = "КодОбъекта=" & GetValueIsDBNull(link("КодСтроки")) & " and КодВидаРаботы=1000 and IsNull(Количество,0)>0" &
+                              If(C > 0, " and Курс=" & C, "") & If(S > 0, " and Семестр=" & S, "")
+            If FRup.PlanDS.ПланыНовыеЧасы.Select(f).Length > 0 Then n += 1
+        Next
+        Return n
+    End Function
 
 #Region "Итоги по профилю: Proverka делает профиль активным"
 

@@ -272,7 +272,7 @@ Public Class ucAuds
 
     Public Sub Print(Optional ByVal flagPreview As Boolean = True, Optional ByVal CopyT As Integer = 0, Optional ByVal fileSheetName As String = "")
         Dim Link As DevExpress.XtraPrinting.PrintableComponentLink = Main.GetPrintableComponentLink()
-        Dim RupInfoForPrint As String = Rup.get_RUPInfoForPrint(False, True)
+        Dim RupInfoForPrint As String = Rup.RUPInfoForPrint(False, True)
 
         Dim pageHF As DevExpress.XtraPrinting.PageHeaderFooter = TryCast(Link.PageHeaderFooter, DevExpress.XtraPrinting.PageHeaderFooter)
         Main.FillPageHeaderFooter(pageHF, Rup, CopyT, RupInfoForPrint, "", "")

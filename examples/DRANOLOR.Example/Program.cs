@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using SOLBEFEN;
 using DRANOLOR;
@@ -18,6 +19,8 @@ namespace DRANOLOR.Example
         static void Main(string[] args)
         {
             Application.EnableVisualStyles();
+            // ucAdm's database work ends at the connection error (no SQL Server): show it and go on.
+            Application.ThreadException += (s, e) => MessageBox.Show(e.Exception.Message, "DRANOLOR.Example");
             string file = args.Length > 0 ? args[0] : "plan.plx";
             if (!File.Exists(file))
                 MakePlan(file);
@@ -26,12 +29,12 @@ namespace DRANOLOR.Example
 
             var form = new Form { Text = "DRANOLOR: " + Path.GetFileName(file), Width = 1100, Height = 700 };
             var tabs = new TabControl { Dock = DockStyle.Fill };
-            Tab(tabs, "ucAdm", new Label()); //TEMP
+            Tab(tabs, "ucAdm", new ucAdm());
             var kp = Tab(tabs, "ucKP", new ucKP()); kp.FillData(ws);
             var comis = Tab(tabs, "ucSpecComis", new ucSpecComis()); comis.FillData(ws, 0);
             var cont = Tab(tabs, "ucConting", new DRANOLOR.ucontrols.Plans.ucConting()); cont.FillData(ws);
             var disc = Tab(tabs, "ucListDisc", new ucListDisc()); disc.FillData(ws, null);
-            var ps = Tab(tabs, "ucPSInfo", new ucPSInfo()); ps.FillData(ws, false, false);
+            var ps = Tab(tabs, "ucPSInfo", new ucPSInfo()); ps.FillData(ws, ws.plds.ПланыКомпетенции.FirstOrDefault());
 
             var bar = new FlowLayoutPanel { Dock = DockStyle.Top, Height = 32 };
             Btn(bar, "dlgCheckContingent", () => new dlgCheckContingent(ws, true));
@@ -85,20 +88,26 @@ namespace DRANOLOR.Example
             p.КодГрафика = g.Код;
             ws.plds.Планы.AddПланыRow(p);
             var block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
-            int n = 0;
-            foreach (string name in new[] { "Математика", "Физика" })
+            // name, object type, course, semester, then pairs of work kind and amount
+            // (101 lectures, 1 exam, 4 course project, 52 state attestation)
+            foreach (var l in new[] { new object[] { "Математика", 2, 1, 1, 101, 36, 1, 1, 4, 1 },
+                new object[] { "Физика", 2, 1, 2, 101, 36, 1, 1, 4, 1 }, new object[] { "Государственная итоговая аттестация", 6, 4, 8, 52, 1 } })
             {
                 var d = ws.plds.ПланыСтроки.NewПланыСтрокиRow();
-                d.КодПлана = p.Код; d.КодБлока = block.Код; d.Дисциплина = name; d.ДисциплинаКод = "Б1.О.0" + (++n);
-                d.ТипОбъекта = 2; d.ВидОбъекта = 1; d.УровеньВложения = 1; d.СчитатьВПлане = true;
+                d.КодПлана = p.Код; d.КодБлока = block.Код; d.Дисциплина = (string)l[0]; d.ДисциплинаКод = "Б1.О.0" + (ws.plds.ПланыСтроки.Count + 1);
+                d.ТипОбъекта = (int)l[1]; d.ВидОбъекта = 1; d.УровеньВложения = 1; d.СчитатьВПлане = true; d.ЗЕТфакт = 2;
                 ws.plds.ПланыСтроки.AddПланыСтрокиRow(d);
-                foreach (var w in new[] { new[] { 101, 36 }, new[] { 1, 1 }, new[] { 4, 1 } })
+                for (int i = 4; i < l.Length; i += 2)
                 {
                     var h = ws.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
-                    h.КодОбъекта = d.Код; h.Курс = 1; h.Семестр = (byte)n; h.КодВидаРаботы = w[0]; h.КодТипаЧасов = 1; h.Количество = w[1];
+                    h.КодОбъекта = d.Код; h.Курс = Convert.ToInt16(l[2]); h.Семестр = Convert.ToByte(l[3]); h.КодВидаРаботы = (int)l[i]; h.КодТипаЧасов = 1; h.Количество = (int)l[i + 1];
                     ws.plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
+                    if (h.КодВидаРаботы == 52) ws.AddDistr(h.Код, 0, 60, 0.5f, name: "Председатель ГЭК");
                 }
             }
+            var cmp = ws.plds.ПланыКомпетенции.NewПланыКомпетенцииRow();
+            cmp.КодПлана = p.Код; cmp.ШифрКомпетенции = "УК-1"; cmp.Наименование = "Системное мышление";
+            ws.plds.ПланыКомпетенции.AddПланыКомпетенцииRow(cmp);
             for (short c = 1; c <= 4; c++)
             {
                 var k = ws.plds.ПланыКонтингент.NewПланыКонтингентRow();

@@ -82,7 +82,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public GridRowInfo(int rowHandle, int level) { RowHandle = rowHandle; Level = level; }
         public int RowHandle { get; }
         public int Level { get; }
-        public List<GridCellInfo> Cells { get; } = new List<GridCellInfo>();
+        public GridCellInfoCollection Cells { get; } = new GridCellInfoCollection();
     }
     public partial class GridDataRowInfo : GridRowInfo
     {
@@ -142,6 +142,15 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public int ColumnPanelWidth { get; set; }
     }
 
+    public partial class GridRowInfoCollection : List<GridRowInfo>
+    {
+        public GridRowInfo FindRow(int rowHandle) => this.FirstOrDefault(r => r.RowHandle == rowHandle);
+    }
+    public partial class GridCellInfoCollection : List<GridCellInfo>
+    {
+        public GridCellInfo this[GridColumn column] => this.FirstOrDefault(c => c.Column == column);
+    }
+
     public partial class GridColumnsInfo : List<GridColumnInfoArgs>
     {
         public GridColumnInfoArgs this[GridColumn column] => this.FirstOrDefault(c => c.Column == column);
@@ -157,7 +166,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public GridViewAppearances PaintAppearance => View.Appearance;
         public GridViewRects ViewRects { get; } = new GridViewRects();
         public GridColumnsInfo ColumnsInfo { get; } = new GridColumnsInfo();
-        public List<GridRowInfo> RowsInfo { get; } = new List<GridRowInfo>();
+        public GridRowInfoCollection RowsInfo { get; } = new GridRowInfoCollection();
 
         DataGridView Grid => View.GridControl?.Grid;
 
@@ -184,7 +193,8 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             if (first < 0) return;
             for (int i = first; i < g.RowCount && i < first + g.DisplayedRowCount(true); i++)
             {
-                int h = View.GetVisibleRowHandle(i);
+                int h = View.GridControl.HandleAtRow(i);
+                if (!View.IsValidRowHandle(h)) continue;
                 var rr = g.GetRowDisplayRectangle(i, false);
                 GridRowInfo ri = View.IsGroupRow(h)
                     ? new GridGroupRowInfo(h, View.GetRowLevel(h)) { Column = View.GroupedColumns.ElementAtOrDefault(View.GetRowLevel(h)), GroupText = View.GetGroupRowDisplayText(h), GroupValueText = Convert.ToString(View.GetGroupRowValue(h)), EditValue = View.GetGroupRowValue(h), ButtonBounds = new Rectangle(rr.X + (g.RowHeadersVisible ? g.RowHeadersWidth : 0), rr.Y, 14, rr.Height) }
@@ -229,11 +239,11 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             switch (t.Type)
             {
                 case DataGridViewHitTestType.Cell:
-                    hi.RowHandle = View.GetVisibleRowHandle(t.RowIndex);
+                    hi.RowHandle = View.GridControl.HandleAtRow(t.RowIndex);
                     hi.HitTest = View.IsGroupRow(hi.RowHandle) ? GridHitTest.RowGroup : GridHitTest.RowCell;
                     break;
                 case DataGridViewHitTestType.RowHeader:
-                    hi.RowHandle = View.GetVisibleRowHandle(t.RowIndex);
+                    hi.RowHandle = View.GridControl.HandleAtRow(t.RowIndex);
                     hi.HitTest = GridHitTest.RowIndicator;
                     break;
                 case DataGridViewHitTestType.ColumnHeader:
@@ -328,7 +338,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GridHitInfo CalcHitInfo(Point pt) => ((GridViewInfo)GetViewInfo()).CalcHitInfo(pt);
         public GridHitInfo CalcHitInfo(int x, int y) => CalcHitInfo(new Point(x, y));
         public void InvalidateRect(Rectangle r) { if (!r.IsEmpty) GridControl?.Grid.Invalidate(r); }
-        public void InvalidateRow(int rowHandle) { int i = GetVisibleIndex(rowHandle); if (i >= 0 && GridControl != null && i < GridControl.Grid.RowCount) GridControl.Grid.InvalidateRow(i); }
+        public void InvalidateRow(int rowHandle) { int i = GridControl?.RowOfHandle(rowHandle) ?? -1; if (i >= 0 && GridControl != null && i < GridControl.Grid.RowCount) GridControl.Grid.InvalidateRow(i); }
         public void InvalidateRowCell(int rowHandle, GridColumn column) => InvalidateRow(rowHandle);
         public void Invalidate() => GridControl?.Grid.Invalidate();
     }

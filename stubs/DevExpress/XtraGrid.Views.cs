@@ -102,7 +102,7 @@ namespace DevExpress.XtraGrid.Views.Base
             else if (ds is IList l) baseList = l;
             else if (ds is IEnumerable e && !(ds is string)) baseList = e.Cast<object>().ToList();
             if (baseList is IBindingList nb) nb.ListChanged += OnListChanged;
-            if (Columns.Count == 0 && baseList != null) PopulateColumns();
+            if (Columns.Count == 0 && baseList != null && !(this is GridView g && !g.OptionsBehavior.AutoPopulateColumns)) PopulateColumns();
             selected.Clear(); unboundValues.Clear();
             focusedRow = null; focusedRowHandle = GridControl.InvalidRowHandle;
             dirty = true;
@@ -880,8 +880,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public int GetFocusedDataSourceRowIndex() => GetDataSourceRowIndex(FocusedRowHandle);
         public int TopRowIndex
         {
-            get { var g = GridControl?.Grid; return g != null && g.FirstDisplayedScrollingRowIndex >= 0 ? g.FirstDisplayedScrollingRowIndex : 0; }
-            set { var g = GridControl?.Grid; if (g != null && value >= 0 && value < g.RowCount) g.FirstDisplayedScrollingRowIndex = value; }
+            get { var g = GridControl?.Grid; return g != null && g.FirstDisplayedScrollingRowIndex >= 0 ? Math.Max(0, g.FirstDisplayedScrollingRowIndex - GridControl.TopOffset) : 0; }
+            set { var g = GridControl?.Grid; int r = value + (GridControl?.TopOffset ?? 0); if (g != null && value >= 0 && r < g.RowCount) g.FirstDisplayedScrollingRowIndex = r; }
         }
         public bool ShowEditor() { var g = GridControl?.Grid; return g != null && g.CurrentCell != null && g.BeginEdit(true); }
         public void HideEditor() { GridControl?.Grid.CancelEdit(); GridControl?.Grid.EndEdit(); }

@@ -75,12 +75,12 @@ namespace DevExpress.XtraGrid
             };
             Grid.RowHeightInfoNeeded += (s, e) =>
             {
-                if (View is GridView g && e.RowIndex >= 0 && e.RowIndex < g.RowCount) e.Height = Math.Max(e.MinimumHeight, g.RaiseCalcRowHeight(g.GetVisibleRowHandle(e.RowIndex), e.Height));
+                if (View is GridView g && g.IsValidRowHandle(HandleAt(e.RowIndex))) e.Height = Math.Max(e.MinimumHeight, g.RaiseCalcRowHeight(HandleAt(e.RowIndex), e.Height));
             };
             Grid.RowPostPaint += (s, e) =>
             {
-                if (View is GridView g && e.RowIndex < g.RowCount && g.IsGroupRow(g.GetVisibleRowHandle(e.RowIndex)))
-                    g.RaiseCustomDrawGroupRow(e.Graphics, g.GetVisibleRowHandle(e.RowIndex), e.RowBounds);
+                if (View is GridView g && g.IsGroupRow(HandleAt(e.RowIndex)))
+                    g.RaiseCustomDrawGroupRow(e.Graphics, HandleAt(e.RowIndex), e.RowBounds);
             };
             Grid.MouseUp += (s, e) =>
             {
@@ -202,7 +202,8 @@ namespace DevExpress.XtraGrid
                         dc.FillWeight = Math.Max(c.Width, 20);
                         dc.Tag = c;
                         dc.SortMode = DataGridViewColumnSortMode.Programmatic;
-                        dc.ReadOnly = !v.IsEditable(c) || IsListEditor(c.ColumnEdit);
+                        // Whether a cell may be edited is decided in OnCellBeginEdit (the auto-filter row is always editable).
+                        dc.ReadOnly = dc is DataGridViewButtonColumn;
                         Grid.Columns.Add(dc);
                     }
                     shownColumns = cols;
@@ -211,18 +212,20 @@ namespace DevExpress.XtraGrid
                 Grid.MultiSelect = gv != null && gv.OptionsSelection.MultiSelect && !checks;
                 Grid.ColumnHeadersVisible = gv == null || gv.OptionsView.ShowColumnHeaders;
                 Grid.RowHeadersVisible = gv == null || gv.OptionsView.ShowIndicator;
-                int n = Grid.Columns.Count > 0 ? v.RowCount : 0;
+                top = gv != null && gv.OptionsView.ShowAutoFilterRow ? 1 : 0;
+                int n = Grid.Columns.Count > 0 ? v.RowCount + top : 0;
                 if (Grid.RowCount != n) { Grid.RowCount = 0; Grid.RowCount = n; }
                 foreach (DataGridViewColumn dc in Grid.Columns)
                     if (dc.Tag is GridColumn gc) dc.HeaderCell.SortGlyphDirection = gc.SortOrder == ColumnSortOrder.Ascending ? SortOrder.Ascending : gc.SortOrder == ColumnSortOrder.Descending ? SortOrder.Descending : SortOrder.None;
                 int f = v.GetVisibleIndex(v.FocusedRowHandle);
+                if (f >= 0) f += top;
                 if (f >= 0 && f < Grid.RowCount)
                 {
                     int ci = Grid.CurrentCell != null ? Grid.CurrentCell.ColumnIndex : (checks && Grid.Columns.Count > 1 ? 1 : 0);
                     if (Grid.CurrentCell == null || Grid.CurrentCell.RowIndex != f) Grid.CurrentCell = Grid.Rows[f].Cells[ci];
                 }
                 if (!checks)
-                    for (int i = 0; i < Grid.RowCount; i++) { bool s = v.IsRowSelected(v.GetVisibleRowHandle(i)); if (Grid.Rows[i].Selected != s) Grid.Rows[i].Selected = s; }
+                    for (int i = top; i < Grid.RowCount; i++) { bool s = v.IsRowSelected(HandleAt(i)); if (Grid.Rows[i].Selected != s) Grid.Rows[i].Selected = s; }
                 else Grid.ClearSelection();
                 footer.Visible = gv != null && gv.OptionsView.ShowFooter;
                 if (footer.Visible)
@@ -234,7 +237,31 @@ namespace DevExpress.XtraGrid
         }
 
         GridColumn ColumnAt(int index) => index >= 0 && index < Grid.Columns.Count ? Grid.Columns[index].Tag as GridColumn : null;
-        int HandleAt(int gridRow) => View?.GetVisibleRowHandle(gridRow) ?? InvalidRowHandle;
+        int top;
+        internal int HandleAtRow(int gridRow) => HandleAt(gridRow);
+        internal int TopOffset => top;
+        internal int RowOfHandle(int rowHandle) { int i = View?.GetVisibleIndex(rowHandle) ?? -1; return i < 0 ? -1 : i + top; }
+        /// <summary>The row handle shown in a grid row (the auto-filter row, when shown, comes first).</summary>
+        int HandleAt(int gridRow) => gridRow < 0 ? InvalidRowHandle : gridRow < top ? AutoFilterRowHandle : View?.GetVisibleRowHandle(gridRow - top) ?? InvalidRowHandle;
+
+        /// <summary>Text typed in the auto-filter row becomes the column's filter (by its AutoFilterCondition).</summary>
+        void SetAutoFilter(ColumnView v, GridColumn c, string text)
+        {
+            string f = "";
+            if (!string.IsNullOrEmpty(text))
+            {
+                string q = text.Replace("'", "''");
+                switch (c.OptionsFilter.AutoFilterCondition)
+                {
+                    case AutoFilterCondition.Contains: f = "Contains([" + c.FieldName + "], '" + q + "')"; break;
+                    case AutoFilterCondition.Equals: f = "[" + c.FieldName + "] = '" + q + "'"; break;
+                    default: f = "StartsWith([" + c.FieldName + "], '" + q + "')"; break;
+                }
+            }
+            autoFilterText[c] = text ?? "";
+            v.ActiveFilter.Add(c, new ColumnFilterInfo(f, text));
+        }
+        readonly Dictionary<GridColumn, string> autoFilterText = new Dictionary<GridColumn, string>();
         int FirstDataColumn => Grid.Columns.Count > 0 && Grid.Columns[0].Tag == null ? 1 : 0;
 
         void OnCellValueNeeded(object sender, DataGridViewCellValueEventArgs e)
@@ -242,6 +269,12 @@ namespace DevExpress.XtraGrid
             var v = View; if (v == null) return;
             var c = ColumnAt(e.ColumnIndex);
             int h = HandleAt(e.RowIndex);
+            if (h == AutoFilterRowHandle)
+            {
+                if (Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn) e.Value = false;
+                else e.Value = c != null && autoFilterText.TryGetValue(c, out var ft) && v.ActiveFilter.Get(c) != null ? ft : "";
+                return;
+            }
             if (v.IsGroupRow(h))
             {
                 if (Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn) { e.Value = false; return; }
@@ -255,7 +288,11 @@ namespace DevExpress.XtraGrid
                 object o = v.GetRowCellValue(h, c);
                 e.Value = o is bool b ? b : (o != null && !(o is DBNull) && Convert.ToString(o) != "0" && Convert.ToString(o) != "" && !string.Equals(Convert.ToString(o), "false", StringComparison.OrdinalIgnoreCase));
             }
-            else e.Value = v.GetRowCellDisplayText(h, c);
+            else
+            {
+                string text = v.GetRowCellDisplayText(h, c);
+                e.Value = text == "" && Grid.Columns[e.ColumnIndex] is DataGridViewButtonColumn ? "…" : text;
+            }
         }
 
         void OnCellValuePushed(object sender, DataGridViewCellValueEventArgs e)
@@ -263,6 +300,7 @@ namespace DevExpress.XtraGrid
             var v = View; var c = ColumnAt(e.ColumnIndex);
             if (v == null || c == null) return;
             int h = HandleAt(e.RowIndex);
+            if (h == AutoFilterRowHandle) { SetAutoFilter(v, c, Convert.ToString(e.Value)); return; }
             if (!v.IsDataRow(h)) return;
             var ve = new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(e.Value);
             v.RaiseValidatingEditor(ve);
@@ -286,8 +324,10 @@ namespace DevExpress.XtraGrid
         void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
         {
             var v = View; var c = ColumnAt(e.ColumnIndex);
-            if (v == null || e.RowIndex < 0 || e.RowIndex >= v.RowCount) return;
             int h = HandleAt(e.RowIndex);
+            if (v == null || e.RowIndex < 0) return;
+            if (h == AutoFilterRowHandle) { e.CellStyle.BackColor = SystemColors.Info; return; }
+            if (!v.IsValidRowHandle(h)) return;
             if (v.IsGroupRow(h))
             {
                 e.CellStyle.Font = new Font(Grid.Font, FontStyle.Bold);
@@ -308,7 +348,7 @@ namespace DevExpress.XtraGrid
         void OnCellPainting(object sender, DataGridViewCellPaintingEventArgs e)
         {
             var gv = View as GridView; var c = ColumnAt(e.ColumnIndex);
-            if (gv == null || c == null || e.RowIndex < 0 || !gv.HasCustomDrawCell || e.RowIndex >= gv.RowCount) return;
+            if (gv == null || c == null || e.RowIndex < 0 || !gv.HasCustomDrawCell) return;
             int h = HandleAt(e.RowIndex);
             if (!gv.IsDataRow(h)) return;
             var a = gv.GetCellAppearance(h, c);
@@ -324,7 +364,8 @@ namespace DevExpress.XtraGrid
             try
             {
                 v.FocusedColumn = ColumnAt(Grid.CurrentCell.ColumnIndex) ?? v.FocusedColumn;
-                v.SetFocus(HandleAt(Grid.CurrentCell.RowIndex), false);
+                int h = HandleAt(Grid.CurrentCell.RowIndex);
+                if (h != AutoFilterRowHandle) v.SetFocus(h, false);
             }
             finally { syncing = false; }
         }
@@ -350,6 +391,7 @@ namespace DevExpress.XtraGrid
             var c = ColumnAt(e.ColumnIndex);
             int h = HandleAt(e.RowIndex);
             if (v.IsGroupRow(h)) { v.SetRowExpanded(h, !v.GetRowExpanded(h)); return; }
+            if (h == AutoFilterRowHandle) return;
             if (c == null && e.ColumnIndex == 0)
             {
                 if (v.IsRowSelected(h)) v.UnselectRow(h); else v.SelectRow(h);
@@ -404,7 +446,10 @@ namespace DevExpress.XtraGrid
         {
             var v = View;
             if (v == null) return;
-            if (!v.IsDataRow(HandleAt(e.RowIndex)) || !v.RaiseShowingEditor()) e.Cancel = true; else v.RaiseShownEditor();
+            int h = HandleAt(e.RowIndex);
+            var c = ColumnAt(e.ColumnIndex);
+            if (h == AutoFilterRowHandle) { e.Cancel = c == null || Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn; return; }
+            if (!v.IsDataRow(h) || c == null || !v.IsEditable(c) || IsListEditor(c.ColumnEdit) || !v.RaiseShowingEditor()) e.Cancel = true; else v.RaiseShownEditor();
         }
 
         void OnHeaderClick(object sender, DataGridViewCellMouseEventArgs e)
