@@ -19,7 +19,6 @@ namespace DRANOLOR
         {
             grid = new DataGridView();
             grid.Dock = DockStyle.Fill;
-            grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells;
             grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect;
             tsMenu = new ToolStrip();
             tsMenu.Items.Add("Сохранить", null, (s, e) => Save());
@@ -43,6 +42,8 @@ namespace DRANOLOR
             table = t;
             grid.DataSource = null;
             grid.DataSource = t;
+            // Sized once after binding: Mono's grid fails binding with AutoSizeColumnsMode set.
+            grid.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells);
         }
 
         /// <summary>Сохраняет изменения справочника в базу данных</summary>
@@ -90,6 +91,7 @@ namespace DRANOLOR
         {
             hb.FillTable(t);
             hb.Grid.DataSource = new DataView(t, filter, "Код", DataViewRowState.CurrentRows);
+            hb.Grid.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells);
         }
 
         private void EditFocused()

@@ -13,7 +13,7 @@ Public Class ApproveRow
     Private Link As ДолжЛица_ПланыRow = Nothing
 
     ''' <summary>Дата согласования/утверждения</summary>
-    Public ReadOnly Property ApproveDate(Optional typeTitle As Integer = 0) As Date?
+    Default Public ReadOnly Property ApproveDate(typeTitle As Integer) As Date?
         Get
             If typeTitle = 0 Then
                 ' typeTitle 0 reads the plain columns and any other value reads the КУГ columns. A

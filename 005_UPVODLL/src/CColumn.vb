@@ -157,7 +157,7 @@ Public Class CColumn
         End Set
     End Property
 
-    Public ReadOnly Property HasHoursForm(ByVal vHoursForm As Object) As Boolean
+    Default Public ReadOnly Property HasHoursForm(ByVal vHoursForm As Object) As Boolean
         Get
             ' Any value other than the three listed hour forms, including Nothing, gives False.
             Select Case vHoursForm

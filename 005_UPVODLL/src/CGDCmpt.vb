@@ -10,6 +10,9 @@ Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Columns
 
 Partial Public Class CGDCmpt
+
+    ''' <summary>Set when the competence tree must keep its vertical scroll on the next refill.</summary>
+    Public NeedToSaveScrollVert As Boolean = False
     Private myPlanMod As CPlanModule
     Private PDes As CGD_RUP
     Dim WithEvents fGridList As GridView

@@ -142,4 +142,45 @@ Partial Public Class CGDGyp
 
 #End Region
 
+#Region "PivotTab: вид"
+
+    ''' <summary>
+    ''' The study-length cell of a course (RwPT_Edu) spans its columns from col; when the term
+    ''' columns are hidden the value is also shown in the course total column.
+    ''' </summary>
+    Private Sub VisEdu(ByVal col As Integer)
+        Dim c As Integer = (col - ClPT_First) \ (CountI + 1) + 1
+        If c < 1 OrElse c > CountC Then Exit Sub
+        With fGridPivotTbl
+            Dim txt As String = myGYP.StringCountSymItemsFromInt(myGYP.Course(c).CWU_Edu)
+            .Cell(RwPT_Edu, col).Text = txt
+            .Cell(RwPT_Edu, LasttColToCourse(c)).Text = If(.Column(col).Visible, .Cell(RwPT_Edu, LasttColToCourse(c)).Text, txt)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The schedule's errors: courses longer than a year (366 days), the rule the pivot table marks.
+    ''' </summary>
+    Private Sub FillErrorList()
+        If fFxGridErrorList Is Nothing Then Exit Sub
+        With fFxGridErrorList
+            .AutoRedraw = False
+            .Cols = 2
+            .Rows = 1
+            .Cell(0, 1).Text = "Ошибки графика"
+            For c As Integer = 1 To CountC
+                Dim days As Integer = myGYP.Course(c).CountItogoDays
+                If days > 366 Then
+                    .Rows += 1
+                    .Cell(.Rows - 1, 1).Text = "Курс " & c & ": продолжительность " & days & " дн. превышает 366 дней"
+                End If
+            Next
+            .AutoRedraw = True
+            .Refresh()
+        End With
+    End Sub
+
+#End Region
+
+
 End Class

@@ -5,6 +5,9 @@ Imports SOLBEFEN
 
 Partial Public Class CGDPivotTbl
 
+    ' The table's header rows (0-3), fixed above the data, as CGDPivotTbl.vb lays them out.
+    Private Const CountHeaderLevels As Integer = 4
+
 
     ''' <summary>
     ''' Adds the percentage summary rows under the plan: lectures, interactive, mandatory part,

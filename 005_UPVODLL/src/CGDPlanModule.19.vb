@@ -248,7 +248,7 @@ Partial Public Class CGDPlanModule
 
                         fModPlan.UpdateNumberBlockObject(vRowP.КодБлока, True, False, False, Nothing)
 
-                        fModPlan.UpdatePNumberObject(Nothing)
+                        fModPlan.UpdatePNumberObject()
                         fModPlan.SetIndexOfModAndDisc(vRow("LevelNum"), False, False)
                         If VisDetailRows Then
                             Me.MainGrid.CollapseAllDetails()

@@ -31,8 +31,8 @@ Partial Public Class CGDPlanModule
 
 #End Region
     'Выбор всего
-    Private memo As New DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
-    Private memo2 As New DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend memo As New DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
+    Friend memo2 As New DevExpress.XtraEditors.Repository.RepositoryItemMemoEdit
     Private rtCmpt As New DevExpress.XtraEditors.Repository.RepositoryItemRichTextEdit
     Private chkSelect As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
     Private chkCtrlPereatt As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
@@ -45,7 +45,7 @@ Partial Public Class CGDPlanModule
     'True -  Если необходимо при скрытии итогов по блокам скрыть  заголовок выбора контроля при изменении(как в не СГД ПС)
     Private visCtrlSes As Boolean = True
 
-    Private IsVZChange As Boolean = False
+    Friend IsVZChange As Boolean = False
 
     Public isLeftOrRight As Boolean = False
 
@@ -56,12 +56,12 @@ Partial Public Class CGDPlanModule
 
     Public PrintNameView As String = String.Empty
 
-    Private isUpdateCellStyle As Boolean = False
+    Friend isUpdateCellStyle As Boolean = False
 
     Private params As IDictionary(Of String, String)
 
     Private sngGlobalKoeffMin As Single?
-    Private sngGlobalKoeffMax As Single = 1.0
+    Friend sngGlobalKoeffMax As Single = 1.0
 
     Private list As List(Of String) = New List(Of String)
 
@@ -117,7 +117,7 @@ Partial Public Class CGDPlanModule
     Dim ClContr_FirstD As Integer = 12 'Первый контроль в дополнительной строке
     Dim ClContr_LastD As Integer 'Последний контроль 
     Dim hRow As Integer = 18 'Высота строки
-    Dim ClContrWidth As Integer = 40 'Ширина колонки контроля
+    Friend ClContrWidth As Integer = 40 'Ширина колонки контроля
     Dim ClColWidth As Integer = 45 'Ширина остальных колонок
 
 #End Region
@@ -251,7 +251,7 @@ Partial Public Class CGDPlanModule
         End Get
     End Property
 
-    Dim showCtrlFooter As Boolean = False 'для отображения итоговой ведамости контроля сессии
+    Friend showCtrlFooter As Boolean = False 'для отображения итоговой ведамости контроля сессии
 
     'Дисциплины или часы в зачетных единицах
     '   вкладка S_HP2  TRUE

@@ -86,7 +86,7 @@ Partial Public Class CGDPlanModule
       fModPlan.UpdateNumberBlockObject(item, True, False, False, Nothing)
     Next
 
-    fModPlan.UpdatePNumberObject(Nothing)
+    fModPlan.UpdatePNumberObject()
 
 
     fModPlan.FillRowInfo(vIDParent, vLevelNum, False)

@@ -1,5 +1,8 @@
 Partial Public Class CGDPlanModule
 
+    ' The progress callback (frnMain.StatusProgress) for long grid jobs.
+    Public Delegate Sub ProgressUpd(ByVal value As Integer, ByVal text As String, ByVal status As Integer)
+
     ' The token RemoveHandler_Grid hands out per grid (by grid name); "" when its handlers are on.
     Private fHandlerTokens As New Dictionary(Of String, String)
 

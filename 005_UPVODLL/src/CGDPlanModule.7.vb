@@ -82,7 +82,7 @@ Partial Public Class CGDPlanModule
 
     End Function
 
-    Public Function AddChildColumnInDiscGrid(vParentGrid As GridView, vColName As String, vColCaption As String, vFormatType As FormatType, vIsFixed As Boolean, vIsVisible As Boolean, Optional vVisibleIndex As Integer = -1, Optional isPj As Boolean = False, Optional vRowIndex As Integer = 0) As GridColumn
+    Public Function AddChildColumnInDiscGrid(vParentGrid As GridView, vColName As String, vColCaption As String, Optional vFormatType As FormatType = FormatType.None, Optional vIsFixed As Boolean = False, Optional vIsVisible As Boolean = False, Optional vVisibleIndex As Integer = -1, Optional isPj As Boolean = False, Optional vRowIndex As Integer = 0) As GridColumn
         Dim NewCol As GridColumn
         NewCol = New GridColumn
         With NewCol

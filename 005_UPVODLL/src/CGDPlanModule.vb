@@ -22,7 +22,7 @@ Partial Public Class CGDPlanModule
 
 
 #Region "Variables Declaration FMainGrid"
-    Public prgs As CRUP.ProgressUpd
+    Public prgs As ProgressUpd
     Private fModPlan As CPlanModule
     Private fRUP As CRUP
     Private PDes As CGD_RUP

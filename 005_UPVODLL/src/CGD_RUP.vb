@@ -3,6 +3,14 @@
 ''' the grids of the main form. It creates and fills them, exposes them read-only and releases them.
 ''' </summary>
 Public Class CGD_RUP
+
+    ''' <summary>
+    ''' How the research tab counts labour (CGDNIRAsp.TrudMode): credits or hours.
+    ''' </summary>
+    Public Enum eTrudMode
+        ZE = 0
+        Hours = 1
+    End Enum
     Dim oRUP As CRUP = Nothing
     Dim oForm As frnMain = Nothing
 

@@ -298,14 +298,20 @@ Public Class CGYP
         End Get
     End Property
 
+
     ''' <summary>
-    ''' The schedule cell of day d in week w of term i of course c.
+    ''' Course c down to a term, week or day cell: term i (the last when omitted), its week w, that
+    ''' week's day d.
     ''' </summary>
-    Default Public ReadOnly Property Course(ByVal c As Integer, ByVal i As Integer, ByVal w As Integer, ByVal d As Integer) As ПланыГрафикиЯчейкиRow
+    Default Public ReadOnly Property Course(ByVal c As Integer, Optional ByVal i As Integer = 0, Optional ByVal w As Integer = 0, Optional ByVal d As Integer = 0) As Object
         Get
-            Return Course(c)(i)(w)(d)
+            Dim im As CImestr = Course(c)(If(i = 0, CountI, i))
+            If w = 0 Then Return im
+            If d = 0 Then Return im(w)
+            Return im(w)(d)
         End Get
     End Property
+
 
     Public ReadOnly Property EduForm() As Integer
         Get

@@ -6,6 +6,15 @@ Imports SOLBEFEN.DB
 ''' </summary>
 ''' <remarks></remarks>
 Public Class CNormsManager
+
+    ''' <summary>
+    ''' Schedule cells in a week (the schedule's MaxCountD).
+    ''' </summary>
+    Public ReadOnly Property KCWUinW() As Integer
+        Get
+            Return fRUP.GYP.MaxCountD
+        End Get
+    End Property
     Private fRUP As CRUP
     ''' <summary>
     ''' Норматив проведения рецензирования

@@ -202,6 +202,12 @@ Public Class CPlan
         End Get
     End Property
 
+    Public ReadOnly Property ControlType(ByVal CtrlCode As Integer) As CControlType
+        Get
+            Return GetCtrl(CtrlCode)
+        End Get
+    End Property
+
     Public ReadOnly Property ControlDic(ByVal CtrlCode As Integer) As CControlType
         Get
             Return GetCtrl(CtrlCode)

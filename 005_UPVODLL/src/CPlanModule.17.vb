@@ -8,7 +8,7 @@ Partial Public Class CPlanModule
 #End Region
 
     ' Обновляет данные
-    Public Sub UpdateZET(ByVal vID As Integer, ByVal Value As Decimal, ByVal C As Integer, ByVal I As Integer, ByVal vIsPj As Boolean, Optional ByVal plds As dsSOLBEFEN = Nothing, Optional ByVal IsUpdateParent As Boolean = False)
+    Public Sub UpdateZET(ByVal vID As Integer, ByVal Value As Decimal, ByVal C As Integer, ByVal I As Integer, Optional ByVal vIsPj As Boolean = False, Optional ByVal plds As dsSOLBEFEN = Nothing, Optional ByVal IsUpdateParent As Boolean = False)
         ' Without a DataSet argument the plan's own PlanDS is used.
         If plds Is Nothing Then plds = RUP.PlanDS
         ' Hours type is 3 when vIsPj is set and 1 otherwise, work kind is 50, and a null Курс or
@@ -86,7 +86,7 @@ Partial Public Class CPlanModule
         End If
     End Sub
 
-    Public Sub UpdateHours(ByVal vID As Integer, ByVal vID_VZ As Integer, ByVal Value As Decimal, ByVal C As Integer, ByVal I As Integer, ByVal vTypeHours As Integer, ByVal vIsSes As Boolean, Optional ByVal plds As dsSOLBEFEN = Nothing, Optional ByVal IsUpdateParent As Boolean = False)
+    Public Sub UpdateHours(ByVal vID As Integer, ByVal vID_VZ As Integer, ByVal Value As Decimal, ByVal C As Integer, ByVal I As Integer, Optional ByVal vTypeHours As Integer = 1, Optional ByVal vIsSes As Boolean = False, Optional ByVal plds As dsSOLBEFEN = Nothing, Optional ByVal IsUpdateParent As Boolean = False)
         If plds Is Nothing Then plds = RUP.PlanDS
         Dim DRz As dsSOLBEFEN.ПланыНовыеЧасыRow() = plds.ПланыНовыеЧасы.Select("КодОбъекта=" + vID.ToString + " and КодТипаЧасов=" + vTypeHours.ToString + " and КодВидаРаботы=" + vID_VZ.ToString + " and IsNull(Курс,0)=" + C.ToString + If(vIsSes = True, " and IsNull(Сессия,0)=" + I.ToString, " and IsNull(Семестр,0)=" + I.ToString))
 

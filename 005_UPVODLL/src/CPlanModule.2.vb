@@ -82,7 +82,7 @@ Partial Public Class CPlanModule
         Else
             UpdateNumberChildObject(fRUP.PlanDS.ПланыСтроки.FindByКод(CInt(vFocusedRow("IDParent"))), Nothing)
         End If
-        UpdatePNumberObject(Nothing)
+        UpdatePNumberObject()
         SetIndexOfModAndDisc(CInt(vFocusedRow("LevelNum")), False, False)
     End Sub
 

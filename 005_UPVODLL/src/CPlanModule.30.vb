@@ -27,7 +27,7 @@ Partial Public Class CPlanModule
     ''' <summary>
     ''' Returns only the percentage and discards the credit sums.
     ''' </summary>
-    Function PercentBase(ByVal without_GIA As Boolean)
+    Function PercentBase(Optional ByVal without_GIA As Boolean = True)
         Dim HDisc As Decimal = 0, HPr As Decimal = 0, HPlan As Decimal = 0
         Return PercentBase(without_GIA, HDisc, HPr, HPlan)
     End Function

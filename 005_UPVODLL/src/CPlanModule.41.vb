@@ -61,7 +61,7 @@ Partial Public Class CPlanModule
     ''' Controls and VZ are filled before the other fields. Within the rest, ZETExp and ZETPereatt
     ''' come before the per-semester ZET and SPO variant hours.
     ''' </summary>
-    Public Sub FillAltDisc(ByVal vIsFillCtrl As Boolean, ByVal vIsFillVZ As Boolean, ByVal vIsFillOther As Boolean)
+    Public Sub FillAltDisc(Optional ByVal vIsFillCtrl As Boolean = True, Optional ByVal vIsFillVZ As Boolean = True, Optional ByVal vIsFillOther As Boolean = True)
         If vIsFillCtrl Then FillControlAltDisc()
         If vIsFillVZ Then FillVZAltDisc()
         If vIsFillOther Then

@@ -190,7 +190,7 @@ Partial Public Class CPlanModule
             fRUP.needToUpdateCmpt_ListCmpt = True
         End If
     End Sub
-    Sub AddNewVZColumnInDS(plds As dsSOLBEFEN, vID As Integer, vNameColumn As String, vAbbr As String, vTypeWork As Integer, vIsKontact As Boolean, vIsAud As Boolean, vIsSelect As Boolean, Optional IsAddSelectVZ As Boolean = False)
+    Sub AddNewVZColumnInDS(plds As dsSOLBEFEN, vID As Integer, vNameColumn As String, vAbbr As String, vTypeWork As Integer, Optional vIsKontact As Boolean = False, Optional vIsAud As Boolean = False, Optional vIsSelect As Boolean = False, Optional IsAddSelectVZ As Boolean = False)
         ' Does nothing if the plan already has this work kind selected. An existing reference row
         ' with the same code is reused as it is.
         If plds.ВыбранныеВидыРабот.Select("КодВидаРабот=" & vID).Length <= 0 Then

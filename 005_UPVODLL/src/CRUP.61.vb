@@ -85,4 +85,14 @@ Partial Public Class CRUP
     End Sub
 
 
+    ''' <summary>
+    ''' How attestation of SPO 3++ plans is counted (Settings.SPOPAttMode): 0 in classroom hours,
+    ''' otherwise by the schedule's weeks (CPlanModule.HoursFullItogEx).
+    ''' </summary>
+    Public Enum PAttModeEnumSPO3pp
+        Auditor = 0
+        Weeks = 1
+    End Enum
+
+
 End Class

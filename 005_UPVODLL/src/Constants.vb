@@ -6,6 +6,9 @@ Imports Microsoft.VisualBasic.ApplicationServices
 ''' Module members are global and mutable, shared by every form in the process.
 ''' </summary>
 Module Constants
+
+    ''' <summary>The plan is open for reading only; editing handlers leave it unchanged.</summary>
+    Public bReadOnlyMode As Boolean = False
     'CursorAPI const
     Public Declare Function DrawIconEx Lib "user32"(hDC As IntPtr, xLeft As Integer, _
     ByVal yTop As Integer, ByVal hIcon As IntPtr, ByVal cxWidth As Integer, _
@@ -174,6 +177,11 @@ Module Constants
         Ordinatura = 10
         Internatura = 11
         Asistent = 12
+        Специальность = 1
+        Аспирантура = 7
+        Ординатура = 10
+        Интернатура = 11
+        АссистСтажерство = 12
     End Enum
 
     Public Enum TypeViewIndex '01.06.2011

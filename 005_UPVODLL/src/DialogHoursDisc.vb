@@ -1,4 +1,3 @@
-Imports SOLBEFEN
 Imports SOLBEFEN.Global
 
 ''' <summary>
@@ -91,7 +90,7 @@ Public Class DialogHoursDisc
         chkNotStandartWeeks.Checked = GetValueIsDBNull(vRow("IsNotStandartWeek"))
         chkMultiSelectEdit.Checked = GetValueIsDBNull(vRow("Multiselect")) <> 0
         chkDVnotEqualsEdit.Checked = GetValueIsDBNull(vRow("DVnotEquals"))
-        chkMultiSelectEdit.Visible = vRow("VidObject") = VidObject.Aggregator
+        chkMultiSelectEdit.Visible = vRow("VidObject") = SOLBEFEN.Global.VidObject.Aggregator
         chkDVnotEqualsEdit.Visible = chkMultiSelectEdit.Visible
         AddHandlerEdit()
     End Sub

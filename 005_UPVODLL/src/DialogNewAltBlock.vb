@@ -194,7 +194,7 @@ Public Class DialogNewAltBlock
         End If
 
         ' Renumbering runs once, after all blocks from any branch have been added.
-        myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+        myRUP.ModulPlan.UpdatePNumberObject()
 
         ' OK is set only here. Every validation exit above leaves the dialog open.
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -12,6 +12,11 @@ Module MINOTIX_Enum
         UpdateCmptLink = 7
         UpdateAltBlock = 8
         UpdateTitle = 9
+        ' Kinds of the elective-block check (stored as IdTypeCheck, after the TypeCheck kinds).
+        AddAltBlock = 25
+        AddAltBlockChild = 26
+        UpdateAltBlockReadDVAlt = 27
+        DelAltBlock = 28
     End Enum
 
     Enum TypeCheck
@@ -40,6 +45,9 @@ Module MINOTIX_Enum
         ElectObjInBlock = 22
         ChangeParent = 23
         Ctrl = 24
+        ' The elective-block check is stored as IdCheck UpdateAltBlock (its NameCheck).
+        CheckIUPAltBlock = 8
+        ImestrChild = 29
     End Enum
 
     ''' <summary>

@@ -263,7 +263,7 @@ Partial Module Main
         c.Tag = c.Tag.Replace("{O}", "")
         Return False
     End Function
-    Public Function HasOrphoError(ByVal s As String, ByVal CHK As Boolean) As Boolean
+    Public Function HasOrphoError(ByVal s As String, Optional ByVal CHK As Boolean = False) As Boolean
         If NotOrpho Or s = "" Then Return False
         If (Not CHK AndAlso Not Constants.AOC) Then Return False
         For Each word In s.Split(CharArr, StringSplitOptions.RemoveEmptyEntries)

@@ -463,7 +463,7 @@ Partial Module Main
         Return CL
     End Function
 
-    Public Sub FillPageHeaderFooter(phf As DevExpress.XtraPrinting.PageHeaderFooter, r As CRUP, CopyT As Integer, leftColumn As String, rightColumn As String, Optional leftFooterColumn As String = "")
+    Public Sub FillPageHeaderFooter(phf As DevExpress.XtraPrinting.PageHeaderFooter, r As CRUP, CopyT As Integer, leftColumn As String, Optional rightColumn As String = "", Optional leftFooterColumn As String = "")
         ' Clearing first keeps repeated calls from appending another set of texts.
         phf.Header.Content.Clear()
         phf.Footer.Content.Clear()

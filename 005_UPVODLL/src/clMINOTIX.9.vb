@@ -20,7 +20,7 @@ Partial Public Class clMINOTIX
 
         count = 0
         Dim isSelect As Boolean = False
-        For Each psRow As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("ТипОбъекта=" & MINOTIX_Enum.TypeObject.Блок & " And " & "Дисциплина <>''")
+        For Each psRow As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("ТипОбъекта=" & TypeObject.Блок & " And " & "Дисциплина <>''")
             idRowCheck = 0
             lstFileNameCheck = New List(Of String)
             lstIdPSRowCheck = New List(Of Integer)
@@ -62,7 +62,7 @@ Partial Public Class clMINOTIX
                 ' Only children whose ВидОбъекта is Дисциплина go into PSaltDvChild for the order
                 ' check, but all named children are matched by code.
                 For Each PSChild As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("КодРодителя=" & psRow.Код & " And Дисциплина <>''", "Порядок ASC")
-                    If PSChild.ВидОбъекта = MINOTIX_Enum.TypeFormObject.Дисциплина Then
+                    If PSChild.ВидОбъекта = VidObject.Дисциплина Then
                         PSaltDvChild.Add(PSChild)
                     End If
                     iType = GetValueIsDBNull(PSChild("ТипОбъекта"))
@@ -212,7 +212,7 @@ Partial Public Class clMINOTIX
                             Continue For
                         End If
                         Dim psBlockIup = ws.plds.ПланыСтроки.FindByКод(lstBlockIUPs(count).Item(psRow.Код))
-                        For Each comChil As ПланыСтрокиRow In ws.plds.ПланыСтроки.Select("КодРодителя=" & psBlockIup.Код & " and ВидОбъекта=" & MINOTIX_Enum.TypeFormObject.Дисциплина, "Порядок ASC")
+                        For Each comChil As ПланыСтрокиRow In ws.plds.ПланыСтроки.Select("КодРодителя=" & psBlockIup.Код & " and ВидОбъекта=" & VidObject.Дисциплина, "Порядок ASC")
                             str &= If(str = "", "", vbLf) & comChil.ДисциплинаКод
                         Next
                         lstIdPSRowCheck.Item(count) = psBlockIup.Код
@@ -237,7 +237,7 @@ Partial Public Class clMINOTIX
         ' curriculum Код is then 0.
         count = 0
         For Each ws In lstWS_IUP
-            For Each psBlock As ПланыСтрокиRow In ws.plds.ПланыСтроки.Select("ТипОбъекта=" & MINOTIX_Enum.TypeObject.Блок & " And " & "Дисциплина <>''")
+            For Each psBlock As ПланыСтрокиRow In ws.plds.ПланыСтроки.Select("ТипОбъекта=" & TypeObject.Блок & " And " & "Дисциплина <>''")
                 lstFileNameCheck = New List(Of String)
                 lstIdPSRowCheck = New List(Of Integer)
                 lstDis = New List(Of String)
@@ -250,7 +250,7 @@ Partial Public Class clMINOTIX
                         lstFileNameCheck.Add(wsFor.PRow.ИмяФайла)
                         lstIdPSRowCheck.Add(0)
                         lstDis.Add("отсутствует")
-                        Dim dv_ps_check = wsFor.plds.ПланыСтроки.Select("ТипОбъекта=" & MINOTIX_Enum.TypeObject.Блок & " and ДисциплинаКод='" & psBlock.ДисциплинаКод & "'")
+                        Dim dv_ps_check = wsFor.plds.ПланыСтроки.Select("ТипОбъекта=" & TypeObject.Блок & " and ДисциплинаКод='" & psBlock.ДисциплинаКод & "'")
                         If dv_ps_check.Length > 0 Then
                             isSelect = True
                             lstIdPSRowCheck.Item(count_IUP) = CType(dv_ps_check(0), ПланыСтрокиRow).Код

@@ -368,7 +368,7 @@ Public Class frmImportDisc
 
         ' Top-level pass with parent 0. Numbering is refreshed once after all rows are in.
         ViewChildNodes(Nothing, 0)
-        RUP.ModulPlan.UpdatePNumberObject(Nothing)
+        RUP.ModulPlan.UpdatePNumberObject()
     End Sub
     Private Sub ViewChildNodes(ByVal ParentNode As DevExpress.XtraTreeList.Nodes.TreeListNode, Optional ByVal IDParent As Integer = 0)
         ' A checked node is imported together with its checked subtree. For an unchecked node the

@@ -415,7 +415,7 @@ Partial Public Class frmParamGlobalCheck
             .Flag_KontactGIA = chkKontactGIA.Checked
 
             ' SPO plans take this flag from a different checkbox.
-            .FlagCmptPractics = If(fRup.EduSPO OrElse fRup.EduSPO3p, chkEveryPrCmptTrue2.Checked, chkCmptPractices.Checked)
+            .FlagCmptPractics = If(fRup.EduSPO OrElse fRup.EduSPO3p, chkEveryPrCmptTrue.Checked, chkCmptPractices.Checked)
             .FlagCmptGIA = chkCmptGIA.Checked
             .FlagPKDBVar = chkPKDBVar.Checked
             .Flag_OnlyPKinBaseDisc = chkOnlyOKinBasePart.Checked

@@ -573,4 +573,15 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
+    ''' <summary>
+    ''' Higher-education plans keep the designer layout of the checks; the controls get their
+    ''' default colours, as SetPropertiesSPO does before it highlights the SPO checks.
+    ''' </summary>
+    Public Sub SetProperties()
+        For Each pg As TabPage In TabControlGlCheck.TabPages
+            DefaultControlsProperty(pg)
+        Next
+    End Sub
+
+
 End Class

@@ -102,7 +102,7 @@ Partial Public Class frnMain
             ' Suspends grid updates while all P numbers are recalculated, so the grid redraws
             ' once.
             DesRUP.DPlanModule.MainGrid.BeginDataUpdate()
-            myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+            myRUP.ModulPlan.UpdatePNumberObject()
             DesRUP.DPlanModule.MainGrid.EndDataUpdate()
         End If
 

@@ -340,7 +340,7 @@ Partial Public Class frnMain
         ' redraws once instead of once per row.
         If myRUP.needToUpdatePNumber Then
             DesRUP.DPlanModule.MainGrid.BeginDataUpdate()
-            myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+            myRUP.ModulPlan.UpdatePNumberObject()
             DesRUP.DPlanModule.MainGrid.EndDataUpdate()
         End If
         DesRUP.DSpec.FillData()

@@ -207,7 +207,7 @@ Partial Public Class frnMain
             If GetValueIsDBNull(myRUP.PlanParamRow("UpdIndex")) = 1 Then
                 Me.DesRUP.DPlanModule.MainGrid.BeginDataUpdate()
                 myRUP.ModulPlan.UpdateNumberObject(False, False)
-                myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+                myRUP.ModulPlan.UpdatePNumberObject()
                 myRUP.ModulPlan.SetIndexOfModAndDisc(1, False, True)
                 Me.DesRUP.DPlanModule.MainGrid.EndDataUpdate()
             End If

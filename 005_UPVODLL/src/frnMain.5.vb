@@ -337,7 +337,7 @@ Partial Public Class frnMain
         ' Cancelling the dialog returns False without changing the plan.
         If d.ShowDialog() = DialogResult.OK Then
             If myRUP.needToUpdatePNumber Then
-                Call myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+                Call myRUP.ModulPlan.UpdatePNumberObject()
             End If
             newname = d.FullFileName
             d.Dispose()
@@ -411,7 +411,7 @@ Partial Public Class frnMain
 
         Try
             If myRUP.needToUpdatePNumber Then
-                Call myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+                Call myRUP.ModulPlan.UpdatePNumberObject()
             End If
             ' The new name and path are set, and TrustMode is cleared. SaveToDB sets TrustMode
             ' back to True only on a successful save.

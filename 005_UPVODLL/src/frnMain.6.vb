@@ -205,7 +205,7 @@ Partial Public Class frnMain
         ' Maps 0 to 100 onto the upper half of the bar. For example, incr 40 gives 50 + 20 = 70.
         Me.UpdateProgress(50 + 50 * incr / 100, "")
     End Sub
-    Private Sub UpdateProgress(ByVal incr As Integer, ByVal txt As String)
+    Private Sub UpdateProgress(ByVal incr As Integer, Optional ByVal txt As String = "")
         If txt <> "" Then
             Me.tsStatus.Text = txt
         End If

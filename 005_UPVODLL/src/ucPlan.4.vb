@@ -151,7 +151,7 @@ Partial Public Class ucPlan
             Dim strIdHandlerChanged As String = DesRUP.DPlanModule.RemoveHandler_Grid(DesRUP.DPlanModule.MainGrid, False)
 
             myRUP.ModulPlan.AddControlMod(rowModule, frm.ContrImColl)
-            myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+            myRUP.ModulPlan.UpdatePNumberObject()
 
             DesRUP.DPlanModule.ChangeVisibleCtrlColumns(False)
             DesRUP.DPlanModule.ChangeVisibleColumnsInGrid("", True)

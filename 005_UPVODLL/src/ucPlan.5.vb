@@ -180,7 +180,7 @@ Partial Public Class ucPlan
 
         ' Block and row numbering is updated once, after all modules are added.
         myRUP.ModulPlan.UpdateNumberBlockObject(PartRow.Код, True, False, False, Nothing)
-        myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+        myRUP.ModulPlan.UpdatePNumberObject()
 
     End Sub
     ''' <summary>
@@ -237,7 +237,7 @@ Partial Public Class ucPlan
         Call AddModuleSPO(PartRow, "Факультативные дисциплины")
 
         myRUP.ModulPlan.UpdateNumberBlockObject(PartRow.Код, True, False, False, Nothing)
-        myRUP.ModulPlan.UpdatePNumberObject(Nothing)
+        myRUP.ModulPlan.UpdatePNumberObject()
 
     End Sub
     Private Sub tsbExportExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbExportExcel.Click

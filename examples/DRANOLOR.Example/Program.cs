@@ -11,7 +11,8 @@ namespace DRANOLOR.Example
     /// <summary>
     /// Hosts ucAdm and, on a plan read from a .plx file through clsWorkSpace, the plan tabs ucKP, ucSpecComis,
     /// ucConting, ucListDisc and ucPSInfo, with buttons for the dialogs nothing else opens.
-    /// Usage: DRANOLOR.Example.exe [plan.plx]; without a file a small plan is made and saved as plan.plx.
+    /// Usage: DRANOLOR.Example.exe [plan.plx [tab]]; a missing plan file is first made (a small plan) and saved;
+    /// tab is the index of the tab to open with (0 ucAdm ... 5 ucPSInfo).
     /// </summary>
     static class Program
     {
@@ -20,7 +21,7 @@ namespace DRANOLOR.Example
         {
             Application.EnableVisualStyles();
             // ucAdm's database work ends at the connection error (no SQL Server): show it and go on.
-            Application.ThreadException += (s, e) => MessageBox.Show(e.Exception.Message, "DRANOLOR.Example");
+            Application.ThreadException += (s, e) => { Console.Error.WriteLine(e.Exception); MessageBox.Show(e.Exception.Message, "DRANOLOR.Example"); };
             string file = args.Length > 0 ? args[0] : "plan.plx";
             if (!File.Exists(file))
                 MakePlan(file);

@@ -9,9 +9,9 @@ namespace DRANOLOR.XTreeList
     /// </summary>
     public class AllowMergeRowCellsEventArgs : EventArgs
     {
-        public AllowMergeRowCellsEventArgs(TreeListNode node, int cellIndex1, int cellIndex2)
+        public AllowMergeRowCellsEventArgs(DevExpress.XtraTreeList.ViewInfo.RowInfo row, int cellIndex1, int cellIndex2)
         {
-            Node = node;
+            Node = row.Node;
             CellIndex1 = cellIndex1;
             CellIndex2 = cellIndex2;
             Merge = DefaultBoolean.Default;
