@@ -43,15 +43,15 @@ namespace SOLBEFEN
         public enum TypeComp { TypeScience = 0 }
         public enum TypeX { IGSAForCompetitionLinksExist = 1 }
 
-        /// <summary>Вид компетенции (Код в таблице видов компетенций).</summary>
+        /// <summary>Вид компетенции (ПланыКомпетенции.Тип): 2 УК, 3 ОПК, 4 ПК, как отбирает отчет CreateFReportIndicators.</summary>
         public enum CmptType
         {
             OK = 1, ОК = 1, Commonculture = 1, ОбщКультКомп = 1, ОБЩАЯ_КОМПЕТЕНЦИЯ = 1,
-            OPK = 2, ОПК = 2, common_professional = 2, ОбщПрофКомп = 2, ОБЩЕПРОФЕССИОНАЛЬНАЯ_КОМПЕТЕНЦИЯ = 2,
-            PK = 3, ПК = 3, Professional = 3, type_Pk = 3, ПрофКомп = 3, ПРОФЕССИОНАЛЬНАЯ_КОМПЕТЕНЦИЯ = 3,
+            UK = 2, УК = 2, Universal = 2, УнивКомп = 2, УНИВЕРСАЛЬНАЯ_КОМПЕТЕНЦИЯ = 2,
+            OPK = 3, ОПК = 3, common_professional = 3, ОбщПрофКомп = 3, ОБЩЕПРОФЕССИОНАЛЬНАЯ_КОМПЕТЕНЦИЯ = 3,
+            PK = 4, ПК = 4, Professional = 4, type_Pk = 4, ПрофКомп = 4, ПРОФЕССИОНАЛЬНАЯ_КОМПЕТЕНЦИЯ = 4,
             PSK = 4, ПСК = 4, ProfessionalSped = 4, ПрофСпецКмп = 4, СПЕЦИАЛЬНАЯ_КОМПЕТЕНЦИЯ = 4,
-            UK = 5, УК = 5, Universal = 5, УнивКомп = 5, УНИВЕРСАЛЬНАЯ_КОМПЕТЕНЦИЯ = 5,
-            OKSP = 6, PPK = 7, WorldSkill = 8
+            OKSP = 6, PPK = 7, WorldSkill = 8, ФормаКонтроля = 9
         }
         public enum CmptSource { FGOS = 1, POOP = 2, OOrg = 3, ОО = 3 }
         public enum CmptVid { Required = 1, ОБЯЗАТЕЛЬНАЯ = 1, Recommend = 2, РЕКОМЕНДУЕМАЯ = 2 }
@@ -162,7 +162,7 @@ namespace SOLBEFEN
     {
         /// <summary>Вид деятельности графика (КодВидаДеятельности).</summary>
         public enum vidD { Theory = 1, Session = 3, Practic = 5, Consult = 4, GIA = 11, VUIT = 7, Reserv = 14 }
-        public enum vidWork { vrSt = 49, Practic = 51, PracticRassred = 142, Consult = 55 }
+        public enum vidWork { vrSt = 49, Practic = 50, PracticRassred = 51, Consult = 55 }
         public enum vidType { Hours = 100, Days = 1000 }
         public enum hourType { Auditory = 1, Lections = 2, DistrStudy = 4, Preparing_labwork = 5 }
         public enum typeWork { Lection = 1, Term = 7, Stream = 2, vrPr = 3 }

@@ -290,9 +290,9 @@ namespace SOLBEFEN
                     // appending to plds.Кафедры, the new keys continue after the rows already
                     // there.
                     curRow.Код = ((int)Global.GetValueIsDBNull(dt.Compute("Max(Код)", ""))) + 1; ;
-                    // Decoded with the system ANSI code page. TrimEnd strips the space padding
-                    // that fills each record to 100 bytes.
-                    curRow.Название = Encoding.Default.GetString(buf).TrimEnd();
+                    // Decoded as cp1251, the file's ANSI code page (not the system default, which is
+                    // UTF-8 on Mono). TrimEnd strips the space padding that fills each record to 100 bytes.
+                    curRow.Название = Encoding.GetEncoding(1251).GetString(buf).TrimEnd();
                     // Номер is the record position in the file, starting at 1, and is independent
                     // of Код.
                     curRow.Номер = i + 1;

@@ -231,12 +231,12 @@ namespace SOLBEFEN
                     //рассредоточенная практика
                     if (!r.IsТипОбъектаNull() && r.ТипОбъекта == (int)vInfo.objType.Practice && !r.IsРассредПрактикаNull() && r.РассредПрактика)
                     {
-                        foreach (dsSOLBEFEN.ПланыНовыеЧасыRow rr in plds.ПланыНовыеЧасы.Select("КодВидаРаботы = " + ((int)vInfo.vidWork.Practic).ToString() + " AND КодТипаЧасов = " + ((int)vInfo.hourType.Auditory).ToString()))
+                        foreach (dsSOLBEFEN.ПланыНовыеЧасыRow rr in plds.ПланыНовыеЧасы.Select("КодОбъекта = " + r.Код + " AND КодВидаРаботы = " + ((int)vInfo.vidWork.Practic).ToString() + " AND КодТипаЧасов = " + ((int)vInfo.hourType.Auditory).ToString()))
                         {
                             // Distributed-practice days are added for a course and semester only
                             // when none exist yet, so reloading the same file does not add them
                             // twice.
-                            if (plds.ПланыНовыеЧасы.Select("КодВидаРаботы = " + ((int)vInfo.vidWork.PracticRassred).ToString() + " AND КодТипаЧасов = " + ((int)vInfo.hourType.Auditory).ToString() + " AND Курс = " + rr.Курс + " AND Семестр = " + rr.Семестр).Length == 0)
+                            if (plds.ПланыНовыеЧасы.Select("КодОбъекта = " + r.Код + " AND КодВидаРаботы = " + ((int)vInfo.vidWork.PracticRassred).ToString() + " AND КодТипаЧасов = " + ((int)vInfo.hourType.Auditory).ToString() + " AND Курс = " + rr.Курс + " AND Семестр = " + rr.Семестр).Length == 0)
                             {
                                 // n is whole weeks and n1 is the leftover days. For example, if
                                 // Academhours were 54 and DayAcademhours 9, 3 units × 36 hours =

@@ -10,7 +10,7 @@ namespace SOLBEFEN
 {
     public partial class clsWorkSpace : IDisposable
     {
-        public Msg MsgBox;
+        internal Msg MsgBox; // internal: Visual Basic files that import clsWorkSpace bind MsgBox(...) to Interaction.MsgBox
         public Update Upd;
         private string dbfile = Global.GetMyLocation + "\\..\\CompetenceTbl.mdb";
         private string dnlfile = Global.GetMyLocation + "\\..\\DepNames.dat";

@@ -7,10 +7,10 @@ namespace DRANOLOR
     /// </summary>
     public static class Main
     {
-        /// <summary>Число из значения поля; DBNull и пустое значение дают 0</summary>
-        public static float GetValueIsDBNull(this object value)
+        /// <summary>Значение поля; DBNull и пустое значение дают 0</summary>
+        public static dynamic GetValueIsDBNull(object value)
         {
-            return (float)SOLBEFEN.Global.GetValueIsDBNull(value);
+            return SOLBEFEN.Global.GetValueIsDBNull(value);
         }
 
         /// <summary>Строка из значения поля; DBNull дает пустую строку</summary>
@@ -36,5 +36,11 @@ namespace DRANOLOR
                 }
             }
         }
+    }
+
+    /// <summary>x.GetValueIsDBNull() для кода DRANOLOR; internal, чтобы VB (UPVODLL) не принимал его за член Me</summary>
+    internal static class MainExtensions
+    {
+        internal static dynamic GetValueIsDBNull(this object value) => Main.GetValueIsDBNull(value);
     }
 }

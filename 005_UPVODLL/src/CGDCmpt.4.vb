@@ -74,7 +74,7 @@ Partial Public Class CGDCmpt
             Dim listPS As New List(Of Integer)
             ' rowsCmptPs holds one row per linked OTF, TF or characteristic, so several rows share
             ' a standard. listPS makes each standard be handled once per competency.
-            For Each cmptPs In rowsCmptPs
+            For Each cmptPs As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow In rowsCmptPs
                 If listPS.Contains(cmptPs.КодПС) Then Continue For
                 listPS.Add(cmptPs.КодПС)
                 filtStr = ""

@@ -246,7 +246,7 @@ Partial Public Class CGDPlanCourse
                 'а затем рассредоточенные
                 For Each PRow As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In myPlan.RUP.PlanDS.ПланыСтроки.Select("КодПлана=" & myPlan.RUP.MyPlanRow.Код & " and ТипОбъекта=" & 3 & " and ВидПрактики=" & PrToprow.Код & " and ВидОбъекта<>" & 3 & " and (IsNull(КодООП,0) = " & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) & " or " & "IsNull(КодООП,0)=" & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодООП")) & ") and РассредПрактика=false", "Порядок ASC")
                     CreateAndFillPrRow(PRow, numb)
-                    If PRow.ВидОбъекта = CUD_RUP.enumVObject.vFolder Then
+                    If PRow.ВидОбъекта = CGD_RUP.enumVObject.vFolder Then
                         For Each ChPRow As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In myPlan.RUP.PlanDS.ПланыСтроки.Select("КодПлана=" & myPlan.RUP.MyPlanRow.Код & " and КодРодителя=" & PRow.КодРодителя & " and ВидПрактики=" & PrToprow.Код & " and ВидОбъекта=" & 3 & " and (IsNull(КодООП,0) = " & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) & " or " & "IsNull(КодООП,0)=" & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодООП")) & ") and РассредПрактика=false", "Порядок ASC")
                             CreateAndFillPrRow(ChPRow, numb)
                         Next
@@ -284,7 +284,7 @@ Partial Public Class CGDPlanCourse
         For numb = 1 To CountC
             For Each PRow As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In myPlan.RUP.PlanDS.ПланыСтроки.Select("КодПлана=" & myPlan.RUP.MyPlanRow.Код & " and ТипОбъекта=" & 6 & " and ВидОбъекта<>" & 3 & " and (IsNull(КодООП,0) = " & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) & " or " & "IsNull(КодООП,0)=" & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодООП")) & ") and РассредПрактика=false", "Порядок ASC")
                 CreateAndFillPrRow(PRow, numb)
-                If PRow.ВидОбъекта = CUD_RUP.enumVObject.vFolder Then
+                If PRow.ВидОбъекта = CGD_RUP.enumVObject.vFolder Then
                     For Each ChPRow As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In myPlan.RUP.PlanDS.ПланыСтроки.Select("КодПлана=" & myPlan.RUP.MyPlanRow.Код & " and КодРодителя=" & PRow.КодРодителя & " and ВидОбъекта=" & 3 & " and (IsNull(КодООП,0) = " & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) & " or " & "IsNull(КодООП,0)=" & Main.GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодООП")) & ") and РассредПрактика=false", "Порядок ASC")
                         CreateAndFillPrRow(ChPRow, numb)
                     Next

@@ -328,8 +328,8 @@ Partial Public Class CGDPlanCourse
             ' rows not counted in the plan, physical education by the plan flag, and facultative
             ' blocks the plan excludes. The same test is repeated for ClSum, so change both
             ' together.
-            .Cell(R, ClName).Tag = If((MyRow.ВидОбъекта() = SOLBEFEN.SOLBEFEN.TypeObjectsEn.tobjNoSelect) Or MyRow.ТипОбъекта = TypeObjectsEn.tobjBlock Or MyRow.ТипОбъекта = TypeObjectsEn.tobjModule Or Not MyRow.СчитатьВПлане Or (GetValueIsDBNull(MyRow("ПризнакФизкультуры")) And GetValueIsDBNull(myPlan.RUP.PlanParamRow("IsNotIncludePhizk"))) Or IsFacult, "{none}", "") '180612
-            .Cell(R, ClSum).Text = If((MyRow.ВидОбъекта() = SOLBEFEN.SOLBEFEN.TypeObjectsEn.tobjNoSelect) Or MyRow.ТипОбъекта = TypeObjectsEn.tobjBlock Or MyRow.ТипОбъекта = TypeObjectsEn.tobjModule Or Not MyRow.СчитатьВПлане Or (GetValueIsDBNull(MyRow("ПризнакФизкультуры")) And GetValueIsDBNull(myPlan.RUP.PlanParamRow("IsNotIncludePhizk"))) Or IsFacult, "{none}", "") '180612
+            .Cell(R, ClName).Tag = If((MyRow.ВидОбъекта() = SOLBEFEN.[Global].TypeObjectsEn.tobjNoSelect) Or MyRow.ТипОбъекта = TypeObjectsEn.tobjBlock Or MyRow.ТипОбъекта = TypeObjectsEn.tobjModule Or Not MyRow.СчитатьВПлане Or (GetValueIsDBNull(MyRow("ПризнакФизкультуры")) And GetValueIsDBNull(myPlan.RUP.PlanParamRow("IsNotIncludePhizk"))) Or IsFacult, "{none}", "") '180612
+            .Cell(R, ClSum).Text = If((MyRow.ВидОбъекта() = SOLBEFEN.[Global].TypeObjectsEn.tobjNoSelect) Or MyRow.ТипОбъекта = TypeObjectsEn.tobjBlock Or MyRow.ТипОбъекта = TypeObjectsEn.tobjModule Or Not MyRow.СчитатьВПлане Or (GetValueIsDBNull(MyRow("ПризнакФизкультуры")) And GetValueIsDBNull(myPlan.RUP.PlanParamRow("IsNotIncludePhizk"))) Or IsFacult, "{none}", "") '180612
             .Cell(R, ClKaf).Text = ""
             .Cell(R, ClKafName).Text = ""
             .Cell(R, ClBlock).Text = If(MyRow.IsКодБлокаNull OrElse myPlan.RUP.PlanDS.ПланыЦиклы.FindByКод(MyRow.КодБлока) Is Nothing, "", myPlan.RUP.PlanDS.ПланыЦиклы.FindByКод(MyRow.КодБлока).Идентификатор)

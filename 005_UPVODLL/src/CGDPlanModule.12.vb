@@ -47,7 +47,7 @@ Partial Public Class CGDPlanModule
     e.Handled = True
   End Sub
 
-  Private Sub FMainGrid_CustomColumnDisplayText(sender As Object, e As CustomColumnDisplayTextEventArgs) Handles FMainGrid.CustomColumnDisplayText
+  Private Sub FMainGrid_CustomColumnDisplayText(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs) Handles FMainGrid.CustomColumnDisplayText
     If Not e.IsForGroupRow Then
       Exit Sub
     End If

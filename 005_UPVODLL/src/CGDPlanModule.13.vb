@@ -126,7 +126,7 @@ Partial Public Class CGDPlanModule
                     If InStr(e.Column.FieldName, "Inter") > 0 Or InStr(e.Column.FieldName, "Dist") > 0 Or InStr(e.Column.FieldName, "PrPreparing") > 0 Then
                         e.Appearance.ForeColor = If(bPrintPlan, Color.Black, Color.Blue)
                         If PPlanRow.Item("TypeObject") = TypeObject.ДатыПериоды Or PPlanRow.Item("TypeObject") = TypeObject.ПериодАттестации Then
-                            e.Appearance.Font = New Font("Tahoma", e.Appearance.Font.Size, System.Drawing.FontStyle.Underline + System.Drawing.FontStyle.Bold)
+                            e.Appearance.Font = New Font("Tahoma", e.Appearance.Font.Size, System.Drawing.FontStyle.Underline Or System.Drawing.FontStyle.Bold)
                         Else
                             e.Appearance.Font = New Font("Tahoma", e.Appearance.Font.Size, System.Drawing.FontStyle.Underline)
                         End If
@@ -351,7 +351,7 @@ Partial Public Class CGDPlanModule
                             End If
                             If InStr(e.Column.FieldName, "Inter") > 0 Or InStr(e.Column.FieldName, "Dist") > 0 Or InStr(e.Column.FieldName, "PrPreparing") > 0 Then
                                 e.Appearance.ForeColor = If(bPrintPlan, Color.Black, Color.Blue)
-                                e.Appearance.Font = New Font("Tahoma", e.Appearance.Font.Size, System.Drawing.FontStyle.Bold + System.Drawing.FontStyle.Underline)
+                                e.Appearance.Font = New Font("Tahoma", e.Appearance.Font.Size, System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline)
                                 If InStr(e.Column.FieldName, "Inter") > 0 And IsDBNull(PPlanRow.Item(Replace(e.Column.FieldName, "Inter", ""))) Or InStr(e.Column.FieldName, "Dist") > 0 And IsDBNull(PPlanRow.Item(Replace(e.Column.FieldName, "Dist", ""))) Or InStr(e.Column.FieldName, "PrPreparing") > 0 And IsDBNull(PPlanRow.Item(Replace(e.Column.FieldName, "PrPreparing", ""))) Then e.Appearance.BackColor = cBGClearPart
                             End If
                         End If

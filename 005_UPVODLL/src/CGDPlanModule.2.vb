@@ -68,7 +68,7 @@ Partial Public Class CGDPlanModule
     Public Property Scrolling As Boolean = False
     Private MasterRowStateChecked As Boolean = False
 
-    Public FixedCol As GridColumn = Nothing
+    Public FixedCol As String = Nothing
 
 #Region "Private fields"
     'Коллекция гридов

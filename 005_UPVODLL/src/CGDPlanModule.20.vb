@@ -160,7 +160,7 @@ Partial Public Class CGDPlanModule
                 grid.Cell(1, K).WrapText = True
             Next
             grid.Row(1).AutoFit()
-            grid.Range(0, 0, 1, fRUP.CountS).BackColor = Drawing.Color.Gainsboro
+            grid.Range(0, 0, 1, fRUP.CountS).BackColor = System.Drawing.Color.Gainsboro
             fRow = 2
             For K As Integer = 1 To grid.Cols - 1
                 grid.Column(K).CellType = CellTypeEnum.Numeric

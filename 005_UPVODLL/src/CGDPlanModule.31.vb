@@ -332,6 +332,23 @@ End Sub
 		If hi IsNot Nothing AndAlso info.InRow And info.RowHandle <> hi.RowHandle Then e.Effect = DragDropEffects.Move
 	End Sub
 
+	''' <summary>
+	''' Drag and drop in the main grid: the row at sourceHandle changes places with its neighbour one
+	''' step at a time until it stands at targetHandle. It stops at a row of another parent or part,
+	''' as the move buttons do, or where MoveRow refuses.
+	''' </summary>
+	Private Sub MoveRow(ByVal sourceHandle As Integer, ByVal targetHandle As Integer)
+		Dim view As GridView = TryCast(FMainGridControl.FocusedView, GridView)
+		If view Is Nothing OrElse sourceHandle < 0 OrElse targetHandle < 0 OrElse sourceHandle = targetHandle Then Exit Sub
+		Dim stp As Integer = If(targetHandle < sourceHandle, -1, 1)
+		Dim row As DataRow = view.GetDataRow(sourceHandle)
+		For h As Integer = sourceHandle To targetHandle - stp Step stp
+			Dim rowNext As DataRow = view.GetDataRow(h + stp)
+			If row Is Nothing OrElse rowNext Is Nothing OrElse Not rowNext("IDParent").Equals(row("IDParent")) OrElse Not rowNext("IDPart").Equals(row("IDPart")) Then Exit For
+			If MoveRow(row, rowNext, If(stp < 0, SNSDataTableMoveRow.Up, SNSDataTableMoveRow.Down)) = -1 Then Exit For
+		Next
+	End Sub
+
 	Private Sub FMainGridControl_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles FMainGridControl.DragDrop
 		Dim grid As GridControl = TryCast(sender, GridControl)
 		Dim view As GridView = DirectCast(grid.FocusedView, GridView)

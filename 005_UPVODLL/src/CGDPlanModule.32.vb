@@ -48,6 +48,12 @@ Partial Public Class CGDPlanModule
         End Get
     End Property
 
+    Private ReadOnly Property Plan() As CPlan
+        Get
+            Return fRUP.Plan
+        End Get
+    End Property
+
     Private ReadOnly Property Settings() As CRupSettings
         Get
             Return fRUP.Settings

@@ -463,7 +463,7 @@ Public Class CGDPractice
                 Try
                     ' A new PrinterSettings gives the default printer name. Print errors are
                     ' ignored.
-                    Dim p As New Drawing.Printing.PrinterSettings
+                    Dim p As New System.Drawing.Printing.PrinterSettings
                     link.Print(p.PrinterName)
                 Catch
                 End Try

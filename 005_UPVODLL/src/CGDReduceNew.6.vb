@@ -1,3 +1,4 @@
+Imports PlanDataSet = SOLBEFEN.dsSOLBEFEN
 Imports SOLBEFEN
 Partial Public Class CGDReduceNew
 

@@ -9,6 +9,10 @@ Imports System.Drawing
 ''' and FRPS keep page and print settings between print calls.
 ''' </summary>
 Public Class CGDTitle
+    ''' <summary>Views of the title page that open a dialog (frnMain.EditPersons: the signatures).</summary>
+    Public Enum emvTitleView
+        tvTitleSigns = 1
+    End Enum
 #Region "Поля"
     Private PDes As CGD_RUP = Nothing
     Public PS As PageSetup = Nothing

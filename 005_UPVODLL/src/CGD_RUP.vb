@@ -11,6 +11,13 @@ Public Class CGD_RUP
         ZE = 0
         Hours = 1
     End Enum
+
+    ''' <summary>
+    ''' ПланыСтроки.ВидОбъекта of a group row (folder) whose members carry ВидОбъекта 3.
+    ''' </summary>
+    Public Enum enumVObject
+        vFolder = 2
+    End Enum
     Dim oRUP As CRUP = Nothing
     Dim oForm As frnMain = Nothing
 

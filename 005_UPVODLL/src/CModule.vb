@@ -39,6 +39,18 @@ Public MustInherit Class CModule
         End Get
     End Property
 
+    Public ReadOnly Property Levels(ByVal index As Integer) As DataTable
+        Get
+            Levels = Table(index)
+        End Get
+    End Property
+
+    Public ReadOnly Property GetSubTable(ByVal index As Integer) As DataTable
+        Get
+            GetSubTable = Table(index)
+        End Get
+    End Property
+
     ''' <summary>The row with this ID in the level table, or Nothing.</summary>
     Public ReadOnly Property Row(ByVal index As Integer, ByVal vID As Integer) As DataRow
         Get

@@ -264,7 +264,7 @@ Partial Public Class CPlanModule
                         If GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_16 _
                                 OrElse GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_16_m _
                                 OrElse GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_19_m _
-                                OrElse RUP.asAspFGT2022 AndAlso Not vRowParent Is Nothing AndAlso Not vRowParent.IsСтарыйКодNull AndAlso vRowParent.СтарыйКод = Global.SOLBEFEN.Asp.CMD_2022 AndAlso Not vRowCycle.IsТипОбъектаNull AndAlso vRowCycle.ТипОбъекта = Global.SOLBEFEN.TypeObject.PartModule Then
+                                OrElse RUP.asAspFGT2022 AndAlso Not vRowParent Is Nothing AndAlso Not vRowParent.IsСтарыйКодNull AndAlso vRowParent.СтарыйКод = Global.SOLBEFEN.[Global].Asp.CMD_2022 AndAlso Not vRowCycle.IsТипОбъектаNull AndAlso vRowCycle.ТипОбъекта = Global.SOLBEFEN.[Global].TypeObject.PartModule Then
                             vRow("TypePr") = CNs.CN_UyPr
                         Else
                             vRow("TypePr") = CNs.CN_UPP
@@ -295,7 +295,7 @@ Partial Public Class CPlanModule
         End If
     End Sub
 
-    Overloads Sub AddNewEmptyRow(ByVal vIdParentM As Integer, ByVal vLevelNum As Integer, _
+    Overloads Sub AddNewEmptyRow(ByVal vIdParentM As Long, ByVal vLevelNum As Integer, _
                                                    ByVal vTypeObj As Integer, ByVal vVidObj As Integer, _
                                                    Optional ByVal vIsPhizk As Boolean = False, Optional ByVal vMultiSelect As Int32 = 0, Optional ByVal vTypePr As Integer = 0)
 
@@ -320,7 +320,7 @@ Partial Public Class CPlanModule
                     If GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_16 _
                             OrElse GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_16_m _
                             OrElse GetValueIsDBNull(vRowCycle("СтарыйКод")) = CNs.CNPD_19_m _
-                            OrElse RUP.asAspFGT2022 AndAlso Not vRowParent Is Nothing AndAlso Not vRowParent.IsСтарыйКодNull AndAlso vRowParent.СтарыйКод = Global.SOLBEFEN.Asp.CMD_2022 AndAlso Not vRowCycle.IsТипОбъектаNull AndAlso vRowCycle.ТипОбъекта = Global.SOLBEFEN.TypeObject.PartModule Then
+                            OrElse RUP.asAspFGT2022 AndAlso Not vRowParent Is Nothing AndAlso Not vRowParent.IsСтарыйКодNull AndAlso vRowParent.СтарыйКод = Global.SOLBEFEN.[Global].Asp.CMD_2022 AndAlso Not vRowCycle.IsТипОбъектаNull AndAlso vRowCycle.ТипОбъекта = Global.SOLBEFEN.[Global].TypeObject.PartModule Then
 
                         vRow("TypePr") = CNs.CN_UyPr
                     Else

@@ -1,3 +1,4 @@
+Imports Symbol = SOLBEFEN.Global.GYPSymbol
 Imports SOLBEFEN
 Imports SOLBEFEN.Global
 

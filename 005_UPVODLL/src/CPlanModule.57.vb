@@ -17,6 +17,29 @@ Imports DevExpress.XtraReports.UI
 
 Partial Public Class CPlanModule
 
+  ''' <summary>The plan these tables belong to, as the module code names it (CBase.IDBox, CBase.DefFilterOOPCodeBool).</summary>
+  Private ReadOnly Property CBase() As CRUP
+    Get
+      Return RUP
+    End Get
+  End Property
+
+  ''' <summary>
+  ''' The rows of every level table in one copy keyed by (LevelNum, ID): the transfer-credit grid
+  ''' (CGDReduceNew) finds a grid row's plan row in it for the read-only hours dialog.
+  ''' </summary>
+  Public ReadOnly Property PNODT_Reduced() As DataTable
+    Get
+      Dim dt As DataTable = Me(1).Copy
+      For i As Integer = 2 To RUP.CountLevel
+        dt.Merge(Me(i))
+      Next
+      dt.TableName = "PNODT_Reduced"
+      dt.PrimaryKey = New DataColumn() {dt.Columns("LevelNum"), dt.Columns("ID")}
+      Return dt
+    End Get
+  End Property
+
   ''' <summary>
   ''' Перенести данные из переаттестации в план
   ''' </summary>

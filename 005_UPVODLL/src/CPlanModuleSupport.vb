@@ -1,3 +1,4 @@
+Imports CWork = SOLBEFEN.Global.ViewWorks
 Imports System.Collections.Generic
 Imports System.Data
 Imports DevExpress.Utils.Drawing.Helpers

@@ -176,11 +176,11 @@ Partial Public Class CRUP
         myParam(2) = "ПК"
         ' Clone copies only the schema. The extra IsCont column holds the strCompet result for
         ' each copied competence row.
-        Dim myOK As Data.DataTable = PlanDS.ПланыКомпетенции.Clone
+        Dim myOK As System.Data.DataTable = PlanDS.ПланыКомпетенции.Clone
         myOK.Columns.Add("IsCont")
-        Dim myOPK As Data.DataTable = PlanDS.ПланыКомпетенции.Clone
+        Dim myOPK As System.Data.DataTable = PlanDS.ПланыКомпетенции.Clone
         myOPK.Columns.Add("IsCont")
-        Dim myPK As Data.DataTable = PlanDS.ПланыКомпетенции.Clone
+        Dim myPK As System.Data.DataTable = PlanDS.ПланыКомпетенции.Clone
         myPK.Columns.Add("IsCont")
 
         j = 0

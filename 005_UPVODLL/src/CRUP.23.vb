@@ -378,7 +378,7 @@ Partial Public Class CRUP
             Dim ostvChas As Integer
             ' Only the integer part of the hours chooses the plural form. The text itself shows
             ' the full value.
-            ostvChas = Int(GetValueIsDBNull(mydis("ЧасовПоПлану")))
+            ostvChas = Conversion.Int(GetValueIsDBNull(mydis("ЧасовПоПлану")))
 
             If ostvChas > 10 And ostvChas < 20 Then
                 strSrokNice = strSrokNice & " часов"

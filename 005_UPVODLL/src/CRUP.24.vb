@@ -194,7 +194,7 @@ Partial Public Class CRUP
     ''' <summary>
     ''' Appends a bold cell with the sum of varr. An empty array prints "0".
     ''' </summary>
-    Private Sub cellItogVGTY(ByRef row As TableRow, varr As Single())
+    Private Sub cellItogMIMEFEN(ByRef row As TableRow, varr As Single())
         Dim hh As Single = 0
         Dim cell As TableCell
         For i As Integer = 0 To varr.Length - 1

@@ -347,4 +347,12 @@ Partial Public Class CRUP
         cell.Text = " "
     End Sub
 
+    ''' <summary>
+    ''' One row of the re-credit or re-attestation table: the protocol has the columns of the MIPA
+    ''' one, so the row is built by CreateRow_MIPA (bDetail: grades from ПереаттестацияДетали).
+    ''' </summary>
+    Private Sub CreateRow_BELRORO(ByRef tb As FastReport.Table.TableObject, ByVal disc As dsSOLBEFEN.ПланыСтрокиRow, ByRef ind As Integer, ByVal bDetail As Boolean)
+        CreateRow_MIPA(tb, disc, ind, bDetail)
+    End Sub
+
 End Class

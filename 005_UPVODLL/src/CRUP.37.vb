@@ -99,4 +99,16 @@ Partial Public Class CRUP
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Cell style of the MIPA protocol table: 10 pt Times New Roman, wrapped, centred, bordered on
+    ''' all sides. Callers set the text and any other alignment afterwards.
+    ''' </summary>
+    Private Sub COpt_MIPA(ByRef cell As FastReport.Table.TableCell)
+        cell.Font = New Font("Times New Roman", 10)
+        cell.WordWrap = True
+        cell.VertAlign = FastReport.VertAlign.Center
+        cell.HorzAlign = FastReport.HorzAlign.Center
+        cell.Border.Lines = FastReport.BorderLines.All
+    End Sub
+
 End Class

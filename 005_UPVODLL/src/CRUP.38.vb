@@ -283,4 +283,12 @@ Partial Public Class CRUP
         End If
 
     End Sub
+    ''' <summary>
+    ''' One row of the re-credit or re-attestation table, with the columns of the MIPA protocol
+    ''' (CreateRow_MIPA); IsReduce takes the grades from ПереаттестацияДетали.
+    ''' </summary>
+    Private Sub CreateRow_AlreMex(ByRef tb As FastReport.Table.TableObject, ByVal disc As dsSOLBEFEN.ПланыСтрокиRow, ByRef ind As Integer, ByVal IsReduce As Boolean)
+        CreateRow_MIPA(tb, disc, ind, IsReduce)
+    End Sub
+
 End Class

@@ -95,7 +95,7 @@ Partial Public Class CRUP
         ' patronymic with dots; each part is skipped when empty. Number 12 gives "_12_" + surname
         ' + "И.О.".
         cr.txtFileName.Text = cr.txtFileName.Text &
-                               If(LCase(FileNameProtok.Trim) = "протокол", If(GetStrValueIsDBNull(MyPlanRow.Item("НомерПротокКомиссии")) <> "", "_" & MyPlanRow.Item("НомерПротокКомиссии"), "") & If(GetStrValueIsDBNull(MyPlanRow.Item("ФамилияСтуд")) <> "", "_" + MyPlanRow.ФамилияСтуд, "") &
+                               If(LCase(Settings.FileNameProtok.Trim) = "протокол", If(GetStrValueIsDBNull(MyPlanRow.Item("НомерПротокКомиссии")) <> "", "_" & MyPlanRow.Item("НомерПротокКомиссии"), "") & If(GetStrValueIsDBNull(MyPlanRow.Item("ФамилияСтуд")) <> "", "_" + MyPlanRow.ФамилияСтуд, "") &
                                    If(GetStrValueIsDBNull(MyPlanRow.Item("ИмяСтуд")) <> "", Strings.Left(MyPlanRow.ИмяСтуд, 1) + ".", "") &
                                If(GetStrValueIsDBNull(MyPlanRow.Item("ОтчествоСтуд")) <> "", Strings.Left(MyPlanRow.ОтчествоСтуд, 1) + ".", ""), "")
 

@@ -1,3 +1,4 @@
+Imports DishPlanning = SOLBEFEN
 ''' <summary>
 ''' Display and print settings of one plan. Most option properties read and write the plan's
 ''' PlanParamRow or MyPlanRow. The protocol counters and dates live only in this object and are
@@ -532,6 +533,12 @@ Public Class CRupSettings
             If RUP.PlanParamRow IsNot Nothing Then RUP.PlanParamRow.OPStructView = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' The summary table captions the volume group in hours rather than credit units (CGDPivotTbl).
+    ''' Kept in this object only, like the protocol counters; False until set.
+    ''' </summary>
+    Public Property All102 As Boolean
 
     ''' <summary>
     ''' Intermediate attestation is never allowed for SPO3p plans. For SPO3pp plans it is

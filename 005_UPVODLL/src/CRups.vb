@@ -467,6 +467,14 @@ Partial Public Class CRUP
         Return "(IsNull([" & AttrName & "],0)=0 or IsNull([" & AttrName & "],0)=" & GetValueIsDBNull(MyPlanRow("КодООП")) & " or IsNull([" & AttrName & "],0)=" & If(ProfilID <> 0, ProfilID.ToString, GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))) & ")"
     End Function
 
+    ''' <summary>
+    ''' The ПланыСтроки key of a level-table row: its ID column holds ПланыСтроки.Код, and IDBox gives
+    ''' it as the Integer FindByКод takes.
+    ''' </summary>
+    Public Function IDBox(ByVal vID As Object) As Integer
+        Return CInt(vID)
+    End Function
+
     Public Function DefFilterOOPCodeBool(ByVal oopId As Integer, Optional ByVal ProfilID As Integer = 0) As Boolean
         ' Same rule as DefFilterOOPCode applied to a single id; both must stay in step.
         Return (oopId = 0) OrElse

@@ -7,6 +7,19 @@ Public Class CTitle
         SetParamValues()
     End Sub
 
+    ''' <summary>What kind of plan the title belongs to (IsDPO: an additional professional education plan).</summary>
+    Private ReadOnly Property Config As CTitle
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Private ReadOnly Property IsDPO As Boolean
+        Get
+            Return fParentRUP.EduDPO
+        End Get
+    End Property
+
     ''' <summary>
     ''' Sets heading, ministry and approving body, then fills the person table from parameters.
     ''' </summary>

@@ -201,6 +201,27 @@ Module Constants
         DefaultGYP = 0
         CalendarGYP = 1
     End Enum
+
+    ''' <summary>Case of a study-form name in clParamProt.FormType: nominative … prepositional.</summary>
+    Public Enum FormNormDoc
+        FormGof = 0
+        FormGof1 = 1
+        FormGof2 = 2
+        FormGofA = 3
+        FormGofB = 4
+        FormGofC = 5
+    End Enum
+
+    ''' <summary>How CRUP.ReplaceKaf matches departments of the new list (DialogReplaceKaf: 1 by name, 2 by number).</summary>
+    Public Enum CompareRefBookCaf
+        CompareName = 1
+        CompareCodeWriting = 2
+    End Enum
+
+    ''' <summary>Codes of activity kinds (CPlan.GetVZ): 108, the hours for examinations ("Контроль").</summary>
+    Public Enum ItemsVZ
+        Контроль = 108
+    End Enum
     '13.10.13 Переименовал
 #Region "Информация о проекте"
     Public ReadOnly MyApplicationName As String = Application.ProductName

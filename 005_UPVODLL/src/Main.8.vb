@@ -19,4 +19,22 @@ Partial Module Main
         [Module] = SOLBEFEN.Global.TypeBlock.Module
     End Enum
 
+    ''' <summary>
+    ''' Saves the default electronic signature (name, position, key) into the database table
+    ''' Параметры as ElectSignFIO, ElectSignDolg and ElectSignKey, which DRANOLOR.Global.LoadSignParam
+    ''' reads back. False when there is no connection.
+    ''' </summary>
+    Public Function SaveElectSignParam(ByVal vFIO As String, ByVal vDolgn As String, ByVal vKey As String) As Boolean
+        If Not SOLBEFEN.Global.ChkConnect() Then Return False
+        For Each p As String() In {New String() {"ElectSignFIO", vFIO}, New String() {"ElectSignDolg", vDolgn}, New String() {"ElectSignKey", vKey}}
+            Using cmd As New System.Data.SqlClient.SqlCommand("UPDATE Параметры SET Значение = @v WHERE Параметр = @p; " &
+                                                              "IF @@ROWCOUNT = 0 INSERT INTO Параметры (Параметр, Значение) VALUES (@p, @v)", SOLBEFEN.Global.cnn)
+                cmd.Parameters.AddWithValue("@p", p(0))
+                cmd.Parameters.AddWithValue("@v", p(1))
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
+        Return True
+    End Function
+
 End Module

@@ -300,6 +300,13 @@ Partial Public Class cBuildPlanOZ
 
     End Property
 
+    ''' <summary>The physical-education rows of the profile (DPhizRows) under the name BuildPlan checks.</summary>
+    Public ReadOnly Property PhaizFullName(ByVal vIDProfil As Integer) As DataRow()
+        Get
+            Return DPhizRows(vIDProfil)
+        End Get
+    End Property
+
     Public ReadOnly Property Item(ByVal vIDProfil As Integer) As DataRow()
         Get
             Return DPhizRows(vIDProfil)

@@ -1355,7 +1355,7 @@ Viz:
                     End If
                     ResultXml.WriteStartElement("Курс")
                     ResultXml.WriteAttributeString("Номер", kurs.ToString)
-                    For Each str In listDataRowZ
+                    For Each str As String In listDataRowZ
                         ResultXml.WriteStartElement("Сессии")
                         ResultXml.WriteAttributeString("Даты", str)
                         ResultXml.WriteEndElement()

@@ -34,6 +34,13 @@ Partial Public Class clMINOTIX
     ''' Default property, so an instance can be indexed directly as (type, case) to get a
     ''' capitalised Russian noun form.
     ''' </summary>
+    ''' <summary>NameObj under the name the department check uses (TypeObj(type, cls.Obj)).</summary>
+    Public ReadOnly Property TypeObj(ByVal vTypeObj As Integer, ByVal vCase As Integer) As String
+        Get
+            Return NameObj(vTypeObj, vCase)
+        End Get
+    End Property
+
     Default Public ReadOnly Property NameObj(ByVal vTypeObj As Integer, ByVal vCase As Integer) As String
         Get
             Select Case vTypeObj

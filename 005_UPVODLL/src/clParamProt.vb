@@ -284,6 +284,13 @@ Public Class clParamProt
         End Get
     End Property
 
+    ''' <summary>FormType of the plan's own study form (Планы.КодФормыОбучения) in case i.</summary>
+    Public ReadOnly Property FormType(ByVal i As Integer) As String
+        Get
+            Return FormType(CInt(fRup.MyPlanRow.КодФормыОбучения), i)
+        End Get
+    End Property
+
     ''' <summary>
     ''' iForm selects the study form: 1 "очная", 2 "заочная", 3 "очно-заочная". Any other iForm, or
     ''' a case outside 0..5, falls through to "". Example: FormType(2, 3) gives "заочную форму", and

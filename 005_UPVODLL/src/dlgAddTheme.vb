@@ -70,7 +70,7 @@ Public Class dlgAddTheme
                                                                                                                ' If CountS is zero, the term is shown as an
                                                                                                                ' absolute number. For example, course 2, term 1
                                                                                                                ' with CountI = 2 gives (2-1)*2+1 = 3.
-                                                                                                               Return Global.SOLBEFEN.GetStrImestrNum((h.Курс - 1) * Rup.CountI + h.Семестр)
+                                                                                                               Return Global.SOLBEFEN.[Global].GetStrImestrNum((h.Курс - 1) * Rup.CountI + h.Семестр)
                                                                                                            End If
                                                                                                        End Function)).OrderBy(Function(it) it).ToList()
         txtSem.Text = String.Join(",", ln)
@@ -97,7 +97,7 @@ Public Class dlgAddTheme
                 th.Наименование = txtTheme.Text
                 ' Номер is one above the largest Номер in the whole ПланыРазделы table of the
                 ' copy, not only this plan item's sections.
-                th.Номер = Global.SOLBEFEN.GetValueIsDBNull(Data.ПланыРазделы.Compute("Max(Номер)", "")) + 1
+                th.Номер = Global.SOLBEFEN.[Global].GetValueIsDBNull(Data.ПланыРазделы.Compute("Max(Номер)", "")) + 1
                 Data.ПланыРазделы.AddПланыРазделыRow(th)
                 FillPeriods()
             End If

@@ -99,7 +99,7 @@ Public Class dlgBeltaRen
             selArray.Add(lstListFiles.Items(index))
         Next
         If selArray.Count = 0 Then MessageBox.Show("Не выбран ни один файл", "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        For Each val In selArray
+        For Each val As Object In selArray
             lstListFiles.Items.Remove(val)
         Next
     End Sub

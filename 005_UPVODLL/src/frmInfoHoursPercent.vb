@@ -292,7 +292,7 @@ Public Class frmInfoHoursPercent
                 Try
                     ' A new PrinterSettings names the default printer, so printing goes there
                     ' without a dialog.
-                    Dim s As New Drawing.Printing.PrinterSettings
+                    Dim s As New System.Drawing.Printing.PrinterSettings
                     PrLink.Print(s.PrinterName)
                 Catch
                 End Try

@@ -203,7 +203,7 @@ Partial Public Class frnMain
     Private Sub EditPersons()
         ' Persons can be edited in the dialog only when working with the offline database.
         If Constants.OfflineDB Then
-            Dim dlg1 As New DialogSigns(myRUP, CGD_DTitle.emvTitleView.tvTitleSigns)
+            Dim dlg1 As New DialogSigns(myRUP, CGDTitle.emvTitleView.tvTitleSigns)
             If dlg1.ShowDialog() = DialogResult.OK Then
                 GridSigns.RefreshData()
             End If

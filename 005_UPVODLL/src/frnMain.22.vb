@@ -197,8 +197,8 @@ Partial Public Class frnMain
                 myRUP.ClZALVEREN.DeleteColumnZALVEREN()
                 myRUP.ClZALVEREN.AddVZColumnZALVEREN()
             Case "2681"
-                myRUP.ClAlteDex.DeleteColumnRGU()
-                myRUP.ClAlteDex.AddVZColumnRGU()
+                myRUP.ClAlteDex.DeleteColumnTORVIDOR()
+                myRUP.ClAlteDex.AddVZColumnTORVIDOR()
             Case "5005"
                 myRUP.ClFENNOTO.DeleteColumnFENNOTO()
                 myRUP.ClFENNOTO.AddVZColumnFENNOTO()
@@ -240,9 +240,9 @@ Partial Public Class frnMain
                 myRUP.ClZALVEREN.AddNormyInTable()
                 ViewNormy = New DataView(myRUP.ClZALVEREN.dtNormyZALVEREN, "", "Number ASC", DataViewRowState.CurrentRows)
             Case "2681"
-                myRUP.ClAlteDex.InitDataTableNormyRGU()
+                myRUP.ClAlteDex.InitDataTableNormyTORVIDOR()
                 myRUP.ClAlteDex.AddNormyInTable()
-                ViewNormy = New DataView(myRUP.ClAlteDex.dtNormyRGU, "", "Number ASC", DataViewRowState.CurrentRows)
+                ViewNormy = New DataView(myRUP.ClAlteDex.dtNormyTORVIDOR, "", "Number ASC", DataViewRowState.CurrentRows)
             Case "5005"
                 myRUP.ClFENNOTO.InitDataTableNormyFENNOTO()
                 myRUP.ClFENNOTO.AddNormyInTable()

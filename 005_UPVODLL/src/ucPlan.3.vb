@@ -1,3 +1,5 @@
+Imports TipObj = SOLBEFEN.Global.TypeObject
+Imports TipCikla = SOLBEFEN.Global.TypeBlock
 Partial Public Class ucPlan
     Inherits System.Windows.Forms.UserControl
 

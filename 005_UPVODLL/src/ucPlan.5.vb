@@ -3,6 +3,15 @@ Imports SOLBEFEN
 Partial Public Class ucPlan
     Inherits System.Windows.Forms.UserControl
 
+    ' Arguments of ModulPlan.AddNewModInTable for a module added in a cycle (AddModuleSPO): no parent
+    ' module, level 1 (the new row is then ModulPlan.Row(cBlock, ID_Module)), ordinary VidObject and
+    ' content type 1, which gives the module its first child row.
+    Private Const cIsNoVariativ As Integer = 0
+    Private Const cIsBasic As Integer = 1
+    Private Const cBlock As Integer = 1
+    Private Const cIsVariativeObj As Integer = 1
+    Private Const cModuleSPO As Integer = 1
+
 #Region " Классы модуля (не из пространства имен) "
 
 #End Region

@@ -15,6 +15,13 @@ Imports SOLBEFEN.messages
 Partial Public Class ucPlan
     Inherits System.Windows.Forms.UserControl
 
+    ' TypeObject of the grid row being deleted, as tsbtDeleteObj_Click names it.
+    Private Const cnModule As Integer = SOLBEFEN.Global.TypeObject.Module
+    Private Const cnBlock As Integer = SOLBEFEN.Global.TypeObject.Block
+    Private Const cnDiscipline As Integer = SOLBEFEN.Global.TypeObject.Discipline
+    Private Const cnPractic As Integer = SOLBEFEN.Global.TypeObject.Practice
+    Private Const cnGIA As Integer = SOLBEFEN.Global.TypeObject.GIA
+
     Private Sub tsbtDeleteObj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteBlockAltD.Click, tsbtDeleteObj.Click
         Dim MG As GridView
         MG = DesRUP.DPlanModule.MainGrid.GridControl.FocusedView

@@ -183,6 +183,15 @@ namespace DevExpress.Utils.Controls
     }
 }
 
+namespace DevExpress.Utils.Text
+{
+    /// <summary>Measures text.</summary>
+    public static partial class TextUtils
+    {
+        public static Size GetStringSize(Graphics g, string text, Font font) => Size.Ceiling(g.MeasureString(text ?? "", font));
+    }
+}
+
 namespace DevExpress.Utils.Drawing
 {
     using System.Windows.Forms;
@@ -242,8 +251,10 @@ namespace DevExpress.Utils
     using System.ComponentModel;
 
     /// <summary>Images kept by index and key.</summary>
-    public partial class ImageCollection : Component
+    public partial class ImageCollection : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public ImageCollection() { }
         public ImageCollection(IContainer container) { container?.Add(this); }
         public ImageCollectionImages Images { get; } = new ImageCollectionImages();
@@ -259,7 +270,13 @@ namespace DevExpress.Utils
         public Image this[string name] => keys.TryGetValue(name, out var i) && i < Count ? this[i] : null;
     }
     /// <summary>The serialized images of a collection (kept as given).</summary>
-    public partial class ImageCollectionStreamer { }
+    public partial class ImageCollectionStreamer
+    {
+        public ImageCollectionStreamer() { }
+        /// <summary>Made by the resource reader from the .resx file reference.</summary>
+        public ImageCollectionStreamer(System.IO.Stream stream) { var m = new System.IO.MemoryStream(); stream.CopyTo(m); Data = m.ToArray(); }
+        public byte[] Data { get; }
+    }
 }
 
 namespace DevExpress.Utils.Contextual { internal static class NamespacePlaceholder { } }

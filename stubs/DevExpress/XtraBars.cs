@@ -97,6 +97,8 @@ namespace DevExpress.XtraBars
         { Item = item; BeginGroup = beginGroup; Visible = visible; Width = width; }
         public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, string keyTip, bool beginGroup, bool mostRecentlyUsed, bool visible, int width, object editWidth, BarItemPaintStyle paintStyle)
             : this(userDefine, item, keyTip, beginGroup, mostRecentlyUsed, visible, width) { PaintStyle = paintStyle; }
+        public LinkPersistInfo(BarLinkUserDefines userDefine, BarItem item, string keyTip, bool beginGroup, bool mostRecentlyUsed, bool visible, int width, object editWidth, BarItemPaintStyle paintStyle, string itemKeyTip, string dropDownKeyTip)
+            : this(userDefine, item, keyTip, beginGroup, mostRecentlyUsed, visible, width, editWidth, paintStyle) { }
         public BarItem Item { get; set; }
         public bool BeginGroup { get; set; }
         public bool Visible { get; set; } = true;

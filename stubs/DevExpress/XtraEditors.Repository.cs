@@ -353,6 +353,8 @@ namespace DevExpress.XtraEditors.Controls
         public CheckedListBoxItem(object value, string description) { Value = value; Description = description; }
         public CheckedListBoxItem(object value, bool isChecked) { Value = value; CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; }
         public CheckedListBoxItem(object value, string description, CheckState checkState) : this(value, description) { CheckState = checkState; }
+        public CheckedListBoxItem(object value, CheckState checkState) : this(value) { CheckState = checkState; }
+        public CheckedListBoxItem(object value, CheckState checkState, bool enabled) : this(value, checkState) { Enabled = enabled; }
         CheckState checkState;
         string description;
         public object Value { get; set; }

@@ -98,7 +98,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (this is DevExpress.XtraGrid.Views.Grid.GridView gv)
             {
                 if (!string.IsNullOrEmpty(gv.GroupFormat))
-                    text = gv.GroupFormat.Replace("{0}", g.Column.Caption).Replace("{1}", value).Replace("{2}", GetGroupSummaryText(rowHandle));
+                    text = gv.GroupFormat.Replace("[#image]", "").Replace("{0}", g.Column.Caption).Replace("{1}", value).Replace("{2}", GetGroupSummaryText(rowHandle));
                 else { string sum = GetGroupSummaryText(rowHandle); if (sum != "") text += " " + sum; }
             }
             return text;

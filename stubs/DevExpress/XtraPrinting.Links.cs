@@ -27,8 +27,16 @@ namespace DevExpress.XtraPrinting
         public BrickAlignment LineAlignment { get; set; }
         internal string Text => string.Join("   ", Content.Where(c => !string.IsNullOrEmpty(c)));
     }
-    public partial class PageHeaderArea : PageArea { }
-    public partial class PageFooterArea : PageArea { }
+    public partial class PageHeaderArea : PageArea
+    {
+        public PageHeaderArea() { }
+        public PageHeaderArea(string[] content, Font font, BrickAlignment lineAlignment) { Content.AddRange(content); Font = font; LineAlignment = lineAlignment; }
+    }
+    public partial class PageFooterArea : PageArea
+    {
+        public PageFooterArea() { }
+        public PageFooterArea(string[] content, Font font, BrickAlignment lineAlignment) { Content.AddRange(content); Font = font; LineAlignment = lineAlignment; }
+    }
     public partial class PageHeaderFooter
     {
         public PageHeaderFooter() { }
@@ -230,10 +238,25 @@ namespace DevExpress.XtraPrinting.Preview
     /// <summary>The print preview window: the document's text.</summary>
     public partial class PrintPreviewFormExBase : Form
     {
-        readonly TextBox box = new TextBox { Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, Dock = DockStyle.Fill, Font = new Font(FontFamily.GenericMonospace, 9f) };
-        public PrintPreviewFormExBase() { Width = 900; Height = 700; Controls.Add(box); }
+        readonly PrintControl box = new PrintControl { Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, Dock = DockStyle.Fill, Font = new Font(FontFamily.GenericMonospace, 9f) };
+        public PrintPreviewFormExBase()
+        {
+            Width = 900; Height = 700; Controls.Add(box);
+            // The preview's menu and tool bar; the callers hide links by position (10: edit text, 12: save to file).
+            var m = PrintBarManager;
+            var dock = new DevExpress.XtraBars.BarDockControl { Dock = DockStyle.Top, Manager = m };
+            Controls.Add(dock); m.DockControls.Add(dock); m.Form = this;
+            var tools = new DevExpress.XtraBars.Bar(m, "Toolbar") { DockStyle = DevExpress.XtraBars.BarDockStyle.Top };
+            m.MainMenu = new DevExpress.XtraBars.Bar(m, "Main Menu") { DockStyle = DevExpress.XtraBars.BarDockStyle.Top };
+            m.MainMenu.AddItem(new DevExpress.XtraBars.BarSubItem { Caption = "Файл" });
+            foreach (var c in new[] { "Поиск", "Открыть", "Печать", "Быстрая печать", "Параметры страницы", "Масштаб", "Первая страница", "Предыдущая", "Следующая", "Последняя", "Редактировать текст", "Экспорт", "Сохранить в файл" })
+                tools.AddItem(new DevExpress.XtraBars.BarButtonItem { Caption = c });
+            Load += (s, e) => m.EndInit();
+        }
         public DevExpress.XtraBars.BarManager PrintBarManager { get; } = new DevExpress.XtraBars.BarManager();
-        public Control PrintControl => box;
+        public PrintControl PrintControl => box;
         internal void SetText(string title, string text) { Text = string.IsNullOrEmpty(title) ? "Предварительный просмотр" : title; box.Text = text; }
     }
+    /// <summary>The preview's page view (the document's text).</summary>
+    public partial class PrintControl : TextBox { public bool ShowPageMargins { get; set; } = true; }
 }

@@ -9,8 +9,8 @@ namespace SOLBEFEN.Tests
     /// <summary>A plan made offline through clsWorkSpace is saved as .plx and read back.</summary>
     public class PlanFileTests
     {
-        [Fact]
-        public void SaveToFile_LoadFromFile_KeepsRows()
+        /// <summary>An offline bachelor plan, 2024-2025, with one block; disciplines are added by the tests.</summary>
+        internal static clsWorkSpace NewPlan(out dsSOLBEFEN.ПланыЦиклыRow block)
         {
             var ws = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
             var p = ws.plds.Планы.NewПланыRow();
@@ -32,41 +32,68 @@ namespace SOLBEFEN.Tests
             vz.КодПлана = p.Код;
             vz.КодВидаРабот = 101;
             ws.plds.ВыбранныеВидыРабот.AddВыбранныеВидыРаботRow(vz);
-            var block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
-            foreach (string name in new[] { "Математика", "Физика" })
-            {
-                var d = ws.plds.ПланыСтроки.NewПланыСтрокиRow();
-                d.КодПлана = p.Код;
-                d.КодБлока = block.Код;
-                d.Дисциплина = name;
-                d.ТипОбъекта = 2;
-                ws.plds.ПланыСтроки.AddПланыСтрокиRow(d);
-                var h = ws.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
-                h.КодОбъекта = d.Код; h.Курс = 1; h.Семестр = 1; h.КодВидаРаботы = 101; h.КодТипаЧасов = 1; h.Количество = 36;
-                ws.plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
-                h = ws.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
-                h.КодОбъекта = d.Код; h.Курс = 1; h.Семестр = 2; h.КодВидаРаботы = 1; h.КодТипаЧасов = 1; h.Количество = 1;
-                ws.plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
-            }
+            block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
+            return ws;
+        }
+
+        internal static dsSOLBEFEN.ПланыСтрокиRow AddRow(clsWorkSpace ws, dsSOLBEFEN.ПланыЦиклыRow block, string name, int type)
+        {
+            var d = ws.plds.ПланыСтроки.NewПланыСтрокиRow();
+            d.КодПлана = ws.PRow.Код;
+            d.КодБлока = block.Код;
+            d.Дисциплина = name;
+            d.ТипОбъекта = type;
+            ws.plds.ПланыСтроки.AddПланыСтрокиRow(d);
+            return d;
+        }
+
+        internal static dsSOLBEFEN.ПланыНовыеЧасыRow AddHours(clsWorkSpace ws, int obj, byte sem, int work, float value)
+        {
+            var h = ws.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
+            h.КодОбъекта = obj; h.Курс = 1; h.Семестр = sem; h.КодВидаРаботы = work; h.КодТипаЧасов = 1; h.Количество = value;
+            ws.plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
+            return h;
+        }
+
+        /// <summary>Saves the plan to a temporary .plx, reads it back into a new offline workspace.</summary>
+        internal static clsWorkSpace SaveAndLoad(clsWorkSpace ws, Action<string> checkFile = null)
+        {
             string file = Path.Combine(Path.GetTempPath(), "solbefen_test_" + Guid.NewGuid().ToString("N") + ".plx");
             try
             {
                 Assert.True(ws.SaveToFile(file));
-                var info = new RUPInfo(file, null, false, false);
-                Assert.False(info.FError, info.Message);
-                Assert.Equal((int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, info.EduForm);
-                Assert.Equal("2024-2025", info.Year);
+                checkFile?.Invoke(file);
                 var ws2 = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
                 ws2.LoadFromFile(file);
-                Assert.Equal("2024-2025", ws2.PRow.УчебныйГод);
-                Assert.Equal(new[] { "Математика", "Физика" }, ws2.plds.ПланыСтроки.Select(r => r.Дисциплина).OrderBy(s => s).ToArray());
-                Assert.Equal(4, ws2.plds.ПланыНовыеЧасы.Count);
-                Assert.Equal(72f, ws2.plds.ПланыНовыеЧасы.Where(r => r.КодВидаРаботы == 101).Sum(r => r.Количество));
+                return ws2;
             }
             finally
             {
                 File.Delete(file);
             }
+        }
+
+        [Fact]
+        public void SaveToFile_LoadFromFile_KeepsRows()
+        {
+            var ws = NewPlan(out var block);
+            foreach (string name in new[] { "Математика", "Физика" })
+            {
+                var d = AddRow(ws, block, name, 2);
+                AddHours(ws, d.Код, 1, 101, 36);
+                AddHours(ws, d.Код, 2, 1, 1);
+            }
+            var ws2 = SaveAndLoad(ws, file =>
+            {
+                var info = new RUPInfo(file, null, false, false);
+                Assert.False(info.FError, info.Message);
+                Assert.Equal((int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, info.EduForm);
+                Assert.Equal("2024-2025", info.Year);
+            });
+            Assert.Equal("2024-2025", ws2.PRow.УчебныйГод);
+            Assert.Equal(new[] { "Математика", "Физика" }, ws2.plds.ПланыСтроки.Select(r => r.Дисциплина).OrderBy(s => s).ToArray());
+            Assert.Equal(4, ws2.plds.ПланыНовыеЧасы.Count);
+            Assert.Equal(72f, ws2.plds.ПланыНовыеЧасы.Where(r => r.КодВидаРаботы == 101).Sum(r => r.Количество));
         }
     }
 }
