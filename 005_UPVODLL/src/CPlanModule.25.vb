@@ -1,4 +1,3 @@
-Imports Symbol = SOLBEFEN.Global.GYPSymbol
 Imports SOLBEFEN
 Imports SOLBEFEN.Global
 

@@ -41,6 +41,24 @@ Partial Public Class CPlanModule
   End Property
 
   ''' <summary>
+  ''' Individual plan from the transfer-credit table (CGDReduceNew.CreateIndivPlan, mode 2): each
+  ''' discipline's row in the level tables takes the credits and hours recognised over all its rows of
+  ''' vTable, which ExportInformAboutDisc then writes into the plan. With isFixedDisc only the rows
+  ''' chosen by the actual orders (IsSelect) are recognised.
+  ''' </summary>
+  Public Sub CreateIUP(ByVal vTable As DataTable, ByVal isFixedDisc As Boolean)
+    For Each dr As DataRow In vTable.Select("Number=1")
+      Dim mdRB As DataRow = Me(CInt(dr("LevelNum"))).Rows.Find(dr("IDDisc"))
+      If mdRB Is Nothing Then Continue For
+      Dim filter As String = "IDDisc=" & dr("IDDisc") & If(isFixedDisc, " AND IsSelect=true", "")
+      Dim zet As Single = GetValueIsDBNull(vTable.Compute("Sum(ZETPereatt)", filter))
+      Dim hours As Single = GetValueIsDBNull(vTable.Compute("Sum(HoursPereatt)", filter))
+      mdRB("ZETPereatt") = If(zet > 0, CObj(zet), DBNull.Value)
+      mdRB("HoursPereatt") = If(hours > 0, CObj(hours), DBNull.Value)
+    Next
+  End Sub
+
+  ''' <summary>
   ''' Перенести данные из переаттестации в план
   ''' </summary>
   Sub ImportInfoFromDetailReduse(ByVal vTable As DataTable, ByRef t As String)

@@ -1,4 +1,3 @@
-Imports CWork = SOLBEFEN.Global.ViewWorks
 Imports System.Collections.Generic
 Imports System.Data
 Imports DevExpress.Utils.Drawing.Helpers

@@ -1,5 +1,3 @@
-Imports TipObj = SOLBEFEN.Global.TypeObject
-Imports TipCikla = SOLBEFEN.Global.TypeBlock
 Partial Public Class ucPlan
     Inherits System.Windows.Forms.UserControl
 
