@@ -1,4 +1,5 @@
 using System;
+using System.Data.SqlClient;
 using System.Windows.Forms;
 
 namespace SOLBEFEN
@@ -10,8 +11,8 @@ namespace SOLBEFEN
     /// </summary>
     public partial class Global
     {
-        /// <summary>Виды работ (коды СправочникВидыРабот): формы контроля 1-5, 11 РГР, ЗЕТ 50, КСР 106, СР 107, часы на контроль 108, итого 1000; ControlWork/ControlWorkLab - коды типа работ (КодТипРабот 6, 9); прочие - коды строк настроек нагрузки.</summary>
-        public enum ControlsType { Экзамен = 1, Зачет = 2, Контроль = 108, Лекционные_Нормы_На_Группу2 = 1001, СРС = 107, ЗачетСОценкой = 3, КР = 5, Лекционные_Нормы_На_Поток = 1002, Лекционные_Нормы_На_Группу = 1003, Семинары_Нормы_На_Поток = 1004, Семинары_Нормы_На_Группу = 1005, КП = 4, КСР = 106, ЗачетОЦ = 3, Дифзачет = 3, ВсегоЧасов = 1000, ЭК = 1006, ControlWork = 6, ControlWorkLab = 9, ЗЕТ = 50, Зачет_с_оценкой = 3, РГР = 11, Lect = 1007, Lab = 1008, ЭК_ДЗ = 1009, КурсПроект = 4, КурсРабота = 5, Centrez = 1010, TestClassic = 1011, Exam = 1, Credit = 2, Лабораторные_Нормы_На_Поток = 1012, ЭкзаменЗаКаждые36часов = 1013, ЗащитаКР = 1014, КПЗащита = 1015 }
+        /// <summary>Виды работ (коды СправочникВидыРабот): формы контроля 1-5, 11 РГР, ЗЕТ 50, КСР 106, СР 107, часы на контроль 108, итого 1000; ControlWork/ControlWorkLab - коды типа работ (КодТипРабот 6, 9); 101 лекции, 102 лабораторные; прочие - коды строк настроек нагрузки.</summary>
+        public enum ControlsType { Экзамен = 1, Зачет = 2, Контроль = 108, Лекционные_Нормы_На_Группу2 = 1001, СРС = 107, ЗачетСОценкой = 3, КР = 5, Лекционные_Нормы_На_Поток = 1002, Лекционные_Нормы_На_Группу = 1003, Семинары_Нормы_На_Поток = 1004, Семинары_Нормы_На_Группу = 1005, КП = 4, КСР = 106, ЗачетОЦ = 3, Дифзачет = 3, ВсегоЧасов = 1000, ЭК = 1006, ControlWork = 6, ControlWorkLab = 9, ЗЕТ = 50, Зачет_с_оценкой = 3, РГР = 11, Lect = 101, Lab = 102, ЭК_ДЗ = 1009, КурсПроект = 4, КурсРабота = 5, Centrez = 1010, TestClassic = 1011, Exam = 1, Credit = 2, Лабораторные_Нормы_На_Поток = 1012, ЭкзаменЗаКаждые36часов = 1013, ЗащитаКР = 1014, КПЗащита = 1015 }
         /// <summary>Формы контроля (коды видов работ 1-7).</summary>
         public enum CTypeContr { KR = 5, KP = 4, Ex = 1, Zachet = 2, ZachetOценкой = 3, Контрольная = 6, ДомашТест = 7 }
         /// <summary>Формы контроля (коды видов работ).</summary>
@@ -66,26 +67,26 @@ namespace SOLBEFEN
         public enum TypePractic { GIA = 6 }
         /// <summary>Тип объекта строки плана (ТипОбъекта).</summary>
         public enum TypeLevelPlanStr { Блок = 1, Модуль_по_выбору = 5 }
-        /// <summary>Тип блока (ТипБлока).</summary>
-        public enum TypeBlok { Ординатура_Базовая = 1, АттестацияГИА = 2 }
+        /// <summary>Тип блока ординатуры (ТипБлока 1 блок, 2 базовая часть).</summary>
+        public enum TypeBlok { Ординатура_Базовая = 2, АттестацияГИА = 1 }
         /// <summary>Тип блока (ТипБлока 1 главный).</summary>
         public enum eTипБлока { Основной = 1, Дополнительный = 2 }
-        /// <summary>Тип блока (ТипБлока).</summary>
-        public enum СТипБлока { Предэкзаменационная = 1 }
+        /// <summary>Тип блока: свои номера вне кодов ТипБлока.</summary>
+        public enum СТипБлока { Предэкзаменационная = 500 }
         /// <summary>Часть блока (ТипБлока 2 базовая, 3 вариативная; clsWorkSpace.PartByDefault).</summary>
         public enum TypePart { Base = 2, Variate = 3 }
-        /// <summary>Вид объекта (ВидОбъекта).</summary>
-        public enum TypeDiscipline { Компонента = 1, ФТД = 2 }
+        /// <summary>Вид объекта (ВидОбъекта 3 факультатив); компонента - свой номер.</summary>
+        public enum TypeDiscipline { ФТД = 3, Компонента = 500 }
         /// <summary>Вид объекта подчиненной строки (ВидОбъекта 2 по выбору).</summary>
         public enum TypePodch { По_выбору = 2, Практическое = 3 }
         /// <summary>Программа подготовки (ПрограммаПодготовки).</summary>
         public enum EduProgramm { Basic = 1, Deep = 2, Базовая = 1, Углубленная = 2 }
         /// <summary>Программа подготовки.</summary>
         public enum EduProgs { AcademicProg = 1, AppliedProg = 2 }
-        /// <summary>Виды работ.</summary>
-        public enum VZTypesList { ВидВЗ_АттестационнаяРабота = 1 }
-        /// <summary>Виды работ переаттестации.</summary>
-        public enum VTypeWork { ВыполнениеИДК = 1, КурсПроект = 2 }
+        /// <summary>Вид работ аттестационной работы: свой номер вне кодов СправочникВидыРабот.</summary>
+        public enum VZTypesList { ВидВЗ_АттестационнаяРабота = 2000 }
+        /// <summary>Виды работ переаттестации (СправочникВидыРабот: 4 курсовой проект, 7 домашняя контрольная работа).</summary>
+        public enum VTypeWork { ВыполнениеИДК = 7, КурсПроект = 4 }
         /// <summary>Виды работ (СправочникВидыРабот): 107 самостоятельная работа.</summary>
         public enum cKeyVidZan { СР = 107 }
         /// <summary>Виды работ.</summary>
@@ -94,18 +95,20 @@ namespace SOLBEFEN
         public enum WorksIDs { ЭкзаменВЭС = 1 }
         /// <summary>Виды работ часов модуля (1000 итого часов, 107 СР).</summary>
         public enum HourTypes { ХорошееБезобразие = 1000, Часов_Ср = 107 }
-        /// <summary>Тип часов.</summary>
-        public enum HoursTypes { ИнтеракПрактика = 1, ДистанционнаяРабота = 2 }
+        /// <summary>Тип часов (СправочникТипаЧасов: 2 интерактивные, 4 электронные).</summary>
+        public enum HoursTypes { ИнтеракПрактика = 2, ДистанционнаяРабота = 4 }
         /// <summary>Фильтры колонок видов работ.</summary>
         public enum VidRabFilters { НеВыбрано = 1, Аудиторные = 2, АудиторныеНеОбязательные = 3 }
         public enum CxCType { Normal = 1, KandEx = 2, GosEx = 3 }
-        public enum TypesWorkShortID { КонтрольWithОтчет = 1, КонтрольWithZachet = 2 }
+        /// <summary>Типы работ (КодТипРабот): свои номера вне кодов СправочникТипаРабот.</summary>
+        public enum TypesWorkShortID { КонтрольWithОтчет = 500, КонтрольWithZachet = 501 }
         public enum СтатусыЧасов { КонтактнаяРабота = 1, СамостоятельнаяРабота = 2, ПрактическаяПодготовка = 3, ГрупповыеКонсультации = 4, АудиторныеЗанятия = 5 }
         /// <summary>Тип комплекса.</summary>
         public enum TypeУМК { ДВ = 2 }
-        /// <summary>Тип объекта (ТипОбъекта) строк, не входящих в отбор.</summary>
-        public enum FormObjectType { ТипОбъекта = 1, Семестр = 2 }
-        public enum ComDiscHourObjTypes { FlowGr = 1, Discipline = 2 }
+        /// <summary>Типы объектов, исключаемые из отбора строк: свои номера вне кодов ТипОбъекта.</summary>
+        public enum FormObjectType { ТипОбъекта = 500, Семестр = 501 }
+        /// <summary>Тип строки модуля (TypeObject): 2 дисциплина, 36 лекционный поток (как TypeObject).</summary>
+        public enum ComDiscHourObjTypes { Discipline = 2, FlowGr = 36 }
         /// <summary>Тип зачета переаттестации (ТипЗачета).</summary>
         public enum ОбъектПерезачисления { Перезачтено = 1 }
         /// <summary>Комиссия ГИА.</summary>
@@ -113,48 +116,91 @@ namespace SOLBEFEN
         public enum EduBase { ОО = 1, База11 = 2, SO = 3, ELNENO = 4 }
         /// <summary>Период показа.</summary>
         public enum CShowPeriod { Semestr = 1, Session = 2 }
-        public enum CBRS { Common = 1 }
         public enum eVidNagruzka { Audit = 1 }
-        public enum CTypeCycles { cPrakt = 1, cProfil = 2 }
-        public enum ActRows { ExternalExam = 1, ExternalConsOlimp = 2, Zachet = 3 }
-        public enum ОбъектПлана { ПланКП = 1, ПланПереатт = 2 }
+        /// <summary>Типы циклов: свои номера вне кодов ТипБлока.</summary>
+        public enum CTypeCycles { cPrakt = 500, cProfil = 501 }
+        /// <summary>Строки форм контроля (коды CPlan.ControlsColl): 2 зачет; внешние - свои номера.</summary>
+        public enum ActRows { Zachet = 2, ExternalExam = 500, ExternalConsOlimp = 501 }
+        /// <summary>Типы объектов, исключаемые из отбора строк плана: свои номера вне кодов ТипОбъекта.</summary>
+        public enum ОбъектПлана { ПланКП = 500, ПланПереатт = 501 }
         public enum eTypePractica { Uni = 1, Prod = 2 }
-        public enum TypeOtherHours { ПреддипломнаяПрактика = 1 }
-        public enum TypeObjectRUP { FolderSVBlock = 1, FolderGYPBlock = 2 }
-        public enum HourOgranType { NoInput = 1 }
+        /// <summary>Вид работ часов преддипломной практики: свой номер вне кодов СправочникВидыРабот.</summary>
+        public enum TypeOtherHours { ПреддипломнаяПрактика = 2000 }
+        /// <summary>Тип строки модуля (TypeObject) папок: свои номера вне кодов TypeObject.</summary>
+        public enum TypeObjectRUP { FolderSVBlock = 500, FolderGYPBlock = 501 }
+        /// <summary>Код запрета строки (КодЗапрета; 1 - TypeX.IGSAForCompetitionLinksExist).</summary>
+        public enum HourOgranType { NoInput = 2 }
         public enum EnumAction { Cancel = 1 }
-        public enum EnTypeObject { toNE = 1, toZE = 2 }
+        /// <summary>Тип строки модуля (TypeObject): свои номера вне кодов TypeObject.</summary>
+        public enum EnTypeObject { toNE = 500, toZE = 501 }
         public enum DocVid { GEK = 1, GIA = 2 }
-        public enum ТипыЦиклов { Обязательная = 1 }
-        public enum ТипыСтрокПлана { Дис_КВ = 1 }
+        /// <summary>Тип блока (ТипБлока 2 базовая, обязательная часть).</summary>
+        public enum ТипыЦиклов { Обязательная = 2 }
+        /// <summary>Тип объекта строки: свои номера вне кодов ТипОбъекта.</summary>
+        public enum ТипыСтрокПлана { Дис_КВ = 500 }
         public enum enumChangeSendGia { IndivPlan = 1 }
-        public enum WorkTypes { ControlTypes = 1 }
-        public enum VidDeyat { pract = 1 }
-        public enum TypesBlock { Факультатив = 1 }
+        /// <summary>Граница кодов форм контроля: формы контроля - коды видов работ меньше 50 (ЗЕТ).</summary>
+        public enum WorkTypes { ControlTypes = 50 }
+        /// <summary>Вид деятельности графика (5 практика).</summary>
+        public enum VidDeyat { pract = 5 }
+        /// <summary>Тип блока: свои номера вне кодов ТипБлока.</summary>
+        public enum TypesBlock { Факультатив = 500 }
         public enum TypeProgramm { activeOOP = 1 }
-        public enum TypePractika { НИРС = 1 }
-        public enum TypePractice { ГосЭкзамен = 1 }
+        /// <summary>Вид практики строки модуля (TypePr): свой номер.</summary>
+        public enum TypePractika { НИРС = 500 }
+        /// <summary>Вид практики (ВидПрактики 16 государственный экзамен, как PracticTypes.ГИА_ГЭ).</summary>
+        public enum TypePractice { ГосЭкзамен = 16 }
         public enum TypeObjectUpr { Distipliny = 1 }
-        public enum TypeObjectKind { Предметы = 1 }
-        public enum TypeDiscSem { Сссс = 1 }
-        public enum Row_Type { Details = 1 }
-        public enum RegimeWork { planPrakt_Att = 1 }
-        public enum PlanBlockType { ComplexSt = 1 }
+        /// <summary>Вид объекта: свои номера вне кодов ВидОбъекта.</summary>
+        public enum TypeObjectKind { Предметы = 500 }
+        /// <summary>Вид работ итого часов (1000).</summary>
+        public enum TypeDiscSem { Сссс = 1000 }
+        /// <summary>Вид строки: свой номер вне кодов ВидОбъекта.</summary>
+        public enum Row_Type { Details = 500 }
+        /// <summary>Вид работ аттестации по практике: свой номер вне кодов СправочникВидыРабот.</summary>
+        public enum RegimeWork { planPrakt_Att = 2000 }
+        /// <summary>Тип блока (ТипБлока 4 комплексный).</summary>
+        public enum PlanBlockType { ComplexSt = 4 }
         public enum IndicatorType { empty = 1 }
         public enum GroupTypeModul { DisciplineModul = 1 }
         public enum FactorLevel { Acad = 1 }
-        public enum BlockTypes { DPP = 1 }
+        /// <summary>Тип блока: свои номера вне кодов ТипБлока.</summary>
+        public enum BlockTypes { DPP = 500 }
         /// <summary>Вид компетенции (как CmptType: 1 ОК, 3 ПК, 5 УК).</summary>
         public enum eTypeCompetention { universal = 5, General = 1, Professional = 3 }
         /// <summary>Вид сокращения плана (CRups.TypeReduce).</summary>
         public enum TypeReduce { ReduceImestrs = 1, ReduceControls = 2 }
         public enum TableColumn { Консультации = 1, TemplateString = 2, TypePr = 3, Вес_дисциплины = 4 }
         public enum PARAM_TYPE { PARAM_TITLE = 1, PARAM_PATH = 2 }
-        public enum TypeStructDataView { DepartmentDataView = 1, BlocksDataView = 2 }
-        public enum ЭлементПлана { ВидОбъекта = 1, ВидОбъектаДисциплин = 2 }
+        /// <summary>Вид объекта строк структуры: свои номера вне кодов ВидОбъекта.</summary>
+        public enum TypeStructDataView { DepartmentDataView = 500, BlocksDataView = 501 }
         /// <summary>Виды работ ГИА (СправочникВидыРабот 52 руководство, 53 рецензирование).</summary>
         public enum ИГА { рук_работы = 52, реценз_рука_работы = 53 }
         public enum EduFormEnum { A2 = 1, A3 = 2, A1 = 3 }
+
+        /// <summary>Тип объекта блока (ПланыЦиклы.ТипОбъекта): 1 модули, 5 блоки по выбору; трек, цикл и блок - свои номера.</summary>
+        public enum TipObj { Модуль = 1, ДВ_ДВ = 5, Трек = 7, Цикл = 8, Блок = 9 }
+        /// <summary>Тип блока (ТипБлока): 1 главный, 5 неопределенный (частный).</summary>
+        public enum TipCikla { Блок = 1, частный = 5 }
+        /// <summary>Символы графика (код вида деятельности: 5 практика).</summary>
+        public enum Symbol { Практика = 5 }
+        /// <summary>Виды работ (КодВидаРаботы): 5 курсовая работа, 56 государственный экзамен.</summary>
+        public enum CWork { Курсовой = 5, ГосЭкз = 56 }
+        /// <summary>Уровень таблиц модуля плана (ModulPlan(n)): 1 дисциплины с ЗЕТ и часами.</summary>
+        public enum TypeDiscEdIzm { ДиспETЧасы = 1 }
+        /// <summary>Вид практики строки модуля (TypePr): онлайн - свой номер.</summary>
+        public enum TypePr { vonline = 500 }
+        /// <summary>Коды аспирантских планов ФГТ 2022: 20 - старый код образовательного компонента (СтарыйКод).</summary>
+        public static class Asp
+        {
+            public const int CMD_2022 = 20;
+        }
+        /// <summary>Элементы плана: тип объекта строки (ТипОбъекта 1 модуль, 2 дисциплина, 5 блок по выбору), вид объекта (ВидОбъекта 2 по выбору).</summary>
+        public static class ЭлементПлана
+        {
+            public enum ВидОбъекта { Модуль = 1, Дисциплина = 2, Блок = 5 }
+            public enum ВидОбъектаДисциплин { БлокДисциплинПоВыбору = 2 }
+        }
 
         /// <summary>Тип блока (ТипБлока): 1 главный, 2 базовая, 3 вариативная часть.</summary>
         public const int CN_BLOCK_B1 = 1, CN_BLOCK_B2 = 2, CN_BLOCK_INS = 3;
@@ -183,6 +229,28 @@ namespace SOLBEFEN
             {
                 box.Rtf = rtf;
                 return box.Text;
+            }
+        }
+
+        /// <summary>Примечание о нерабочих праздничных днях к графику (параметр NPDNote таблицы Параметры базы); "" - нет.</summary>
+        public static string NPDNote()
+        {
+            using (var cmd = new SqlCommand("SELECT Значение FROM Параметры WHERE Параметр = @p", Open(null)))
+            {
+                cmd.Parameters.AddWithValue("@p", "NPDNote");
+                return GetStrValueIsDBNull(cmd.ExecuteScalar());
+            }
+        }
+
+        /// <summary>Записывает в базу примечание о нерабочих праздничных днях, если его там нет.</summary>
+        public static void CheckInDBNPDNote(string text)
+        {
+            using (var cmd = new SqlCommand("IF NOT EXISTS (SELECT * FROM Параметры WHERE Параметр = @p) " +
+                "INSERT INTO Параметры (Параметр, Значение) VALUES (@p, @v)", Open(null)))
+            {
+                cmd.Parameters.AddWithValue("@p", "NPDNote");
+                cmd.Parameters.AddWithValue("@v", text);
+                cmd.ExecuteNonQuery();
             }
         }
 

@@ -5,5 +5,14 @@ namespace SOLBEFEN
     {
         /// <summary>Codes of ПланыСтроки.ТипОбъекта (СправочникТипОбъекта) that callers name.</summary>
         public enum ТипыОбъектовПлана { Раздел_плана = 1 }
+
+        public partial class ПланыСтрокиRow
+        {
+            /// <summary>Запреты строки (ПланыСтрокиЗапрет по КодСтроки).</summary>
+            public ПланыСтрокиЗапретRow[] ПланыСтрокиЗапретыRows
+            {
+                get { return GetПланыСтрокиЗапретRows(); }
+            }
+        }
     }
 }

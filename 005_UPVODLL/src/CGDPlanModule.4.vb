@@ -351,7 +351,7 @@ Partial Public Class CGDPlanModule
                 Try
                     ' A failed query leaves this editor without a data source. The error is not
                     ' reported.
-                    Dim tbl As DataTable = SOLBEFEN.[Global].FillDT("Select * From ПланыДисциплины Order by Дисциплина ASC", Nothing)
+                    Dim tbl As DataTable = SOLBEFEN.[Global].FillDT("Select * From ПланыДисциплины Order by Дисциплина ASC")
                     vDV = New DataView(tbl)
                     ' Filters out deleted names only when the table has the Удалена column.
                     If tbl.Columns("Удалена") IsNot Nothing Then

@@ -23,13 +23,13 @@ Partial Public Class CRUP
         Dim sFileName As String = Main.CorPath("Dat\ProtokolSIRAO.frx")
         ' Without the template file the user gets an error message and no report is built.
         If System.IO.File.Exists(sFileName) = False Then
-            Interaction.MsgBox(System.Convert.ToString("Не найден шаблон протокола! Путь: ") + sFileName, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
+            MsgBox(System.Convert.ToString("Не найден шаблон протокола! Путь: ") + sFileName, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
             Return
         End If
         Dim WRep As New FastReport.Report
         WRep.Load(sFileName)
         If WRep Is Nothing Then
-            Interaction.MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
+            MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
             Return
         End If
         ' All template edits happen between BeginInit and EndInit, before the report is shown.

@@ -296,7 +296,7 @@ Partial Public Class CRUP
         ' Length still counts entries nulled above, so the separate workspace is created even when
         ' every uncredited row was dropped.
         If masPlanStrokiNez.Length > 0 And OfflineDB = True Then
-            Dim RR As New SOLBEFEN.clsWorkSpace(True, 0, False)
+            Dim RR As New SOLBEFEN.clsWorkSpace(True, 0, 0)
             dtiSprVid = RR.plds.СправочникВидыРабот
         End If
         Dim i1 As Integer

@@ -19,7 +19,7 @@ Partial Public Class CRUP
         Dim cPathfrxProt As String = CorPath("Dat\ProtokolReport_USJU.frx")
         ' Without the template file, nothing is built or shown.
         If Not IO.File.Exists(cPathfrxProt) Then
-            Interaction.MsgBox("Не найден шаблон протокола! Путь: " & cPathfrxProt, MsgBoxStyle.Critical)
+            MsgBox("Не найден шаблон протокола! Путь: " & cPathfrxProt, MsgBoxStyle.Critical)
             Exit Sub
         End If
 
@@ -27,7 +27,7 @@ Partial Public Class CRUP
         myReport.Load(cPathfrxProt)
 
         If myReport Is Nothing Then
-            Interaction.MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.Critical)
+            MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.Critical)
             Exit Sub
         End If
 

@@ -119,7 +119,7 @@ Partial Public Class CRUP
 
     Public Sub New(ByVal IDPlan As Integer)
         Dim ws As clsWorkSpace
-        ws = New clsWorkSpace(IDPlan, Nothing)
+        ws = New clsWorkSpace(IDPlan)
         ConstructRUP(ws, ws.PRow.КодУровняОбразования, ws.PRow.КодФормыОбучения, ws.PRow.ТипГОСа,
                      ws.PRow.ЧислоКурсов, ws.PRow.СеместровНаКурсе, ws.PRow.ЧислоСессий, False, False, ws.PRow.Военные,
                      False, False, 0)

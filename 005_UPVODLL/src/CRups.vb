@@ -468,6 +468,19 @@ Partial Public Class CRUP
     End Function
 
     ''' <summary>
+    ''' Whether the connected database belongs to the organisation with the flagMELRADEX features
+    ''' (index files of the copies, the holidays note). Its key is not in the sources: the database
+    ''' says so in its Параметры table (Параметр "SFI", Значение "1"). Called only online.
+    ''' </summary>
+    Private Function IsSFI() As Boolean
+        If Not SOLBEFEN.Global.ChkConnect() Then Return False
+        Using cmd As New System.Data.SqlClient.SqlCommand("SELECT Значение FROM Параметры WHERE Параметр = @p", SOLBEFEN.Global.cnn)
+            cmd.Parameters.AddWithValue("@p", "SFI")
+            Return Convert.ToString(cmd.ExecuteScalar()) = "1"
+        End Using
+    End Function
+
+    ''' <summary>
     ''' The ПланыСтроки key of a level-table row: its ID column holds ПланыСтроки.Код, and IDBox gives
     ''' it as the Integer FindByКод takes.
     ''' </summary>

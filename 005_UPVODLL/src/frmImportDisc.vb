@@ -119,7 +119,7 @@ Public Class frmImportDisc
                 ' path.
                 txtPath.Text = "[ " & SOLBEFEN.Global.servName & ": " & SOLBEFEN.Global.dbName & " ] " & Main.GetStrValueIsDBNull(MyPlanRow("ИмяФайла"))
                 txtPath.TextAlign = HorizontalAlignment.Left
-                wsImp = New SOLBEFEN.clsWorkSpace(MyPlanRow.Код, Nothing)
+                wsImp = New SOLBEFEN.clsWorkSpace(MyPlanRow.Код)
                 ImpRUP = New CRUP(wsImp, MyPlanRow.КодУровняОбразования, MyPlanRow.КодФормыОбучения, MyPlanRow.ТипГОСа, MyPlanRow.ЧислоКурсов, MyPlanRow.СеместровНаКурсе, 6, MyPlanRow.ЧислоСессий, False, False, True, MyPlanRow.Военные, False, False, 0, 0)
             End If
         End If

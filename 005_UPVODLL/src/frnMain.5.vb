@@ -253,7 +253,7 @@ Partial Public Class frnMain
 
         ' The academic year is required. Focus moves to its field on the title tab.
         If myRUP.MyPlanRow.IsУчебныйГодNull Then
-            Interaction.MsgBox("Не заполнено поле 'Учебный год'", MsgBoxStyle.Exclamation, "АС 'Учебные планы'")
+            MsgBox("Не заполнено поле 'Учебный год'", MsgBoxStyle.Exclamation, "АС 'Учебные планы'")
             If TabMain.SelectedTab.Name <> "tpTitle" Then
                 TabMain.SelectedTab = tpTitle
             End If
@@ -321,7 +321,7 @@ Partial Public Class frnMain
         DesRUP.DPlanModule.EndEdit()
 
         If myRUP.MyPlanRow.IsУчебныйГодNull Then
-            Interaction.MsgBox("Не заполнено поле 'Учебный год'", MsgBoxStyle.Exclamation, "АС 'Учебные планы'")
+            MsgBox("Не заполнено поле 'Учебный год'", MsgBoxStyle.Exclamation, "АС 'Учебные планы'")
             If TabMain.SelectedTab.Name <> "tpTitle" Then
                 TabMain.SelectedTab = tpTitle
             End If
@@ -485,7 +485,7 @@ Partial Public Class frnMain
 
             Select Case .MyWS.SaveToDB(Not expert, msg, myRUP.TrustMode)
                 Case SOLBEFEN.Global.SaveStatus.Ok
-                    Interaction.MsgBox("План успешно сохранен в базу данных.", vbOKOnly + vbInformation, "Учебные планы ВО")
+                    MsgBox("План успешно сохранен в базу данных.", vbOKOnly + vbInformation, "Учебные планы ВО")
                     myRUP.TrustMode = True
                     result = True
 
@@ -504,11 +504,11 @@ Partial Public Class frnMain
                         ' message.
                         s &= If(s = "", "", ", ") & t.TableName
                     Next
-                    Interaction.MsgBox("Не удалось сохранить план в базу данных! Требуется синхронизация данных в следующих таблицах: " & s, vbOKOnly + vbInformation, "Учебные планы ВО")
+                    MsgBox("Не удалось сохранить план в базу данных! Требуется синхронизация данных в следующих таблицах: " & s, vbOKOnly + vbInformation, "Учебные планы ВО")
                     result = False
 
                 Case SOLBEFEN.Global.SaveStatus.Err
-                    Interaction.MsgBox(msg, vbOKOnly + vbInformation, "Учебные планы ВО")
+                    MsgBox(msg, vbOKOnly + vbInformation, "Учебные планы ВО")
                     result = False
             End Select
 

@@ -76,7 +76,7 @@ Partial Public Class frnMain
             ' Both literals double their single quotes so a name such as O'Neil stays inside the
             ' SQL string. A null year is matched with "is null" because "= NULL" never matches any
             ' row.
-            Dim oldPlan As DataTable = SOLBEFEN.[Global].FillDT("SELECT * FROM Планы WHERE " & If(Me.myRUP.MyPlanRow.IsУчебныйГодNull, "УчебныйГод is null", "УчебныйГод = '" & Me.myRUP.MyPlanRow.УчебныйГод.Replace("'", "''") & "'") & " AND ИмяФайла = '" & Me.myRUP.MyPlanRow.ИмяФайла.Replace("'", "''") & "'", Nothing)
+            Dim oldPlan As DataTable = SOLBEFEN.[Global].FillDT("SELECT * FROM Планы WHERE " & If(Me.myRUP.MyPlanRow.IsУчебныйГодNull, "УчебныйГод is null", "УчебныйГод = '" & Me.myRUP.MyPlanRow.УчебныйГод.Replace("'", "''") & "'") & " AND ИмяФайла = '" & Me.myRUP.MyPlanRow.ИмяФайла.Replace("'", "''") & "'")
             sErr = "В плане был изменен учебный год." & vbNewLine _
                 & "ВНИМАНИЕ! Это приведет к созданию дубликата текущего плана в указанном учебном году." _
                 & "Оригинальный план при этом изменен не будет! При необходимости, Вы можете удалить его позже через Конфигуратор ПО."

@@ -22,10 +22,10 @@ namespace DRANOLOR.Example
             Application.EnableVisualStyles();
             // ucAdm's database work ends at the connection error (no SQL Server): show it and go on.
             Application.ThreadException += (s, e) => { Console.Error.WriteLine(e.Exception); MessageBox.Show(e.Exception.Message, "DRANOLOR.Example"); };
-            string file = args.Length > 0 ? args[0] : "plan.plx";
+            string file = Path.GetFullPath(args.Length > 0 ? args[0] : "plan.plx");
             if (!File.Exists(file))
                 MakePlan(file);
-            var ws = new clsWorkSpace(Path.GetFullPath(file), true, "", "", "", true);
+            var ws = new clsWorkSpace(file, true, "", "", "", true);
             ws.SetExtentionTable();
 
             var form = new Form { Text = "DRANOLOR: " + Path.GetFileName(file), Width = 1100, Height = 700 };
@@ -69,7 +69,8 @@ namespace DRANOLOR.Example
             bar.Controls.Add(b);
         }
 
-        /// <summary>A bachelor plan, four courses: two disciplines with lectures, exams and a course project, and a contingent.</summary>
+        /// <summary>A bachelor plan, four courses: two disciplines with lectures, exams and a course project, a state attestation
+        /// with its chairman, a competence and the contingent.</summary>
         static void MakePlan(string file)
         {
             var ws = new clsWorkSpace(true, (int)clsWorkSpace.DataBase.EducationLevel.Бакалавриат, 3.5f, "", "", "", true, null);
@@ -88,11 +89,17 @@ namespace DRANOLOR.Example
             ws.plds.ПланыНовыеГрафики.AddПланыНовыеГрафикиRow(g);
             p.КодГрафика = g.Код;
             ws.plds.Планы.AddПланыRow(p);
+            foreach (int k in new[] { 101, 50, 52 }) // work kinds chosen for the plan (others are dropped on load)
+            {
+                var vz = ws.plds.ВыбранныеВидыРабот.NewВыбранныеВидыРаботRow();
+                vz.КодПлана = p.Код; vz.КодВидаРабот = k;
+                ws.plds.ВыбранныеВидыРабот.AddВыбранныеВидыРаботRow(vz);
+            }
             var block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
             // name, object type, course, semester, then pairs of work kind and amount
-            // (101 lectures, 1 exam, 4 course project, 52 state attestation)
+            // (101 lectures, 1 exam, 4 course project, 50 credits, 52 state attestation)
             foreach (var l in new[] { new object[] { "Математика", 2, 1, 1, 101, 36, 1, 1, 4, 1 },
-                new object[] { "Физика", 2, 1, 2, 101, 36, 1, 1, 4, 1 }, new object[] { "Государственная итоговая аттестация", 6, 4, 8, 52, 1 } })
+                new object[] { "Физика", 2, 1, 2, 101, 36, 1, 1, 4, 1 }, new object[] { "Государственная итоговая аттестация", 6, 4, 2, 50, 6, 52, 1 } })
             {
                 var d = ws.plds.ПланыСтроки.NewПланыСтрокиRow();
                 d.КодПлана = p.Код; d.КодБлока = block.Код; d.Дисциплина = (string)l[0]; d.ДисциплинаКод = "Б1.О.0" + (ws.plds.ПланыСтроки.Count + 1);

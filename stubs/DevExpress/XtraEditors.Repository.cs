@@ -381,6 +381,7 @@ namespace DevExpress.XtraEditors.Controls
         public new bool Remove(CheckedListBoxItem item) { item.Changed -= Notify; bool r = base.Remove(item); Notify(); return r; }
         public new void RemoveAt(int index) { this[index].Changed -= Notify; base.RemoveAt(index); Notify(); }
         public CheckedListBoxItem this[object value] => this.FirstOrDefault(i => Equals(i.Value, value));
+        public new CheckedListBoxItem this[int index] => base[index];
         public void BeginUpdate() { }
         public void EndUpdate() { }
     }

@@ -22,6 +22,9 @@ namespace DRANOLOR.Tests
             var pp = ws.plds.ПараметрыПлана.NewПараметрыПланаRow();
             pp.КодПлана = p.Код; pp.ProfStdMode = 0;
             ws.plds.ПараметрыПлана.AddПараметрыПланаRow(pp);
+            var vz = ws.plds.ВыбранныеВидыРабот.NewВыбранныеВидыРаботRow(); // lectures are a kind chosen for the plan
+            vz.КодПлана = p.Код; vz.КодВидаРабот = 101;
+            ws.plds.ВыбранныеВидыРабот.AddВыбранныеВидыРаботRow(vz);
             var block = ws.AddNewBlock(0, p.Код, 0, 1, 2, false, 1000, "Б1", "Дисциплины", 1);
             foreach (var (name, controls) in discs)
             {
