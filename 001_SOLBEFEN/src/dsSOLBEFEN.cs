@@ -14,5 +14,15 @@ namespace SOLBEFEN
                 get { return GetПланыСтрокиЗапретRows(); }
             }
         }
+
+        public partial class СправочникВидыРаботRow
+        {
+            /// <summary>Вид работ выбран для плана: колонка IsSelect, которую добавляет редактор планов (скрытая, по умолчанию False).</summary>
+            public bool IsSelect
+            {
+                get { return (bool)this["IsSelect"]; }
+                set { this["IsSelect"] = value; }
+            }
+        }
     }
 }

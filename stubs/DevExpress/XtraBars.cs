@@ -201,7 +201,7 @@ namespace DevExpress.XtraBars
         bool check;
         public BarCheckItem() { }
         public BarCheckItem(BarManager manager, bool check) { Manager = manager; Checked = check; }
-        public bool Checked { get => check; set { if (check == value) return; check = value; foreach (var t in shown) Update(t); CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null)); } }
+        public bool Checked { get => check; set { if (check == value) return; check = value; foreach (var t in shown) Update(t); if (Manager?.IsLoading != true) CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null)); } }
         public bool BindableChecked { get => Checked; set => Checked = value; }
         public int GroupIndex { get; set; }
         public bool CloseSubMenuOnClick { get; set; } = true;
@@ -227,7 +227,7 @@ namespace DevExpress.XtraBars
         public Size Size { get; set; }
         public DevExpress.XtraEditors.Controls.BorderStyles Border { get; set; }
         public int EditHeight { get; set; }
-        public object EditValue { get => editValue; set { if (Equals(editValue, value)) return; editValue = value; foreach (var t in shown) Update(t); EditValueChanged?.Invoke(this, EventArgs.Empty); } }
+        public object EditValue { get => editValue; set { if (Equals(editValue, value)) return; editValue = value; foreach (var t in shown) Update(t); if (Manager?.IsLoading != true) EditValueChanged?.Invoke(this, EventArgs.Empty); } }
         public event EventHandler EditValueChanged;
         /// <summary>A check editor shows as a button that toggles EditValue; other editors as a read-only text of EditValue.</summary>
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
@@ -258,11 +258,10 @@ namespace DevExpress.XtraBars
         }
     }
 
-    /// <summary>A sub menu: its links show as a drop-down.</summary>
-    public partial class BarSubItem : BarItem, ILinksOwner
+    /// <summary>An item holding links (the designers cast sub menus to it); its links show as a drop-down.</summary>
+    public partial class BarLinkContainerItem : BarItem, ILinksOwner
     {
-        public BarSubItem() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
-        public BarSubItem(BarManager manager, string caption) : this() { Manager = manager; Caption = caption; manager?.Items.Add(this); }
+        public BarLinkContainerItem() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
         public BarItemLinkCollection ItemLinks { get; }
         public LinksInfo LinksPersistInfo { get; }
         public event EventHandler Popup;
@@ -281,7 +280,12 @@ namespace DevExpress.XtraBars
     }
     public partial class BarMenuAppearance { public DevExpress.Utils.AppearanceObject Menu { get; } = new DevExpress.Utils.AppearanceObject(); }
 
-    public partial class BarLinkContainerItem : BarSubItem { }
+    /// <summary>A sub menu: its links show as a drop-down.</summary>
+    public partial class BarSubItem : BarLinkContainerItem
+    {
+        public BarSubItem() { }
+        public BarSubItem(BarManager manager, string caption) { Manager = manager; Caption = caption; manager?.Items.Add(this); }
+    }
 
     public partial class OptionsBar
     {
@@ -362,9 +366,12 @@ namespace DevExpress.XtraBars
         public event ItemClickEventHandler ItemClick;
         internal void RaiseItemClick(BarItem item, BarItemLink link) => ItemClick?.Invoke(this, new ItemClickEventArgs(item, link));
 
-        public void BeginInit() { }
+        /// <summary>True between the designer's BeginInit and EndInit: items raise no change events then.</summary>
+        public bool IsLoading { get; private set; }
+        public void BeginInit() { IsLoading = true; }
         public void EndInit()
         {
+            IsLoading = false;
             foreach (var bar in Bars)
             {
                 if (bar.strip != null) continue;
@@ -409,8 +416,10 @@ namespace DevExpress.XtraBars
     public partial class StandaloneBarDockControl : BarDockControl { }
 
     /// <summary>A context menu of links, shown with ShowPopup.</summary>
-    public partial class PopupMenu : Component, ILinksOwner
+    public partial class PopupMenu : Component, ILinksOwner, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public PopupMenu() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
         public PopupMenu(IContainer container) : this() { container?.Add(this); }
         public PopupMenu(BarManager manager) : this() { Manager = manager; }

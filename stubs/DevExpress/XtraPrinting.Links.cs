@@ -227,6 +227,7 @@ namespace DevExpress.XtraPrintingLinks
     {
         public CompositeLink() { }
         public CompositeLink(PrintingSystemBase ps) : base(ps) { }
+        public CompositeLink(IContainer container) { container?.Add(this); }
         public LinkCollection Links { get; } = new LinkCollection();
         protected override string BodyText() => string.Join(Environment.NewLine + "\f" + Environment.NewLine, Links.Select(l => l.BuildText()));
         internal override string BodyHtml() => string.Concat(Links.Select(l => { l.BuildText(); return l.BodyHtml(); }));

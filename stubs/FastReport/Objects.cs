@@ -258,46 +258,49 @@ namespace FastReport
         public bool Landscape { get; set; }
     }
 
-    /// <summary>A dialog page of a template: shown as a plain form of its controls, whose values are kept on OK.</summary>
-    public class DialogPage : PageBase
+    namespace Dialog
     {
-        public string Text { get; set; }
-        public System.Windows.Forms.DialogResult DialogResult { get; set; } = System.Windows.Forms.DialogResult.OK;
-
-        public System.Windows.Forms.DialogResult ShowDialog()
+        /// <summary>A dialog page of a template: shown as a plain form of its controls, whose values are kept on OK.</summary>
+        public class DialogPage : PageBase
         {
-            using (var f = new System.Windows.Forms.Form { Text = Text ?? Name, Width = (int)Math.Max(Width, 300), Height = (int)Math.Max(Height, 200) + 40 })
+            public string Text { get; set; }
+            public System.Windows.Forms.DialogResult DialogResult { get; set; } = System.Windows.Forms.DialogResult.OK;
+
+            public System.Windows.Forms.DialogResult ShowDialog()
             {
-                var map = new Dictionary<Dialog.DialogControl, System.Windows.Forms.Control>();
-                foreach (Dialog.DialogControl c in Descendants().OfType<Dialog.DialogControl>().Where(c => c.Visible))
+                using (var f = new System.Windows.Forms.Form { Text = Text ?? Name, Width = (int)Math.Max(Width, 300), Height = (int)Math.Max(Height, 200) + 40 })
                 {
-                    System.Windows.Forms.Control w =
-                        c is Dialog.CheckBoxControl cb ? new System.Windows.Forms.CheckBox { Checked = cb.Checked, Text = c.Text }
-                        : c is Dialog.DateTimePickerControl dt ? new System.Windows.Forms.DateTimePicker { Value = dt.Value }
-                        : c is Dialog.NumericUpDownControl nu ? new System.Windows.Forms.NumericUpDown { Minimum = nu.Minimum, Maximum = nu.Maximum, Value = Math.Min(nu.Maximum, Math.Max(nu.Minimum, nu.Value)) }
-                        : c is Dialog.TextBoxControl tb ? new System.Windows.Forms.TextBox { Text = c.Text, Multiline = tb.Multiline }
-                        : c is Dialog.ButtonControl ? null
-                        : (System.Windows.Forms.Control)new System.Windows.Forms.Label { Text = c.Text };
-                    if (w == null) continue;
-                    w.SetBounds((int)c.Left, (int)c.Top, (int)Math.Max(c.Width, 20), (int)Math.Max(c.Height, 20));
-                    w.Enabled = c.Enabled;
-                    f.Controls.Add(w);
-                    map[c] = w;
-                }
-                var ok = new System.Windows.Forms.Button { Text = "OK", DialogResult = System.Windows.Forms.DialogResult.OK, Dock = System.Windows.Forms.DockStyle.Bottom };
-                var cancel = new System.Windows.Forms.Button { Text = "Cancel", DialogResult = System.Windows.Forms.DialogResult.Cancel, Dock = System.Windows.Forms.DockStyle.Bottom };
-                f.Controls.Add(ok); f.Controls.Add(cancel);
-                f.AcceptButton = ok; f.CancelButton = cancel;
-                DialogResult = f.ShowDialog();
-                if (DialogResult == System.Windows.Forms.DialogResult.OK)
-                    foreach (var kv in map)
+                    var map = new Dictionary<Dialog.DialogControl, System.Windows.Forms.Control>();
+                    foreach (Dialog.DialogControl c in Descendants().OfType<Dialog.DialogControl>().Where(c => c.Visible))
                     {
-                        if (kv.Key is Dialog.CheckBoxControl cb) cb.Checked = ((System.Windows.Forms.CheckBox)kv.Value).Checked;
-                        else if (kv.Key is Dialog.DateTimePickerControl dt) dt.Value = ((System.Windows.Forms.DateTimePicker)kv.Value).Value;
-                        else if (kv.Key is Dialog.NumericUpDownControl nu) nu.Value = ((System.Windows.Forms.NumericUpDown)kv.Value).Value;
-                        else if (kv.Key is Dialog.TextBoxControl) kv.Key.Text = kv.Value.Text;
+                        System.Windows.Forms.Control w =
+                            c is Dialog.CheckBoxControl cb ? new System.Windows.Forms.CheckBox { Checked = cb.Checked, Text = c.Text }
+                            : c is Dialog.DateTimePickerControl dt ? new System.Windows.Forms.DateTimePicker { Value = dt.Value }
+                            : c is Dialog.NumericUpDownControl nu ? new System.Windows.Forms.NumericUpDown { Minimum = nu.Minimum, Maximum = nu.Maximum, Value = Math.Min(nu.Maximum, Math.Max(nu.Minimum, nu.Value)) }
+                            : c is Dialog.TextBoxControl tb ? new System.Windows.Forms.TextBox { Text = c.Text, Multiline = tb.Multiline }
+                            : c is Dialog.ButtonControl ? null
+                            : (System.Windows.Forms.Control)new System.Windows.Forms.Label { Text = c.Text };
+                        if (w == null) continue;
+                        w.SetBounds((int)c.Left, (int)c.Top, (int)Math.Max(c.Width, 20), (int)Math.Max(c.Height, 20));
+                        w.Enabled = c.Enabled;
+                        f.Controls.Add(w);
+                        map[c] = w;
                     }
-                return DialogResult;
+                    var ok = new System.Windows.Forms.Button { Text = "OK", DialogResult = System.Windows.Forms.DialogResult.OK, Dock = System.Windows.Forms.DockStyle.Bottom };
+                    var cancel = new System.Windows.Forms.Button { Text = "Cancel", DialogResult = System.Windows.Forms.DialogResult.Cancel, Dock = System.Windows.Forms.DockStyle.Bottom };
+                    f.Controls.Add(ok); f.Controls.Add(cancel);
+                    f.AcceptButton = ok; f.CancelButton = cancel;
+                    DialogResult = f.ShowDialog();
+                    if (DialogResult == System.Windows.Forms.DialogResult.OK)
+                        foreach (var kv in map)
+                        {
+                            if (kv.Key is Dialog.CheckBoxControl cb) cb.Checked = ((System.Windows.Forms.CheckBox)kv.Value).Checked;
+                            else if (kv.Key is Dialog.DateTimePickerControl dt) dt.Value = ((System.Windows.Forms.DateTimePicker)kv.Value).Value;
+                            else if (kv.Key is Dialog.NumericUpDownControl nu) nu.Value = ((System.Windows.Forms.NumericUpDown)kv.Value).Value;
+                            else if (kv.Key is Dialog.TextBoxControl) kv.Key.Text = kv.Value.Text;
+                        }
+                    return DialogResult;
+                }
             }
         }
     }

@@ -10,13 +10,18 @@ Public Class DialogPrintTests
 
     Public Sub New()
         ' "&newplan" + form | OST | courses | semesters | sessions | days | level (2, bachelor) | MagM3 | Military | TypeHours
-        UPVODLL.Main.file_name = "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0"
+        SetFileName("&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
         Using made As New frnMain(True)
             Assert.True(made.myRUP.SaveToFile(file))
         End Using
-        UPVODLL.Main.file_name = "&fopen" & file
+        SetFileName("&fopen" & file)
         frm = New frnMain(True)
         Assert.NotNull(frm.myRUP)
+    End Sub
+
+    ''' <summary>Main.file_name, which the host sets before it makes frnMain (Main is Friend).</summary>
+    Private Shared Sub SetFileName(value As String)
+        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, value)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
