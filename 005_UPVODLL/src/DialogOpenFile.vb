@@ -963,7 +963,7 @@ Public Class DialogOpenFile
         End If
     End Sub
 
-    Private Function DropDownWidth(ByVal myCombo As ComboBox) As Integer
+    Private Function DropDownWidth(ByVal myCombo As System.Windows.Forms.ComboBox) As Integer
         Dim maxWidth As Integer = 0
         Dim temp As Integer = 0
         ' The Label only measures PreferredWidth in its default font and is disposed after the

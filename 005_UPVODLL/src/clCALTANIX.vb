@@ -221,10 +221,10 @@ Public Class clCALTANIX
 
         ' The workbook is released before Quit, then the application. Otherwise the Excel process
         ' can stay alive after the method ends.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
+        If System.Runtime.InteropServices.Marshal.IsComObject(xlBook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
         xlBook = Nothing
         xlApp.Quit()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+        If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
         xlApp = Nothing
         DRUP.Form.StatusProgress(95, "", 1)
         DRUP.Form.StatusProgress(100, MessStr & "/Готово!", 1)

@@ -196,11 +196,11 @@ Partial Public Class clMINOTIX
             Exit Sub
         End Try
         ' The COM references are released so the Excel process can end after Quit.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(Workbook)
+        If System.Runtime.InteropServices.Marshal.IsComObject(Workbook) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Workbook)
         Workbook = Nothing
 
         oXL.Quit
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oXL)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oXL) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oXL)
         oXL = Nothing
 
         DRUP.Form.StatusProgress(95, "", 1)

@@ -21,8 +21,10 @@ namespace DevExpress.XtraEditors.Repository
         public FormatInfo EditFormat { get; } = new FormatInfo();
         public event EventHandler Click;
         public event EventHandler EditValueChanged;
-        public void BeginInit() { }
-        public void EndInit() { }
+        /// <summary>True between the designer's BeginInit and EndInit: the editor raises no change events then.</summary>
+        public bool IsLoading { get; private set; }
+        public void BeginInit() { IsLoading = true; }
+        public void EndInit() { IsLoading = false; }
         internal void RaiseClick(object sender, EventArgs e) => Click?.Invoke(sender, e);
         internal void RaiseEditValueChanged(object sender, EventArgs e) => EditValueChanged?.Invoke(sender, e);
 

@@ -489,7 +489,23 @@ namespace DevExpress.XtraGrid
         public void ExportToText(string filePath) => File.WriteAllText(filePath, ToText(), Encoding.UTF8);
         public void ExportToHtml(string filePath) => File.WriteAllText(filePath, ToHtml(), Encoding.UTF8);
         public void ExportToXls(string filePath) => ExportToHtml(filePath);
-        public void ExportToXlsx(string filePath) => ExportToHtml(filePath);
+        /// <summary>The visible columns and rows as a minimal Office Open XML workbook (one sheet, text cells).</summary>
+        public void ExportToXlsx(string filePath)
+        {
+            const string pkg = "http://schemas.openxmlformats.org/package/2006/", rel = "http://schemas.openxmlformats.org/officeDocument/2006/relationships", ss = "http://schemas.openxmlformats.org/spreadsheetml/2006/main", ct = "application/vnd.openxmlformats-officedocument.spreadsheetml.";
+            var parts = new Dictionary<string, string>
+            {
+                ["[Content_Types].xml"] = "<Types xmlns=\"" + pkg + "content-types\"><Default Extension=\"rels\" ContentType=\"application/vnd.openxmlformats-package.relationships+xml\"/><Default Extension=\"xml\" ContentType=\"application/xml\"/>"
+                    + "<Override PartName=\"/xl/workbook.xml\" ContentType=\"" + ct + "sheet.main+xml\"/><Override PartName=\"/xl/worksheets/sheet1.xml\" ContentType=\"" + ct + "worksheet+xml\"/></Types>",
+                ["_rels/.rels"] = "<Relationships xmlns=\"" + pkg + "relationships\"><Relationship Id=\"rId1\" Type=\"" + rel + "/officeDocument\" Target=\"xl/workbook.xml\"/></Relationships>",
+                ["xl/workbook.xml"] = "<workbook xmlns=\"" + ss + "\" xmlns:r=\"" + rel + "\"><sheets><sheet name=\"" + Html(Name == "" ? "Sheet1" : Name) + "\" sheetId=\"1\" r:id=\"rId1\"/></sheets></workbook>",
+                ["xl/_rels/workbook.xml.rels"] = "<Relationships xmlns=\"" + pkg + "relationships\"><Relationship Id=\"rId1\" Type=\"" + rel + "/worksheet\" Target=\"worksheets/sheet1.xml\"/></Relationships>",
+                ["xl/worksheets/sheet1.xml"] = "<worksheet xmlns=\"" + ss + "\"><sheetData>" + string.Concat(Table(true).Select(r => "<row>" + string.Concat(r.Select(x =>
+                    "<c t=\"inlineStr\"><is><t xml:space=\"preserve\">" + System.Security.SecurityElement.Escape(x ?? "") + "</t></is></c>")) + "</row>")) + "</sheetData></worksheet>",
+            };
+            using (var zip = new System.IO.Compression.ZipArchive(File.Create(filePath), System.IO.Compression.ZipArchiveMode.Create))
+                foreach (var p in parts) using (var w = new StreamWriter(zip.CreateEntry(p.Key).Open())) w.Write(p.Value);
+        }
         public void ExportToPdf(string filePath) => File.WriteAllText(filePath, MainView.PrintText(), Encoding.UTF8);
         public void ExportToRtf(string filePath) => ExportToPdf(filePath);
         public void ShowPrintPreview() => DevExpress.XtraPrinting.PrintPreview.Show(Name, MainView.PrintText());

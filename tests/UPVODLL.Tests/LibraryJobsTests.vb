@@ -1,0 +1,72 @@
+''' <summary>
+''' The outside libraries' jobs as the plan editor's own code runs them: spell check, the plan
+''' grid's Excel export and the licence gate, on a plan the program made (frnMain in hidden mode).
+''' </summary>
+Public Class LibraryJobsTests
+    Implements IDisposable
+
+    Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
+    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_lib_" & Guid.NewGuid().ToString("N"))
+
+    Private Shared Function CallMain(name As String, ParamArray args As Object()) As Object
+        Return MainModule.GetMethod(name).Invoke(Nothing, args)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        MainModule.GetField("RuHunspell").SetValue(Nothing, Nothing)
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>A new plan, made as the start window's "new plan" makes it (see DialogPrintTests).</summary>
+    Private Shared Function NewPlanWindow() As frnMain
+        MainModule.GetField("file_name").SetValue(Nothing, "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
+        Return New frnMain(True)
+    End Function
+
+    <Fact>
+    Public Sub SpellCheck_AnswersFromTheRussianDictionary()
+        ' The start sets Main.RuHunspell = Main.Hunspell("ru_RU") from <program folder>\Dat\Dict; under
+        ' xunit the program folder is the runner's, so the same dictionary is taken from beside the tests.
+        Dim dict As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "Dict", "ru_RU")
+        MainModule.GetField("RuHunspell").SetValue(Nothing, New NHunspell.Hunspell(dict & ".aff", dict & ".dic"))
+        Assert.Equal({"плна"}, CType(CallMain("SpellCheck", "Учебный плна составлен"), List(Of String)))
+        Assert.Empty(CType(CallMain("SpellCheck", "Учебный план составлен"), List(Of String)))
+        Assert.Contains("план", CType(CallMain("Suggest", "плна"), List(Of String)))
+    End Sub
+
+    <Fact>
+    Public Sub PlanGridExportToExcel_WritesAWorkbookWithTheGridsValues()
+        Using frm As frnMain = NewPlanWindow()
+            Dim grid = frm.Designer.DPlanModule.MainGrid
+            Assert.True(grid.RowCount > 0)
+            ' What ucPlan.tsbExportExcel_Click does once its save dialog has given the name.
+            Dim excelVersion As String = CreateObject("Excel.application").version
+            Assert.True(CDbl(excelVersion.Substring(0, excelVersion.IndexOf("."))) > 11)
+            grid.ExportToXlsx(file)
+            Using zip As New IO.Compression.ZipArchive(IO.File.OpenRead(file))
+                Dim sheet As String = New IO.StreamReader(zip.GetEntry("xl/worksheets/sheet1.xml").Open()).ReadToEnd()
+                Assert.Contains(">" & grid.VisibleColumns(0).Caption & "<", sheet)
+                Assert.Contains(">" & grid.GetRowCellDisplayText(grid.GetVisibleRowHandle(0), grid.VisibleColumns(0)) & "<", sheet)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenceRefused_PrintShowsTheDemoModeMessage()
+        Using frm As frnMain = NewPlanWindow()
+            Assert.Equal(-1, frm.myRUP.IsLegal())
+            Dim caption As String = Nothing
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms
+                                           If f IsNot frm AndAlso f.Modal Then caption = f.Text : f.Close() : timer.Stop() : Return
+                                       Next
+                                   End Sub
+            timer.Start()
+            Dim print As Object = GetType(frnMain).GetProperty("bbiMainPrint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
+            print.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(print, {Nothing})
+            timer.Dispose()
+            Assert.Equal("ВНИМАНИЕ!", caption)
+        End Using
+    End Sub
+End Class
