@@ -69,4 +69,26 @@ Public Class LibraryJobsTests
             Assert.Equal("ВНИМАНИЕ!", caption)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TitleExcelCopy_ExportsTheTitlesCellTexts()
+        ' Main.CorPath looks in Dat beside the running exe: under xunit, the runner's folder, so the
+        ' shipped template is put there for the run.
+        Dim dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
+        Dim tpl As String = IO.Path.Combine(dat, "TitlePrintFormNew.flx")
+        Dim madeDat As Boolean = Not IO.Directory.Exists(dat), put As Boolean = Not IO.File.Exists(tpl)
+        IO.Directory.CreateDirectory(dat)
+        If put Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "TitlePrintFormNew.flx"), tpl)
+        Try
+            Using frm As frnMain = NewPlanWindow()
+                ' As frnMain's Excel copy (frnMain.8.vb) has the title written.
+                frm.Designer.DTitle.Print(True, 1, file)
+                Dim sheet As String = IO.File.ReadAllText(file)
+                Assert.Contains(frm.myRUP.Title.RUPText, sheet)
+            End Using
+        Finally
+            If put Then IO.File.Delete(tpl)
+            If madeDat Then IO.Directory.Delete(dat)
+        End Try
+    End Sub
 End Class

@@ -15,7 +15,7 @@ Public Class ProtokolTests
 
     Public Sub New()
         ' A full-time bachelor plan (level 2, OST 3.5) made offline, with one credited (ТипПерезачета 1)
-        ' and one re-certified (2) discipline and their credit units and hours, saved as .plx.
+        ' and one re-certified (2) discipline with their credit units, hours and grades, saved as .plx.
         Dim ws As New SOLBEFEN.clsWorkSpace(True, 2, 3.5F, "", "", "", True, Nothing)
         Dim p = ws.plds.Планы.NewПланыRow()
         p.ИмяФайла = "test" : p.УчебныйГод = "2024-2025" : p.КодУровняОбразования = 2 : p.ТипГОСа = 3.5F
@@ -27,11 +27,11 @@ Public Class ProtokolTests
         p.КодГрафика = g.Код
         ws.plds.Планы.AddПланыRow(p)
         Dim block = ws.AddNewBlock(0, p.Код, 0, 1, 2, False, 1000, "Б1", "Дисциплины", 1)
-        For Each d In {New Object() {"Математика", 1, 3, 108}, New Object() {"Физика", 2, 2, 72}}
+        For Each d In {New Object() {"Математика", 1, 3, 108, SOLBEFEN.Global.Ocenka.Отлично}, New Object() {"Физика", 2, 2, 72, SOLBEFEN.Global.Ocenka.Зачет}}
             Dim r = ws.plds.ПланыСтроки.NewПланыСтрокиRow()
             r.КодПлана = p.Код : r.КодБлока = block.Код
             r.Дисциплина = d(0) : r.ТипОбъекта = 2 : r.ТипПерезачета = d(1)
-            r.ЗЕТизучено = d(2) : r.ЧасовИзучено = d(3)
+            r.ЗЕТизучено = d(2) : r.ЧасовИзучено = d(3) : r("Оценка") = CInt(d(4))
             ws.plds.ПланыСтроки.AddПланыСтрокиRow(r)
         Next
         Assert.True(ws.SaveToFile(file))
@@ -75,8 +75,8 @@ Public Class ProtokolTests
     Public Sub GeneralProtocol_ListsCreditedAndRecertifiedRowsWithHours()
         Dim text = Shown(Sub() rup.CreateFReportProtokol())
         Assert.Contains("ProtokolReport.frx", text)
-        Assert.Contains("1 | Математика | (3зет/108час)", text)
-        Assert.Contains("1 | Физика | (2зет/72час)", text)
+        Assert.Contains("1 | Математика | (3зет/108час) | Отлично", text)
+        Assert.Contains("1 | Физика | (2зет/72час) | Зачет", text)
     End Sub
 
     <Fact>
