@@ -97,7 +97,7 @@ Public Class CWeekItem
             ' week. A Sunday FirstDate counts as 0, so its weeks start on the following Monday.
             ' Example: a Wednesday FirstDate (weekday 3) at Index 2 gives 7 + 1 - 3 = 5 days
             ' before the part offset, which is the next Monday.
-            r.DateElementGYP = DateAdd(DateInterval.Day, (Me.Index - 1) * 7 + GYP.MaxCountD \ Me.CountD * (num - 1) + 1 - If(DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num), FirstDayOfWeek.Monday) = 7, 0, DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num), FirstDayOfWeek.Monday)), GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num))
+            r.DateElementGYP = DateAdd(DateInterval.Day, (Me.Index - 1) * 7 + (GYP.MaxCountD \ Me.CountD) * (num - 1) + 1 - If(DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num), FirstDayOfWeek.Monday) = 7, 0, DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num), FirstDayOfWeek.Monday)), GYP.FirstDate(fIMestr.ParentCourse.Num, fIMestr.Num))
         ElseIf fIMestr.AllWeeks.Count = 0 Then
             ' Week 53 is the week holding FirstDate(1, 1), and each part is one day here. Example:
             ' Index 53, num 1 and a Wednesday FirstDate give 1 - 3 = -2 days, which is that
@@ -238,7 +238,7 @@ Public Class CWeekItem
             fSymbol(ind - 1).КоличествоЧастейВНеделе = Me.CountD
             ' Only new schedules get their dates recomputed. The recomputation uses Num, not
             ' Index, and counts from the course's first-semester start.
-            If Me.GYP.RUP.IsNewGYP Then fSymbol(ind - 1).DateElementGYP = DateAdd(DateInterval.Day, (Me.Num - 1) * 7 + GYP.MaxCountD \ Me.CountD * (ind - 1) + 1 - If(DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, 1), FirstDayOfWeek.Monday) = 7, 0, DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, 1), FirstDayOfWeek.Monday)), GYP.FirstDate(fIMestr.ParentCourse.Num, 1))
+            If Me.GYP.RUP.IsNewGYP Then fSymbol(ind - 1).DateElementGYP = DateAdd(DateInterval.Day, (Me.Num - 1) * 7 + (GYP.MaxCountD \ Me.CountD) * (ind - 1) + 1 - If(DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, 1), FirstDayOfWeek.Monday) = 7, 0, DatePart(DateInterval.Weekday, GYP.FirstDate(fIMestr.ParentCourse.Num, 1), FirstDayOfWeek.Monday)), GYP.FirstDate(fIMestr.ParentCourse.Num, 1))
         End If
     End Sub
     Public Sub SetSym(ByVal ind As Integer, ByVal sym As Integer)

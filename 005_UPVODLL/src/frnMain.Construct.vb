@@ -19,13 +19,38 @@ Partial Public Class frnMain
         InitializeTabs()
         ReadPath()
 
+        Dim isBlank As Boolean = False
+        Dim rup As CRUP = MakePlan(isBlank)
+        If rup Is Nothing Then
+            If dLoad IsNot Nothing Then dLoad.Close()
+            ' Form_Load closes this window; Mono reads the handle of a maximized form after Load,
+            ' when the close has already disposed it.
+            WindowState = FormWindowState.Normal
+            Exit Sub
+        End If
+
+        myRUP = rup
+        ShowModule()
+        If Not isBlank Then
+            SetDataSources(rup)
+            SetRUP(rup)
+        End If
+        dLoad.Close()
+        InActive = True
+    End Sub
+
+    ''' <summary>
+    ''' Runs the dialog that Main.file_name asks for and builds the plan: Nothing when cancelled or
+    ''' not loaded. isBlank tells the empty plans that the callers fill.
+    ''' </summary>
+    Private Function MakePlan(ByRef isBlank As Boolean) As CRUP
         Dim fn As String = Main.file_name
         Dim RI As RUPInfo = Nothing
         If fn = "&open" Then
             Dim dlgOpen As New DialogOpenFile()
             dlgOpen.ShowDialog()
             ' ActionCode 1: Main.file_name holds the chosen file; 2: "new file"; 0: cancelled.
-            If dlgOpen.ActionCode = 0 Then Exit Sub
+            If dlgOpen.ActionCode = 0 Then Return Nothing
             If dlgOpen.ActionCode = 2 Then
                 Main.file_name = "&new"
             Else
@@ -34,24 +59,24 @@ Partial Public Class frnMain
             fn = Main.file_name
         ElseIf fn = "&loadDB" Then
             Dim dlgDB As New DRANOLOR.frmPlans(False)
-            If dlgDB.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If dlgDB.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return Nothing
             Dim plans() As DataRow = dlgDB._GetPlans()
-            If plans.Length = 0 Then Exit Sub
+            If plans.Length = 0 Then Return Nothing
             fn = "&loadDB_ID=" & plans(0)("Код").ToString
         End If
 
         Dim dlgNew As DialogNewPlan = Nothing
         If fn = "&new" Then
             dlgNew = New DialogNewPlan(OfflineDB)
-            If dlgNew.ShowDialog() <> Windows.Forms.DialogResult.OK OrElse dlgNew.ActionCode <> 2 Then Exit Sub
+            If dlgNew.ShowDialog() <> Windows.Forms.DialogResult.OK OrElse dlgNew.ActionCode <> 2 Then Return Nothing
         End If
 
         ' Kept after loading: SetRUP, also when a caller calls it again, reports to dLoad.
         dLoad = New SplashScreenProgress("Загрузка учебного плана...")
         If Not hidemode Then dLoad.Show()
 
-        Dim isBlank As Boolean = fn.StartsWith("&newz|") OrElse fn.StartsWith("&newoz|") OrElse
-                                 (fn.StartsWith("&newplan") AndAlso Not fn.StartsWith("&newplantrack"))
+        isBlank = fn.StartsWith("&newz|") OrElse fn.StartsWith("&newoz|") OrElse
+                  (fn.StartsWith("&newplan") AndAlso Not fn.StartsWith("&newplantrack"))
         Dim rup As CRUP = Nothing
         Dim isNewDS As Boolean = True
         Try
@@ -89,20 +114,8 @@ Partial Public Class frnMain
             MessageBox.Show("Не удалось загрузить учебный план." & vbCrLf & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             rup = Nothing
         End Try
-        If rup Is Nothing Then
-            dLoad.Close()
-            Exit Sub
-        End If
-
-        myRUP = rup
-        ShowModule()
-        If Not isBlank Then
-            SetDataSources(rup)
-            SetRUP(rup)
-        End If
-        dLoad.Close()
-        InActive = True
-    End Sub
+        Return rup
+    End Function
 
     ''' <summary>
     ''' A new plan from the choices made in DialogNewPlan. A calendar schedule is set up as

@@ -385,12 +385,17 @@ namespace DevExpress.XtraBars
                 bar.strip.Text = bar.Text;
                 bool vertical = host.Dock == DockStyle.Left || host.Dock == DockStyle.Right || (host is StandaloneBarDockControl s && s.IsVertical);
                 if (vertical) bar.strip.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
+                else if (bar.OptionsBar.MultiLine) bar.strip.LayoutStyle = ToolStripLayoutStyle.Flow; // links wrap onto more rows
                 bar.strip.Dock = vertical ? DockStyle.Left : DockStyle.Top;
                 FillStrip(bar.strip.Items, bar.ItemLinks, menu);
                 host.Controls.Add(bar.strip);
                 bar.strip.SendToBack();
                 if (vertical) host.Width = Math.Max(host.Width, bar.strip.PreferredSize.Width);
-                else host.Height = host.Controls.OfType<ToolStrip>().Sum(t => t.PreferredSize.Height);
+                else
+                {
+                    if (bar.strip.LayoutStyle == ToolStripLayoutStyle.Flow) { bar.strip.AutoSize = false; bar.strip.Height = bar.strip.GetPreferredSize(new Size(host.Width, 0)).Height; }
+                    host.Height = host.Controls.OfType<ToolStrip>().Sum(t => t.Height);
+                }
             }
         }
         static DockStyle ToDock(BarDockStyle s) => s == BarDockStyle.Left ? DockStyle.Left : s == BarDockStyle.Right ? DockStyle.Right : s == BarDockStyle.Bottom ? DockStyle.Bottom : DockStyle.Top;

@@ -498,7 +498,7 @@ namespace DevExpress.XtraGrid
                 ["[Content_Types].xml"] = "<Types xmlns=\"" + pkg + "content-types\"><Default Extension=\"rels\" ContentType=\"application/vnd.openxmlformats-package.relationships+xml\"/><Default Extension=\"xml\" ContentType=\"application/xml\"/>"
                     + "<Override PartName=\"/xl/workbook.xml\" ContentType=\"" + ct + "sheet.main+xml\"/><Override PartName=\"/xl/worksheets/sheet1.xml\" ContentType=\"" + ct + "worksheet+xml\"/></Types>",
                 ["_rels/.rels"] = "<Relationships xmlns=\"" + pkg + "relationships\"><Relationship Id=\"rId1\" Type=\"" + rel + "/officeDocument\" Target=\"xl/workbook.xml\"/></Relationships>",
-                ["xl/workbook.xml"] = "<workbook xmlns=\"" + ss + "\" xmlns:r=\"" + rel + "\"><sheets><sheet name=\"" + Html(Name == "" ? "Sheet1" : Name) + "\" sheetId=\"1\" r:id=\"rId1\"/></sheets></workbook>",
+                ["xl/workbook.xml"] = "<workbook xmlns=\"" + ss + "\" xmlns:r=\"" + rel + "\"><sheets><sheet name=\"Sheet1\" sheetId=\"1\" r:id=\"rId1\"/></sheets></workbook>",
                 ["xl/_rels/workbook.xml.rels"] = "<Relationships xmlns=\"" + pkg + "relationships\"><Relationship Id=\"rId1\" Type=\"" + rel + "/worksheet\" Target=\"worksheets/sheet1.xml\"/></Relationships>",
                 ["xl/worksheets/sheet1.xml"] = "<worksheet xmlns=\"" + ss + "\"><sheetData>" + string.Concat(Table(true).Select(r => "<row>" + string.Concat(r.Select(x =>
                     "<c t=\"inlineStr\"><is><t xml:space=\"preserve\">" + System.Security.SecurityElement.Escape(x ?? "") + "</t></is></c>")) + "</row>")) + "</sheetData></worksheet>",

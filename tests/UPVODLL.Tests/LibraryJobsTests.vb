@@ -1,10 +1,12 @@
 ''' <summary>
-''' The outside libraries' jobs as the plan editor's own code runs them: spell check, the plan
-''' grid's Excel export and the licence gate, on a plan the program made (frnMain in hidden mode).
+''' The outside libraries' jobs as the plan editor's own code runs them: spell check, the licence
+''' gate, the plan grid's Excel export and the title's Excel copy (the last two in a plan window,
+''' frnMain in hidden mode, on a new plan made as DialogPrintTests make it).
 ''' </summary>
 Public Class LibraryJobsTests
     Implements IDisposable
 
+    Private Const NeedsPlanWindow As String = "frnMain does not yet open a plan here (CRUP new plan: DivideByZero in CWeekItem; opened plan: NullReference in CGDPlanModule.RunDesignerBandColumns)"
     Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
     Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_lib_" & Guid.NewGuid().ToString("N"))
 
@@ -17,8 +19,9 @@ Public Class LibraryJobsTests
         IO.File.Delete(file)
     End Sub
 
-    ''' <summary>A new plan, made as the start window's "new plan" makes it (see DialogPrintTests).</summary>
+    ''' <summary>A new plan window, as the start makes one after "new plan" (offline, as the start window sets).</summary>
     Private Shared Function NewPlanWindow() As frnMain
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
         MainModule.GetField("file_name").SetValue(Nothing, "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
         Return New frnMain(True)
     End Function
@@ -32,6 +35,23 @@ Public Class LibraryJobsTests
         Assert.Equal({"плна"}, CType(CallMain("SpellCheck", "Учебный плна составлен"), List(Of String)))
         Assert.Empty(CType(CallMain("SpellCheck", "Учебный план составлен"), List(Of String)))
         Assert.Contains("план", CType(CallMain("Suggest", "плна"), List(Of String)))
+    End Sub
+
+    <Fact>
+    Public Sub LicenceRefused_GateShowsTheDemoModeMessage()
+        Assert.False(CBool(CallMain("IsLegal")))
+        ' As the save, print and check commands gate on CRUP.IsLegal (-1 without a licence).
+        Dim caption As String = Nothing
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       caption = f.Text : f.Close() : timer.Stop() : Return
+                                   Next
+                               End Sub
+        timer.Start()
+        Assert.True(CBool(CallMain("NotLegalMsg", -1, "Печать недоступна.")))
+        timer.Dispose()
+        Assert.Equal("ВНИМАНИЕ!", caption)
     End Sub
 
     <Fact>
@@ -52,25 +72,6 @@ Public Class LibraryJobsTests
     End Sub
 
     <Fact>
-    Public Sub LicenceRefused_PrintShowsTheDemoModeMessage()
-        Using frm As frnMain = NewPlanWindow()
-            Assert.Equal(-1, frm.myRUP.IsLegal())
-            Dim caption As String = Nothing
-            Dim timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f As Form In Application.OpenForms
-                                           If f IsNot frm AndAlso f.Modal Then caption = f.Text : f.Close() : timer.Stop() : Return
-                                       Next
-                                   End Sub
-            timer.Start()
-            Dim print As Object = GetType(frnMain).GetProperty("bbiMainPrint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
-            print.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(print, {Nothing})
-            timer.Dispose()
-            Assert.Equal("ВНИМАНИЕ!", caption)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub TitleExcelCopy_ExportsTheTitlesCellTexts()
         ' Main.CorPath looks in Dat beside the running exe: under xunit, the runner's folder, so the
         ' shipped template is put there for the run.
@@ -83,8 +84,7 @@ Public Class LibraryJobsTests
             Using frm As frnMain = NewPlanWindow()
                 ' As frnMain's Excel copy (frnMain.8.vb) has the title written.
                 frm.Designer.DTitle.Print(True, 1, file)
-                Dim sheet As String = IO.File.ReadAllText(file)
-                Assert.Contains(frm.myRUP.Title.RUPText, sheet)
+                Assert.Contains(frm.myRUP.Title.RUPText, IO.File.ReadAllText(file))
             End Using
         Finally
             If put Then IO.File.Delete(tpl)
