@@ -82,11 +82,11 @@ Partial Public Class CGDPlanModule
     Private print_count As Integer
 
     ''' <summary>
-    ''' These lists are Nothing until created; check before adding or reading.
+    ''' Courses, terms and departments the plan grid is filtered to (ucPlan); empty shows all.
     ''' </summary>
-    Public FListC As List(Of Integer)
-    Public FListI As List(Of Integer)
-    Public FListKaf As List(Of Integer)
+    Public FListC As New List(Of Integer)
+    Public FListI As New List(Of Integer)
+    Public FListKaf As New List(Of Integer)
 
     Public NoFilterDataForPeriod As Boolean
     Public FilterDataAllProfiles As Boolean

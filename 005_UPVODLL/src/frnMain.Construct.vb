@@ -31,6 +31,11 @@ Partial Public Class frnMain
 
         myRUP = rup
         ShowModule()
+        ' Mono sizes a tab page only when it is shown; the pages' controls lay themselves out in
+        ' SetRUP from their page's size, as they do under Windows.
+        For Each tp As TabPage In TabMain.TabPages
+            tp.Bounds = TabMain.DisplayRectangle
+        Next
         If Not isBlank Then
             SetDataSources(rup)
             SetRUP(rup)

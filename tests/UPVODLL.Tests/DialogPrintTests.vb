@@ -15,7 +15,7 @@ Public Class DialogPrintTests
             Assert.True(CloseMessages(Function() made.myRUP.SaveToFile(file)))
         End Using
         SetFileName("&fopen" & file)
-        frm = New frnMain(True)
+        frm = CloseMessages(Function() New frnMain(True))
         Assert.NotNull(frm.myRUP)
     End Sub
 

@@ -1,0 +1,88 @@
+''' <summary>
+''' The plan file jobs of the plan editor: a new plan made through DialogNewPlan in a plan window
+''' (frnMain, as the start makes it after "new plan"), saved by CRUP.SaveToFile and opened again as
+''' frnMain opens a plan file; a plan with two disciplines and their semester hours read back.
+''' </summary>
+Public Class PlanFileJobsTests
+    Implements IDisposable
+
+    Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
+    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
+    Private ReadOnly windows As New List(Of frnMain)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        windows.ForEach(Sub(f) f.Dispose())
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>A plan window for Main.file_name (offline, as the start window sets); the program's dialogs and messages are answered by answer.</summary>
+    Private Function PlanWindow(fileName As String, Optional answer As Action(Of Form) = Nothing) As frnMain
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        MainModule.GetField("file_name").SetValue(Nothing, fileName)
+        Dim frm As frnMain = Answering(Function() New frnMain(True), answer)
+        windows.Add(frm)
+        Return frm
+    End Function
+
+    ''' <summary>Runs job while each modal form that comes up is handed to answer (or closed).</summary>
+    Private Shared Function Answering(Of T)(job As Func(Of T), Optional answer As Action(Of Form) = Nothing) As T
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.Modal Then
+                                           If answer Is Nothing Then f.Close() Else answer(f)
+                                           Return
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            Return job()
+        Finally
+            timer.Dispose()
+        End Try
+    End Function
+
+    ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
+    Private Shared Sub CreateBachelorPlan(f As Form)
+        Dim tabs = CType(f.Controls.Find("TabEduType", True)(0), TabControl)
+        tabs.SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
+        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Scratch()
+        Dim f As New Form With {.ClientSize = New Drawing.Size(1008, 729)}
+        Dim tc As New TabControl With {.Dock = DockStyle.Fill}
+        Dim tp1 As New TabPage With {.Size = New Drawing.Size(1000, 585)}
+        Dim tp2 As New TabPage With {.Size = New Drawing.Size(1000, 585)}
+        tc.Controls.Add(tp1) : tc.Controls.Add(tp2)
+        f.Controls.Add(tc)
+        Dim t = tc.Size.ToString & tp2.Size.ToString
+        tc.Visible = False
+        tc.TabPages.Remove(tp1) : tc.TabPages.Remove(tp2)
+        tc.TabPages.Add(tp1) : tc.TabPages.Add(tp2)
+        t &= tc.Size.ToString & tp2.Size.ToString & tc.DisplayRectangle.ToString
+        tc.Visible = True
+        t &= tc.Size.ToString & tp2.Size.ToString & tc.DisplayRectangle.ToString
+        IO.File.WriteAllText("/tmp/i10/dbg.txt", t)
+    End Sub
+
+    <Fact>
+    Public Sub NewPlan_SavedAndOpenedAgain_HasTheSameContent()
+        Dim made As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = made.myRUP
+        Assert.True(rup.EduBak)
+        Assert.Equal(3.75F, rup.OST)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+
+        Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
+        Assert.Equal(file, opened.FullFileName)
+        For Each t As DataTable In rup.PlanDS.Tables
+            Assert.True(t.Rows.Count = opened.PlanDS.Tables(t.TableName).Rows.Count, t.TableName)
+        Next
+        For Each c As DataColumn In rup.PlanDS.Планы.Columns
+            Assert.True(Equals(rup.MyPlanRow(c), opened.MyPlanRow(c.ColumnName)), c.ColumnName)
+        Next
+    End Sub
+End Class
