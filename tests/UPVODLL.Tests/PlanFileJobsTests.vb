@@ -58,11 +58,7 @@ Public Class PlanFileJobsTests
         Assert.Equal(3.75F, rup.OST)
         Assert.True(Answering(Function() rup.SaveToFile(file)))
 
-        Dim opened As CRUP = PlanWindow("&fopen" & file, Sub(f)
-                                                              msgs &= f.Text & ": " & String.Join("|", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & vbLf
-                                                              f.Close()
-                                                          End Sub).myRUP
-        IO.File.AppendAllText("/tmp/i10/dbg4.txt", msgs)
+        Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
         Assert.Equal(file, opened.FullFileName)
         For Each t As DataTable In rup.PlanDS.Tables
             Assert.True(t.Rows.Count = opened.PlanDS.Tables(t.TableName).Rows.Count, t.TableName)
@@ -71,5 +67,27 @@ Public Class PlanFileJobsTests
         For Each c As DataColumn In rup.PlanDS.Планы.Columns
             If Not IsDBNull(rup.MyPlanRow(c)) Then Assert.True(Equals(rup.MyPlanRow(c), opened.MyPlanRow(c.ColumnName)), c.ColumnName)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub PlanWithTwoDisciplines_Opened_GivesTheirSemesterHours()
+        ' Two disciplines in the plan's first discipline block, added as CPlanModule.PhizToFGOS3plus adds
+        ' one, with hours of the plan's first kind of work in semesters 1 and 2 (CPlanModule.UpdateHours,
+        ' as an edit in the plan grid), saved as .plx.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Код DESC")(0)
+        Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
+        For Each d In {("Математика", 1, 72D), ("Физика", 2, 36D), ("Химия", 2, 18D)}
+            rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), CInt(If(IsDBNull(rup.MyPlanRow("КодООП")), 0, rup.MyPlanRow("КодООП"))), rup.MyPlanRow.Код, 2, 1, 1, d.Item1, True, 0, 0)
+            rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, d.Item3, 1, d.Item2)
+        Next
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+
+        ' Opened as the start opens a file named on its command line; the hours are read through the plan model.
+        Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
+        Assert.Equal({"Математика", "Физика", "Химия"}, opened.PlanDS.ПланыСтроки.Select("КодБлока=" & block("Код"), "Номер").Select(Function(r) CStr(r("Дисциплина"))).ToArray())
+        Assert.Equal(72D, opened.ModulPlan.HoursFullItog(1, 1))
+        Assert.Equal(54D, opened.ModulPlan.HoursFullItog(1, 2))
+        Assert.Equal(126D, opened.ModulPlan.HoursFullItog(1))
     End Sub
 End Class
