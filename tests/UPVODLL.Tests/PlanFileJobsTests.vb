@@ -86,6 +86,11 @@ Public Class PlanFileJobsTests
         ' Opened as the start opens a file named on its command line; the hours are read through the plan model.
         Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
         Assert.Equal({"Математика", "Физика", "Химия"}, opened.PlanDS.ПланыСтроки.Select("КодБлока=" & block("Код"), "Номер").Select(Function(r) CStr(r("Дисциплина"))).ToArray())
+        Dim dbg As String = String.Join(",", opened.PlanDS.ПланыНовыеЧасы.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)) & vbLf & String.Join(vbLf, opened.PlanDS.ПланыНовыеЧасы.Select().Select(Function(r) String.Join(",", r.ItemArray.Select(Function(x) x.ToString)))) & vbLf & work.ID & " " & work.AttrH & vbLf
+        For Each r As DataRow In opened.ModulPlan.Item(1).Rows
+            dbg &= String.Join(",", {"Name", "IsSelect", "IDBlock", "IDProfil", "TypeObject", "Elective", "ЧасовИтого1", "HPlanItogo", work.AttrH & "1"}.Select(Function(n) n & "=" & If(r.Table.Columns.Contains(n), r(n).ToString, "-"))) & vbLf
+        Next
+        IO.File.WriteAllText("/tmp/i10/dbg6.txt", dbg & opened.MyPlanRow("КодООП").ToString & "/" & opened.MyPlanRow("КодАктивногоООП").ToString)
         Assert.Equal(72D, opened.ModulPlan.HoursFullItog(1, 1))
         Assert.Equal(54D, opened.ModulPlan.HoursFullItog(1, 2))
         Assert.Equal(126D, opened.ModulPlan.HoursFullItog(1))
