@@ -78,6 +78,7 @@ namespace OfficeStandIn.Word
         }
 
         public string FullName { get; private set; }
+        public PageSetup PageSetup { get; } = new PageSetup();
         public string Name => Path.GetFileName(FullName);
         public bool Saved { get; set; } = true;
 
@@ -138,6 +139,14 @@ namespace OfficeStandIn.Word
             if (SaveChanges is bool b && b || SaveChanges is int i && i == -1) Save();
             owner.Remove(this);
         }
+    }
+
+    /// <summary>A4 page in points, Word's default margins.</summary>
+    public class PageSetup
+    {
+        public float PageHeight { get; set; } = 841.9f;
+        public float TopMargin { get; set; } = 56.7f;
+        public float BottomMargin { get; set; } = 56.7f;
     }
 
     public class Style
