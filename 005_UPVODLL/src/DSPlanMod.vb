@@ -31,6 +31,10 @@ Public Class DSPlanMod
         For Each c As String In New String() {"IsNotEmpty", "IsSelect", "IsDiff", "IsPhizk", "IsNotStandartWeek", "IsWithoutZET"}
             t.Columns.Add(c, GetType(Boolean))
         Next
+        ' A row added in the grid (CPlanModule.ImportInfoInTable with IsNewRow) is no dispersed
+        ' practice and has standard weeks, as a loaded row without РассредПрактика.
+        t.Columns("IsDiff").DefaultValue = False
+        t.Columns("IsNotStandartWeek").DefaultValue = False
         t.PrimaryKey = New DataColumn() {t.Columns("ID")}
         Return t
     End Function

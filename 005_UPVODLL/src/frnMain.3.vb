@@ -16,11 +16,11 @@ Partial Public Class frnMain
         ' Hidden while pages are rebuilt so the intermediate states are not drawn; it is shown
         ' again only after the settings pass.
         TabMain.Visible = False
-        For Each tp As TabPage In TabMain.TabPages
+        For Each tp As TabPage In TabMain.TabPages.Cast(Of TabPage).ToArray() ' a copy: Mono's page list changes under the loop
             TabMain.TabPages.Remove(tp)
         Next
 
-        For Each tp As TabPage In TabIGA.TabPages
+        For Each tp As TabPage In TabIGA.TabPages.Cast(Of TabPage).ToArray()
             TabIGA.TabPages.Remove(tp)
         Next
 
