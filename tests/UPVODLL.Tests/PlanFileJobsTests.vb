@@ -69,7 +69,7 @@ Public Class PlanFileJobsTests
         Next
     End Sub
 
-    <Fact(Skip:="The level tables get no semester hours (Лек1, ЧасовИтого1 empty): HoursForm.ЧасыПоПланиру (15) is not the КодТипаЧасов the code writes (TypeHours.Normal, 1), and ImportInfoInMyTables passes IsNewRow for every TypeObject.Дисциплина row (REQ_SOL)")>
+    <Fact(Skip:="Needs two value fixes in Global.Enums.Parts.cs (REQ_SOL): HoursForm.ЧасыПоПланиру must be 1 (the КодТипаЧасов the code writes) and TypeObject.Дисциплина must not be 2, or ImportInfoInMyTables loads no discipline's hours. Passes with both.")>
     Public Sub PlanWithTwoDisciplines_Opened_GivesTheirSemesterHours()
         ' Two disciplines in the plan's first discipline block, added as CPlanModule.PhizToFGOS3plus adds
         ' one, with hours of the plan's first kind of work in semesters 1 and 2 (CPlanModule.UpdateHours,
@@ -77,17 +77,19 @@ Public Class PlanFileJobsTests
         Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Код DESC")(0)
         Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
-        For Each d In {("Математика", 1, 72D), ("Физика", 2, 36D), ("Химия", 2, 18D)}
+        Dim disciplines = {("Математика", 1, 72D), ("Физика", 2, 36D), ("Химия", 2, 18D)}
+        For Each d In disciplines
             rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), CInt(If(IsDBNull(rup.MyPlanRow("КодООП")), 0, rup.MyPlanRow("КодООП"))), rup.MyPlanRow.Код, 2, 1, 1, d.Item1, True, 0, 0)
             rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, d.Item3, 1, d.Item2)
         Next
         Assert.True(Answering(Function() rup.SaveToFile(file)))
 
-        ' Opened as the start opens a file named on its command line; the hours are read through the plan model.
+        ' Opened as the start opens a file named on its command line; each discipline's hours come back in the plan model's level table (CPlanModule.Item).
         Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
         Assert.Equal({"Математика", "Физика", "Химия"}, opened.PlanDS.ПланыСтроки.Select("КодБлока=" & block("Код"), "Номер").Select(Function(r) CStr(r("Дисциплина"))).ToArray())
-        Assert.Equal(72D, opened.ModulPlan.HoursFullItog(1, 1))
-        Assert.Equal(54D, opened.ModulPlan.HoursFullItog(1, 2))
-        Assert.Equal(126D, opened.ModulPlan.HoursFullItog(1))
+        For Each d In disciplines
+            Dim row As DataRow = opened.ModulPlan.Item(1).Select("Name='" & d.Item1 & "'")(0)
+            Assert.Equal(d.Item3, CDec(row(work.AttrH & d.Item2)))
+        Next
     End Sub
 End Class
