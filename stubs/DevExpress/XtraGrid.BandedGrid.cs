@@ -34,7 +34,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public override GridBand OwnerBand
         {
             get => ownerBand;
-            set { if (ownerBand == value) return; ownerBand?.Columns.RemoveOnly(this); ownerBand = value; if (value != null && !value.Columns.Contains(this)) value.Columns.AddOnly(this); }
+            set { if (ownerBand == value) return; ownerBand?.Columns.RemoveOnly(this); ownerBand = value; if (value != null && !value.Columns.Contains(this)) value.Columns.AddOnly(this); var v = value?.View; if (v != null && !v.Columns.Contains(this)) v.Columns.Add(this); }
         }
         public int RowIndex { get; set; }
         public int ColIndex { get; set; }
@@ -62,7 +62,8 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public GridBand ParentBand { get; internal set; }
         public int BandLevel => ParentBand == null ? 0 : ParentBand.BandLevel + 1;
         public int Index => ParentBand != null ? ParentBand.Children.IndexOf(this) : View?.Bands.IndexOf(this) ?? -1;
-        public BandedGridView View { get; internal set; }
+        BandedGridView view;
+        public BandedGridView View { get => view ?? ParentBand?.View; internal set => view = value; }
         public GridBandCollection Children { get; }
         public GridBandColumnCollection Columns { get; }
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
@@ -94,7 +95,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
     public partial class GridBandColumnCollection : List<BandedGridColumn>
     {
         public int VisibleColumnCount => this.Count(c => c.Visible);
-        public BandedGridColumn this[string fieldName] => this.FirstOrDefault(c => c.FieldName == fieldName);
+        public BandedGridColumn this[string name] => this.FirstOrDefault(c => c.Name == name);
         readonly GridBand band;
         public GridBandColumnCollection(GridBand band) { this.band = band; }
         internal void AddOnly(BandedGridColumn c) => base.Add(c);

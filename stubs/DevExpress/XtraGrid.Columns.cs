@@ -147,8 +147,8 @@ namespace DevExpress.XtraGrid.Columns
         public GridColumn AddVisible(string fieldName) { var c = AddField(fieldName); c.Visible = true; return c; }
         public GridColumn AddVisible(string fieldName, string caption) { var c = AddVisible(fieldName); c.Caption = caption; return c; }
         public void AddRange(GridColumn[] columns) { foreach (var c in columns) { c.View = view; base.Add(c); } view?.OnColumnsChanged(); }
-        public new void Remove(GridColumn c) { base.Remove(c); view?.OnColumnsChanged(); }
-        public new void Clear() { base.Clear(); view?.OnColumnsChanged(); }
+        public new void Remove(GridColumn c) { c.OwnerBand = null; base.Remove(c); view?.OnColumnsChanged(); }
+        public new void Clear() { foreach (var c in this) c.OwnerBand = null; base.Clear(); view?.OnColumnsChanged(); }
     }
 
     /// <summary>A column and the direction the view sorts it.</summary>

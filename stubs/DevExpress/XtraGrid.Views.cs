@@ -985,6 +985,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             get => GridControl?.Grid.HorizontalScrollingOffset ?? 0;
             set { if (GridControl != null) GridControl.Grid.HorizontalScrollingOffset = Math.Max(0, value); }
         }
+        // Set through reflection with DoLeftCoordChanged by views kept scrolled together (CGDPlanModule.SetLeftCoord).
+        int leftCoord;
+        void DoLeftCoordChanged(bool raise) { LeftCoord = leftCoord; if (raise) RaiseLeftCoordChanged(); }
         public bool IsLastRow => FocusedRowHandle == GetVisibleRowHandle(RowCount - 1);
         public GridColumn GetVisibleColumn(int visibleIndex) { var v = VisibleColumns; return visibleIndex >= 0 && visibleIndex < v.Count ? v[visibleIndex] : null; }
         public void InvalidateColumnHeader(GridColumn column) => GridControl?.Grid.Invalidate();

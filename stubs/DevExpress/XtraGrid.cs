@@ -222,7 +222,7 @@ namespace DevExpress.XtraGrid
                 if (f >= 0 && f < Grid.RowCount)
                 {
                     int ci = Grid.CurrentCell != null ? Grid.CurrentCell.ColumnIndex : (checks && Grid.Columns.Count > 1 ? 1 : 0);
-                    if (Grid.CurrentCell == null || Grid.CurrentCell.RowIndex != f) Grid.CurrentCell = Grid.Rows[f].Cells[ci];
+                    if (Grid.CurrentCell == null || Grid.CurrentCell.RowIndex != f) try { Grid.CurrentCell = Grid.Rows[f].Cells[ci]; } catch (ArgumentOutOfRangeException) { } // Mono's MoveCurrentCell can fault on the old current row of a rebound grid
                 }
                 if (!checks)
                     for (int i = top; i < Grid.RowCount; i++) { bool s = v.IsRowSelected(HandleAt(i)); if (Grid.Rows[i].Selected != s) Grid.Rows[i].Selected = s; }
