@@ -30,19 +30,10 @@ namespace DRANOLOR
             grid.RowHeadersVisible = false;
             grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
             grid.CellContentClick += (s, e) => grid.CommitEdit(DataGridViewDataErrorContexts.Commit);
-            Panel p = new Panel();
-            p.Dock = DockStyle.Bottom;
-            p.Height = 35;
-            Button bOK = new Button { Text = "OK", Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - 170, 6, 75, 23);
-            bOK.Click += bOK_Click;
-            Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-            p.Controls.Add(bOK);
-            p.Controls.Add(bCancel);
             Controls.Add(grid);
-            Controls.Add(p);
-            CancelButton = bCancel;
+            Button bOK = DialogButtons.AddOkCancel(this);
+            bOK.DialogResult = DialogResult.None;
+            bOK.Click += bOK_Click;
             Load += dlgPSList_Load;
         }
 

@@ -35,19 +35,9 @@ namespace DRANOLOR
             grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect;
             grid.MultiSelect = multiselect;
             grid.CellContentClick += (s, e) => grid.CommitEdit(DataGridViewDataErrorContexts.Commit);
-            Panel p = new Panel();
-            p.Dock = DockStyle.Bottom;
-            p.Height = 35;
-            Button bOK = new Button { Text = "OK", DialogResult = DialogResult.OK, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - 170, 6, 75, 23);
-            Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-            p.Controls.Add(bOK);
-            p.Controls.Add(bCancel);
             Controls.Add(grid);
             Controls.Add(txtSearch);
-            Controls.Add(p);
-            CancelButton = bCancel;
+            DialogButtons.AddOkCancel(this);
         }
 
         /// <summary>

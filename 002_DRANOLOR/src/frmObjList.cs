@@ -77,18 +77,8 @@ namespace DRANOLOR
             grid.DataSource = data;
             grid.CellContentClick += (s, e) => grid.CommitEdit(DataGridViewDataErrorContexts.Commit);
 
-            Panel p = new Panel();
-            p.Dock = DockStyle.Bottom;
-            p.Height = 35;
-            Button bOK = new Button { Text = "OK", DialogResult = DialogResult.OK, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - 170, 6, 75, 23);
-            Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-            p.Controls.Add(bOK);
-            p.Controls.Add(bCancel);
             Controls.Add(grid);
-            Controls.Add(p);
-            CancelButton = bCancel;
+            DialogButtons.AddOkCancel(this);
         }
 
         private void SelectChanged(object sender, DataColumnChangeEventArgs e)
@@ -150,18 +140,8 @@ namespace DRANOLOR
             StartPosition = FormStartPosition.CenterParent;
             ucPlDisc1 = new ucPlDisc();
             ucPlDisc1.Dock = DockStyle.Fill;
-            Panel p = new Panel();
-            p.Dock = DockStyle.Bottom;
-            p.Height = 35;
-            Button bOK = new Button { Text = "OK", DialogResult = DialogResult.OK, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - 170, 6, 75, 23);
-            Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-            p.Controls.Add(bOK);
-            p.Controls.Add(bCancel);
             Controls.Add(ucPlDisc1);
-            Controls.Add(p);
-            CancelButton = bCancel;
+            DialogButtons.AddOkCancel(this);
             List<int> objs = usRoles == null ? new List<int>() : usRoles.Where(r => !r.IsКодОбъектаNull()).Select(r => r.КодОбъекта).ToList();
             Load += (s, e) => ucPlDisc1.Loading(null, null, objs);
         }

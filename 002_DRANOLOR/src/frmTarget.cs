@@ -36,18 +36,8 @@ namespace DRANOLOR
             tList.OptionsSelection.MultiSelect = multiselect;
             tList.OptionsBehavior.Editable = false;
             tList.Columns.Add(new DevExpress.XtraTreeList.Columns.TreeListColumn { Caption = "Объект", Visible = true, VisibleIndex = 0 });
-            Panel p = new Panel();
-            p.Dock = DockStyle.Bottom;
-            p.Height = 35;
-            Button bOK = new Button { Text = "OK", DialogResult = DialogResult.OK, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - 170, 6, 75, 23);
-            Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-            p.Controls.Add(bOK);
-            p.Controls.Add(bCancel);
             Controls.Add(tList);
-            Controls.Add(p);
-            CancelButton = bCancel;
+            DialogButtons.AddOkCancel(this);
             FillTree(start_parent);
             FormClosed += (s, e) => { if (DialogResult == DialogResult.OK && SendTargets != null) SendTargets(); };
         }

@@ -35,19 +35,8 @@ namespace DRANOLOR.forms._Spec
 
         protected void AddButtons(bool cancel = true)
         {
-            Panel p = new Panel { Dock = DockStyle.Bottom, Height = 35 };
-            Button bOK = new Button { Text = cancel ? "OK" : "Закрыть", DialogResult = DialogResult.OK, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-            bOK.SetBounds(p.Width - (cancel ? 170 : 85), 6, 75, 23);
-            p.Controls.Add(bOK);
-            if (cancel)
-            {
-                Button bCancel = new Button { Text = "Отмена", DialogResult = DialogResult.Cancel, Anchor = AnchorStyles.Top | AnchorStyles.Right };
-                bCancel.SetBounds(p.Width - 85, 6, 75, 23);
-                p.Controls.Add(bCancel);
-                CancelButton = bCancel;
-            }
-            Controls.Add(p);
-            if (row > 0) ClientSize = new System.Drawing.Size(480, 25 + row * 28 + p.Height);
+            DialogButtons.AddOkCancel(this, cancel);
+            if (row > 0) ClientSize = new System.Drawing.Size(480, 25 + row * 28 + 35);
         }
 
         protected static DataGridView NewGrid()
