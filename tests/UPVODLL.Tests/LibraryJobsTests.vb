@@ -6,7 +6,6 @@
 Public Class LibraryJobsTests
     Implements IDisposable
 
-    Private Const NeedsPlanWindow As String = "the plan window opened from a saved plan (frnMain, &fopen) has no Designer here yet"
     Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
     Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_lib_" & Guid.NewGuid().ToString("N"))
 
@@ -35,11 +34,14 @@ Public Class LibraryJobsTests
         End Try
     End Function
 
-    ''' <summary>A new plan, made offline as the start makes one, saved and opened in a plan window.</summary>
+    ''' <summary>A new plan, made offline as the start makes one, with a discipline of 72 hours in semester 1, saved and opened in a plan window.</summary>
     Private Function PlanWindow() As frnMain
         GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
         MainModule.GetField("file_name").SetValue(Nothing, "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
         Using made As New frnMain(True)
+            Dim block As DataRow = made.myRUP.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+            made.myRUP.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, made.myRUP.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+            made.myRUP.ModulPlan.UpdateHours(made.myRUP.ModulPlan.ID_Disc, CType(made.myRUP.Plan.CollVZ(1), cVidZan).ID, 72D, 1, 1)
             Assert.True(Closing(Function() made.myRUP.SaveToFile(file & ".plx")))
         End Using
         MainModule.GetField("file_name").SetValue(Nothing, "&fopen" & file & ".plx")
@@ -66,7 +68,7 @@ Public Class LibraryJobsTests
         Assert.Equal({"ВНИМАНИЕ!"}, captions)
     End Sub
 
-    <Fact(Skip:=NeedsPlanWindow)>
+    <Fact>
     Public Sub PlanGridExportToExcel_WritesAWorkbookWithTheGridsValues()
         Using frm As frnMain = PlanWindow()
             Assert.NotNull(frm.Designer)
@@ -78,13 +80,14 @@ Public Class LibraryJobsTests
             grid.ExportToXlsx(file)
             Using zip As New IO.Compression.ZipArchive(IO.File.OpenRead(file))
                 Dim sheet As String = New IO.StreamReader(zip.GetEntry("xl/worksheets/sheet1.xml").Open()).ReadToEnd()
-                Assert.Contains(">" & grid.VisibleColumns(0).Caption & "<", sheet)
-                Assert.Contains(">" & grid.GetRowCellDisplayText(grid.GetVisibleRowHandle(0), grid.VisibleColumns(0)) & "<", sheet)
+                Assert.Contains(">Наименование<", sheet)
+                Assert.Contains(">Математика<", sheet)
+                Assert.Contains(">72<", sheet)
             End Using
         End Using
     End Sub
 
-    <Fact(Skip:=NeedsPlanWindow)>
+    <Fact>
     Public Sub TitleExcelCopy_ExportsTheTitlesCellTexts()
         ' Main.CorPath looks in Dat beside the running exe: under xunit, the runner's folder, so the
         ' shipped template is put there for the run.

@@ -69,7 +69,7 @@ Public Class PlanFileJobsTests
         Next
     End Sub
 
-    <Fact(Skip:="Needs two value fixes in Global.Enums.Parts.cs (REQ_SOL): HoursForm.ЧасыПоПланиру must be 1 (the КодТипаЧасов the code writes) and TypeObject.Дисциплина must not be 2, or ImportInfoInMyTables loads no discipline's hours. Passes with both.")>
+    <Fact>
     Public Sub PlanWithTwoDisciplines_Opened_GivesTheirSemesterHours()
         ' Two disciplines in the plan's first discipline block, added as CPlanModule.PhizToFGOS3plus adds
         ' one, with hours of the plan's first kind of work in semesters 1 and 2 (CPlanModule.UpdateHours,
@@ -91,5 +91,27 @@ Public Class PlanFileJobsTests
             Dim row As DataRow = opened.ModulPlan.Item(1).Select("Name='" & d.Item1 & "'")(0)
             Assert.Equal(d.Item3, CDec(row(work.AttrH & d.Item2)))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub PlanGridEdit_ShowsInTheSummary()
+        ' A discipline with 72 hours in semester 1, then its hours changed to 100 in the plan grid.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, 72D, 1, 1)
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) Equals(grid.GetDataRow(h)?("Name"), "Математика"))
+        grid.SetRowCellValue(handle, grid.Columns(work.AttrH & "1"), 100D)
+
+        ' The summary tab, as entering it fills it: the contact hours of all blocks, in total and in semester 1.
+        frm.Designer.DPivotTbl.FillData()
+        Dim fg = frm.Designer.DPivotTbl.Grid
+        Dim total As Integer = Enumerable.Range(1, fg.Rows - 1).First(Function(r) fg.Cell(r, 2).Text = "Итого по всем блокам")
+        Dim texts = Enumerable.Range(3, fg.Cols - 3).Select(Function(c) fg.Cell(total, c).Text).Where(Function(t) t <> "" AndAlso t <> fg.Cell(total, 2).Text).ToList()
+        Assert.Equal("100", texts(0))
+        Assert.DoesNotContain("72", texts)
     End Sub
 End Class
