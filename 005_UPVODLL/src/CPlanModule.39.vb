@@ -24,7 +24,7 @@ Partial Public Class CPlanModule
             Dim VidZan As SOLBEFEN.Global.ViewWorks
             Dim flagUpdate As Boolean = False
             Dim valueNPr As Decimal = 0
-            ' All three switches come from the auditory work kind's settings, not from VidZan.
+            ' All three switches come from the settings of kind 107, whose ЧасовСР columns these are, not from VidZan.
             Dim VZ As cVidZan = RUP.Plan.GetVZ(CInt(SOLBEFEN.Global.ViewWorks.Аудиторная))
 
             Select Case y

@@ -177,6 +177,7 @@ namespace DevExpress.XtraGrid
         {
             var v = View;
             if (v == null || initCount > 0 || syncing || IsDisposed) return;
+            if (pushing) { RequestSync(); return; } // the hosted grid is still committing the edit (Mono faults on rows rebuilt under it)
             syncing = true;
             try
             {
@@ -302,13 +303,16 @@ namespace DevExpress.XtraGrid
             int h = HandleAt(e.RowIndex);
             if (h == AutoFilterRowHandle) { SetAutoFilter(v, c, Convert.ToString(e.Value)); return; }
             if (!v.IsDataRow(h)) return;
+            if (pushing || Convert.ToString(e.Value) == Convert.ToString(v.GetRowCellValue(h, c))) return; // Mono's grid pushes a commit again while it is handled
             var ve = new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(e.Value);
             v.RaiseValidatingEditor(ve);
             if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
             v.RaiseCellValueChanging(h, c, ve.Value);
-            v.SetRowCellValue(h, c, ve.Value);
+            pushing = true;
+            try { v.SetRowCellValue(h, c, ve.Value); } finally { pushing = false; }
             editedRow = h;
         }
+        bool pushing;
 
         int editedRow = InvalidRowHandle;
         /// <summary>Leaving a row the user edited: ValidateRow decides whether the row may be left.</summary>

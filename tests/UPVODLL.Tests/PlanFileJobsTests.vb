@@ -95,15 +95,17 @@ Public Class PlanFileJobsTests
 
     <Fact>
     Public Sub PlanGridEdit_ShowsInTheSummary()
-        ' A discipline with 72 hours in semester 1, then its hours changed to 100 in the plan grid.
+        ' In the plan grid: a name typed into the empty row of Б1's compulsory part adds a discipline,
+        ' then 72 hours of the first kind of work in semester 1, changed to 100.
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
-        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
-        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
-        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, 72D, 1, 1)
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) Equals(grid.GetDataRow(h)?("Name"), "Математика"))
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part("Код")) AndAlso Equals(grid.GetDataRow(h)("Name"), ""))
+        grid.SetRowCellValue(handle, grid.Columns("Name"), "Математика")
+        Assert.Single(rup.PlanDS.ПланыСтроки.Select("Дисциплина='Математика' and КодБлока=" & CStr(part("Код"))))
+        grid.SetRowCellValue(handle, grid.Columns(work.AttrH & "1"), 72D)
         grid.SetRowCellValue(handle, grid.Columns(work.AttrH & "1"), 100D)
 
         ' The summary tab, as entering it fills it: the contact hours of all blocks, in total and in semester 1.
