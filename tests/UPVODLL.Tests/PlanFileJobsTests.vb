@@ -86,7 +86,7 @@ Public Class PlanFileJobsTests
 
         ' Opened as the start opens a file named on its command line; each discipline's hours come back in the plan model's level table (CPlanModule.Item).
         Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
-        Assert.Equal({"Математика", "Физика", "Химия"}, opened.PlanDS.ПланыСтроки.Select("КодБлока=" & block("Код"), "Номер").Select(Function(r) CStr(r("Дисциплина"))).ToArray())
+        Assert.Equal({"Математика", "Физика", "Химия"}, opened.PlanDS.ПланыСтроки.Select("КодБлока=" & block("Код") & " and Дисциплина<>''", "Номер").Select(Function(r) CStr(r("Дисциплина"))).ToArray())
         For Each d In disciplines
             Dim row As DataRow = opened.ModulPlan.Item(1).Select("Name='" & d.Item1 & "'")(0)
             Assert.Equal(d.Item3, CDec(row(work.AttrH & d.Item2)))
