@@ -10,7 +10,7 @@ namespace SOLBEFEN
         public enum GYPSymbol { Autumn = 1, DonGinGYP = 2, Inoe = 3, IspitatilPractika = 4, ItogovayaPS = 5, NauchIssled = 18, NoParticipatingRaschet = 7, Praktika = 5, PredFA_Base = 9, PredipPractika = 45, Studencheskaya = 11, Ucheb_NajavRabota = 1, UchebnayaPractika = 4, Пусто = 13 }
         public enum Ocenka { None = 0, _3 = 3, _4 = 4, _5 = 5, _Undefined = 0, Без = 0, Зачет = 1, Нет = 0, Отлично = 5, Удовлетворительно = 3, Хорошо = 4 }
         public enum TypeWorks { Attestation = 1, Practice = 2, Аттестация = 3, КонтрольныеНаграждаемые = 4, Курсовая_работа = 5, Повышение_квалификации = 6, ПодготовкаКВыпускнойКвалификационнойРаботе = 7, Форма_контроля = 8, Пересдача = 9, ИспытаниеКандидаста = 10, Внекаф_Прием_психологи_экзамен = 11, Срок_написания_курсовой_работыВКР = 12 }
-        public enum TypeHours { Audit = 1, Distant = 4, ET = 4, Interactive = 2, Normal = 1, PrPreparing = 5, ЗанятияСПреподавателем = 6, КонтактнаяРабота = 7, План = 1, ПрактическаяПодготовкаЧасы = 5, Часы = 1, Budget = 8, ПланУчебныхПоручений = 9 }
+        public enum TypeHours { Audit = 1, Distant = 4, ET = 4, Interactive = 2, Normal = 1, PrPreparing = 5, ЗанятияСПреподавателем = 4, КонтактнаяРабота = 2, План = 1, ПрактическаяПодготовкаЧасы = 5, Часы = 1, Budget = 8, ПланУчебныхПоручений = 9 }
         public enum TypeCycle { ОбщепрофессиональнаяДисциплина = 1, ЦиклВыпускнойКвалификационнойРаботы = 2, ЦиклПереченьДисциплин = 3 }
         public enum TypeBlocks { Факультативные = 1 }
         public enum PreemInfo { Sokraschenie = 1, Перeход_От_Очного = 2, ПеревестиНаЗаочную = 3 }

@@ -70,6 +70,30 @@ Public Class PlanFileJobsTests
     End Sub
 
     <Fact>
+    Public Sub NewPlan_EveryTabOfThePlanWindowOpens()
+        ' Entering a tab fills it (title, schedule, plan, courses, summary, competences ...); an error there fails the test.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Answering(Function()
+                      frm.Show() ' with the demo-mode notice of a program without a licence
+                      Return True
+                  End Function)
+        Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
+        Assert.True(tabs.TabPages.Count > 10)
+        Dim shown As New List(Of String)
+        Answering(Function()
+                      For Each page As TabPage In tabs.TabPages
+                          tabs.SelectedTab = page
+                          Application.DoEvents()
+                      Next
+                      Return True
+                  End Function, Sub(f)
+                                    shown.Add(f.Text)
+                                    f.Close()
+                                End Sub)
+        Assert.Empty(shown)
+    End Sub
+
+    <Fact>
     Public Sub PlanWithTwoDisciplines_Opened_GivesTheirSemesterHours()
         ' Two disciplines in the plan's first discipline block, added as CPlanModule.PhizToFGOS3plus adds
         ' one, with hours of the plan's first kind of work in semesters 1 and 2 (CPlanModule.UpdateHours,
