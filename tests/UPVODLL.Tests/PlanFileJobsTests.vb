@@ -69,16 +69,24 @@ Public Class PlanFileJobsTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub NewPlan_EveryTabOfThePlanWindowOpens()
-        ' Entering a tab fills it (title, schedule, plan, courses, summary, competences ...); an error there fails the test.
-        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+    <Theory>
+    <InlineData("tpVO")>
+    <InlineData("tpSPO")>
+    <InlineData("tpDPO")>
+    <InlineData("tpOO")>
+    Public Sub NewPlan_EveryTabOfThePlanWindowOpens(kind As String)
+        ' A new plan of each kind of education as DialogNewPlan makes it with its defaults. Entering a tab
+        ' fills it (title, schedule, plan, courses, summary, competences ...); an error there fails the test.
+        Dim frm As frnMain = PlanWindow("&new", Sub(f)
+                                                    CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
+                                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                End Sub)
         Answering(Function()
                       frm.Show() ' with the demo-mode notice of a program without a licence
                       Return True
                   End Function)
         Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
-        Assert.True(tabs.TabPages.Count > 10)
+        Assert.Contains(tabs.TabPages.Cast(Of TabPage)(), Function(p) p.Text = "План")
         Dim shown As New List(Of String)
         Answering(Function()
                       For Each page As TabPage In tabs.TabPages
