@@ -207,14 +207,14 @@ Public Class DialogHoursDisc
     Private Sub txtZETExp_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtZETExp.EditValueChanged
         If Not fHandlers Then Exit Sub
         Dim v As Decimal
-        fRow("ZETExp") = If(Decimal.TryParse(CStr(txtZETExp.EditValue), v), CObj(v), DBNull.Value)
+        fRow("ZETExp") = If(Decimal.TryParse(Convert.ToString(txtZETExp.EditValue), v), CObj(v), DBNull.Value)
         ChangeColorZET()
     End Sub
 
     Private Sub txtHoursItogo_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtHoursItogo.EditValueChanged
         If Not fHandlers Then Exit Sub
         Dim v As Decimal
-        fRow("HoursItogo") = If(Decimal.TryParse(CStr(txtHoursItogo.EditValue), v), CObj(v), DBNull.Value)
+        fRow("HoursItogo") = If(Decimal.TryParse(Convert.ToString(txtHoursItogo.EditValue), v), CObj(v), DBNull.Value)
         ChangeColorHours()
     End Sub
 

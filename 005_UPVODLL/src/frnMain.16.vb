@@ -436,7 +436,7 @@ Partial Public Class frnMain
 
     Private Sub bbiReportInfoOP_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiReportInfoOP.ItemClick
         If Not IsLegal() Then
-            NotLegalMsg("Данная функция недоступна.", "")
+            NotLegalMsg(myRUP.IsLegal(), "Данная функция недоступна.")
             Exit Sub
         End If
 

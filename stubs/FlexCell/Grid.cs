@@ -221,7 +221,9 @@ namespace FlexCell
         public Image UncheckedImage { get; set; }
         public int TopRow { get { return RowAt(FixedHeight() - AutoScrollPosition.Y + 1); } set { } }
 
-        public Range Selection { get; private set; }
+        /// <summary>The selected cells; before any selection, the active cell (a grid always has one).</summary>
+        public Range Selection { get => selection ?? new Range(this, activeRow, activeCol, activeRow, activeCol); private set => selection = value; }
+        private Range selection;
         public Cell ActiveCell => Cell(activeRow, activeCol);
 
         internal void Redraw() { if (autoRedraw) Invalidate(); }
@@ -336,7 +338,7 @@ namespace FlexCell
                 OwnerDrawCell(this, a);
                 if (a.Handled) return;
             }
-            bool selected = Selection != null && x.row >= Selection.FirstRow && x.row <= Selection.LastRow && x.col >= Selection.FirstCol && x.col <= Selection.LastCol;
+            bool selected = selection != null && x.row >= Selection.FirstRow && x.row <= Selection.LastRow && x.col >= Selection.FirstCol && x.col <= Selection.LastCol;
             Color back = x.backColor ?? (isFixed ? BackColorFixed : selected ? BackColorSel : (x.row % 2 == 0 ? BackColor2 : BackColor1));
             using (var br = new SolidBrush(back)) g.FillRectangle(br, b);
             using (var p = new Pen(isFixed ? CellBorderColorFixed : GridColor)) g.DrawRectangle(p, b.X, b.Y, b.Width - 1, b.Height - 1);

@@ -102,6 +102,23 @@ Public Class PlanFileJobsTests
     End Sub
 
     <Fact>
+    Public Sub NewPlan_SettingsDialogsShowItsSettings()
+        ' The plan's settings, its profile settings and the plan grid's view, as their commands make them;
+        ' a dialog whose loading fails closes before it is shown.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim shown As New List(Of String)
+        Dim dialogs As Func(Of Form)() = {Function() New DialogPlanSettings(frm.myRUP), Function() New DialogProfilSettings(frm.myRUP),
+                                          Function() New DialogSetViewPlan(frm.myRUP.ModulPlan, frm.Designer.DPlanModule)}
+        For Each make In dialogs
+            Answering(Function() make().ShowDialog(), Sub(f)
+                                                            shown.Add(f.Name)
+                                                            f.Close()
+                                                        End Sub)
+        Next
+        Assert.Equal({"DialogPlanSettings", "DialogProfilSettings", "DialogSetViewPlan"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub PlanWithTwoDisciplines_Opened_GivesTheirSemesterHours()
         ' Two disciplines in the plan's first discipline block, added as CPlanModule.PhizToFGOS3plus adds
         ' one, with hours of the plan's first kind of work in semesters 1 and 2 (CPlanModule.UpdateHours,
