@@ -12,10 +12,10 @@ Public Class DialogPrintTests
         ' "&newplan" + form | OST | courses | semesters | sessions | days | level (2, bachelor) | MagM3 | Military | TypeHours
         SetFileName("&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
         Using made As New frnMain(True)
-            Assert.True(CloseMessages(Function() made.myRUP.SaveToFile(file)))
+            Assert.True(Answering(Function() made.myRUP.SaveToFile(file)))
         End Using
         SetFileName("&fopen" & file)
-        frm = CloseMessages(Function() New frnMain(True))
+        frm = Answering(Function() New frnMain(True))
         Assert.NotNull(frm.myRUP)
     End Sub
 
@@ -23,22 +23,6 @@ Public Class DialogPrintTests
     Private Shared Sub SetFileName(value As String)
         GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, value)
     End Sub
-
-    ''' <summary>Runs job while the program's messages (the save report) are closed as they come.</summary>
-    Private Shared Function CloseMessages(Of T)(job As Func(Of T)) As T
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Modal Then f.Close() : Return
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            Return job()
-        Finally
-            timer.Dispose()
-        End Try
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         frm.Dispose()

@@ -18,22 +18,6 @@ Public Class LibraryJobsTests
         IO.File.Delete(file) : IO.File.Delete(file & ".plx")
     End Sub
 
-    ''' <summary>Runs the job, closing (and noting) each modal window it shows.</summary>
-    Private Shared Function Closing(Of T)(job As Func(Of T), Optional captions As List(Of String) = Nothing) As T
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Modal Then captions?.Add(f.Text) : f.Close() : Return
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            Return job()
-        Finally
-            timer.Dispose()
-        End Try
-    End Function
-
     ''' <summary>A new plan, made offline as the start makes one, with a discipline of 72 hours in semester 1, saved and opened in a plan window.</summary>
     Private Function PlanWindow() As frnMain
         GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
@@ -42,10 +26,10 @@ Public Class LibraryJobsTests
             Dim block As DataRow = made.myRUP.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
             made.myRUP.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, made.myRUP.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
             made.myRUP.ModulPlan.UpdateHours(made.myRUP.ModulPlan.ID_Disc, CType(made.myRUP.Plan.CollVZ(1), cVidZan).ID, 72D, 1, 1)
-            Assert.True(Closing(Function() made.myRUP.SaveToFile(file & ".plx")))
+            Assert.True(Answering(Function() made.myRUP.SaveToFile(file & ".plx")))
         End Using
         MainModule.GetField("file_name").SetValue(Nothing, "&fopen" & file & ".plx")
-        Return Closing(Function() New frnMain(True))
+        Return Answering(Function() New frnMain(True))
     End Function
 
     <Fact>
@@ -64,7 +48,10 @@ Public Class LibraryJobsTests
         Assert.False(CBool(CallMain("IsLegal")))
         ' As the save, print and check commands gate on CRUP.IsLegal (-1 without a licence).
         Dim captions As New List(Of String)
-        Assert.True(CBool(Closing(Function() CallMain("NotLegalMsg", -1, "Печать недоступна."), captions)))
+        Assert.True(CBool(Answering(Function() CallMain("NotLegalMsg", -1, "Печать недоступна."), Sub(f)
+                                                                                                 captions.Add(f.Text)
+                                                                                                 f.Close()
+                                                                                             End Sub)))
         Assert.Equal({"ВНИМАНИЕ!"}, captions)
     End Sub
 

@@ -24,25 +24,6 @@ Public Class PlanFileJobsTests
         Return frm
     End Function
 
-    ''' <summary>Runs job while each modal form that comes up is handed to answer (or closed).</summary>
-    Private Shared Function Answering(Of T)(job As Func(Of T), Optional answer As Action(Of Form) = Nothing) As T
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Modal Then
-                                           If answer Is Nothing Then f.Close() Else answer(f)
-                                           Return
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            Return job()
-        Finally
-            timer.Dispose()
-        End Try
-    End Function
-
     ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
     Private Shared Sub CreateBachelorPlan(f As Form)
         Dim tabs = CType(f.Controls.Find("TabEduType", True)(0), TabControl)
