@@ -14,23 +14,98 @@ namespace DRANOLOR
     public partial class frmPath : XtraForm
     {
         /// <summary>
-        /// Thin wrapper over the kernel32 profile functions; every call works on the file held in
+        /// Thin wrapper over the profile functions below; every call works on the file held in
         /// pPath.
         /// </summary>
         public class INI
         {
-            [DllImport("kernel32.dll", CharSet = CharSet.Ansi)]
-            public static extern int GetPrivateProfileStringA(
+            /// <summary>
+            /// kernel32's profile reading, which Mono lacks, done on the file itself: the value of
+            /// iniKey in [iniSection] (both without regard to case), else iniDefault, cut to
+            /// iniBuffer - 1 characters; returns the count copied.
+            /// </summary>
+            public static int GetPrivateProfileStringA(
               string iniSection, string iniKey, string iniDefault,
               System.Text.StringBuilder lpReturnedString,
               uint iniBuffer, string iniFilename
-            );
+            )
+            {
+                string value = iniDefault ?? "";
+                if (File.Exists(iniFilename))
+                {
+                    string[] lines = File.ReadAllLines(iniFilename, Encoding.Default);
+                    int at = FindKey(lines, FindSection(lines, iniSection), iniKey);
+                    if (at >= 0)
+                        value = lines[at].Substring(lines[at].IndexOf('=') + 1).Trim();
+                }
+                if (value.Length >= iniBuffer)
+                    value = value.Substring(0, (int)iniBuffer - 1);
+                lpReturnedString.Length = 0;
+                lpReturnedString.Append(value);
+                return value.Length;
+            }
 
-            [DllImport("kernel32")]
-            public static extern int WritePrivateProfileStringA(
+            /// <summary>
+            /// kernel32's profile writing, done on the file itself (made when missing): sets iniKey
+            /// in [iniSection]; a null value removes the key, a null key the whole section.
+            /// </summary>
+            public static int WritePrivateProfileStringA(
               string iniSection, string iniKey, string iniValue,
               string iniFilename
-            );
+            )
+            {
+                var lines = new System.Collections.Generic.List<string>(File.Exists(iniFilename) ? File.ReadAllLines(iniFilename, Encoding.Default) : new string[0]);
+                int start = FindSection(lines, iniSection), end = start + 1;
+                while (start >= 0 && end < lines.Count && !IsSection(lines[end]))
+                    end++;
+                int at = FindKey(lines, start, iniKey);
+                if (iniKey == null && start >= 0)
+                    lines.RemoveRange(start, end - start);
+                else if (iniKey != null && iniValue == null && at >= 0)
+                    lines.RemoveAt(at);
+                else if (iniKey != null && iniValue != null)
+                {
+                    if (at >= 0)
+                        lines[at] = iniKey + "=" + iniValue;
+                    else if (start >= 0)
+                    {
+                        while (end > start + 1 && lines[end - 1].Trim() == "")
+                            end--;
+                        lines.Insert(end, iniKey + "=" + iniValue);
+                    }
+                    else
+                    {
+                        lines.Add("[" + iniSection + "]");
+                        lines.Add(iniKey + "=" + iniValue);
+                    }
+                }
+                File.WriteAllLines(iniFilename, lines, Encoding.Default);
+                return 1;
+            }
+
+            static bool IsSection(string line)
+            {
+                line = line.Trim();
+                return line.StartsWith("[") && line.EndsWith("]");
+            }
+
+            /// <summary>The line of the section's header, or -1.</summary>
+            static int FindSection(System.Collections.Generic.IList<string> lines, string iniSection)
+            {
+                for (int i = 0; i < lines.Count; i++)
+                    if (IsSection(lines[i]) && string.Equals(lines[i].Trim().Trim('[', ']').Trim(), iniSection, StringComparison.OrdinalIgnoreCase))
+                        return i;
+                return -1;
+            }
+
+            /// <summary>The line of iniKey in the section that starts at line start, or -1.</summary>
+            static int FindKey(System.Collections.Generic.IList<string> lines, int start, string iniKey)
+            {
+                for (int i = start + 1; start >= 0 && iniKey != null && i < lines.Count && !IsSection(lines[i]); i++)
+                    if (lines[i].IndexOf('=') > 0 && string.Equals(lines[i].Substring(0, lines[i].IndexOf('=')).Trim(), iniKey, StringComparison.OrdinalIgnoreCase))
+                        return i;
+                return -1;
+            }
 
             string pr_Path = "";
             // -------------------------------------------------

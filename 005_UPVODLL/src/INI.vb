@@ -6,8 +6,16 @@ Public Class INI
     ''' The ANSI variants convert strings through the system code page, so characters outside it
     ''' do not survive a round trip.
     ''' </summary>
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal iniSection As String, ByVal iniKey As String, ByVal iniDefault As String, ByVal iniValue As String, ByVal iniBuffer As Integer, ByVal iniFilename As String) As Integer
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal iniSection As String, ByVal iniKey As String, ByVal iniValue As String, ByVal iniFilename As String) As Integer
+    Public Shared Function GetPrivateProfileString(ByVal iniSection As String, ByVal iniKey As String, ByVal iniDefault As String, ByRef iniValue As String, ByVal iniBuffer As Integer, ByVal iniFilename As String) As Integer
+        ' kernel32's function, which Mono lacks, done on the file by DRANOLOR's frmPath.INI; iniValue
+        ' gets the value read, as the buffer the declared function filled.
+        Dim buffer As New System.Text.StringBuilder(iniBuffer)
+        GetPrivateProfileString = DRANOLOR.frmPath.INI.GetPrivateProfileStringA(iniSection, iniKey, iniDefault, buffer, CUInt(iniBuffer), iniFilename)
+        iniValue = buffer.ToString()
+    End Function
+    Public Shared Function WritePrivateProfileString(ByVal iniSection As String, ByVal iniKey As String, ByVal iniValue As String, ByVal iniFilename As String) As Integer
+        Return DRANOLOR.frmPath.INI.WritePrivateProfileStringA(iniSection, iniKey, iniValue, iniFilename)
+    End Function
 
     Public Sub New(ByVal p_Path As String)
         Path = p_Path
