@@ -7,6 +7,8 @@ Namespace My
 
         Public Sub New()
             MyBase.New(ApplicationServices.AuthenticationMode.Windows)
+            ' The installer's key, which the per-user settings (Main._AOC and the others) only open.
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\MM&IS Laboratory\Setup").Close()
             IsSingleInstance = False
             EnableVisualStyles = True
             ' "New" and "Open" in a plan window open one more window (frnMain.5.vb); the program
