@@ -108,7 +108,7 @@ Partial Module Main
                 Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\MM&IS Laboratory\\Setup", True)
                 If Not (regkey Is Nothing) Then
                     Constants.DisableNews = value
-                    regkey.SetValue("DisableNews", If(value = True, 1, 0), Microsoft.Win32.RegistryValueKind.String)
+                    regkey.SetValue("DisableNews", If(value = True, "1", "0"), Microsoft.Win32.RegistryValueKind.String)
                     regkey.Close()
                 End If
             Catch ex As Exception
