@@ -6,6 +6,7 @@ using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Xml.Linq;
 
 namespace DevExpress.Spreadsheet
 {
@@ -326,6 +327,17 @@ namespace DevExpress.Spreadsheet
         {
             var old = cells.ToList(); cells.Clear();
             foreach (var kv in old) { var k = map(kv.Key); if (k != null) cells[k] = kv.Value; }
+            // Merges, row heights and column widths move with their cells (a merge whose corner is removed goes).
+            const int far = MaxRows;
+            for (int i = merged.Count - 1; i >= 0; i--)
+            {
+                var a = map(Tuple.Create(merged[i].TopRowIndex, merged[i].LeftColumnIndex)); var b = map(Tuple.Create(merged[i].BottomRowIndex, merged[i].RightColumnIndex));
+                if (a == null || b == null) merged.RemoveAt(i); else merged[i] = new CellRange(this, a.Item1, a.Item2, b.Item1, b.Item2);
+            }
+            var heights = rowHeights.ToList(); rowHeights.Clear();
+            foreach (var kv in heights) { var k = map(Tuple.Create(kv.Key, far)); if (k != null) rowHeights[k.Item1] = kv.Value; }
+            var widths = columnWidths.ToList(); columnWidths.Clear();
+            foreach (var kv in widths) { var k = map(Tuple.Create(far, kv.Key)); if (k != null) columnWidths[k.Item2] = kv.Value; }
         }
         internal void InsertRows(int index, int count) => Shift(k => k.Item1 >= index ? Tuple.Create(k.Item1 + count, k.Item2) : k);
         internal void RemoveRows(int index, int count) => Shift(k => k.Item1 < index ? k : k.Item1 < index + count ? null : Tuple.Create(k.Item1 - count, k.Item2));
@@ -412,6 +424,7 @@ namespace DevExpress.Spreadsheet
         public bool LoadDocument(string fileName, DocumentFormat format)
         {
             Worksheets.list.Clear();
+            if (File.ReadAllText(fileName).TrimStart('\uFEFF', ' ', '\r', '\n').StartsWith("<?xml")) { LoadXml(fileName); return true; }
             Worksheet sheet = null; int row = 0;
             foreach (var line in File.ReadAllLines(fileName, Encoding.UTF8))
             {
@@ -425,11 +438,75 @@ namespace DevExpress.Spreadsheet
             if (Worksheets.Count == 0) Worksheets.Add();
             return true;
         }
+        /// <summary>Reads an Excel 2003 XML workbook (as the Excel and FlexCell stand-ins export it): values, column widths,
+        /// row heights, merges, bold, borders and horizontal alignment.</summary>
+        void LoadXml(string fileName)
+        {
+            XNamespace ss = "urn:schemas-microsoft-com:office:spreadsheet";
+            XElement root = XDocument.Load(fileName).Root;
+            var styles = (root.Element(ss + "Styles")?.Elements(ss + "Style") ?? Enumerable.Empty<XElement>()).ToDictionary(st => (string)st.Attribute(ss + "ID") ?? "");
+            foreach (XElement ws in root.Elements(ss + "Worksheet"))
+            {
+                var sheet = Worksheets.Add((string)ws.Attribute(ss + "Name"));
+                int r = 0, c = 0;
+                foreach (XElement col in ws.Descendants(ss + "Column"))
+                {
+                    c = (int?)col.Attribute(ss + "Index") ?? c + 1;
+                    if (col.Attribute(ss + "Width") != null) sheet.Columns[c - 1].Width = (double)col.Attribute(ss + "Width");
+                }
+                foreach (XElement row in ws.Descendants(ss + "Row"))
+                {
+                    r = (int?)row.Attribute(ss + "Index") ?? r + 1;
+                    if (row.Attribute(ss + "Height") != null) sheet.Rows[r - 1].Height = (double)row.Attribute(ss + "Height");
+                    c = 0;
+                    foreach (XElement cell in row.Elements(ss + "Cell"))
+                    {
+                        c = (int?)cell.Attribute(ss + "Index") ?? c + 1;
+                        int across = (int?)cell.Attribute(ss + "MergeAcross") ?? 0, down = (int?)cell.Attribute(ss + "MergeDown") ?? 0;
+                        if (across + down > 0) sheet.Range.FromLTRB(c - 1, r - 1, c - 1 + across, r - 1 + down).Merge();
+                        var d = sheet.Data(r - 1, c - 1, true);
+                        XElement data = cell.Element(ss + "Data");
+                        if (data != null) d.Value = (string)data.Attribute(ss + "Type") == "Number" ? (CellValue)(double)data : data.Value;
+                        if (styles.TryGetValue((string)cell.Attribute(ss + "StyleID") ?? "", out XElement st))
+                        {
+                            d.Format = sheet.defaultFormat.Clone();
+                            d.Format.Bold = (string)st.Element(ss + "Font")?.Attribute(ss + "Bold") == "1";
+                            if (st.Element(ss + "Borders")?.HasElements == true) for (int i = 0; i < 4; i++) d.Format.BorderStyle[i] = BorderLineStyle.Thin;
+                            Enum.TryParse((string)st.Element(ss + "Alignment")?.Attribute(ss + "Horizontal") ?? "", out d.Format.HAlign);
+                        }
+                        c += across;
+                    }
+                }
+            }
+            if (Worksheets.Count == 0) Worksheets.Add();
+        }
         public void SaveDocument(string fileName) => SaveDocument(fileName, DocumentFormat.Undefined);
         public void SaveDocument(string fileName, DocumentFormat format) => File.WriteAllText(fileName, ToText(), Encoding.UTF8);
         public void SaveDocument(Stream stream, DocumentFormat format) { var b = Encoding.UTF8.GetBytes(ToText()); stream.Write(b, 0, b.Length); }
-        public void ExportToPdf(string fileName) => SaveDocument(fileName);
-        public void ExportToPdf(Stream stream) => SaveDocument(stream, DocumentFormat.Undefined);
+        public void ExportToPdf(string fileName) { using (var pdf = Pdf()) pdf.Save(fileName); }
+        public void ExportToPdf(Stream stream) { using (var pdf = Pdf()) pdf.Save(stream); }
+        /// <summary>Each visible sheet's used cells on pages of their own (landscape where the sheet's view says so): column widths,
+        /// row heights, merges, font size and weight, borders where the cell has one or the sheet prints grid lines.</summary>
+        StandInPdf.PdfPages Pdf()
+        {
+            var pdf = new StandInPdf.PdfPages(false);
+            foreach (var sheet in Worksheets.Where(s => s.Visible))
+            {
+                pdf.Landscape = sheet.ActiveView.Orientation == PageOrientation.Landscape;
+                pdf.NewPage();
+                pdf.Grid(Enumerable.Range(0, sheet.Columns.LastUsedIndex + 1).Select(c => sheet.Columns[c].Width).ToList(),
+                    Enumerable.Range(0, sheet.Rows.LastUsedIndex + 1).Select(r => sheet.Rows[r].Height).ToList(),
+                    (r, c) =>
+                    {
+                        var d = sheet.Data(r, c, false);
+                        var f = d?.Format ?? sheet.defaultFormat;
+                        return new StandInPdf.PdfText((d?.Value ?? CellValue.Empty).ToString(), f.FontSize, f.Bold, sheet.PrintOptions.PrintGridlines || f.BorderStyle.Any(b => b != BorderLineStyle.None),
+                            f.HAlign == SpreadsheetHorizontalAlignment.Center || f.HAlign == SpreadsheetHorizontalAlignment.CenterContinuous);
+                    },
+                    sheet.merged.Select(m => Rectangle.FromLTRB(m.LeftColumnIndex, m.TopRowIndex, m.RightColumnIndex + 1, m.BottomRowIndex + 1)).ToList());
+            }
+            return pdf;
+        }
         internal string ToText()
         {
             var sb = new StringBuilder();

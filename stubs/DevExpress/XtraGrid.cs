@@ -510,8 +510,13 @@ namespace DevExpress.XtraGrid
             using (var zip = new System.IO.Compression.ZipArchive(File.Create(filePath), System.IO.Compression.ZipArchiveMode.Create))
                 foreach (var p in parts) using (var w = new StreamWriter(zip.CreateEntry(p.Key).Open())) w.Write(p.Value);
         }
-        public void ExportToPdf(string filePath) => File.WriteAllText(filePath, MainView.PrintText(), Encoding.UTF8);
-        public void ExportToRtf(string filePath) => ExportToPdf(filePath);
+        /// <summary>The visible columns and rows as a PDF table, on landscape pages for more than eight columns.</summary>
+        public void ExportToPdf(string filePath)
+        {
+            var table = Table(true);
+            using (var pdf = new StandInPdf.PdfPages(table.FirstOrDefault()?.Length > 8)) { pdf.Table(table, true); pdf.Save(filePath); }
+        }
+        public void ExportToRtf(string filePath) => File.WriteAllText(filePath, MainView.PrintText(), Encoding.UTF8);
         public void ShowPrintPreview() => DevExpress.XtraPrinting.PrintPreview.Show(Name, MainView.PrintText());
         public void ShowRibbonPrintPreview() => ShowPrintPreview();
         public void Print() => ShowPrintPreview();

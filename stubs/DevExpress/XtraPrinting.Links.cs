@@ -171,10 +171,11 @@ namespace DevExpress.XtraPrinting
         public void Print() => ShowPreviewDialog();
         public void Print(string printerName) => ShowPreviewDialog();
         public void PrintDlg() => ShowPreviewDialog();
-        public void ExportToPdf(string path) { CreateDocument(); File.WriteAllText(path, DocumentText, Encoding.UTF8); }
-        public void ExportToText(string path) => ExportToPdf(path);
-        public void ExportToDocx(string path) => ExportToPdf(path);
-        public void ExportToRtf(string path) => ExportToPdf(path);
+        /// <summary>The document's text lines and tables on PDF pages (landscape as the link says).</summary>
+        public void ExportToPdf(string path) { CreateDocument(); using (var pdf = new StandInPdf.PdfPages(Landscape)) { pdf.Text(DocumentText); pdf.Save(path); } }
+        public void ExportToText(string path) { CreateDocument(); File.WriteAllText(path, DocumentText, Encoding.UTF8); }
+        public void ExportToDocx(string path) => ExportToText(path);
+        public void ExportToRtf(string path) => ExportToText(path);
         /// <summary>Writes an HTML table that spreadsheet programs open.</summary>
         public void ExportToXls(string path) { CreateDocument(); File.WriteAllText(path, "<html><head><meta charset=\"utf-8\"></head><body>" + BodyHtml() + "</body></html>", Encoding.UTF8); }
         public void ExportToXls(string path, XlsExportOptions options) => ExportToXls(path);

@@ -67,9 +67,10 @@ namespace DevExpress.XtraReports.UI
         }
 
         internal string DocumentText() => string.Join(Environment.NewLine + "\f" + Environment.NewLine, Pages.Select(p => p.ToString()));
-        public void ExportToPdf(string path) { if (Pages.Count == 0) CreateDocument(); File.WriteAllText(path, DocumentText()); }
-        public void ExportToXlsx(string path) => ExportToPdf(path);
-        public void ExportToHtml(string path) => ExportToPdf(path);
+        /// <summary>The pages' text lines and tables as PDF pages.</summary>
+        public void ExportToPdf(string path) { if (Pages.Count == 0) CreateDocument(); using (var pdf = new StandInPdf.PdfPages(false)) { pdf.Text(DocumentText()); pdf.Save(path); } }
+        public void ExportToXlsx(string path) { if (Pages.Count == 0) CreateDocument(); File.WriteAllText(path, DocumentText()); }
+        public void ExportToHtml(string path) => ExportToXlsx(path);
     }
 
     /// <summary>Shows a report's pages in a preview window.</summary>

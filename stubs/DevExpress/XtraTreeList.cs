@@ -723,7 +723,12 @@ namespace DevExpress.XtraTreeList
         public void ExportToXls(string filePath) => Export(filePath);
         public void ExportToXls(string filePath, object options) => Export(filePath);
         public void ExportToHtml(string filePath) => Export(filePath);
-        public void ExportToPdf(string filePath) => Export(filePath);
+        /// <summary>The same lines as a PDF table.</summary>
+        public void ExportToPdf(string filePath)
+        {
+            Export(filePath);
+            using (var pdf = new StandInPdf.PdfPages(Columns.Visible.Count() > 8)) { pdf.Table(System.IO.File.ReadAllLines(filePath).Select(l => l.Split('\t')).ToList(), true); pdf.Save(filePath); }
+        }
         /// <summary>Writes the visible columns and nodes as tab separated text, indented by level.</summary>
         void Export(string filePath)
         {
