@@ -215,7 +215,8 @@ namespace FlexCell
         public bool DisplayFocusRect { get; set; } = true;
         public bool DisplayRowArrow { get; set; }
         public bool DisplayRowNumber { get; set; }
-        public bool ExtendLastCol { get; set; }
+        /// <summary>The last column reaches the grid's right edge (the code turns it off where it does not want it).</summary>
+        public bool ExtendLastCol { get; set; } = true;
         public bool MultiSelect { get; set; } = true;
         public Image CheckedImage { get; set; }
         public Image UncheckedImage { get; set; }
@@ -258,7 +259,9 @@ namespace FlexCell
             int r1 = m?.Y ?? row, c1 = m?.X ?? col, r2 = m.HasValue ? m.Value.Bottom - 1 : row, c2 = m.HasValue ? m.Value.Right - 1 : col;
             if (r2 >= rows.Count || c2 >= cols.Count) return Rectangle.Empty;
             MakeOffsets();
-            return new Rectangle(ColX(c1), RowY(r1), colLeft[c2 + 1] - colLeft[c1], rowTop[r2 + 1] - rowTop[r1]);
+            int w = colLeft[c2 + 1] - colLeft[c1];
+            if (ExtendLastCol && c2 == cols.FindLastIndex(c => c.visible)) w = Math.Max(w, ClientSize.Width - ColX(c1));
+            return new Rectangle(ColX(c1), RowY(r1), w, rowTop[r2 + 1] - rowTop[r1]);
         }
 
         private int RowAt(int y)
@@ -301,7 +304,7 @@ namespace FlexCell
         {
             if (!autoRedraw) return;
             Graphics g = e.Graphics;
-            g.Clear(BackColorBkg);
+            g.Clear(BackColorBkg.A == 255 ? BackColorBkg : BackColor); // a transparent background shows the grid's own colour
             var done = new HashSet<long>();
             for (int r = 0; r < rows.Count; r++)
             {
@@ -339,7 +342,7 @@ namespace FlexCell
                 if (a.Handled) return;
             }
             bool selected = selection != null && x.row >= Selection.FirstRow && x.row <= Selection.LastRow && x.col >= Selection.FirstCol && x.col <= Selection.LastCol;
-            Color back = x.backColor ?? (isFixed ? BackColorFixed : selected ? BackColorSel : (x.row % 2 == 0 ? BackColor2 : BackColor1));
+            Color back = x.backColor ?? (isFixed ? BackColorFixed : selected && BackColorSel.A > 0 ? BackColorSel : (x.row % 2 == 0 ? BackColor2 : BackColor1));
             using (var br = new SolidBrush(back)) g.FillRectangle(br, b);
             using (var p = new Pen(isFixed ? CellBorderColorFixed : GridColor)) g.DrawRectangle(p, b.X, b.Y, b.Width - 1, b.Height - 1);
             Image img;
@@ -363,7 +366,7 @@ namespace FlexCell
         protected override void OnScroll(ScrollEventArgs se) { base.OnScroll(se); Invalidate(); }
 
         // ---- selection and editing ----
-        private int anchorRow, anchorCol;
+        private int anchorRow, anchorCol, dragRow, dragCol;
 
         internal void SetActive(int row, int col)
         {
@@ -371,6 +374,18 @@ namespace FlexCell
             bool changed = row != activeRow || col != activeCol;
             activeRow = row; activeCol = col;
             if (changed) RowColChange?.Invoke(this, new RowColChangeEventArgs(row, col));
+        }
+
+        /// <summary>Selects the cells from (r1, c1) to (r2, c2) and every merged block that they touch, whole, as a mouse selects.</summary>
+        private void SelectWithMerges(int r1, int c1, int r2, int c2)
+        {
+            Rectangle area = Rectangle.FromLTRB(Math.Min(c1, c2), Math.Min(r1, r2), Math.Max(c1, c2) + 1, Math.Max(r1, r2) + 1);
+            for (bool grown = true; grown;)
+            {
+                grown = false;
+                foreach (Rectangle m in merges) if (m.IntersectsWith(area) && !area.Contains(m)) { area = Rectangle.Union(area, m); grown = true; }
+            }
+            Select(area.Y, area.X, area.Bottom - 1, area.Right - 1);
         }
 
         internal new void Select(int r1, int c1, int r2, int c2)
@@ -387,9 +402,9 @@ namespace FlexCell
             int r = RowAt(e.Y), c = ColAt(e.X);
             if (r >= 0 && c >= 0)
             {
-                anchorRow = r; anchorCol = c;
+                anchorRow = dragRow = r; anchorCol = dragCol = c;
                 SetActive(r, c);
-                Select(r, c, r, c);
+                SelectWithMerges(r, c, r, c);
                 Cell x = Cell(r, c);
                 if (x.CellType == CellTypeEnum.CheckBox && !x.Locked && r >= FixedRows && c >= FixedCols)
                     SetText(x, x.BooleanValue ? "0" : "1");
@@ -402,7 +417,7 @@ namespace FlexCell
             if (e.Button == MouseButtons.Left && MultiSelect)
             {
                 int r = RowAt(e.Y), c = ColAt(e.X);
-                if (r >= 0 && c >= 0 && (Selection == null || r != Selection.LastRow || c != Selection.LastCol)) Select(anchorRow, anchorCol, r, c);
+                if (r >= 0 && c >= 0 && (r != dragRow || c != dragCol)) { dragRow = r; dragCol = c; SelectWithMerges(anchorRow, anchorCol, r, c); }
             }
             base.OnMouseMove(e);
         }
