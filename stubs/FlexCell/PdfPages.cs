@@ -69,7 +69,7 @@ namespace StandInPdf
         {
             if (t.Border) g.DrawRectangle(pen, rect);
             if (string.IsNullOrEmpty(t.Text) || rect.Width < 3) return;
-            string text = t.Text.Replace("\r", "").Replace('\n', ' ').Replace('\t', ' ');
+            string text = Flat(t.Text);
             XFont font = Font(t.Size, t.Bold);
             double w = g.MeasureString(text, font).Width, room = rect.Width - 4;
             if (w > room) font = Font(t.Size * room / w, t.Bold);
@@ -79,9 +79,12 @@ namespace StandInPdf
             g.Restore(state);
         }
 
+        private static string Flat(string text) => text.Replace("\r", "").Replace('\n', ' ').Replace('\t', ' ');
+
         /// <summary>
         /// Lays out a grid: column widths and row heights (0 for a hidden one), scaled down to the page width; merges as
-        /// rectangles of columns (X) and rows (Y), drawn once from their first cell; cell gives each cell's text.
+        /// rectangles of columns (X) and rows (Y), drawn once from their first cell; cell gives each cell's text. As in a
+        /// spreadsheet, a left-aligned text wider than its cell runs on over the empty cells to its right.
         /// </summary>
         public void Grid(IList<double> widths, IList<double> heights, Func<int, int, PdfText> cell, IList<Rectangle> merges)
         {
@@ -103,7 +106,12 @@ namespace StandInPdf
                     int c2 = Math.Min(m.Right, widths.Count), r2 = Math.Min(m.Bottom, heights.Count);
                     PdfText t = cell(r, c);
                     t.Size *= scale;
-                    Cell(new XRect(Margin + left[c], y, left[c2] - left[c], top[r2] - top[r]), t);
+                    double w = left[c2] - left[c];
+                    if (!t.Center && !string.IsNullOrEmpty(t.Text) && m.Width == 1 && m.Height == 1)
+                        for (int k = c2; k < widths.Count && g.MeasureString(Flat(t.Text), Font(t.Size, t.Bold)).Width + 4 > w
+                            && !merges.Any(x => x.Contains(k, r)) && string.IsNullOrEmpty(cell(r, k).Text); k++) w = left[k + 1] - left[c];
+                    if (t.Border && w > left[c2] - left[c]) { g.DrawRectangle(pen, Margin + left[c], y, left[c2] - left[c], top[r2] - top[r]); t.Border = false; }
+                    Cell(new XRect(Margin + left[c], y, w, top[r2] - top[r]), t);
                 }
                 y += heights[r] * scale;
             }
