@@ -227,7 +227,8 @@ namespace SOLBEFEN
 
         /// <summary>
         /// Член комиссии ГИА: распределение часов вида работ work (0 - член комиссии) комиссии типа
-        /// tcomis с номером ncomis; dh - образец записи распределения; kaf - кафедра. Ошибка - текстом.
+        /// tcomis с номером ncomis; dh - запись распределения плана, вид которой меняется (иначе
+        /// добавляется новая); kaf - кафедра. Ошибка - текстом.
         /// </summary>
         public string AddMemberGIA(int tcomis, int ncomis, int work, int profile, dsSOLBEFEN.ПланыРазбиенияRow dh, int kaf = 0)
         {
@@ -240,17 +241,23 @@ namespace SOLBEFEN
                 .FirstOrDefault() as dsSOLBEFEN.ПланыНовыеЧасыRow;
             if (h == null)
             {
-                h = AddHoursRow(unit.Код, 0, 0, 0, work, 1, 0, false);
-                h["ТипКомиссии"] = tcomis;
+                h = plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
+                h.КодОбъекта = unit.Код;
+                h.КодВидаРаботы = work;
+                h.КодТипаЧасов = 1;
+                h.ТипКомиссии = tcomis;
+                h.Количество = 1;
+                h.Курс = (short)LastCourseGIA();
+                h.Семестр = (byte)LastSemGIA(true);
+                plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(h);
             }
-            var r = plds.ПланыРазбиения.NewПланыРазбиенияRow();
-            if (dh != null)
-                Global.ImportDataRow(dh, r, new[] { "КодПланыНовыеЧасы", "НомерКомиссии" }, false);
+            var r = dh != null && dh.Table == plds.ПланыРазбиения ? dh : plds.ПланыРазбиения.NewПланыРазбиенияRow();
             r.КодПланыНовыеЧасы = h.Код;
             r.НомерКомиссии = ncomis;
             if (kaf != 0 && plds.Кафедры.FindByКод(kaf) != null)
                 r.КодКафедры = kaf;
-            plds.ПланыРазбиения.AddПланыРазбиенияRow(r);
+            if (r.RowState == DataRowState.Detached)
+                plds.ПланыРазбиения.AddПланыРазбиенияRow(r);
             return "";
         }
 

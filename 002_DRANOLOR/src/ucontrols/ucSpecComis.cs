@@ -480,7 +480,8 @@ namespace DRANOLOR.ucontrols
         }
         /// <summary>
         /// The workspace does the checks and the insertion and returns an empty string on success.
-        /// The grid filter is then reapplied so the new row is shown.
+        /// The row's kind, name and hours are then filled and the grid filter reapplied so the new
+        /// row is shown.
         /// </summary>
         private bool AddMemberGIA(int tcomis, int ncomis, int mtype = 0, dsSOLBEFEN.ПланыРазбиенияRow dh = null)
         {
@@ -494,6 +495,7 @@ namespace DRANOLOR.ucontrols
             }
             else
             {
+                RunDesigner();
                 gvSpecComis.ActiveFilterString = ws.GetGIAFilter("КодВидаРабот", profile);
                 gvSpecComis.ExpandAllGroups();
                 return true;
