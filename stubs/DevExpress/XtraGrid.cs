@@ -59,7 +59,7 @@ namespace DevExpress.XtraGrid
             Grid.ColumnHeaderMouseClick += OnHeaderClick;
             Grid.SelectionChanged += OnSelectionChanged;
             Grid.DataError += (s, e) => e.ThrowException = false;
-            Grid.Click += (s, e) => { OnClick(e); View?.RaiseClick(e); };
+            Grid.Click += (s, e) => { OnClick(e); View?.RaiseClick(DevExpress.Utils.DXMouseEventArgs.GetMouseArgs(Grid, e)); };
             Grid.DoubleClick += (s, e) => { OnDoubleClick(e); View?.RaiseDoubleClick(e); };
             Grid.MouseDown += (s, e) => { OnMouseDown(e); View?.RaiseMouseDown(e); };
             Grid.MouseUp += (s, e) => { OnMouseUp(e); View?.RaiseMouseUp(e); };
