@@ -354,8 +354,7 @@ namespace SOLBEFEN
         /// <summary>Профстандарты базы в новом наборе.</summary>
         public static dsSOLBEFEN ImportPSFromDB_Short()
         {
-            var ds = new dsSOLBEFEN();
-            ds.EnforceConstraints = false;
+            var ds = NewPSSet();
             ImportPSFromDB_Short(ds);
             return ds;
         }
@@ -370,8 +369,7 @@ namespace SOLBEFEN
         /// <summary>Профстандарты локальной базы в новом наборе.</summary>
         public static dsSOLBEFEN ImportPSFromMDB(string file = "")
         {
-            var ds = new dsSOLBEFEN();
-            ds.EnforceConstraints = false;
+            var ds = NewPSSet();
             UpdatePSFromMDB(ds, file, true);
             return ds;
         }
@@ -379,8 +377,7 @@ namespace SOLBEFEN
         /// <summary>Перечень профстандартов локальной базы в новом наборе.</summary>
         public static dsSOLBEFEN ImportPSFromMDB_Short(string file = "", int mode = 0)
         {
-            var ds = new dsSOLBEFEN();
-            ds.EnforceConstraints = false;
+            var ds = NewPSSet();
             foreach (DataTable t in new DataTable[] { ds.псГруппы, ds.псСтандарты })
             {
                 DataTable src = FillMDB(file, GetSelectCommand(t));

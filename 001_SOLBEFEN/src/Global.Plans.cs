@@ -244,6 +244,16 @@ namespace SOLBEFEN
             return ds.Tables.Cast<DataTable>().Where(t => t.TableName.StartsWith("пс")).ToList();
         }
 
+        /// <summary>Новый набор для выбора профстандартов: таблицы пс* с колонкой отметки sel (false).</summary>
+        static dsSOLBEFEN NewPSSet()
+        {
+            var ds = new dsSOLBEFEN();
+            ds.EnforceConstraints = false;
+            foreach (DataTable t in PSTables(ds))
+                t.Columns.Add(new DataColumn("sel", typeof(bool)) { DefaultValue = false });
+            return ds;
+        }
+
         /// <summary>Профстандарты (таблицы пс*) из базы.</summary>
         public static void ImportPSFromDB(dsSOLBEFEN ds)
         {
@@ -254,8 +264,7 @@ namespace SOLBEFEN
         /// <summary>Профстандарты базы в новом наборе.</summary>
         public static dsSOLBEFEN ImportPSFromDB()
         {
-            var ds = new dsSOLBEFEN();
-            ds.EnforceConstraints = false;
+            var ds = NewPSSet();
             ImportPSFromDB(ds);
             return ds;
         }

@@ -354,9 +354,6 @@ namespace DRANOLOR.ucontrols
                     (node.ParentNode.Tag as DataRow)["sel"] = true;
                     node.ParentNode[0] = true;
                 }
-
-                OverloadTN("КодСтандарта = " + row.Код.ToString(), node);
-
             }
 
             if (ptn != null)
