@@ -28,10 +28,11 @@ namespace DRANOLOR.Login
             txtLogin = LoginForms.AddField(this, "Логин:", 3, false);
             txtPassword = LoginForms.AddField(this, "Пароль:", 4, true);
             LoginForms.AddButtons(this, 5);
-            txtServer.Text = SOLBEFEN.Global.servName;
+            txtServer.Text = SOLBEFEN.Global.servName == "?" ? "" : SOLBEFEN.Global.servName;
             txtDB.Text = string.IsNullOrEmpty(SOLBEFEN.Global.dbName) ? "Деканат" : SOLBEFEN.Global.dbName;
             chkWinAuth.CheckedChanged += (s, e) => txtLogin.Enabled = txtPassword.Enabled = !chkWinAuth.Checked;
-            chkWinAuth.Checked = true;
+            txtLogin.Text = SOLBEFEN.Global.sqlUser;
+            chkWinAuth.Checked = SOLBEFEN.Global.sqlUser == "";
             FormClosing += ConString_FormClosing;
         }
 
@@ -67,6 +68,8 @@ namespace DRANOLOR.Login
             }
             SOLBEFEN.Global.servName = txtServer.Text.Trim();
             SOLBEFEN.Global.dbName = txtDB.Text.Trim();
+            SOLBEFEN.Global.sqlUser = chkWinAuth.Checked ? "" : txtLogin.Text;
+            SOLBEFEN.Global.sqlPassword = chkWinAuth.Checked ? "" : txtPassword.Text;
             SOLBEFEN.Global.cnn = cn;
         }
     }
