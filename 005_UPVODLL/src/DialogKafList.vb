@@ -203,7 +203,11 @@ Public Class DialogKafList
         MessageBox.Show("Операция выполнена. Требуется перезагрузка плана, чтобы привести в соответствие отображение данных!", "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub bbiImportKafList_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiImportKafList.ItemClick
+    ''' <summary>
+    ''' Both imports replace the list with a plan file's; the one with links moves the disciplines to the file's
+    ''' department of the same number.
+    ''' </summary>
+    Private Sub bbiImportKafList_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiImportKafList.ItemClick, bbiImportKafListWithLink.ItemClick
         Dim ofd As New System.Windows.Forms.OpenFileDialog
         ofd.Filter = Main.FilterOpenFile
         ofd.Title = "Выберите файл учебного плана ВО"
@@ -212,14 +216,14 @@ Public Class DialogKafList
             ' The chosen plan file is opened as a separate workspace. The grid is rebound
             ' afterwards so it shows the replaced list.
             sws = New SOLBEFEN.clsWorkSpace(ofd.FileName, False, "", "", "", OfflineDB, Nothing)
-            RUP.ReplaceKafListWithoutLink(RUP.MyWS, sws)
+            If e.Item Is bbiImportKafListWithLink Then
+                RUP.ReplaceKafListWithLink(RUP.MyWS, sws, CompareRefBookCaf.CompareCodeWriting)
+            Else
+                RUP.ReplaceKafListWithoutLink(RUP.MyWS, sws)
+            End If
             Dim dv As New DataView(RUP.PlanDS.Кафедры)
             GridKafControl.DataSource = dv
         End If
-    End Sub
-
-    Private Sub bbiImportKafListWithLink_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiImportKafListWithLink.ItemClick
-
     End Sub
 
 End Class
