@@ -245,7 +245,7 @@ namespace WindowsFormsApplication1
                             dtKafs.Rows.Add(newRow);
                         }
 
-                        lsParams.Add("Руководство ВКР. Студентов более, чем " );
+                        lsParams.Add("Руководство ВКР. Студентов более, чем " + studCount.ToString());
 
                     }
                 }
