@@ -39,32 +39,31 @@ Public Class fFormJALRORIO
         Next
     End Sub
 
+    ''' <summary>
+    ''' The group box of the study forms (очная, очно-заочная, заочная), each with its term in years and months;
+    ''' fFormVELVALIO lays out the same box here.
+    ''' </summary>
+    Friend Shared Function StudyFormsBox(width As Integer, ByRef chOF As CheckBox, ByRef ndGOF As NumericUpDown, ByRef ndMOF As NumericUpDown,
+                                         ByRef chOZF As CheckBox, ByRef ndGOZF As NumericUpDown, ByRef ndMOZF As NumericUpDown,
+                                         ByRef chZF As CheckBox, ByRef ndGZF As NumericUpDown, ByRef ndMZF As NumericUpDown) As GroupBox
+        Dim box As New GroupBox With {.Text = "Формы обучения и сроки (лет, месяцев)", .Width = width}
+        Dim ch(2) As CheckBox, years(2) As NumericUpDown, months(2) As NumericUpDown
+        For i As Integer = 0 To 2
+            ch(i) = New CheckBox With {.Text = {"очная", "очно-заочная", "заочная"}(i), .AutoSize = True, .Location = New Point(8, 18 + 24 * i)}
+            years(i) = New NumericUpDown With {.Location = New Point(260, 18 + 24 * i), .Width = 50, .Maximum = 100}
+            months(i) = New NumericUpDown With {.Location = New Point(320, 18 + 24 * i), .Width = 50, .Maximum = 100}
+            box.Controls.AddRange(New Control() {ch(i), years(i), months(i)})
+        Next
+        box.Height = 18 + 24 * 3 + 6
+        chOF = ch(0) : ndGOF = years(0) : ndMOF = months(0)
+        chOZF = ch(1) : ndGOZF = years(1) : ndMOZF = months(1)
+        chZF = ch(2) : ndGZF = years(2) : ndMZF = months(2)
+        Return box
+    End Function
+
     Private Sub InitializeComponent()
         Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
-        GroupBox9 = New GroupBox With {.Text = "Формы обучения и сроки (лет, месяцев)", .Width = 580}
-        Dim yGroupBox9 As Integer = 18
-        chOF = New CheckBox With {.Text = "очная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chOF)
-        ndGOF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGOF)
-        ndMOF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMOF)
-        chOZF = New CheckBox With {.Text = "очно-заочная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chOZF)
-        ndGOZF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGOZF)
-        ndMOZF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMOZF)
-        chZF = New CheckBox With {.Text = "заочная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chZF)
-        ndGZF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGZF)
-        ndMZF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMZF)
-        GroupBox9.Height = yGroupBox9 + 6
+        GroupBox9 = StudyFormsBox(580, chOF, ndGOF, ndMOF, chOZF, ndGOZF, ndMOZF, chZF, ndGZF, ndMZF)
         flow.Controls.Add(GroupBox9)
         GroupBox1 = New GroupBox With {.Text = "Технологии", .Width = 580}
         Dim yGroupBox1 As Integer = 18

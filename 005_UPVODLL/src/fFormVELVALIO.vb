@@ -85,30 +85,7 @@ Public Class fFormVELVALIO
         GroupBox8.Controls.Add(chTaina)
         GroupBox8.Height = yGroupBox8 + 6
         flow.Controls.Add(GroupBox8)
-        GroupBox9 = New GroupBox With {.Text = "Формы обучения и сроки (лет, месяцев)", .Width = 600}
-        Dim yGroupBox9 As Integer = 18
-        chOF = New CheckBox With {.Text = "очная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chOF)
-        ndGOF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGOF)
-        ndMOF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMOF)
-        chOZF = New CheckBox With {.Text = "очно-заочная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chOZF)
-        ndGOZF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGOZF)
-        ndMOZF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMOZF)
-        chZF = New CheckBox With {.Text = "заочная", .AutoSize = True, .Location = New Point(8, yGroupBox9)}
-        yGroupBox9 += 24
-        GroupBox9.Controls.Add(chZF)
-        ndGZF = New NumericUpDown With {.Location = New Point(260, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndGZF)
-        ndMZF = New NumericUpDown With {.Location = New Point(320, yGroupBox9 - 24), .Width = 50, .Maximum = 100}
-        GroupBox9.Controls.Add(ndMZF)
-        GroupBox9.Height = yGroupBox9 + 6
+        GroupBox9 = fFormJALRORIO.StudyFormsBox(600, chOF, ndGOF, ndMOF, chOZF, ndGOZF, ndMOZF, chZF, ndGZF, ndMZF)
         flow.Controls.Add(GroupBox9)
         GroupBox10 = New GroupBox With {.Text = "Технологии", .Width = 600}
         Dim yGroupBox10 As Integer = 18
