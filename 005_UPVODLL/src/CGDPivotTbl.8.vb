@@ -211,21 +211,22 @@ Partial Public Class CGDPivotTbl
     '#######################################################################################
 
 #Region "Events Grid"
+    ' Shared, on the grid that raised the event: the plan-course grid (CGDPlanCourse) is handed to them too.
 
-    Private Sub fGrid_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseMove
+    Friend Shared Sub fGrid_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseMove
         ' Only while the left button is held, i.e. during a drag selection.
         If e.Button = MouseButtons.Left Then
-            Main.CalculateSummSel(fGrid)
+            Main.CalculateSummSel(Sender)
         End If
     End Sub
-    Private Sub fGrid_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseUp
-        Main.CalculateSummSel(fGrid)
+    Friend Shared Sub fGrid_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseUp
+        Main.CalculateSummSel(Sender)
     End Sub
-    Private Sub fGrid_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseDown
-        Main.CalculateSummSel(fGrid)
+    Friend Shared Sub fGrid_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fGrid.MouseDown
+        Main.CalculateSummSel(Sender)
     End Sub
-    Private Sub fGrid_KeyPress(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles fGrid.KeyPress
-        Main.CalculateSummSel(fGrid)
+    Friend Shared Sub fGrid_KeyPress(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles fGrid.KeyPress
+        Main.CalculateSummSel(Sender)
     End Sub
 
 #End Region

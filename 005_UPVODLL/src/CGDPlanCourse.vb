@@ -198,6 +198,10 @@ Partial Public Class CGDPlanCourse
         asZaoch = myPlan.RUP.asZaochF
         PDes = vPDes
         fGrid = vFxGrid
+        AddHandler fGrid.MouseMove, AddressOf CGDPivotTbl.fGrid_MouseMove
+        AddHandler fGrid.MouseUp, AddressOf CGDPivotTbl.fGrid_MouseUp
+        AddHandler fGrid.MouseDown, AddressOf CGDPivotTbl.fGrid_MouseDown
+        AddHandler fGrid.KeyPress, AddressOf CGDPivotTbl.fGrid_KeyPress
 
         RunDesigner()
         ChangeVisibleHoursForm(Me.isFullView)
