@@ -69,8 +69,13 @@ namespace DevExpress.XtraEditors.Repository
         {
             if (row == null) return null;
             if (string.IsNullOrEmpty(member)) return row;
-            if (row is DataRowView v) return v.Row.Table.Columns.Contains(member) ? v[member] : null;
-            if (row is DataRow r) return r.Table.Columns.Contains(member) ? r[member] : null;
+            try
+            {
+                if (row is DataRowView v) return v.Row.Table.Columns.Contains(member) ? v[member] : null;
+                if (row is DataRow r) return r.Table.Columns.Contains(member) ? r[member] : null;
+            }
+            catch (DataException) { return null; } // a row deleted or removed from its table while a list still shows it
+
             var p = TypeDescriptor.GetProperties(row)[member];
             return p != null ? p.GetValue(row) : null;
         }

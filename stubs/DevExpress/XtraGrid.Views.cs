@@ -151,6 +151,7 @@ namespace DevExpress.XtraGrid.Views.Base
             }
             foreach (object o in baseList)
             {
+                if (newItem != null && Equals(Key(o), Key(newItem))) continue; // typed into the new-item row, not yet committed
                 if (pass != null && !(o is DataRowView v && pass.Contains(v.Row))) continue;
                 rows.Add(o);
             }
@@ -176,7 +177,7 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             int idx = focusedRow == null ? -1 : IndexOfRow(focusedRow);
             if (idx >= 0) focusedRowHandle = idx;
-            else if (focusedRow == null && IsGroupRow(focusedRowHandle)) { }
+            else if (focusedRow == null && (IsGroupRow(focusedRowHandle) || focusedRowHandle == GridControl.NewItemRowHandle)) { }
             else if (rows.Count == 0) { focusedRowHandle = GridControl.InvalidRowHandle; focusedRow = null; }
             else
             {
@@ -207,7 +208,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (row == null || string.IsNullOrEmpty(field)) return null;
             if (row is DataRowView v)
             {
-                if (v.Row.Table.Columns.Contains(field)) return v.Row.RowState == DataRowState.Detached || v.Row.RowState == DataRowState.Deleted ? null : v.Row[field];
+                if (v.Row.Table.Columns.Contains(field)) try { return v.Row.RowState == DataRowState.Deleted ? null : v.Row[field]; } catch (Exception) { return null; }
             }
             else
             {
@@ -252,7 +253,7 @@ namespace DevExpress.XtraGrid.Views.Base
             int i = IndexOfRow(Key(baseList[dataSourceIndex]));
             return i >= 0 ? i : GridControl.InvalidRowHandle;
         }
-        public object GetRow(int rowHandle) { EnsureRows(); return rowHandle >= 0 && rowHandle < rows.Count ? rows[rowHandle] : null; }
+        public object GetRow(int rowHandle) { EnsureRows(); return rowHandle == GridControl.NewItemRowHandle ? newItem : rowHandle >= 0 && rowHandle < rows.Count ? rows[rowHandle] : null; }
         public DataRow GetDataRow(int rowHandle) => (GetRow(rowHandle) as DataRowView)?.Row;
         public object GetFocusedRow() => GetRow(FocusedRowHandle);
         public override DataRow GetFocusedDataRow() => GetDataRow(FocusedRowHandle);
@@ -285,6 +286,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public void SetFocusedRowCellValue(GridColumn column, object value) => SetRowCellValue(FocusedRowHandle, column, value);
         void SetRowCellValue(int rowHandle, GridColumn column, object value, string field)
         {
+            if (IsNewItemRow(rowHandle)) BeginNewItem();
             object row = GetRow(rowHandle);
             if (row == null || string.IsNullOrEmpty(field)) return;
             if (value == null) value = DBNull.Value;
@@ -489,14 +491,48 @@ namespace DevExpress.XtraGrid.Views.Base
         }
         internal bool UpdateCurrentRowAt(int h, out string error)
         {
+            error = "";
+            if (IsNewItemRow(h) && newItem == null) return true;
             if (!RaiseValidateRow(h, out error)) return false;
-            GetDataRow(h)?.EndEdit();
-            RowUpdated?.Invoke(this, new RowObjectEventArgs(h, GetRow(h)));
+            object row = GetRow(h);
+            if (IsNewItemRow(h))
+            {
+                newItem = null;
+                (row as IEditableObject)?.EndEdit(); // a row still detached joins its table
+                OnDataChanged();
+                EnsureRows();
+                int committed = IndexOfRow(Key(row));
+                if (committed >= 0) SetFocus(committed, true);
+            }
+            else GetDataRow(h)?.EndEdit();
+            RowUpdated?.Invoke(this, new RowObjectEventArgs(h, row));
             return true;
         }
         public event DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler ValidatingEditor;
         internal void RaiseValidatingEditor(DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs e) => ValidatingEditor?.Invoke(this, e);
         internal void RaiseInitNewRow(int h) => InitNewRow?.Invoke(this, new InitNewRowEventArgs(h));
+
+        // ---------- the new-item row: an empty row where the user types a new entry ----------
+        object newItem;
+        /// <summary>Whether the view shows the new-item row (its NewItemRowPosition, a list that can add rows).</summary>
+        internal NewItemRowPosition NewItemRowShown => this is GridView g && baseList is IBindingList b && b.AllowNew && IsEditableView ? g.OptionsView.NewItemRowPosition : NewItemRowPosition.None;
+        bool IsEditableView => !(this is GridView g && (!g.OptionsBehavior.Editable || g.OptionsBehavior.ReadOnly));
+        /// <summary>The first value typed into the new-item row starts a row (detached until committed) and raises InitNewRow.</summary>
+        internal void BeginNewItem()
+        {
+            if (newItem != null || NewItemRowShown == NewItemRowPosition.None) return;
+            newItem = ((IBindingList)baseList).AddNew();
+            RaiseInitNewRow(GridControl.NewItemRowHandle);
+        }
+        /// <summary>Escape on the new-item row drops what was typed there.</summary>
+        internal void CancelNewItem()
+        {
+            var item = newItem;
+            newItem = null;
+            if (item is DataRowView v && v.Row.RowState != DataRowState.Detached) v.EndEdit(); // the code has already added it to its table
+            else (item as IEditableObject)?.CancelEdit();
+            OnDataChanged();
+        }
         internal void RaiseShownEditor() => ShownEditor?.Invoke(this, EventArgs.Empty);
     }
 
@@ -892,7 +928,7 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             CloseEditor();
             int h = FocusedRowHandle;
-            return !IsDataRow(h) || UpdateCurrentRowAt(h, out _);
+            return !(IsDataRow(h) || IsNewItemRow(h)) || UpdateCurrentRowAt(h, out _);
         }
         public void CancelUpdateCurrentRow() { GridControl?.Grid.CancelEdit(); GetDataRow(FocusedRowHandle)?.CancelEdit(); RefreshData(); }
         public event RowObjectEventHandler RowUpdated;
@@ -917,6 +953,7 @@ namespace DevExpress.XtraGrid.Views.Base
         /// <summary>Adds a new row to the DataSource, focuses it and raises InitNewRow.</summary>
         public void AddNewRow()
         {
+            if (newItem != null) UpdateCurrentRowAt(GridControl.NewItemRowHandle, out _);
             if (table != null) { var r = table.NewRow(); table.Rows.Add(r); EnsureRows(); int h = IndexOfRow(r); SetFocus(h, true); RaiseInitNewRow(h); }
             else if (baseList is IBindingList bl && bl.AllowNew) { var o = bl.AddNew(); EnsureRows(); int h = IndexOfRow(o); SetFocus(h, true); RaiseInitNewRow(h); }
             GridControl?.RequestSync();

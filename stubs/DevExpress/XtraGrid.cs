@@ -63,7 +63,15 @@ namespace DevExpress.XtraGrid
             Grid.DoubleClick += (s, e) => { OnDoubleClick(e); View?.RaiseDoubleClick(e); };
             Grid.MouseDown += (s, e) => { OnMouseDown(e); View?.RaiseMouseDown(e); };
             Grid.MouseUp += (s, e) => { OnMouseUp(e); View?.RaiseMouseUp(e); };
-            Grid.KeyDown += (s, e) => { OnKeyDown(e); View?.RaiseKeyDown(e); };
+            Grid.KeyDown += (s, e) =>
+            {
+                OnKeyDown(e); View?.RaiseKeyDown(e);
+                // On the new-item row Escape drops the entry; Enter, or the arrow key away from the data rows, adds it.
+                if (e.Handled || Grid.IsCurrentCellInEditMode || Grid.CurrentCell == null || HandleAt(Grid.CurrentCell.RowIndex) != NewItemRowHandle) return;
+                if (e.KeyCode == Keys.Escape) View?.CancelNewItem();
+                else if (e.KeyCode == Keys.Enter || e.KeyCode == (newRowAt == NewItemRowPosition.Bottom ? Keys.Down : Keys.Up)) { CommitRow(NewItemRowHandle); e.Handled = true; }
+            };
+            Grid.Leave += (s, e) => { if (View != null && View.IsNewItemRow(View.FocusedRowHandle)) CommitRow(NewItemRowHandle); };
             Grid.KeyUp += (s, e) => { OnKeyUp(e); View?.RaiseKeyUp(e); };
             Grid.KeyPress += (s, e) => { OnKeyPress(e); View?.RaiseKeyPress(e); };
             Grid.MouseMove += (s, e) => { OnMouseMove(e); View?.RaiseMouseMove(e); HoverTip(e.Location); };
@@ -214,12 +222,12 @@ namespace DevExpress.XtraGrid
                 Grid.ColumnHeadersVisible = gv == null || gv.OptionsView.ShowColumnHeaders;
                 Grid.RowHeadersVisible = gv == null || gv.OptionsView.ShowIndicator;
                 top = gv != null && gv.OptionsView.ShowAutoFilterRow ? 1 : 0;
-                int n = Grid.Columns.Count > 0 ? v.RowCount + top : 0;
+                newRowAt = v.NewItemRowShown;
+                int n = Grid.Columns.Count > 0 ? v.RowCount + top + (newRowAt == NewItemRowPosition.None ? 0 : 1) : 0;
                 if (Grid.RowCount != n) { Grid.RowCount = 0; Grid.RowCount = n; }
                 foreach (DataGridViewColumn dc in Grid.Columns)
                     if (dc.Tag is GridColumn gc) dc.HeaderCell.SortGlyphDirection = gc.SortOrder == ColumnSortOrder.Ascending ? SortOrder.Ascending : gc.SortOrder == ColumnSortOrder.Descending ? SortOrder.Descending : SortOrder.None;
-                int f = v.GetVisibleIndex(v.FocusedRowHandle);
-                if (f >= 0) f += top;
+                int f = RowOfHandle(v.FocusedRowHandle);
                 if (f >= 0 && f < Grid.RowCount)
                 {
                     int ci = Grid.CurrentCell != null ? Grid.CurrentCell.ColumnIndex : (checks && Grid.Columns.Count > 1 ? 1 : 0);
@@ -239,11 +247,24 @@ namespace DevExpress.XtraGrid
 
         GridColumn ColumnAt(int index) => index >= 0 && index < Grid.Columns.Count ? Grid.Columns[index].Tag as GridColumn : null;
         int top;
+        NewItemRowPosition newRowAt;
+        int DataTop => top + (newRowAt == NewItemRowPosition.Top ? 1 : 0);
         internal int HandleAtRow(int gridRow) => HandleAt(gridRow);
-        internal int TopOffset => top;
-        internal int RowOfHandle(int rowHandle) { int i = View?.GetVisibleIndex(rowHandle) ?? -1; return i < 0 ? -1 : i + top; }
-        /// <summary>The row handle shown in a grid row (the auto-filter row, when shown, comes first).</summary>
-        int HandleAt(int gridRow) => gridRow < 0 ? InvalidRowHandle : gridRow < top ? AutoFilterRowHandle : View?.GetVisibleRowHandle(gridRow - top) ?? InvalidRowHandle;
+        internal int TopOffset => DataTop;
+        internal int RowOfHandle(int rowHandle)
+        {
+            if (rowHandle == NewItemRowHandle) return newRowAt == NewItemRowPosition.Top ? top : newRowAt == NewItemRowPosition.Bottom ? DataTop + (View?.RowCount ?? 0) : -1;
+            int i = View?.GetVisibleIndex(rowHandle) ?? -1; return i < 0 ? -1 : i + DataTop;
+        }
+        /// <summary>The row handle shown in a grid row: the auto-filter row, when shown, comes first, the new-item row at the top or the bottom.</summary>
+        int HandleAt(int gridRow)
+        {
+            if (gridRow < 0) return InvalidRowHandle;
+            if (gridRow < top) return AutoFilterRowHandle;
+            if (gridRow == RowOfHandle(NewItemRowHandle)) return NewItemRowHandle;
+            return View?.GetVisibleRowHandle(gridRow - DataTop) ?? InvalidRowHandle;
+        }
+        bool IsEntryRow(ColumnView v, int h) => v.IsDataRow(h) || (h == NewItemRowHandle && newRowAt != NewItemRowPosition.None);
 
         /// <summary>Text typed in the auto-filter row becomes the column's filter (by its AutoFilterCondition).</summary>
         void SetAutoFilter(ColumnView v, GridColumn c, string text)
@@ -276,6 +297,7 @@ namespace DevExpress.XtraGrid
                 else e.Value = c != null && autoFilterText.TryGetValue(c, out var ft) && v.ActiveFilter.Get(c) != null ? ft : "";
                 return;
             }
+            if (h == NewItemRowHandle && v.GetRow(h) == null) { e.Value = Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn ? (object)false : ""; return; }
             if (v.IsGroupRow(h))
             {
                 if (Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn) { e.Value = false; return; }
@@ -302,11 +324,12 @@ namespace DevExpress.XtraGrid
             if (v == null || c == null) return;
             int h = HandleAt(e.RowIndex);
             if (h == AutoFilterRowHandle) { SetAutoFilter(v, c, Convert.ToString(e.Value)); return; }
-            if (!v.IsDataRow(h)) return;
+            if (!IsEntryRow(v, h)) return;
             if (pushing || Convert.ToString(e.Value) == Convert.ToString(v.GetRowCellValue(h, c))) return; // Mono's grid pushes a commit again while it is handled
             var ve = new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(e.Value);
             v.RaiseValidatingEditor(ve);
             if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
+            if (h == NewItemRowHandle) v.BeginNewItem();
             v.RaiseCellValueChanging(h, c, ve.Value);
             pushing = true;
             try { v.SetRowCellValue(h, c, ve.Value); } finally { pushing = false; }
@@ -318,11 +341,17 @@ namespace DevExpress.XtraGrid
         /// <summary>Leaving a row the user edited: ValidateRow decides whether the row may be left.</summary>
         void OnRowValidating(object sender, DataGridViewCellCancelEventArgs e)
         {
-            var v = View;
             int h = HandleAt(e.RowIndex);
-            if (v == null || h != editedRow) return;
-            if (!v.UpdateCurrentRowAt(h, out string error)) { e.Cancel = true; if (!string.IsNullOrEmpty(error)) MessageBox.Show(error); }
-            else editedRow = InvalidRowHandle;
+            if (h == editedRow || h == NewItemRowHandle) e.Cancel = !CommitRow(h);
+        }
+        /// <summary>ValidateRow decides whether the row may be left; the new-item row's entry then joins the list.</summary>
+        bool CommitRow(int h)
+        {
+            var v = View;
+            if (v == null) return true;
+            if (!v.UpdateCurrentRowAt(h, out string error)) { if (!string.IsNullOrEmpty(error)) MessageBox.Show(error); return false; }
+            editedRow = InvalidRowHandle;
+            return true;
         }
 
         void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
@@ -402,7 +431,7 @@ namespace DevExpress.XtraGrid
                 Grid.InvalidateRow(e.RowIndex);
                 return;
             }
-            if (c != null && IsListEditor(c.ColumnEdit) && v.IsEditable(c) && v.IsDataRow(h))
+            if (c != null && IsListEditor(c.ColumnEdit) && v.IsEditable(c) && IsEntryRow(v, h))
             {
                 v.FocusedRowHandle = h;
                 v.FocusedColumn = c;
@@ -431,8 +460,10 @@ namespace DevExpress.XtraGrid
                     var ve = new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(value);
                     v.RaiseValidatingEditor(ve);
                     if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
+                    if (rowHandle == NewItemRowHandle) v.BeginNewItem();
                     v.RaiseCellValueChanging(rowHandle, c, ve.Value);
                     v.SetRowCellValue(rowHandle, c, ve.Value);
+                    editedRow = rowHandle;
                 };
                 menu.Items.Add(item);
             }
@@ -453,7 +484,7 @@ namespace DevExpress.XtraGrid
             int h = HandleAt(e.RowIndex);
             var c = ColumnAt(e.ColumnIndex);
             if (h == AutoFilterRowHandle) { e.Cancel = c == null || Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn; return; }
-            if (!v.IsDataRow(h) || c == null || !v.IsEditable(c) || IsListEditor(c.ColumnEdit) || !v.RaiseShowingEditor()) e.Cancel = true; else v.RaiseShownEditor();
+            if (!IsEntryRow(v, h) || c == null || !v.IsEditable(c) || IsListEditor(c.ColumnEdit) || !v.RaiseShowingEditor()) e.Cancel = true; else v.RaiseShownEditor();
         }
 
         void OnHeaderClick(object sender, DataGridViewCellMouseEventArgs e)
