@@ -146,7 +146,7 @@ namespace DevExpress.XtraGrid.Views.Base
             string crit = ActiveFilterEnabled ? CriteriaToRowFilter.Translate(ActiveFilterString) : "";
             if (crit != "" && table != null)
             {
-                try { pass = new HashSet<DataRow>(new DataView(table, crit, "", DataViewRowState.CurrentRows).Cast<DataRowView>().Select(r => r.Row)); }
+                try { using (var dv = new DataView(table, crit, "", DataViewRowState.CurrentRows)) pass = new HashSet<DataRow>(dv.Cast<DataRowView>().Select(r => r.Row)); } // disposed: a filtered view left open keeps testing every later row change
                 catch (Exception) { pass = null; }
             }
             foreach (object o in baseList)
@@ -461,7 +461,7 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             var r = GetDataRow(rowHandle);
             if (r == null || string.IsNullOrEmpty(criteria)) return false;
-            try { return new DataView(r.Table, CriteriaToRowFilter.Translate(criteria), "", DataViewRowState.CurrentRows).Cast<DataRowView>().Any(x => x.Row == r); }
+            try { using (var dv = new DataView(r.Table, CriteriaToRowFilter.Translate(criteria), "", DataViewRowState.CurrentRows)) return dv.Cast<DataRowView>().Any(x => x.Row == r); }
             catch (Exception) { return false; }
         }
 

@@ -196,6 +196,7 @@ namespace DevExpress.XtraGrid
                 if (newCols)
                 {
                     columnsPending = false;
+                    DropCurrentCell();
                     Grid.RowCount = 0;
                     Grid.Columns.Clear();
                     if (checks) Grid.Columns.Add(new DataGridViewCheckBoxColumn { Width = 24, ReadOnly = true, HeaderText = "", Resizable = DataGridViewTriState.False, AutoSizeMode = DataGridViewAutoSizeColumnMode.None });
@@ -224,13 +225,13 @@ namespace DevExpress.XtraGrid
                 top = gv != null && gv.OptionsView.ShowAutoFilterRow ? 1 : 0;
                 newRowAt = v.NewItemRowShown;
                 int n = Grid.Columns.Count > 0 ? v.RowCount + top + (newRowAt == NewItemRowPosition.None ? 0 : 1) : 0;
-                if (Grid.RowCount != n) { Grid.RowCount = 0; Grid.RowCount = n; }
+                if (Grid.RowCount != n) { DropCurrentCell(); Grid.RowCount = 0; Grid.RowCount = n; }
                 foreach (DataGridViewColumn dc in Grid.Columns)
                     if (dc.Tag is GridColumn gc) dc.HeaderCell.SortGlyphDirection = gc.SortOrder == ColumnSortOrder.Ascending ? SortOrder.Ascending : gc.SortOrder == ColumnSortOrder.Descending ? SortOrder.Descending : SortOrder.None;
                 int f = RowOfHandle(v.FocusedRowHandle);
                 if (f >= 0 && f < Grid.RowCount)
                 {
-                    int ci = Grid.CurrentCell != null ? Grid.CurrentCell.ColumnIndex : (checks && Grid.Columns.Count > 1 ? 1 : 0);
+                    int ci = Grid.CurrentCell != null ? Grid.CurrentCell.ColumnIndex : droppedColumn >= 0 && droppedColumn < Grid.Columns.Count ? droppedColumn : (checks && Grid.Columns.Count > 1 ? 1 : 0);
                     if (Grid.CurrentCell == null || Grid.CurrentCell.RowIndex != f) try { Grid.CurrentCell = Grid.Rows[f].Cells[ci]; } catch (ArgumentOutOfRangeException) { } // Mono's MoveCurrentCell can fault on the old current row of a rebound grid
                 }
                 if (!checks)
@@ -244,6 +245,15 @@ namespace DevExpress.XtraGrid
             catch (InvalidOperationException) { RequestSync(); }
             finally { syncing = false; }
         }
+
+        /// <summary>Mono's grid moves its current cell (and the open editor) row by row while its rows are removed, and faults on rows already gone: the cell is let go first.</summary>
+        void DropCurrentCell()
+        {
+            if (Grid.CurrentCell == null) return;
+            droppedColumn = Grid.CurrentCell.ColumnIndex;
+            Grid.CurrentCell = null;
+        }
+        int droppedColumn = -1;
 
         GridColumn ColumnAt(int index) => index >= 0 && index < Grid.Columns.Count ? Grid.Columns[index].Tag as GridColumn : null;
         int top;
@@ -484,6 +494,7 @@ namespace DevExpress.XtraGrid
             int h = HandleAt(e.RowIndex);
             var c = ColumnAt(e.ColumnIndex);
             if (h == AutoFilterRowHandle) { e.Cancel = c == null || Grid.Columns[e.ColumnIndex] is DataGridViewCheckBoxColumn; return; }
+            if (c != null && IsEntryRow(v, h)) { v.FocusedColumn = c; if (v.FocusedRowHandle != h) v.SetFocus(h, false); } // ShowingEditor reads the focused cell
             if (!IsEntryRow(v, h) || c == null || !v.IsEditable(c) || IsListEditor(c.ColumnEdit) || !v.RaiseShowingEditor()) e.Cancel = true; else v.RaiseShownEditor();
         }
 

@@ -51,9 +51,9 @@ namespace DevExpress.XtraReports.UI
             if (t != null)
             {
                 string crit = filtered || !string.IsNullOrEmpty(FilterString) ? DevExpress.Data.CriteriaToRowFilter.Translate(FilterString) : "";
-                var rows = new DataView(t, crit, "", DataViewRowState.CurrentRows).Cast<DataRowView>();
                 lines.Add(string.Join("\t", t.Columns.Cast<DataColumn>().Select(c => c.Caption)));
-                lines.AddRange(rows.Select(r => string.Join("\t", r.Row.ItemArray.Select(x => Convert.ToString(x)))));
+                using (var rows = new DataView(t, crit, "", DataViewRowState.CurrentRows))
+                    lines.AddRange(rows.Cast<DataRowView>().Select(r => string.Join("\t", r.Row.ItemArray.Select(x => Convert.ToString(x)))));
             }
             else if (DataSource is IEnumerable e)
                 foreach (var o in e) lines.Add(string.Join("\t", TypeDescriptor.GetProperties(o).Cast<PropertyDescriptor>().Select(p => Convert.ToString(p.GetValue(o)))));
