@@ -1,0 +1,42 @@
+''' <summary>
+''' Jobs on new and opened plans of the plan editor (issue 16): each starts from a plan window (frnMain)
+''' as the start makes it for a new plan or a plan file, and runs the command's own code to its result.
+''' </summary>
+Public Class NewAndOpenedPlanTests
+    Implements IDisposable
+
+    Private ReadOnly windows As New List(Of frnMain)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        windows.ForEach(Sub(f) f.Dispose())
+    End Sub
+
+    ''' <summary>A plan window for a new plan ("&amp;new", DialogNewPlan answered by newPlan) or a plan file ("&amp;fopen" path), offline.</summary>
+    Private Function PlanWindow(fileName As String, Optional newPlan As Action(Of Form) = Nothing) As frnMain
+        Dim asm = GetType(frnMain).Assembly
+        asm.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        asm.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
+        Dim frm As frnMain = Answering(Function() New frnMain(True), newPlan)
+        windows.Add(frm)
+        Return frm
+    End Function
+
+    ''' <summary>DialogNewPlan on its СПО tab with the given controls checked, then "Создать".</summary>
+    Private Shared Function SPOPlan(ParamArray checks As String()) As Action(Of Form)
+        Return Sub(f)
+                   CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpSPO", True)(0), TabPage)
+                   For Each c In checks
+                       CType(f.Controls.Find(c, True)(0), RadioButton).Checked = True
+                   Next
+                   CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub NewSPOPlanByProfession_Opens()
+        ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
+        Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
+        Dim group As DataRow = rup.ModulPlan.Item(1).Select("Name='Обязательные учебные предметы'")(0)
+        Assert.Equal(rup.PlanDS.ПланыСтроки.FindByКод(CInt(group("ID"))).КодБлока, CInt(group("IDBlock")))
+    End Sub
+End Class
