@@ -39,4 +39,18 @@ Public Class NewAndOpenedPlanTests
         Dim group As DataRow = rup.ModulPlan.Item(1).Select("Name='Обязательные учебные предметы'")(0)
         Assert.Equal(rup.PlanDS.ПланыСтроки.FindByКод(CInt(group("ID"))).КодБлока, CInt(group("IDBlock")))
     End Sub
+
+    <Fact>
+    Public Sub NewPlanDialog_OpensWithTheSPOBasesListed()
+        ' DialogNewPlan opens on its СПО tab; the list "На базе:" holds the bases and one is chosen.
+        Dim bases As DataView = Nothing, chosen As Object = Nothing
+        Answering(Function() New DialogNewPlan(True).ShowDialog(), Sub(f)
+                                                                       Dim edit As Object = f.Controls.Find("BaseEditSPO", True)(0)
+                                                                       bases = edit.Properties.DataSource
+                                                                       chosen = edit.EditValue
+                                                                       f.Close()
+                                                                   End Sub)
+        Assert.NotEmpty(bases)
+        Assert.Equal(3, chosen)
+    End Sub
 End Class
