@@ -32,6 +32,44 @@ Public Class NewAndOpenedPlanTests
                End Sub
     End Function
 
+    ''' <summary>DialogNewPlan: the ВО tab with its defaults (bachelor, full-time), "Создать".</summary>
+    Private Shared Sub BachelorPlan(f As Form)
+        CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
+        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+    End Sub
+
+    ''' <summary>The plan window shown, then its menu item (a bar item of frnMain) clicked; each dialog it shows goes to answer, which returns whether it handled it. The titles of other forms (messages) are returned.</summary>
+    Private Shared Function Click(frm As frnMain, item As String, answer As Func(Of Form, Boolean)) As List(Of String)
+        Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        Answering(Function()
+                      frm.Show() ' with the demo-mode notice of a program without a licence
+                      Return True
+                  End Function)
+        Dim bar As Object = GetType(frnMain).GetProperty(item, Any).GetValue(frm)
+        Dim others As New List(Of String)
+        Answering(Function() bar.GetType().GetMethod("OnClick", Any).Invoke(bar, {Nothing}), Sub(f)
+                                                                                                  If answer(f) Then Return
+                                                                                                  others.Add(f.Text)
+                                                                                                  f.Close()
+                                                                                              End Sub)
+        Return others
+    End Function
+
+    <Fact>
+    Public Sub PlanSettings_SavedOnOK()
+        ' Сервис → Настройки для плана on a new plan: "distinct practices in sessions" checked, OK.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim shown = Click(frm, "bbiOptionsPlan", Function(f)
+                                                     If f.Name <> "DialogPlanSettings" Then Return False
+                                                     Dim diff As Object = f.Controls.Find("chkDiffPrInSes", True)(0)
+                                                     diff.Checked = True
+                                                     CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                     Return True
+                                                 End Function)
+        Assert.Empty(shown)
+        Assert.True(frm.myRUP.PlanParamRow.DifPrInSes)
+    End Sub
+
     <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
