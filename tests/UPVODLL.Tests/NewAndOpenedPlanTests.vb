@@ -6,9 +6,11 @@ Public Class NewAndOpenedPlanTests
     Implements IDisposable
 
     Private ReadOnly windows As New List(Of frnMain)
+    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         windows.ForEach(Sub(f) f.Dispose())
+        IO.File.Delete(file)
     End Sub
 
     ''' <summary>A plan window for a new plan ("&amp;new", DialogNewPlan answered by newPlan) or a plan file ("&amp;fopen" path), offline.</summary>
@@ -68,6 +70,29 @@ Public Class NewAndOpenedPlanTests
                                                  End Function)
         Assert.Empty(shown)
         Assert.True(frm.myRUP.PlanParamRow.DifPrInSes)
+    End Sub
+
+    <Fact>
+    Public Sub PartTimePlan_MadeFromAFullTimeOne_HoldsItsHours()
+        ' A full-time bachelor plan with 72 hours of its first kind of work in semester 1 of one discipline,
+        ' saved and opened; Сервис → Создать план очно-заочной ф.о. (behind the licence gate: its dialog), OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, 72D, 1, 1)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+
+        Dim dlg As New frmParamForPlanOZ(frm)
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   If f Is dlg Then CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick() Else f.Close()
+                                               End Sub)
+        windows.Add(dlg.FFormMainNew)
+        Dim made As CRUP = dlg.FFormMainNew.myRUP
+        Assert.Equal(3, made.FormType)
+        Dim row As DataRow = made.PlanDS.ПланыСтроки.Select("Дисциплина='Математика'")(0)
+        Assert.NotEmpty(made.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & CStr(row("Код")) & " and КодВидаРаботы=" & work.ID & " and Количество>0"))
     End Sub
 
     <Fact>
