@@ -50,7 +50,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         internal bool RaiseCustomDrawGroupRow(Graphics g, int rowHandle, Rectangle bounds)
         {
             if (CustomDrawGroupRow == null) return false;
-            var info = new GridGroupRowInfo(rowHandle, GetRowLevel(rowHandle)) { ViewInfo = (GridViewInfo)GetViewInfo(), Bounds = bounds, GroupText = GetGroupRowDisplayText(rowHandle), EditValue = GetGroupRowValue(rowHandle), GroupValueText = Convert.ToString(GetGroupRowValue(rowHandle)) };
+            var info = new GridGroupRowInfo(rowHandle, GetRowLevel(rowHandle)) { Column = GetRowLevel(rowHandle) < GroupedColumns.Count ? GroupedColumns[GetRowLevel(rowHandle)] : null, ViewInfo = (GridViewInfo)GetViewInfo(), Bounds = bounds, GroupText = GetGroupRowDisplayText(rowHandle), EditValue = GetGroupRowValue(rowHandle), GroupValueText = Convert.ToString(GetGroupRowValue(rowHandle)) };
             var cache = new GraphicsCache(g);
             info.Cache = cache; info.Appearance = Appearance.GroupRow;
             var e = new RowObjectCustomDrawEventArgs(cache, rowHandle, info, Appearance.GroupRow) { Painter = new DevExpress.XtraGrid.Drawing.GridGroupRowPainter() };

@@ -96,6 +96,31 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub PlanWithAPractice_Opened_ListsItOnThePracticeTab()
+        ' A practice in the basic part of the practice block (Б2) of a new bachelor plan, 2 weeks in
+        ' semester 2, saved; the plan opened and its Практики tab entered.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
+        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Учебная практика", True, 0, 0)
+        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 51, 2D, 1, 2)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+        Answering(Function()
+                      frm.Show()
+                      Return True
+                  End Function)
+        Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
+        Answering(Function()
+                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Практики")
+                      Application.DoEvents()
+                      Return True
+                  End Function)
+        Dim listed As DataRow = frm.Designer.DPractice.Grid.GetDataRow(0)
+        Assert.Equal("Учебная практика", frm.myRUP.PlanDS.ПланыСтроки.FindByКод(CInt(listed("КодОбъекта"))).Дисциплина)
+    End Sub
+
+    <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
         Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
