@@ -40,20 +40,31 @@ Public Class NewAndOpenedPlanTests
         CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
     End Sub
 
-    ''' <summary>The plan window shown, then its menu item (a bar item of frnMain) clicked; each dialog it shows goes to answer, which returns whether it handled it. The titles of other forms (messages) are returned.</summary>
+    Private Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+
+    ''' <summary>A member of a form that the form keeps to itself (its controls, bar items).</summary>
+    Private Shared Function Part(owner As Form, name As String) As Object
+        Return owner.GetType().GetProperty(name, Any).GetValue(owner)
+    End Function
+
+    ''' <summary>A bar item (menu command) of a form clicked.</summary>
+    Private Shared Function ClickItem(owner As Form, item As String) As Object
+        Dim bar As Object = Part(owner, item)
+        Return bar.GetType().GetMethod("OnClick", Any).Invoke(bar, {Nothing})
+    End Function
+
+    ''' <summary>The plan window shown, then its menu item clicked; each dialog it shows goes to answer, which returns whether it handled it. The titles of other forms (messages) are returned.</summary>
     Private Shared Function Click(frm As frnMain, item As String, answer As Func(Of Form, Boolean)) As List(Of String)
-        Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
         Answering(Function()
                       frm.Show() ' with the demo-mode notice of a program without a licence
                       Return True
                   End Function)
-        Dim bar As Object = GetType(frnMain).GetProperty(item, Any).GetValue(frm)
         Dim others As New List(Of String)
-        Answering(Function() bar.GetType().GetMethod("OnClick", Any).Invoke(bar, {Nothing}), Sub(f)
-                                                                                                  If answer(f) Then Return
-                                                                                                  others.Add(f.Text)
-                                                                                                  f.Close()
-                                                                                              End Sub)
+        Answering(Function() ClickItem(frm, item), Sub(f)
+                                                       If answer(f) Then Return
+                                                       others.Add(f.Text)
+                                                       f.Close()
+                                                   End Sub)
         Return others
     End Function
 
@@ -118,6 +129,41 @@ Public Class NewAndOpenedPlanTests
                   End Function)
         Dim listed As DataRow = frm.Designer.DPractice.Grid.GetDataRow(0)
         Assert.Equal("Учебная практика", frm.myRUP.PlanDS.ПланыСтроки.FindByКод(CInt(listed("КодОбъекта"))).Дисциплина)
+    End Sub
+
+    <Fact>
+    Public Sub DepartmentList_AddsRefusesADuplicateNameAndMarksReorganised()
+        ' Титул → Редактор списка кафедр (DialogKafList) on a new plan: two departments added, the second
+        ' renamed as the first, then marked reorganised (deleted); OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim dlg As New DialogKafList(rup)
+        dlg.Show()
+        ClickItem(dlg, "bbiAddKaf")
+        ClickItem(dlg, "bbiAddKaf")
+        Application.DoEvents()
+        Dim first = CType(rup.PlanDS.Кафедры.Select("", "Код DESC")(1), SOLBEFEN.dsSOLBEFEN.КафедрыRow)
+        Dim second = CType(rup.PlanDS.Кафедры.Select("", "Код DESC")(0), SOLBEFEN.dsSOLBEFEN.КафедрыRow)
+        Dim name As String = second.Название
+        Dim grid As Object = Part(dlg, "GridKaf")
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) Is second)
+        Dim messages As New List(Of String)
+        ' Typed into the name cell of the grid (the stand-in's DataGridView), as a user types it.
+        Dim cells = dlg.Controls.Find("GridKafControl", True)(0).Controls.OfType(Of DataGridView)().Single()
+        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is grid.Columns("Название")).Index
+        Answering(Function()
+                      cells.Rows(handle).Cells(column).Value = first.Название
+                      Return True
+                  End Function, Sub(f)
+                                    messages.Add(f.Text)
+                                    f.Close()
+                                End Sub)
+        Assert.Equal({"Ошибка данных"}, messages)
+        Assert.Equal(name, second.Название)
+        grid.FocusedRowHandle = handle
+        ClickItem(dlg, "bbiDeleteKaf")
+        CType(dlg.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+        Assert.True(second.Удалена)
+        Assert.False(first.Удалена)
     End Sub
 
     <Fact>
