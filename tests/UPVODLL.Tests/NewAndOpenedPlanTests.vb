@@ -167,6 +167,26 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub WorkKinds_AKindAdded_IsChosenAndHidden()
+        ' Вид → виды работ on a new plan: a kind the plan lacks is ticked in the dialog's grid, OK.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim added As Integer = 0
+        Dim shown = Click(frm, "bbiVZWizard", Function(f)
+                                                  If f.Name <> "frmAddNewVZ" Then Return False
+                                                  Dim grid As Object = Part(f, "GridVZ")
+                                                  Dim handle As Integer = Enumerable.Range(0, grid.DataRowCount).First(Function(h) Not Equals(grid.GetDataRow(h)("IsSelect"), True) AndAlso Not IsDBNull(grid.GetDataRow(h)("КодТипРабот")) AndAlso grid.GetDataRow(h)("КодТипРабот") <> 7)
+                                                  added = grid.GetDataRow(handle)("Код")
+                                                  grid.SetRowCellValue(handle, Part(f, "SelectVZCol"), True)
+                                                  CType(f.Controls.Find("btOK", True)(0), Button).PerformClick()
+                                                  Return True
+                                              End Function)
+        Assert.Empty(shown)
+        Assert.True(frm.myRUP.Plan.CollVZ.Contains(added.ToString()))
+        Dim hidden = frm.myRUP.PlanDS.СкрытьВидыРабот.Select("КодВидаРабот=" & added)
+        Assert.True(CBool(Assert.Single(hidden)("Itog")))
+    End Sub
+
+    <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
         Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
