@@ -324,6 +324,8 @@ Public Sub FillInfoPlan(ByVal IsNewDS As Boolean)
   Plan.FillCollVZfromDS()
   Plan.SortedCollectionVZ()
   ModulPlan.ColumnsVZColl = GetColumnVZColl(Plan)
+  Plan.FillCollCtrl()
+  ModulPlan.ColumnsCntrColl = GetColumnCntrColl(Plan)
   CreateDataSet()
   'проверка вида деятельности для отображения компетенций
   For Each cmptrow As ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции

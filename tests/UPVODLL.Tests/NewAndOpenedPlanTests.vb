@@ -111,8 +111,8 @@ Public Class NewAndOpenedPlanTests
         ' A practice in the basic part of the practice block (Б2) of a new bachelor plan, 2 weeks in
         ' semester 2, saved; the plan opened and its Практики tab entered.
         Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
-        Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
-        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Учебная практика", True, 0, 0)
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Учебная практика", True, 0, 0)
         rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 51, 2D, 1, 2)
         Assert.True(Answering(Function() rup.SaveToFile(file)))
 
@@ -184,6 +184,47 @@ Public Class NewAndOpenedPlanTests
         Assert.True(frm.myRUP.Plan.CollVZ.Contains(added.ToString()))
         Dim hidden = frm.myRUP.PlanDS.СкрытьВидыРабот.Select("КодВидаРабот=" & added)
         Assert.True(CBool(Assert.Single(hidden)("Itog")))
+    End Sub
+
+    <Fact>
+    Public Sub ComplexControl_AddedOnAnOpenedPlan()
+        ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
+        ' (work kind 1) in course 1, semester 1 over that discipline, OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+
+        Dim others As New List(Of String)
+        Answering(Function()
+                      frm.Designer.DSpec.AddComplexFK()
+                      Return True
+                  End Function, Sub(f)
+                                    If f.Name = "dlgSpecCtrl" AndAlso f.DialogResult = DialogResult.None Then
+                                        Dim kind As Object = Part(f, "TypeCtrl")
+                                        kind.EditValue = 1
+                                        CType(Part(f, "numC"), NumericUpDown).Value = 1
+                                        CType(Part(f, "NumI"), NumericUpDown).Value = 1
+                                        Dim tree As Object = Part(f, "tList")
+                                        Dim nodes As New List(Of Object)
+                                        Dim walk As Action(Of Object) = Sub(level)
+                                                                            For Each n As Object In level
+                                                                                nodes.Add(n)
+                                                                                walk(n.Nodes)
+                                                                            Next
+                                                                        End Sub
+                                        walk(tree.Nodes)
+                                        nodes.First(Function(n) TypeOf n.Tag Is SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow AndAlso Equals(n.Tag("Дисциплина"), "Математика")).Checked = True
+                                        CType(Part(f, "bOK"), Button).PerformClick()
+                                    Else
+                                        others.Add(f.Text)
+                                        f.Close()
+                                    End If
+                                End Sub)
+        Assert.Empty(others)
+        Dim made = frm.myRUP.PlanDS.КомплексныеФК.Single()
+        Assert.Equal("Математика", frm.myRUP.PlanDS.ПланыСтроки.FindByКод(frm.myRUP.PlanDS.Строки_КомплексныеФК.Single(Function(r) r.КодКомплекснойФК = made.Код).КодСтроки).Дисциплина)
     End Sub
 
     <Fact>
