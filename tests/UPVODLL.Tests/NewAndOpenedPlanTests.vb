@@ -228,6 +228,29 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub CalendarSchedulePlan_OpensAndTheActualScheduleIsMade()
+        ' A new bachelor plan with "Тип планирования графика: календарный" (from 1 September); then a
+        ' plan with the usual schedule switched by Сервис → Перейти к фактическому календарному учебному графику.
+        Dim calendar As frnMain = PlanWindow("&new", Sub(f)
+                                                         Dim kind As Object = f.Controls.Find("cmbTypeGYP", True)(0)
+                                                         kind.SelectedIndex = 1
+                                                         BachelorPlan(f)
+                                                     End Sub)
+        Assert.True(calendar.myRUP.IsNewGYP)
+
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Assert.False(frm.myRUP.IsNewGYP)
+        Dim shown = Click(frm, "bbiCalendarGYP", Function(f)
+                                                     ' The advice to keep a copy of the plan file is answered OK, and so is the first date's dialog.
+                                                     If f.Name <> "dlgFirstDateGYP" AndAlso f.Text <> "Внимание" Then Return False
+                                                     If f.Text = "Внимание" Then f.DialogResult = DialogResult.OK Else CType(Part(f, "OK_Button"), Button).PerformClick()
+                                                     Return True
+                                                 End Function)
+        Assert.True(frm.myRUP.IsNewGYP)
+        Assert.Equal("Сообщение", shown.Last())
+    End Sub
+
+    <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
         Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
