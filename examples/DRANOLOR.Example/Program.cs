@@ -85,11 +85,11 @@ namespace DRANOLOR.Example
             p.КодФормыОбучения = 1;
             p.НомерВерсииПриложения = 40223;
             var g = ws.plds.ПланыНовыеГрафики.NewПланыНовыеГрафикиRow();
-            g.КоличествоЧастейВНеделе = 1;
+            g.КоличествоЧастейВНеделе = 6; // a week of six day-parts, as the plan editor makes its schedules
             ws.plds.ПланыНовыеГрафики.AddПланыНовыеГрафикиRow(g);
             p.КодГрафика = g.Код;
             ws.plds.Планы.AddПланыRow(p);
-            foreach (int k in new[] { 101, 50, 52 }) // work kinds chosen for the plan (others are dropped on load)
+            foreach (int k in new[] { 101, 52 }) // work kinds chosen for the plan, as the plan editor keeps them (50, credits, is a total, not a kind to choose)
             {
                 var vz = ws.plds.ВыбранныеВидыРабот.NewВыбранныеВидыРаботRow();
                 vz.КодПлана = p.Код; vz.КодВидаРабот = k;

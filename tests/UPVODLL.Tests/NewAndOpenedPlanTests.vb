@@ -251,6 +251,16 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub DRANOLORExamplesPlan_OpensInTheEditor()
+        ' The plan examples/DRANOLOR.Example makes and saves when its file is missing, opened as the start opens a file.
+        Dim example = Reflection.Assembly.Load("DRANOLOR.Example").GetType("DRANOLOR.Example.Program")
+        example.GetMethod("MakePlan", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, {file})
+        Dim rup As CRUP = PlanWindow("&fopen" & file).myRUP
+        Assert.True(rup.Plan.CollVZ.Contains("101"))
+        Assert.Equal({"Математика", "Физика"}, rup.ModulPlan.Item(1).Select("TypeObject=2 and Name<>''", "Name").Select(Function(r) CStr(r("Name"))).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
         Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
