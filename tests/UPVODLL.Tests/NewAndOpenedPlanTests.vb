@@ -1,0 +1,284 @@
+''' <summary>
+''' Jobs on new and opened plans of the plan editor (issue 16): each starts from a plan window (frnMain)
+''' as the start makes it for a new plan or a plan file, and runs the command's own code to its result.
+''' </summary>
+Public Class NewAndOpenedPlanTests
+    Implements IDisposable
+
+    Private ReadOnly windows As New List(Of frnMain)
+    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        windows.ForEach(Sub(f) f.Dispose())
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>A plan window for a new plan ("&amp;new", DialogNewPlan answered by newPlan) or a plan file ("&amp;fopen" path), offline.</summary>
+    Private Function PlanWindow(fileName As String, Optional newPlan As Action(Of Form) = Nothing) As frnMain
+        Dim asm = GetType(frnMain).Assembly
+        asm.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        asm.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
+        Dim frm As frnMain = Answering(Function() New frnMain(True), newPlan)
+        windows.Add(frm)
+        Return frm
+    End Function
+
+    ''' <summary>DialogNewPlan on its СПО tab with the given controls checked, then "Создать".</summary>
+    Private Shared Function SPOPlan(ParamArray checks As String()) As Action(Of Form)
+        Return Sub(f)
+                   CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpSPO", True)(0), TabPage)
+                   For Each c In checks
+                       CType(f.Controls.Find(c, True)(0), RadioButton).Checked = True
+                   Next
+                   CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>DialogNewPlan: the ВО tab with its defaults (bachelor, full-time), "Создать".</summary>
+    Private Shared Sub BachelorPlan(f As Form)
+        CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
+        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+    End Sub
+
+    Private Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+
+    ''' <summary>A member of a form that the form keeps to itself (its controls, bar items).</summary>
+    Private Shared Function Part(owner As Form, name As String) As Object
+        Return owner.GetType().GetProperty(name, Any).GetValue(owner)
+    End Function
+
+    ''' <summary>A bar item (menu command) of a form clicked.</summary>
+    Private Shared Function ClickItem(owner As Form, item As String) As Object
+        Dim bar As Object = Part(owner, item)
+        Return bar.GetType().GetMethod("OnClick", Any).Invoke(bar, {Nothing})
+    End Function
+
+    ''' <summary>The plan window shown, then its menu item clicked; each dialog it shows goes to answer, which returns whether it handled it. The titles of other forms (messages) are returned.</summary>
+    Private Shared Function Click(frm As frnMain, item As String, answer As Func(Of Form, Boolean)) As List(Of String)
+        Answering(Function()
+                      frm.Show() ' with the demo-mode notice of a program without a licence
+                      Return True
+                  End Function)
+        Dim others As New List(Of String)
+        Answering(Function() ClickItem(frm, item), Sub(f)
+                                                       If answer(f) Then Return
+                                                       others.Add(f.Text)
+                                                       f.Close()
+                                                   End Sub)
+        Return others
+    End Function
+
+    <Fact>
+    Public Sub PlanSettings_SavedOnOK()
+        ' Сервис → Настройки для плана on a new plan: "distinct practices in sessions" checked, OK.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim shown = Click(frm, "bbiOptionsPlan", Function(f)
+                                                     If f.Name <> "DialogPlanSettings" Then Return False
+                                                     Dim diff As Object = f.Controls.Find("chkDiffPrInSes", True)(0)
+                                                     diff.Checked = True
+                                                     CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                     Return True
+                                                 End Function)
+        Assert.Empty(shown)
+        Assert.True(frm.myRUP.PlanParamRow.DifPrInSes)
+    End Sub
+
+    <Fact>
+    Public Sub PartTimePlan_MadeFromAFullTimeOne_HoldsItsHours()
+        ' A full-time bachelor plan with 72 hours of its first kind of work in semester 1 of one discipline,
+        ' saved and opened; Сервис → Создать план очно-заочной ф.о. (behind the licence gate: its dialog), OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, work.ID, 72D, 1, 1)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+
+        Dim dlg As New frmParamForPlanOZ(frm)
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   If f Is dlg Then CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick() Else f.Close()
+                                               End Sub)
+        windows.Add(dlg.FFormMainNew)
+        Dim made As CRUP = dlg.FFormMainNew.myRUP
+        Assert.Equal(3, made.FormType)
+        Dim row As DataRow = made.PlanDS.ПланыСтроки.Select("Дисциплина='Математика'")(0)
+        Assert.NotEmpty(made.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & CStr(row("Код")) & " and КодВидаРаботы=" & work.ID & " and Количество>0"))
+    End Sub
+
+    <Fact>
+    Public Sub PlanWithAPractice_Opened_ListsItOnThePracticeTab()
+        ' A practice in the basic part of the practice block (Б2) of a new bachelor plan, 2 weeks in
+        ' semester 2, saved; the plan opened and its Практики tab entered.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Учебная практика", True, 0, 0)
+        rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 51, 2D, 1, 2)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+        Answering(Function()
+                      frm.Show()
+                      Return True
+                  End Function)
+        Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
+        Answering(Function()
+                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Практики")
+                      Application.DoEvents()
+                      Return True
+                  End Function)
+        Dim listed As DataRow = frm.Designer.DPractice.Grid.GetDataRow(0)
+        Assert.Equal("Учебная практика", frm.myRUP.PlanDS.ПланыСтроки.FindByКод(CInt(listed("КодОбъекта"))).Дисциплина)
+    End Sub
+
+    <Fact>
+    Public Sub DepartmentList_AddsRefusesADuplicateNameAndMarksReorganised()
+        ' Титул → Редактор списка кафедр (DialogKafList) on a new plan: two departments added, the second
+        ' renamed as the first, then marked reorganised (deleted); OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim dlg As New DialogKafList(rup)
+        dlg.Show()
+        ClickItem(dlg, "bbiAddKaf")
+        ClickItem(dlg, "bbiAddKaf")
+        Application.DoEvents()
+        Dim first = CType(rup.PlanDS.Кафедры.Select("", "Код DESC")(1), SOLBEFEN.dsSOLBEFEN.КафедрыRow)
+        Dim second = CType(rup.PlanDS.Кафедры.Select("", "Код DESC")(0), SOLBEFEN.dsSOLBEFEN.КафедрыRow)
+        Dim name As String = second.Название
+        Dim grid As Object = Part(dlg, "GridKaf")
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) Is second)
+        Dim messages As New List(Of String)
+        ' Typed into the name cell of the grid (the stand-in's DataGridView), as a user types it.
+        Dim cells = dlg.Controls.Find("GridKafControl", True)(0).Controls.OfType(Of DataGridView)().Single()
+        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is grid.Columns("Название")).Index
+        Answering(Function()
+                      cells.Rows(handle).Cells(column).Value = first.Название
+                      Return True
+                  End Function, Sub(f)
+                                    messages.Add(f.Text)
+                                    f.Close()
+                                End Sub)
+        Assert.Equal({"Ошибка данных"}, messages)
+        Assert.Equal(name, second.Название)
+        grid.FocusedRowHandle = handle
+        ClickItem(dlg, "bbiDeleteKaf")
+        CType(dlg.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+        Assert.True(second.Удалена)
+        Assert.False(first.Удалена)
+    End Sub
+
+    <Fact>
+    Public Sub WorkKinds_AKindAdded_IsChosenAndHidden()
+        ' Вид → виды работ on a new plan: a kind the plan lacks is ticked in the dialog's grid, OK.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim added As Integer = 0
+        Dim shown = Click(frm, "bbiVZWizard", Function(f)
+                                                  If f.Name <> "frmAddNewVZ" Then Return False
+                                                  Dim grid As Object = Part(f, "GridVZ")
+                                                  Dim handle As Integer = Enumerable.Range(0, grid.DataRowCount).First(Function(h) Not Equals(grid.GetDataRow(h)("IsSelect"), True) AndAlso Not IsDBNull(grid.GetDataRow(h)("КодТипРабот")) AndAlso grid.GetDataRow(h)("КодТипРабот") <> 7)
+                                                  added = grid.GetDataRow(handle)("Код")
+                                                  grid.SetRowCellValue(handle, Part(f, "SelectVZCol"), True)
+                                                  CType(f.Controls.Find("btOK", True)(0), Button).PerformClick()
+                                                  Return True
+                                              End Function)
+        Assert.Empty(shown)
+        Assert.True(frm.myRUP.Plan.CollVZ.Contains(added.ToString()))
+        Dim hidden = frm.myRUP.PlanDS.СкрытьВидыРабот.Select("КодВидаРабот=" & added)
+        Assert.True(CBool(Assert.Single(hidden)("Itog")))
+    End Sub
+
+    <Fact>
+    Public Sub ComplexControl_AddedOnAnOpenedPlan()
+        ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
+        ' (work kind 1) in course 1, semester 1 over that discipline, OK.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+
+        Dim others As New List(Of String)
+        Answering(Function()
+                      frm.Designer.DSpec.AddComplexFK()
+                      Return True
+                  End Function, Sub(f)
+                                    If f.Name = "dlgSpecCtrl" AndAlso f.DialogResult = DialogResult.None Then
+                                        Dim kind As Object = Part(f, "TypeCtrl")
+                                        kind.EditValue = 1
+                                        CType(Part(f, "numC"), NumericUpDown).Value = 1
+                                        CType(Part(f, "NumI"), NumericUpDown).Value = 1
+                                        Dim tree As Object = Part(f, "tList")
+                                        Dim nodes As New List(Of Object)
+                                        Dim walk As Action(Of Object) = Sub(level)
+                                                                            For Each n As Object In level
+                                                                                nodes.Add(n)
+                                                                                walk(n.Nodes)
+                                                                            Next
+                                                                        End Sub
+                                        walk(tree.Nodes)
+                                        nodes.First(Function(n) TypeOf n.Tag Is SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow AndAlso Equals(n.Tag("Дисциплина"), "Математика")).Checked = True
+                                        CType(Part(f, "bOK"), Button).PerformClick()
+                                    Else
+                                        others.Add(f.Text)
+                                        f.Close()
+                                    End If
+                                End Sub)
+        Assert.Empty(others)
+        Dim made = frm.myRUP.PlanDS.КомплексныеФК.Single()
+        Assert.Equal("Математика", frm.myRUP.PlanDS.ПланыСтроки.FindByКод(frm.myRUP.PlanDS.Строки_КомплексныеФК.Single(Function(r) r.КодКомплекснойФК = made.Код).КодСтроки).Дисциплина)
+    End Sub
+
+    <Fact>
+    Public Sub CalendarSchedulePlan_OpensAndTheActualScheduleIsMade()
+        ' A new bachelor plan with "Тип планирования графика: календарный" (from 1 September); then a
+        ' plan with the usual schedule switched by Сервис → Перейти к фактическому календарному учебному графику.
+        Dim calendar As frnMain = PlanWindow("&new", Sub(f)
+                                                         Dim kind As Object = f.Controls.Find("cmbTypeGYP", True)(0)
+                                                         kind.SelectedIndex = 1
+                                                         BachelorPlan(f)
+                                                     End Sub)
+        Assert.True(calendar.myRUP.IsNewGYP)
+
+        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Assert.False(frm.myRUP.IsNewGYP)
+        Dim shown = Click(frm, "bbiCalendarGYP", Function(f)
+                                                     ' The advice to keep a copy of the plan file is answered OK, and so is the first date's dialog.
+                                                     If f.Name <> "dlgFirstDateGYP" AndAlso f.Text <> "Внимание" Then Return False
+                                                     If f.Text = "Внимание" Then f.DialogResult = DialogResult.OK Else CType(Part(f, "OK_Button"), Button).PerformClick()
+                                                     Return True
+                                                 End Function)
+        Assert.True(frm.myRUP.IsNewGYP)
+        Assert.Equal("Сообщение", shown.Last())
+    End Sub
+
+    <Fact>
+    Public Sub DRANOLORExamplesPlan_OpensInTheEditor()
+        ' The plan examples/DRANOLOR.Example makes and saves when its file is missing, opened as the start opens a file.
+        Dim example = Reflection.Assembly.Load("DRANOLOR.Example").GetType("DRANOLOR.Example.Program")
+        example.GetMethod("MakePlan", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, {file})
+        Dim rup As CRUP = PlanWindow("&fopen" & file).myRUP
+        Assert.True(rup.Plan.CollVZ.Contains("101"))
+        Assert.Equal({"Математика", "Физика"}, rup.ModulPlan.Item(1).Select("TypeObject=2 and Name<>''", "Name").Select(Function(r) CStr(r("Name"))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub NewSPOPlanByProfession_Opens()
+        ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
+        Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
+        Dim group As DataRow = rup.ModulPlan.Item(1).Select("Name='Обязательные учебные предметы'")(0)
+        Assert.Equal(rup.PlanDS.ПланыСтроки.FindByКод(CInt(group("ID"))).КодБлока, CInt(group("IDBlock")))
+    End Sub
+
+    <Fact>
+    Public Sub NewPlanDialog_OpensWithTheSPOBasesListed()
+        ' DialogNewPlan opens on its СПО tab; the list "На базе:" holds the bases and one is chosen.
+        Dim bases As DataView = Nothing, chosen As Object = Nothing
+        Answering(Function() New DialogNewPlan(True).ShowDialog(), Sub(f)
+                                                                       Dim edit As Object = f.Controls.Find("BaseEditSPO", True)(0)
+                                                                       bases = edit.Properties.DataSource
+                                                                       chosen = edit.EditValue
+                                                                       f.Close()
+                                                                   End Sub)
+        Assert.NotEmpty(bases)
+        Assert.Equal(3, chosen)
+    End Sub
+End Class
