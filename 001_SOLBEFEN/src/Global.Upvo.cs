@@ -49,8 +49,8 @@ namespace SOLBEFEN
         public enum AddStatus { Add = 1, Change = 2 }
         /// <summary>Статус записи журнала изменений.</summary>
         public enum RowStateExtend { Update = 2, Create = 1 }
-        /// <summary>Тип объекта строки плана (ТипОбъекта 1-3); tobjNoSelect - вид объекта без выбора.</summary>
-        public enum TypeObjectsEn { tobjPrBlock = 3, tobjDiscipline = 2, tobjBlock = 4, tobjModule = 1, tobjNoSelect = 5 }
+        /// <summary>Тип объекта строки плана (ТипОбъекта 1-3); tobjDiscipline и tobjNoSelect - вид объекта (ВидОбъекта 1 обычная дисциплина; без выбора).</summary>
+        public enum TypeObjectsEn { tobjPrBlock = 3, tobjDiscipline = 1, tobjBlock = 4, tobjModule = 1, tobjNoSelect = 5 }
         /// <summary>Тип объекта строки плана (ТипОбъекта).</summary>
         public enum TlpTypes { Модуль = 1, Блок = 2 }
         /// <summary>Тип объекта строки плана (ТипОбъекта).</summary>
