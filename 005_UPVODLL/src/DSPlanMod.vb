@@ -34,6 +34,8 @@ Public Class DSPlanMod
         ' A row added in the grid (CPlanModule.ImportInfoInTable with IsNewRow) is no dispersed
         ' practice and has standard weeks, as a loaded row without РассредПрактика.
         t.Columns("IsDiff").DefaultValue = False
+        ' The part a row is grouped under in the plan grid (CGDPlanModule groups and labels by SIDPart).
+        t.Columns("SIDPart").Expression = "IDPart"
         t.Columns("IsNotStandartWeek").DefaultValue = False
         t.PrimaryKey = New DataColumn() {t.Columns("ID")}
         Return t

@@ -161,7 +161,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 foreach (var c in sorted)
                 {
                     var col = c;
-                    Func<object, object> key = r => GetValue(r, col.FieldName);
+                    Func<object, object> key = r => SortKey(r, col);
                     bool desc = c.SortOrder == ColumnSortOrder.Descending;
                     q = q == null ? (desc ? rows.OrderByDescending(key, ValueComparer.Instance) : rows.OrderBy(key, ValueComparer.Instance))
                                   : (desc ? q.ThenByDescending(key, ValueComparer.Instance) : q.ThenBy(key, ValueComparer.Instance));
@@ -170,6 +170,25 @@ namespace DevExpress.XtraGrid.Views.Base
             }
             BuildGroups();
             FixFocus();
+        }
+
+        /// <summary>
+        /// The value a column sorts a row by: its display text in DisplayText mode and, by default, for look-up
+        /// and image-combo columns (a look-up shows its DisplayMember in the column's DisplayFormat); else the value.
+        /// </summary>
+        object SortKey(object row, GridColumn col)
+        {
+            object v = GetValue(row, col.FieldName);
+            var edit = col.ColumnEdit;
+            bool byText = col.SortMode == ColumnSortMode.DisplayText || col.SortMode == ColumnSortMode.Default
+                && (edit is DevExpress.XtraEditors.Repository.RepositoryItemLookUpEditBase || edit is DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox);
+            if (!byText) return v;
+            if (edit is DevExpress.XtraEditors.Repository.RepositoryItemLookUpEditBase lookUp && col.DisplayFormat.FormatType != FormatType.None)
+            {
+                object found = lookUp.GetRowByKeyValue(v);
+                return col.DisplayFormat.GetDisplayText(found == null ? v : DevExpress.XtraEditors.Repository.RepositoryItemLookUpEditBase.Field(found, lookUp.DisplayMember));
+            }
+            return edit != null ? edit.GetDisplayText(v) : col.DisplayFormat.GetDisplayText(v);
         }
 
         void FixFocus()
