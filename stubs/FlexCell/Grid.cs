@@ -86,8 +86,12 @@ namespace FlexCell
         public Row Row(int row) => row >= 0 && row < rows.Count ? rows[row] : null;
         public Column Column(int col) => col >= 0 && col < cols.Count ? cols[col] : null;
 
-        /// <summary>The cell at (row, col); inside a merged block, the block's first cell; Nothing outside the grid.</summary>
-        public Cell Cell(int row, int col)
+        /// <summary>The cell at (row, col); Nothing outside the grid. Inside a merged block it shows and formats as the
+        /// block's first cell, while text written to it stays its own (the block shows its first cell's text).</summary>
+        public Cell Cell(int row, int col) => RawCell(row, col);
+
+        /// <summary>The cell shown at (row, col): inside a merged block, the block's first cell.</summary>
+        internal Cell Shown(int row, int col)
         {
             Rectangle? m = MergeOf(row, col);
             return m.HasValue ? RawCell(m.Value.Y, m.Value.X) : RawCell(row, col);
@@ -224,7 +228,7 @@ namespace FlexCell
         /// <summary>The selected cells; before any selection, the active cell (a grid always has one).</summary>
         public Range Selection { get => selection ?? new Range(this, activeRow, activeCol, activeRow, activeCol); private set => selection = value; }
         private Range selection;
-        public Cell ActiveCell => Cell(activeRow, activeCol);
+        public Cell ActiveCell => Shown(activeRow, activeCol);
 
         internal void Redraw() { if (autoRedraw) Invalidate(); }
 
@@ -390,7 +394,7 @@ namespace FlexCell
                 anchorRow = r; anchorCol = c;
                 SetActive(r, c);
                 Select(r, c, r, c);
-                Cell x = Cell(r, c);
+                Cell x = Shown(r, c);
                 if (x.CellType == CellTypeEnum.CheckBox && !x.Locked && r >= FixedRows && c >= FixedCols)
                     SetText(x, x.BooleanValue ? "0" : "1");
             }
@@ -429,7 +433,7 @@ namespace FlexCell
                 case Keys.Left: c = Math.Max(FixedCols, c - 1); break;
                 case Keys.Right: c = Math.Min(cols.Count - 1, c + 1); break;
                 case Keys.F2: BeginEdit(null); return;
-                case Keys.Delete: Cell x = Cell(r, c); if (x != null && !x.Locked) SetText(x, ""); return;
+                case Keys.Delete: Cell x = Shown(r, c); if (x != null && !x.Locked) SetText(x, ""); return;
                 default: return;
             }
             SetActive(r, c);
@@ -447,7 +451,7 @@ namespace FlexCell
         /// <summary>Opens a text box (or the column's combo box) over the active cell when it may be edited.</summary>
         private void BeginEdit(string typed)
         {
-            Cell x = Cell(activeRow, activeCol);
+            Cell x = Shown(activeRow, activeCol);
             if (x == null || x.Locked || activeRow < FixedRows || activeCol < FixedCols || x.CellType == CellTypeEnum.CheckBox) return;
             Rectangle b = CellBounds(x.row, x.col);
             if (x.CellType == CellTypeEnum.ComboBox)

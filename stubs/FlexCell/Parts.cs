@@ -55,32 +55,37 @@ namespace FlexCell
 
         internal Cell(Grid grid, int row, int col) { this.grid = grid; this.row = row; this.col = col; }
 
-        public int Row => row;
-        public int Col => col;
+        /// <summary>The cell this one shows as: inside a merged block, the block's first cell.</summary>
+        internal Cell Own => grid.Shown(row, col) ?? this;
+
+        public int Row => Own.row;
+        public int Col => Own.col;
 
         public string Text
         {
-            get { return text; }
+            get { return Own.text; }
             set { text = value ?? ""; grid.Redraw(); }
         }
 
-        public string Tag { get; set; } = "";
-        public string Comment { get; set; } = "";
-        public int IntegerValue { get { int v; return int.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out v) ? v : (int)SingleValue; } }
-        public float SingleValue { get { float v; return float.TryParse(text.Replace(',', '.'), NumberStyles.Any, CultureInfo.InvariantCulture, out v) ? v : 0; } }
-        public bool BooleanValue { get { return text == "1" || text.Equals("true", StringComparison.OrdinalIgnoreCase); } }
+        public string Tag { get { return Own.tag; } set { Own.tag = value; } }
+        internal string tag = "";
+        public string Comment { get { return Own.comment; } set { Own.comment = value; } }
+        internal string comment = "";
+        public int IntegerValue { get { int v; return int.TryParse(Text, NumberStyles.Any, CultureInfo.CurrentCulture, out v) ? v : (int)SingleValue; } }
+        public float SingleValue { get { float v; return float.TryParse(Text.Replace(',', '.'), NumberStyles.Any, CultureInfo.InvariantCulture, out v) ? v : 0; } }
+        public bool BooleanValue { get { return Text == "1" || Text.Equals("true", StringComparison.OrdinalIgnoreCase); } }
 
-        public BorderSet Border => new BorderSet(grid, row, col, row, col);
-        public AlignmentEnum Alignment { get { return alignment ?? grid.Column(col)?.Alignment ?? AlignmentEnum.GeneralCenter; } set { alignment = value; grid.Redraw(); } }
-        public Color BackColor { get { return backColor ?? Color.Empty; } set { backColor = value; grid.Redraw(); } }
-        public Color ForeColor { get { return foreColor ?? grid.ForeColor; } set { foreColor = value; grid.Redraw(); } }
-        public void ClearBackColor() { backColor = null; grid.Redraw(); }
-        public bool Locked { get { return locked ?? grid.Column(col)?.Locked ?? false; } set { locked = value; } }
-        public bool WrapText { get { return wrap ?? false; } set { wrap = value; grid.Redraw(); } }
-        public CellTypeEnum CellType { get { return cellType ?? grid.Column(col)?.CellType ?? CellTypeEnum.TextBox; } set { cellType = value; } }
-        public MaskEnum Mask { get { return mask ?? grid.Column(col)?.Mask ?? MaskEnum.None; } set { mask = value; } }
+        public BorderSet Border => new BorderSet(grid, Row, Col, Row, Col);
+        public AlignmentEnum Alignment { get { return Own.alignment ?? grid.Column(col)?.Alignment ?? AlignmentEnum.GeneralCenter; } set { Own.alignment = value; grid.Redraw(); } }
+        public Color BackColor { get { return Own.backColor ?? Color.Empty; } set { Own.backColor = value; grid.Redraw(); } }
+        public Color ForeColor { get { return Own.foreColor ?? grid.ForeColor; } set { Own.foreColor = value; grid.Redraw(); } }
+        public void ClearBackColor() { Own.backColor = null; grid.Redraw(); }
+        public bool Locked { get { return Own.locked ?? grid.Column(col)?.Locked ?? false; } set { Own.locked = value; } }
+        public bool WrapText { get { return Own.wrap ?? false; } set { Own.wrap = value; grid.Redraw(); } }
+        public CellTypeEnum CellType { get { return Own.cellType ?? grid.Column(col)?.CellType ?? CellTypeEnum.TextBox; } set { Own.cellType = value; } }
+        public MaskEnum Mask { get { return Own.mask ?? grid.Column(col)?.Mask ?? MaskEnum.None; } set { Own.mask = value; } }
 
-        public Font Font { get { return font ?? grid.DefaultFont; } set { font = value; grid.Redraw(); } }
+        public Font Font { get { return Own.font ?? grid.DefaultFont; } set { Own.font = value; grid.Redraw(); } }
         public bool FontBold { get { return Font.Bold; } set { SetStyle(FontStyle.Bold, value); } }
         public bool FontItalic { get { return Font.Italic; } set { SetStyle(FontStyle.Italic, value); } }
         public bool FontUnderline { get { return Font.Underline; } set { SetStyle(FontStyle.Underline, value); } }
@@ -91,8 +96,8 @@ namespace FlexCell
         /// <summary>True when the cell is part of a merged block.</summary>
         public bool MergeCell => grid.MergeOf(row, col) != null;
         public Rectangle Bounds => grid.CellBounds(row, col);
-        public void SetImage(string key) { imageKey = key; grid.Redraw(); }
-        public void SetFocus() { grid.SetActive(row, col); }
+        public void SetImage(string key) { Own.imageKey = key; grid.Redraw(); }
+        public void SetFocus() { grid.SetActive(Row, Col); }
     }
 
     /// <summary>A block of cells (rows FirstRow..LastRow, columns FirstCol..LastCol).</summary>
@@ -149,7 +154,7 @@ namespace FlexCell
         {
             Each(c =>
             {
-                c.text = ""; c.Tag = ""; c.Comment = ""; c.backColor = c.foreColor = null; c.font = null; c.alignment = null;
+                c.text = ""; c.tag = ""; c.comment = ""; c.backColor = c.foreColor = null; c.font = null; c.alignment = null;
                 c.locked = c.wrap = null; c.cellType = null; c.mask = null; c.imageKey = null;
                 c.left = c.top = c.right = c.bottom = LineStyleEnum.None;
             });
