@@ -16,7 +16,7 @@ Public Class PlanFileJobsTests
     End Sub
 
     ''' <summary>A plan window for Main.file_name (offline, as the start window sets); the program's dialogs and messages are answered by answer.</summary>
-    Private Function PlanWindow(fileName As String, Optional answer As Action(Of Form) = Nothing) As frnMain
+    Friend Function PlanWindow(fileName As String, Optional answer As Action(Of Form) = Nothing) As frnMain
         GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
         MainModule.GetField("file_name").SetValue(Nothing, fileName)
         Dim frm As frnMain = Answering(Function() New frnMain(True), answer)
@@ -25,7 +25,7 @@ Public Class PlanFileJobsTests
     End Function
 
     ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
-    Private Shared Sub CreateBachelorPlan(f As Form)
+    Friend Shared Sub CreateBachelorPlan(f As Form)
         Dim tabs = CType(f.Controls.Find("TabEduType", True)(0), TabControl)
         tabs.SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
         CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
