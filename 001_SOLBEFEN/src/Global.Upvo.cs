@@ -171,7 +171,8 @@ namespace SOLBEFEN
         /// <summary>Вид сокращения плана (CRups.TypeReduce).</summary>
         public enum TypeReduce { ReduceImestrs = 1, ReduceControls = 2 }
         public enum TableColumn { Консультации = 1, TemplateString = 2, TypePr = 3, Вес_дисциплины = 4 }
-        public enum PARAM_TYPE { PARAM_TITLE = 1, PARAM_PATH = 2 }
+        /// <summary>Тип параметра программы (CParamMng: 1 пути к каталогам, 3 титульный лист).</summary>
+        public enum PARAM_TYPE { PARAM_TITLE = 3, PARAM_PATH = 1 }
         /// <summary>Вид объекта строк структуры: свои номера вне кодов ВидОбъекта.</summary>
         public enum TypeStructDataView { DepartmentDataView = 500, BlocksDataView = 501 }
         /// <summary>Виды работ ГИА (СправочникВидыРабот 52 руководство, 53 рецензирование).</summary>
