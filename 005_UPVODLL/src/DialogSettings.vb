@@ -26,7 +26,9 @@ Public Class DialogSettings
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click, Me.FormClosed
-        state = 1
+        ' Mono closes the form as soon as OK_Button's DialogResult is set, before its Click
+        ' handler runs; a close with OK leaves the state to that handler.
+        If sender Is Cancel_Button OrElse DialogResult <> Windows.Forms.DialogResult.OK Then state = 1
     End Sub
 
     Private Sub DialogSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -1,0 +1,107 @@
+Imports SOLBEFEN
+
+''' <summary>
+''' Plan-editor jobs that rest on SOLBEFEN.Global's codes: new plans made through DialogNewPlan in a
+''' plan window (offline, as the start makes it), then the editor's own commands.
+''' </summary>
+Public Class EnumCodeJobsTests
+    Implements IDisposable
+
+    Private ReadOnly windows As New List(Of frnMain)
+    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_codes_" & Guid.NewGuid().ToString("N") & ".plx")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        windows.ForEach(Sub(f) f.Dispose())
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>A plan window for fileName ("&amp;new" answers DialogNewPlan on tab kind with the named radio button checked).</summary>
+    Private Function PlanWindow(fileName As String, Optional kind As String = "tpVO", Optional form As String = "rbO_VO") As frnMain
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
+        Dim frm As frnMain = Answering(Function() New frnMain(True), Sub(f)
+                                                                          CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
+                                                                          If form <> "" Then CType(f.Controls.Find(form, True)(0), RadioButton).Checked = True
+                                                                          CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                                      End Sub)
+        windows.Add(frm)
+        Return frm
+    End Function
+
+    ''' <summary>Clicks a bar item of owner (a command of the window's menus and tool bars).</summary>
+    Private Shared Sub ClickItem(owner As Object, name As String)
+        Dim item As Object = owner.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(owner)
+        item.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(item, {Nothing})
+    End Sub
+
+    <Fact>
+    Public Sub DepartmentCard_ListsThePlansObjectsByKind()
+        ' Кафедры tab, a department focused, Карточка кафедры: the dialog lists the plan's named rows of
+        ' the kinds it ticks by default (disciplines, practices, control, GIA).
+        Dim frm As frnMain = PlanWindow("&new")
+        Dim rup As CRUP = frm.myRUP
+        ' A discipline and a practice in their parts of the plan, as CPlanModule adds an object.
+        For Each kind In {2, 3}
+            Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипОбъекта=" & kind & " and Факультативы=false")(0)
+            rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, kind, 1, 1, "Объект " & kind, True, 0, 0)
+        Next
+        Dim kaf = rup.PlanDS.Кафедры.NewКафедрыRow()
+        kaf.Код = rup.PlanDS.Кафедры.Rows.Count + 1 : kaf.Номер = kaf.Код : kaf.Название = "Кафедра"
+        rup.PlanDS.Кафедры.AddКафедрыRow(kaf)
+        Dim ucKaf = frm.Controls.Find("UcKaf1", True)(0)
+        Dim grid = CType(ucKaf.GetType().GetProperty("GridKafedry", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(ucKaf), DevExpress.XtraGrid.Views.Grid.GridView)
+        grid.FocusedRowHandle = grid.RowCount - 1
+        Dim listed As DataView = Nothing
+        Answering(Function()
+                      ClickItem(ucKaf, "bbiCardKaf")
+                      Return True
+                  End Function, Sub(f)
+                                    Dim g = CType(f.GetType().GetProperty("GridObjectList", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f), DevExpress.XtraGrid.Views.Grid.GridView)
+                                    listed = CType(g.GridControl.DataSource, DataView)
+                                    f.Close()
+                                End Sub)
+        Dim expected = rup.PlanDS.ПланыСтроки.Select("Дисциплина<>'' and ТипОбъекта in (2, 3, 4, 6)").Length
+        Assert.Equal(2, expected)
+        Assert.Equal(expected, listed.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Parameters_ShowAndSaveTheTitlePageSettingsUnderTheirTab()
+        ' A double click on the plan title's document name (ParamEdit("sUPlanName")) opens Сервис -> Параметры
+        ' on the tab that holds it; a new name there is applied and read back from the parameters file.
+        Dim frm As frnMain = PlanWindow("&new")
+        Dim ini As String = CStr(GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetMethod("CorPath").Invoke(Nothing, {"Dat\Param.ini"}))
+        Dim before As Byte() = If(IO.File.Exists(ini), IO.File.ReadAllBytes(ini), Nothing)
+        Dim madeDat As Boolean = Not IO.Directory.Exists(IO.Path.GetDirectoryName(ini))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(ini)) ' the installed program's Dat folder
+        Dim tab As String = "", titleKeys As New List(Of String), pathKeys As New List(Of String)
+        Try
+            Answering(Function()
+                          Dim label = frm.Controls.Find("LabelUPNameAsDoc", True)(0)
+                          label.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(label, {EventArgs.Empty})
+                          Return True
+                      End Function, Sub(f)
+                                        tab = CType(f.Controls.Find("TabMainStng", True)(0), TabControl).SelectedTab.Text
+                                        For Each g In {("gridMain", titleKeys), ("gridPath", pathKeys)}
+                                            Dim grid = CType(f.Controls.Find(g.Item1, True)(0), FlexCell.Grid)
+                                            For r = 1 To grid.Rows - 1
+                                                g.Item2.Add(grid.Cell(r, 4).Text)
+                                                If grid.Cell(r, 4).Text = "sUPlanName" Then grid.Cell(r, 2).Text = "Plan test"
+                                            Next
+                                        Next
+                                        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                    End Sub)
+            Assert.Equal("Общее", tab)
+            Assert.Contains("sUPlanName", titleKeys)
+            Assert.Contains("sMinisterstvo", titleKeys)
+            Assert.DoesNotContain("sRector", titleKeys)
+            Assert.Equal({"sUOPath", "sNetPath", "sRezPostPath", "sUpdatePath", "sSQLServerName"}, pathKeys)
+            Dim read As New CParamMng(frm.myRUP)
+            read.LoadParam({[Global].PARAM_TYPE.PARAM_TITLE})
+            Assert.Equal("Plan test", read("sUPlanName").Value)
+        Finally
+            If before Is Nothing Then IO.File.Delete(ini) Else IO.File.WriteAllBytes(ini, before)
+            If madeDat Then IO.Directory.Delete(IO.Path.GetDirectoryName(ini))
+        End Try
+    End Sub
+End Class
