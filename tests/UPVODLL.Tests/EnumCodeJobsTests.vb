@@ -104,4 +104,18 @@ Public Class EnumCodeJobsTests
             If madeDat Then IO.Directory.Delete(IO.Path.GetDirectoryName(ini))
         End Try
     End Sub
+
+    <Fact>
+    Public Sub NewExtramuralBachelorPlan_Opens()
+        ' ВО, bachelor, заочная: the plan's grid (CRUP.CreateColumnsExpression) and window are built; a practice's
+        ' total hours come from its semester columns, as its part is of the kinds summed by year.
+        Dim frm As frnMain = PlanWindow("&new", "tpVO", "rbZ_VO")
+        Dim rup As CRUP = frm.myRUP
+        Assert.True(rup.CountS > 0)
+        Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипОбъекта=3")(0)
+        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Практика", True, 0, 0)
+        Dim row As DataRow = rup.ModulPlan.Item(1).Select("Name='Практика'")(0)
+        row("ЧасовИтого2") = 108D
+        Assert.Equal(108D, CDec(row("HPlanItogo")))
+    End Sub
 End Class
