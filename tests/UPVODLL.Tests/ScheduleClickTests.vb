@@ -21,7 +21,7 @@ Public Class ScheduleClickTests
             ' The third week of the first course: the block below the course's first row (tagged course, term, week).
             Dim first As Integer = Enumerable.Range(0, g.Rows).First(Function(r) CStr(g.Cell(r, g.Cols - 1).Tag) <> "" AndAlso schedule.GetCourseInTag(g.Cell(r, g.Cols - 1).Tag) = 1)
             Dim col As Integer = Enumerable.Range(0, g.Cols).Where(Function(c) CStr(g.Cell(first, c).Tag) <> "").ElementAt(2)
-            Dim rows = Enumerable.Range(first, g.Rows - first).TakeWhile(Function(r) g.Cell(r, col) Is g.Cell(first, col)).ToList()
+            Dim rows = Enumerable.Range(first, g.Rows - first).TakeWhile(Function(r) g.Cell(r, col).Row = g.Cell(first, col).Row).ToList()
             Assert.True(rows.Count > 1, "the week cell is a merged block")
 
             ' A left click in the middle of the block, where the grid's own mouse handling gets it.
