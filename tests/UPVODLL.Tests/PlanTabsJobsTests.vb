@@ -68,11 +68,17 @@ Public Class PlanTabsJobsTests
         Dim handle As Integer = AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика")
         grid.SetRowCellValue(handle, grid.Columns(CType(frm.myRUP.Plan.CollVZ(1), cVidZan).AttrH & "1"), 72D)
 
-        ' The course tab, as entering it fills it: its disciplines follow the header "ДИСЦИПЛИНЫ (МОДУЛИ)".
-        frm.Designer.DCourse.FillData()
+        ' The course tab entered in the plan window shows course 1: its disciplines follow the header "ДИСЦИПЛИНЫ (МОДУЛИ)".
+        Answering(Function()
+                      frm.Show()
+                      Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
+                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Курс")
+                      Application.DoEvents()
+                      Return True
+                  End Function)
         Dim fg = frm.Designer.DCourse.Grid
         Dim header As Integer = Enumerable.Range(0, fg.Rows).First(Function(r) Enumerable.Range(0, fg.Cols).Any(Function(c) fg.Cell(r, c).Text = "ДИСЦИПЛИНЫ (МОДУЛИ)"))
-        Assert.Contains(Enumerable.Range(header + 1, fg.Rows - header - 1), Function(r) Enumerable.Range(0, fg.Cols).Any(Function(c) fg.Cell(r, c).Text = "Математика"))
+        Assert.Contains(Enumerable.Range(header + 1, fg.Rows - header - 1), Function(r) fg.Row(r).Visible AndAlso Enumerable.Range(0, fg.Cols).Any(Function(c) fg.Cell(r, c).Text = "Математика"))
     End Sub
 
     <Fact>
