@@ -46,7 +46,7 @@ namespace SOLBEFEN
             for (int i = d.Length - 1; i >= 0; i--)
             {
                 // Empty splits are kept when they hang off a graduation qualification work line or
-                // a course work or course project (work kinds 5, 4), so those rows survive the
+                // a calculation-graphic or calculation-design work type, so those rows survive the
                 // cleanup.
                 if(!ParentIsGIA(myds,(dsSOLBEFEN.ПланыРазбиенияRow)d[i]) && !ParentIsKP(myds, (dsSOLBEFEN.ПланыРазбиенияRow)d[i]))
                     d[i].Delete();
@@ -118,7 +118,7 @@ namespace SOLBEFEN
             if (d == null) return false;
             if (!d.IsКодВидаРаботыNull())
             {
-                // Only the course work and course project kinds (5, 4) count
+                // Only the calculation-graphic work and calculation-design task work kinds count
                 // as KP parents.
                 if (d.КодВидаРаботы == ((int)Global.ВидыРаботПланов.РасчетноГрафическаяРабота) || d.КодВидаРаботы == ((int)Global.ВидыРаботПланов.РасчетноПроектноеЗадание))
                     return true;
