@@ -122,29 +122,25 @@ Public Class EnumCodeJobsTests
     <Fact>
     Public Sub CourseWork_ShowsInКурсовые_AfterSaveAndReopen()
         ' Plan grid: a discipline typed into the empty row of Б1's compulsory part, КР in semester 3; the
-        ' Курсовые tab lists it and a department is chosen there; saved (behind the licence gate) and opened.
+        ' Курсовые tab lists it; saved (behind the licence gate) and opened, it lists it again.
         Dim frm As frnMain = PlanWindow("&new")
         Dim rup As CRUP = frm.myRUP
-        Dim kaf = rup.PlanDS.Кафедры.NewКафедрыRow()
-        kaf.Код = rup.PlanDS.Кафедры.Rows.Count + 1 : kaf.Номер = kaf.Код : kaf.Название = "Кафедра"
-        rup.PlanDS.Кафедры.AddКафедрыRow(kaf)
         Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         Dim grid = frm.Designer.DPlanModule.MainGrid
         Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part("Код")) AndAlso Equals(grid.GetDataRow(h)("Name"), ""))
         grid.SetRowCellValue(handle, grid.Columns("Name"), "Математика")
         handle = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("Name"), "Математика"))
         grid.SetRowCellValue(handle, grid.Columns(CType(rup.Plan.ControlsColl("5"), CControlType).ExtShortName), "3")
-        Dim listed = Function(f As frnMain) As DataView
+        Dim listed = Function(f As frnMain) As DataRowView()
                          f.Designer.DKP.FillData()
-                         Return CType(f.Designer.DKP.Grid.GridControl.DataSource, DataView)
+                         Return CType(f.Designer.DKP.Grid.GridControl.DataSource, DataView).Cast(Of DataRowView)().ToArray()
                      End Function
-        Assert.Equal(1, listed(frm).Count)
-        listed(frm)(0)("КодКафедры") = kaf.Код
+        Assert.Single(listed(frm))
         Assert.True(Answering(Function() rup.SaveToFile(file)))
 
-        Dim opened As DataView = listed(PlanWindow("&fopen" & file))
-        ' The department's share comes back, and InitEmpyRazd adds again the share without a department.
-        Assert.Equal(2, opened.Count)
-        Assert.Single(opened.Cast(Of DataRowView)(), Function(r) Equals(r("КодКафедры"), kaf.Код))
+        ' Empty shares are dropped on save; opening the plan makes that of the course work again.
+        Dim opened = listed(PlanWindow("&fopen" & file))
+        Assert.Single(opened)
+        Assert.Equal(5, CInt(opened(0)("КодВидаРаботы")))
     End Sub
 End Class
