@@ -698,7 +698,7 @@ namespace DevExpress.XtraTreeList
         internal void StyleView(TreeListNode n, TreeNode v)
         {
             var cols = Columns.Visible.ToList();
-            v.Text = string.Join("  |  ", ViewInfo.CalcRow(n).Cells.Select(c => DisplayText(n, c.Column)));
+            v.Text = string.Join(CellSeparator, ViewInfo.CalcRow(n).Cells.Select(c => DisplayText(n, c.Column)));
             v.Checked = n.Checked;
             if (NodeCellStyle != null && cols.Count > 0)
             {
@@ -789,9 +789,39 @@ namespace DevExpress.XtraTreeList
         protected override void OnMouseUp(MouseEventArgs e)
         {
             base.OnMouseUp(e);
+            if (e.Button == MouseButtons.Left) ToggleCheckCell(e.Location);
             if (e.Button != MouseButtons.Right) return;
             if (OptionsSelection.SelectNodesOnRightClick && GetNodeAt(e.Location)?.Tag is TreeListNode n) FocusedNode = n;
             PopupMenuShowing?.Invoke(this, new PopupMenuShowingEventArgs(e.Location));
+        }
+        const string CellSeparator = "  |  ";
+        /// <summary>The visible column whose text lies under x in the node's label, which shows the cells joined by CellSeparator.</summary>
+        TreeListColumn ColumnAt(TreeListNode n, int x)
+        {
+            if (n.view == null || x < n.view.Bounds.X) return null;
+            var cells = ViewInfo.CalcRow(n).Cells;
+            string text = "";
+            for (int i = 0; i < cells.Count; i++)
+            {
+                text += (i > 0 ? CellSeparator : "") + DisplayText(n, cells[i].Column);
+                if (x < n.view.Bounds.X + TextRenderer.MeasureText(text + "  ", n.view.NodeFont ?? Font).Width) return cells[i].Column;
+            }
+            return null;
+        }
+        /// <summary>A left click on an editable check cell toggles it as its check editor would: the cell is focused, ShowingEditor
+        /// may cancel, CellValueChanging gets the new value (ValueChecked or ValueUnchecked), then the cell takes it (CellValueChanged).</summary>
+        void ToggleCheckCell(Point p)
+        {
+            if (!(GetNodeAt(p)?.Tag is TreeListNode n) || !OptionsBehavior.Editable || OptionsBehavior.ReadOnly) return;
+            var c = ColumnAt(n, p.X);
+            if (!(c?.ColumnEdit is DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit ce) || !c.OptionsColumn.AllowEdit || c.OptionsColumn.ReadOnly || ce.ReadOnly) return;
+            FocusedNode = n; FocusedColumn = c;
+            var cancel = new CancelEventArgs();
+            ShowingEditor?.Invoke(this, cancel);
+            if (cancel.Cancel) return;
+            object value = FilterCondition.Same(n.GetValue(c), ce.ValueChecked) ? ce.ValueUnchecked : ce.ValueChecked;
+            CellValueChanging?.Invoke(this, new CellValueChangedEventArgs(c, n, value));
+            n.SetValue(c, value);
         }
         internal bool InView => !(lockCount > 0 || loadingData);
         internal bool Syncing { get => syncing; set => syncing = value; }

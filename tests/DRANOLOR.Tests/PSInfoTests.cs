@@ -40,5 +40,34 @@ namespace DRANOLOR.Tests
             Assert.True((bool)ps.псФункции.FindByКод(9)["sel"]);
             Assert.False((bool)ps.псСтандарты.FindByКод(7)["sel"]);
         }
+
+        /// <summary>The plan's standards (groups and standards only): a click on a standard's tick cell ticks it and its
+        /// group, and the standard is read back as the plan's choice.</summary>
+        [Fact]
+        public void ClickOnTickCellTicksStandardAndItsGroup()
+        {
+            var ws = Plans.Make("ps", ("Математика", new[] { 1 }));
+            var uc = new ucPSInfo { Dock = DockStyle.Fill };
+            var form = new Form { Width = 900, Height = 400 };
+            form.Controls.Add(uc);
+            uc.FillData(ws, true, false);
+            var ps = (dsSOLBEFEN)typeof(ucPSInfo).GetField("psds", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).GetValue(uc);
+            ps.псГруппы.Rows.Add(3, "Образование", "01");
+            ps.псСтандарты.Rows.Add(7, null, 3, null, null, null, "Педагог", false, "001");
+            ((CheckBox)uc.Controls.Find("chkShowAll", true).Single()).Checked = true;
+            form.Show();
+            try
+            {
+                TreeView tree = (TreeList)uc.Controls.Find("tList", true).Single();
+                tree.Nodes[0].Expand();
+                var label = tree.Nodes[0].Nodes[0].Bounds;
+                typeof(Control).GetMethod("OnMouseUp", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                    .Invoke(tree, new object[] { new MouseEventArgs(MouseButtons.Left, 1, label.X + 3, label.Y + label.Height / 2, 0) });
+                Assert.True((bool)ps.псСтандарты.FindByКод(7)["sel"]);
+                Assert.True((bool)ps.псГруппы.FindByКод(3)["sel"]);
+                Assert.Equal(ps.псСтандарты.FindByКод(7), uc.GetObjects().Single());
+            }
+            finally { form.Close(); }
+        }
     }
 }
