@@ -11,6 +11,13 @@ namespace SOLBEFEN
     public partial class clsWorkSpace : IDisposable
     {
         internal Msg MsgBox; // internal: Visual Basic files that import clsWorkSpace bind MsgBox(...) to Interaction.MsgBox
+
+        /// <summary>Hands the workspace the function its messages go to (MsgBox, which those files cannot name).</summary>
+        public void SetMsgBox(Msg msg)
+        {
+            MsgBox = msg;
+        }
+
         public Update Upd;
         private string dbfile = Global.GetMyLocation + "\\..\\CompetenceTbl.mdb";
         private string dnlfile = Global.GetMyLocation + "\\..\\DepNames.dat";

@@ -12,12 +12,12 @@ Partial Public Class CRUP
 
             ' Reached only when the dialog closes without Cancel; on Cancel nothing below runs.
             ClearTableTaskAndObjForVDObl()
-            ' The default template depends on EduSPO_NPO. A configured PathTemplate of the
-            ' matching type replaces it, and Find takes the first match.
+            ' The default template depends on EduSPO_NPO. A configured, non-empty PathTemplate of
+            ' the matching type replaces it, and Find takes the first match.
             Dim sPathProtFile As String = If(Me.EduSPO_NPO, CorPath("Dat\OPOP_GeneralSPO.frx"), CorPath("Dat\OPOP_General.frx"))
             If Not pathTemplates Is Nothing Then
                 Dim pt As PathTemplate = pathTemplates.Find(Function(p) p.type = If(Me.EduSPO_NPO, eTypeFRPath.OPOP_SPO, eTypeFRPath.GeneralOPOP))
-                If Not pt Is Nothing Then
+                If Not pt Is Nothing AndAlso pt.path <> "" Then
                     sPathProtFile = pt.path
                 End If
             End If

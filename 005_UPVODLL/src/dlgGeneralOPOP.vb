@@ -99,13 +99,13 @@ Partial Public Class dlgGeneralOPOP
 
         txtSource.Text = ""
 
-        ' The bundled template depends on EduSPO_NPO. A saved path of type 4 (SPO) or 1 overrides
-        ' it.
+        ' The bundled template depends on EduSPO_NPO. A saved, non-empty path of type 4 (SPO) or 1
+        ' overrides it.
         sFN = If(fRUP.EduSPO_NPO, CorPath("Dat\OPOP_GeneralSPO.frx"), CorPath("Dat\OPOP_General.frx"))
         fRUP.DeserializeFilePathTemplates("PathTemplates.xml")
         If fRUP.pathTemplates IsNot Nothing Then
             Dim result = fRUP.pathTemplates.Find(Function(p As PathTemplate) p.type = If(fRUP.EduSPO_NPO, 4, 1))
-            If result IsNot Nothing Then
+            If result IsNot Nothing AndAlso result.path <> "" Then
                 sFN = result.path
             End If
         End If

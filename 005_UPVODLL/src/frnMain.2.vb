@@ -337,6 +337,8 @@ Partial Public Class frnMain
         DesRUP = New CGD_RUP(Me, myRUP)
         dLoad.ProgressIncrease(10, "")
         GUI_Tuning()
+        ' The plan's workspace, made, loaded and shown, says what goes wrong in the jobs on it.
+        rup.MyWS.SetMsgBox(Sub(caption, text, buttons, icon) MessageBox.Show(text, caption, buttons, icon))
     End Sub
 
     Private Sub ReadPath()

@@ -164,9 +164,7 @@ namespace FastReport
                 if (kind == "Parameter")
                 {
                     if (c.Parent != e && c.Parent.Name.LocalName == "Parameter") continue;
-                    var p = new Parameter(Attr(c, "Name"));
-                    SetProperties(p, c);
-                    dict.Parameters.Add(p);
+                    dict.Parameters.Add(ReadParameter(c));
                 }
                 else if (kind.EndsWith("DataSource") || kind == "TableDataSource")
                 {
@@ -176,6 +174,15 @@ namespace FastReport
                     dict.DataSources.Add(ds);
                 }
             }
+        }
+
+        /// <summary>A parameter with the parameters nested in it (complex names such as "sForm.Im").</summary>
+        private static Parameter ReadParameter(XElement e)
+        {
+            var p = new Parameter(Attr(e, "Name"));
+            SetProperties(p, e);
+            foreach (XElement c in e.Elements().Where(x => x.Name.LocalName == "Parameter")) p.Parameters.Add(ReadParameter(c));
+            return p;
         }
 
         private static string Attr(XElement e, string name) => (string)e.Attribute(name) ?? "";
@@ -335,8 +342,8 @@ namespace FastReport.Data
 
         public DataComponentBase FindByAlias(string alias) => DataSources.FindByAlias(alias);
 
-        /// <summary>Drops the data registered by the code; the template's data sources stay, empty.</summary>
-        public void ClearRegisteredData() { foreach (DataSourceBase d in DataSources) d.SetRows(new object[0]); }
+        /// <summary>Forgets what was registered; the data sources keep their data until it is registered again.</summary>
+        public void ClearRegisteredData() { }
         public DataComponentBase FindByName(string name) => DataSources.FindByName(name);
     }
 }
