@@ -14,6 +14,9 @@ Public Class TemplateJobsTests
     Private ReadOnly dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
     Private ReadOnly written As New List(Of String)
     Private ReadOnly frm As frnMain
+    ' The user's saved template paths, which the ОПОП dialog rewrites: put back after the run.
+    Private ReadOnly paths As String = IO.Path.Combine(CStr(MainModule.GetMethod("PathForTemplates").Invoke(Nothing, Nothing)), "PathTemplates.xml")
+    Private ReadOnly savedPaths As String = If(IO.File.Exists(paths), IO.File.ReadAllText(paths), Nothing)
 
     Public Sub New()
         IO.Directory.CreateDirectory(folder)
@@ -35,6 +38,7 @@ Public Class TemplateJobsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         frm.Dispose()
+        If savedPaths Is Nothing Then IO.File.Delete(paths) Else IO.File.WriteAllText(paths, savedPaths)
         written.ForEach(AddressOf IO.File.Delete)
         IO.Directory.Delete(folder, True)
     End Sub
@@ -101,6 +105,16 @@ Public Class TemplateJobsTests
         Dim text As String = IO.File.ReadAllText(doc)
         Assert.Contains("Направление подготовки: 09.03.01 Информатика и вычислительная техника", text)
         Assert.Contains("<td>Математика</td><td>72</td>", text)
+    End Sub
+
+    <Fact>
+    Public Sub OPOP_SavedEmptyTemplatePath_KeepsTheShippedTemplate()
+        ' An empty path saved for the ОПОП template (as the dialog's OK saved it when no template shipped).
+        FillTitle()
+        frm.myRUP.pathTemplates.Find(Function(p) p.type = 1).path = ""
+        frm.myRUP.SerializeFilePathTemplates("PathTemplates.xml")
+        Dim shown = Answered(AddressOf frm.myRUP.CreateOPOP_General)
+        Assert.Contains("Шаблон ОПОП успешно создан", shown.Last())
     End Sub
 
     <Fact>
