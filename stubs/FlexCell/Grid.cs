@@ -579,10 +579,22 @@ namespace FlexCell
             return sb.Append("</table></body></html>\n").ToString();
         }
 
-        /// <summary>There is no printer here: printing does nothing.</summary>
+        /// <summary>There is no printer here: printing does nothing; the preview is a window with the visible cells' texts, row by row.</summary>
         public void Print() { }
         public void Print(string printerName) { }
-        public void PrintPreview() { }
-        public void PrintPreview(bool a, bool b, bool c, int zoom = 100, int x = 0, int y = 0, int w = 0, int h = 0) { }
+        public void PrintPreview() => PrintPreview(true, true, true);
+        public void PrintPreview(bool a, bool b, bool c, int zoom = 100, int x = 0, int y = 0, int w = 0, int h = 0)
+        {
+            var text = new StringBuilder();
+            for (int r = 0; r < rows.Count; r++)
+                if (rows[r].visible)
+                    text.AppendLine(string.Join("\t", Enumerable.Range(0, cols.Count).Where(i => cols[i].visible)
+                        .Select(i => { Rectangle? m = MergeOf(r, i); return m.HasValue && (m.Value.Y != r || m.Value.X != i) ? "" : RawCell(r, i).text.Replace("\n", " "); })).TrimEnd('\t'));
+            using (var f = new Form { Text = "Предварительный просмотр", Width = 900, Height = 700 })
+            {
+                f.Controls.Add(new TextBox { Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, Dock = DockStyle.Fill, Text = text.ToString(), Font = new Font(FontFamily.GenericMonospace, 9f) });
+                f.ShowDialog(FindForm());
+            }
+        }
     }
 }

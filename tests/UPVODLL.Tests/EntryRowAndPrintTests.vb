@@ -1,0 +1,75 @@
+''' <summary>
+''' A new plan's window (frnMain in hidden mode): an entry typed into the empty new-entry row of a
+''' list dialog reaches the plan, and each tab the print job prints shows its preview.
+''' </summary>
+Public Class EntryRowAndPrintTests
+    Implements IDisposable
+
+    Private ReadOnly frm As frnMain
+
+    Public Sub New()
+        ' The start's "new plan": DialogNewPlan with its defaults for higher education, "Создать".
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, "&new")
+        frm = Answering(Function() New frnMain(True), Sub(f)
+                                                          If TypeOf f IsNot DialogNewPlan Then f.Close() : Return
+                                                          CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
+                                                          CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                      End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FacultyTypedIntoTheNewEntryRow_JoinsThePlan()
+        Dim dlg As New DialogFacultyList(frm.myRUP)
+        AddHandler dlg.Shown, Sub()
+                                  Try
+                                      ' As a user types: the last row of the list is the empty new-entry row.
+                                      Dim grid = CType(dlg.Controls.Find("GridFacultyControl", True)(0).Controls(0), DataGridView)
+                                      Dim name = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText = "Название факультета")
+                                      grid.CurrentCell = grid.Rows(grid.RowCount - 1).Cells(name.Index)
+                                      grid.BeginEdit(True)
+                                      grid.EditingControl.Text = "Экономический"
+                                      grid.EndEdit()
+                                      CType(dlg.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                  Finally
+                                      dlg.Close()
+                                  End Try
+                              End Sub
+        Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+        Dim added = frm.myRUP.PlanDS.Факультеты.Select("Факультет='Экономический'")
+        Assert.Single(added)
+        Assert.Equal(frm.myRUP.MyPlanRow("КодОрганизации"), added(0)("Код_филиала"))
+    End Sub
+
+    <Fact>
+    Public Sub TitleAndScheduleEachShowTheirPreview()
+        ' The sections tsbMainPrint_Click prints for Титул and График (behind the licence gate).
+        ' The title's template, from Dat beside the running exe (the runner's folder), as LibraryJobsTests puts it.
+        Dim dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
+        Dim tpl As String = IO.Path.Combine(dat, "TitlePrintFormNew.flx")
+        Dim madeDat As Boolean = Not IO.Directory.Exists(dat), put As Boolean = Not IO.File.Exists(tpl)
+        IO.Directory.CreateDirectory(dat)
+        If put Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "TitlePrintFormNew.flx"), tpl)
+        Dim previews As New List(Of String)
+        Try
+            Answering(Function()
+                          frm.Designer.DTitle.Print(True, 0, "", 0)
+                          frm.Designer.DGYP.Print(True, 0, "")
+                          Return True
+                      End Function, Sub(f)
+                                        previews.Add(String.Concat(f.Controls.OfType(Of TextBox)().Select(Function(t) t.Text)))
+                                        f.Close()
+                                    End Sub)
+        Finally
+            If put Then IO.File.Delete(tpl)
+            If madeDat Then IO.Directory.Delete(dat)
+        End Try
+        Assert.Equal(2, previews.Count)
+        Assert.Contains(frm.myRUP.Title.RUPText, previews(0))
+        Assert.Contains("Календарный учебный график", previews(1))
+    End Sub
+End Class
