@@ -67,9 +67,9 @@ namespace DevExpress.XtraGrid
             {
                 OnKeyDown(e); View?.RaiseKeyDown(e);
                 // On the new-item row Escape drops the entry; Enter, or the arrow key away from the data rows, adds it.
-                if (e.Handled || Grid.IsCurrentCellInEditMode || Grid.CurrentCell == null || HandleAt(Grid.CurrentCell.RowIndex) != NewItemRowHandle) return;
-                if (e.KeyCode == Keys.Escape) View?.CancelNewItem();
-                else if (e.KeyCode == Keys.Enter || e.KeyCode == (newRowAt == NewItemRowPosition.Bottom ? Keys.Down : Keys.Up)) { CommitRow(NewItemRowHandle); e.Handled = true; }
+                if (e.Handled || Grid.CurrentCell == null || HandleAt(Grid.CurrentCell.RowIndex) != NewItemRowHandle) return;
+                if (e.KeyCode == Keys.Escape) { if (!Grid.IsCurrentCellInEditMode) View?.CancelNewItem(); }
+                else if (e.KeyCode == Keys.Enter || e.KeyCode == (newRowAt == NewItemRowPosition.Bottom ? Keys.Down : Keys.Up)) { Grid.EndEdit(); CommitRow(NewItemRowHandle); e.Handled = true; }
             };
             Grid.Leave += (s, e) => { if (View != null && View.IsNewItemRow(View.FocusedRowHandle)) CommitRow(NewItemRowHandle); };
             Grid.KeyUp += (s, e) => { OnKeyUp(e); View?.RaiseKeyUp(e); };

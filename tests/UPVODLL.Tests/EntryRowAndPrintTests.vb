@@ -46,6 +46,27 @@ Public Class EntryRowAndPrintTests
     End Sub
 
     <Fact>
+    Public Sub WorkKindTypedIntoTheNewEntryRow_IsChosenForThePlan()
+        Dim dlg As New frmAddNewVZ(frm.myRUP.PlanDS, frm.myRUP)
+        AddHandler dlg.Shown, Sub()
+                                  Try
+                                      ' The name typed into the new-entry row, the row ticked, then OK.
+                                      Dim grid = CType(dlg.Controls.Find("GridVZControl", True)(0).Controls(0), DataGridView)
+                                      Dim last = grid.Rows(grid.RowCount - 1)
+                                      last.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText.StartsWith("Наименование видов")).Index).Value = "Проектная работа"
+                                      last.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText = "+").Index).Value = True
+                                      CType(dlg.Controls.Find("btOK", True)(0), Button).PerformClick()
+                                  Finally
+                                      dlg.Close()
+                                  End Try
+                              End Sub
+        Assert.Equal(DialogResult.OK, Answering(Function() dlg.ShowDialog()))
+        Dim kind = frm.myRUP.PlanDS.СправочникВидыРабот.Select("Название='Проектная работа'").Single()
+        Assert.Single(frm.myRUP.PlanDS.ВыбранныеВидыРабот.Select("КодВидаРабот=" & CStr(kind("Код"))))
+        Assert.True(dlg.CollVZ.Contains(CStr(kind("Код"))))
+    End Sub
+
+    <Fact>
     Public Sub TitleAndScheduleEachShowTheirPreview()
         ' The sections tsbMainPrint_Click prints for Титул and График (behind the licence gate).
         ' The title's template, from Dat beside the running exe (the runner's folder), as LibraryJobsTests puts it.
