@@ -930,7 +930,7 @@ namespace DevExpress.XtraGrid.Views.Base
             int h = FocusedRowHandle;
             return !(IsDataRow(h) || IsNewItemRow(h)) || UpdateCurrentRowAt(h, out _);
         }
-        public void CancelUpdateCurrentRow() { GridControl?.Grid.CancelEdit(); GetDataRow(FocusedRowHandle)?.CancelEdit(); RefreshData(); }
+        public void CancelUpdateCurrentRow() { GridControl?.Grid.CancelEdit(); if (IsNewItemRow(FocusedRowHandle)) CancelNewItem(); else GetDataRow(FocusedRowHandle)?.CancelEdit(); RefreshData(); }
         public event RowObjectEventHandler RowUpdated;
         /// <summary>Deletes the selected data rows from the DataSource.</summary>
         public void DeleteSelectedRows()
