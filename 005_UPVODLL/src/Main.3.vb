@@ -203,6 +203,8 @@ Partial Module Main
                 Case 7
                     p.StartInfo.FileName = IO.Path.GetDirectoryName(fin) & "\Doc\HelpPereattNew.pdf"
             End Select
+            ' Mono's shell execute does not start xdg-open: on Unix the document is handed to it as a file path.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then p.StartInfo = New ProcessStartInfo("xdg-open", """" & p.StartInfo.FileName.Replace("\", "/") & """") With {.UseShellExecute = False}
             p.Start()
         Catch ex As Exception
             MessageBox.Show("Не удалось открыть справочное руководство." & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
