@@ -58,28 +58,41 @@ namespace WindowsFormsApplication1
                 }
                 myProc.StartInfo.FileName = InstPath + @"Doc\ПроверкаНагрузки.docx";
                 // The .docx opens through its shell file association, not as an executable.
-                myProc.Start();
+                OpenDoc(myProc);
             }
             catch (Exception)
             {
                 try
                 {
                     System.Diagnostics.Process myProc = new System.Diagnostics.Process();
-                    // The substring keeps the last backslash, so the path already ends with "\"
-                    // and the check below changes nothing.
-                    string logDir = System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.Substring(0, System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.LastIndexOf(@"\") + 1);
+                    // The folder of the exe (under Mono the process's main module is mono itself); the
+                    // check below adds the separator.
+                    string logDir = Application.StartupPath;
                     if (logDir.LastIndexOf(@"\") != logDir.Length - 1)
                     {
                         logDir += "\\";
                     }
                     myProc.StartInfo.FileName = logDir + @"Doc\ПроверкаНагрузки.docx";
-                    myProc.Start();
+                    OpenDoc(myProc);
                 }
                 catch (Exception f)
                 {
                     MessageBox.Show(f.Message, "Ошибка", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error);
                 }
             }
+        }
+
+        /// <summary>
+        /// Starts the document. Mono's shell execute does not start xdg-open, so on Unix the
+        /// document is handed to it as a file path.
+        /// </summary>
+        private static void OpenDoc(System.Diagnostics.Process proc)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+            {
+                proc.StartInfo = new System.Diagnostics.ProcessStartInfo("xdg-open", "\"" + proc.StartInfo.FileName.Replace('\\', '/') + "\"") { UseShellExecute = false };
+            }
+            proc.Start();
         }
     }
 }
