@@ -134,7 +134,14 @@ namespace SOLBEFEN
                 foreach (DataRow r in t.Select())
                 {
                     if (key != null)
+                    {
+                        // the schema's relations hold no constraints, so the rows that refer to the code follow it here
+                        foreach (DataRelation rel in t.ChildRelations)
+                            if (rel.ParentColumns[0] == key)
+                                foreach (DataRow c in r.GetChildRows(rel))
+                                    c[rel.ChildColumns[0]] = next;
                         r[key] = next--;
+                    }
                     r.AcceptChanges();
                     r.SetAdded();
                 }

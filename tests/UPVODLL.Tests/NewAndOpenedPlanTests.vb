@@ -24,7 +24,7 @@ Public Class NewAndOpenedPlanTests
     End Function
 
     ''' <summary>DialogNewPlan on its СПО tab with the given controls checked, then "Создать".</summary>
-    Private Shared Function SPOPlan(ParamArray checks As String()) As Action(Of Form)
+    Friend Shared Function SPOPlan(ParamArray checks As String()) As Action(Of Form)
         Return Sub(f)
                    CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpSPO", True)(0), TabPage)
                    For Each c In checks
