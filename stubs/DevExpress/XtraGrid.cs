@@ -61,7 +61,7 @@ namespace DevExpress.XtraGrid
             Grid.DataError += (s, e) => e.ThrowException = false;
             Grid.Click += (s, e) => { OnClick(e); View?.RaiseClick(DevExpress.Utils.DXMouseEventArgs.GetMouseArgs(Grid, e)); };
             Grid.DoubleClick += (s, e) => { OnDoubleClick(e); View?.RaiseDoubleClick(e); };
-            Grid.MouseDown += (s, e) => { OnMouseDown(e); View?.RaiseMouseDown(e); };
+            Grid.MouseDown += (s, e) => { if (!Grid.ContainsFocus) Grid.Focus(); OnMouseDown(e); View?.RaiseMouseDown(e); }; // a click takes the focus (lost to a message box): the cell it picks becomes the view's focused cell
             Grid.MouseUp += (s, e) => { OnMouseUp(e); View?.RaiseMouseUp(e); };
             Grid.KeyDown += (s, e) =>
             {
