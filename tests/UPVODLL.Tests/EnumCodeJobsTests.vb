@@ -5,28 +5,7 @@ Imports SOLBEFEN
 ''' plan window (offline, as the start makes it), then the editor's own commands.
 ''' </summary>
 Public Class EnumCodeJobsTests
-    Implements IDisposable
-
-    Private ReadOnly windows As New List(Of frnMain)
-    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_codes_" & Guid.NewGuid().ToString("N") & ".plx")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        windows.ForEach(Sub(f) f.Dispose())
-        IO.File.Delete(file)
-    End Sub
-
-    ''' <summary>A plan window for fileName ("&amp;new" answers DialogNewPlan on tab kind with the named radio button checked).</summary>
-    Private Function PlanWindow(fileName As String, Optional kind As String = "tpVO", Optional form As String = "rbO_VO") As frnMain
-        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
-        Dim frm As frnMain = Answering(Function() New frnMain(True), Sub(f)
-                                                                          CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
-                                                                          If form <> "" Then CType(f.Controls.Find(form, True)(0), RadioButton).Checked = True
-                                                                          CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                                                      End Sub)
-        windows.Add(frm)
-        Return frm
-    End Function
+    Inherits PlanWindows
 
     ''' <summary>Clicks a bar item of owner (a command of the window's menus and tool bars).</summary>
     Private Shared Sub ClickItem(owner As Object, name As String)
@@ -38,7 +17,7 @@ Public Class EnumCodeJobsTests
     Public Sub DepartmentCard_ListsThePlansObjectsByKind()
         ' Кафедры tab, a department focused, Карточка кафедры: the dialog lists the plan's named rows of
         ' the kinds it ticks by default (disciplines, practices, control, GIA).
-        Dim frm As frnMain = PlanWindow("&new")
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
         ' A discipline and a practice in their parts of the plan, as CPlanModule adds an object.
         For Each kind In {2, 3}
@@ -69,7 +48,7 @@ Public Class EnumCodeJobsTests
     Public Sub Parameters_ShowAndSaveTheTitlePageSettingsUnderTheirTab()
         ' A double click on the plan title's document name (ParamEdit("sUPlanName")) opens Сервис -> Параметры
         ' on the tab that holds it; a new name there is applied and read back from the parameters file.
-        Dim frm As frnMain = PlanWindow("&new")
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim ini As String = CStr(GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetMethod("CorPath").Invoke(Nothing, {"Dat\Param.ini"}))
         Dim before As Byte() = If(IO.File.Exists(ini), IO.File.ReadAllBytes(ini), Nothing)
         Dim madeDat As Boolean = Not IO.Directory.Exists(IO.Path.GetDirectoryName(ini))
@@ -109,7 +88,7 @@ Public Class EnumCodeJobsTests
     Public Sub NewExtramuralBachelorPlan_Opens()
         ' ВО, bachelor, заочная: the plan's grid (CRUP.CreateColumnsExpression) and window are built; a practice's
         ' total hours come from its semester columns, as its part is of the kinds summed by year.
-        Dim frm As frnMain = PlanWindow("&new", "tpVO", "rbZ_VO")
+        Dim frm As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbZ_VO"))
         Dim rup As CRUP = frm.myRUP
         Assert.True(rup.CountS > 0)
         Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипОбъекта=3")(0)
@@ -123,7 +102,7 @@ Public Class EnumCodeJobsTests
     Public Sub CourseWork_ShowsInКурсовые_AfterSaveAndReopen()
         ' Plan grid: a discipline typed into the empty row of Б1's compulsory part, КР in semester 3; the
         ' Курсовые tab lists it; saved (behind the licence gate) and opened, it lists it again.
-        Dim frm As frnMain = PlanWindow("&new")
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
         Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         Dim grid = frm.Designer.DPlanModule.MainGrid

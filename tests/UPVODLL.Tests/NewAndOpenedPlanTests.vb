@@ -3,42 +3,7 @@
 ''' as the start makes it for a new plan or a plan file, and runs the command's own code to its result.
 ''' </summary>
 Public Class NewAndOpenedPlanTests
-    Implements IDisposable
-
-    Private ReadOnly windows As New List(Of frnMain)
-    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        windows.ForEach(Sub(f) f.Dispose())
-        IO.File.Delete(file)
-    End Sub
-
-    ''' <summary>A plan window for a new plan ("&amp;new", DialogNewPlan answered by newPlan) or a plan file ("&amp;fopen" path), offline.</summary>
-    Private Function PlanWindow(fileName As String, Optional newPlan As Action(Of Form) = Nothing) As frnMain
-        Dim asm = GetType(frnMain).Assembly
-        asm.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        asm.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
-        Dim frm As frnMain = Answering(Function() New frnMain(True), newPlan)
-        windows.Add(frm)
-        Return frm
-    End Function
-
-    ''' <summary>DialogNewPlan on its СПО tab with the given controls checked, then "Создать".</summary>
-    Friend Shared Function SPOPlan(ParamArray checks As String()) As Action(Of Form)
-        Return Sub(f)
-                   CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpSPO", True)(0), TabPage)
-                   For Each c In checks
-                       CType(f.Controls.Find(c, True)(0), RadioButton).Checked = True
-                   Next
-                   CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-               End Sub
-    End Function
-
-    ''' <summary>DialogNewPlan: the ВО tab with its defaults (bachelor, full-time), "Создать".</summary>
-    Private Shared Sub BachelorPlan(f As Form)
-        CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
-        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-    End Sub
+    Inherits PlanWindows
 
     Private Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
 
@@ -71,7 +36,7 @@ Public Class NewAndOpenedPlanTests
     <Fact>
     Public Sub PlanSettings_SavedOnOK()
         ' Сервис → Настройки для плана on a new plan: "distinct practices in sessions" checked, OK.
-        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim shown = Click(frm, "bbiOptionsPlan", Function(f)
                                                      If f.Name <> "DialogPlanSettings" Then Return False
                                                      Dim diff As Object = f.Controls.Find("chkDiffPrInSes", True)(0)
@@ -87,7 +52,7 @@ Public Class NewAndOpenedPlanTests
     Public Sub PartTimePlan_MadeFromAFullTimeOne_HoldsItsHours()
         ' A full-time bachelor plan with 72 hours of its first kind of work in semester 1 of one discipline,
         ' saved and opened; Сервис → Создать план очно-заочной ф.о. (behind the licence gate: its dialog), OK.
-        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         Dim work As cVidZan = CType(rup.Plan.CollVZ(1), cVidZan)
         rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
@@ -110,7 +75,7 @@ Public Class NewAndOpenedPlanTests
     Public Sub PlanWithAPractice_Opened_ListsItOnThePracticeTab()
         ' A practice in the basic part of the practice block (Б2) of a new bachelor plan, 2 weeks in
         ' semester 2, saved; the plan opened and its Практики tab entered.
-        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
         rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 3, 1, 1, "Учебная практика", True, 0, 0)
         rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 51, 2D, 1, 2)
@@ -135,7 +100,7 @@ Public Class NewAndOpenedPlanTests
     Public Sub DepartmentList_AddsRefusesADuplicateNameAndMarksReorganised()
         ' Титул → Редактор списка кафедр (DialogKafList) on a new plan: two departments added, the second
         ' renamed as the first, then marked reorganised (deleted); OK.
-        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim dlg As New DialogKafList(rup)
         dlg.Show()
         ClickItem(dlg, "bbiAddKaf")
@@ -169,7 +134,7 @@ Public Class NewAndOpenedPlanTests
     <Fact>
     Public Sub WorkKinds_AKindAdded_IsChosenAndHidden()
         ' Вид → виды работ on a new plan: a kind the plan lacks is ticked in the dialog's grid, OK.
-        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim added As Integer = 0
         Dim shown = Click(frm, "bbiVZWizard", Function(f)
                                                   If f.Name <> "frmAddNewVZ" Then Return False
@@ -190,7 +155,7 @@ Public Class NewAndOpenedPlanTests
     Public Sub ComplexControl_AddedOnAnOpenedPlan()
         ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
         ' (work kind 1) in course 1, semester 1 over that discipline, OK.
-        Dim rup As CRUP = PlanWindow("&new", AddressOf BachelorPlan).myRUP
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
         Assert.True(Answering(Function() rup.SaveToFile(file)))
@@ -234,11 +199,11 @@ Public Class NewAndOpenedPlanTests
         Dim calendar As frnMain = PlanWindow("&new", Sub(f)
                                                          Dim kind As Object = f.Controls.Find("cmbTypeGYP", True)(0)
                                                          kind.SelectedIndex = 1
-                                                         BachelorPlan(f)
+                                                         CreateBachelorPlan(f)
                                                      End Sub)
         Assert.True(calendar.myRUP.IsNewGYP)
 
-        Dim frm As frnMain = PlanWindow("&new", AddressOf BachelorPlan)
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Assert.False(frm.myRUP.IsNewGYP)
         Dim shown = Click(frm, "bbiCalendarGYP", Function(f)
                                                      ' The advice to keep a copy of the plan file is answered OK, and so is the first date's dialog.
@@ -263,7 +228,7 @@ Public Class NewAndOpenedPlanTests
     <Fact>
     Public Sub NewSPOPlanByProfession_Opens()
         ' Its general-education subjects stand in the top block itself: the plan model keeps that block as theirs.
-        Dim rup As CRUP = PlanWindow("&new", SPOPlan("rbNPO")).myRUP
+        Dim rup As CRUP = PlanWindow("&new", NewPlan("tpSPO", "rbNPO")).myRUP
         Dim group As DataRow = rup.ModulPlan.Item(1).Select("Name='Обязательные учебные предметы'")(0)
         Assert.Equal(rup.PlanDS.ПланыСтроки.FindByКод(CInt(group("ID"))).КодБлока, CInt(group("IDBlock")))
     End Sub

@@ -4,32 +4,7 @@
 ''' frnMain opens a plan file; a plan with two disciplines and their semester hours read back.
 ''' </summary>
 Public Class PlanFileJobsTests
-    Implements IDisposable
-
-    Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
-    Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
-    Private ReadOnly windows As New List(Of frnMain)
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        windows.ForEach(Sub(f) f.Dispose())
-        IO.File.Delete(file)
-    End Sub
-
-    ''' <summary>A plan window for Main.file_name (offline, as the start window sets); the program's dialogs and messages are answered by answer.</summary>
-    Friend Function PlanWindow(fileName As String, Optional answer As Action(Of Form) = Nothing) As frnMain
-        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        MainModule.GetField("file_name").SetValue(Nothing, fileName)
-        Dim frm As frnMain = Answering(Function() New frnMain(True), answer)
-        windows.Add(frm)
-        Return frm
-    End Function
-
-    ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
-    Friend Shared Sub CreateBachelorPlan(f As Form)
-        Dim tabs = CType(f.Controls.Find("TabEduType", True)(0), TabControl)
-        tabs.SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
-        CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-    End Sub
+    Inherits PlanWindows
 
     <Fact>
     Public Sub NewPlan_SavedAndOpenedAgain_HasTheSameContent()

@@ -4,15 +4,7 @@
 ''' shows it in a new plan window.
 ''' </summary>
 Public Class PlanRebuildJobsTests
-    Implements IDisposable
-
-    Private ReadOnly plans As New PlanFileJobsTests()
-    Private ReadOnly windows As New List(Of frnMain)
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        windows.ForEach(Sub(f) f.Dispose())
-        plans.Dispose()
-    End Sub
+    Inherits PlanWindows
 
     ''' <summary>The new plan window the command makes (Main.file_name set to "&amp;newplan" and the plan's parameters, as the command sets it).</summary>
     Private Function NewWindow(rup As CRUP) As frnMain
@@ -40,7 +32,7 @@ Public Class PlanRebuildJobsTests
     Public Sub MovePlan_OneCourseForward_NewPlanHoldsTheHoursAndScheduleThere()
         ' A bachelor plan with 72 hours of a discipline in course 1; dlgMovePlanItems as it opens
         ' (forward, one course), items and schedule moved.
-        Dim rup As CRUP = plans.PlanWindow("&new", AddressOf PlanFileJobsTests.CreateBachelorPlan).myRUP
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
         rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
         rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, CType(rup.Plan.CollVZ(1), cVidZan).ID, 72D, 1, 1)
@@ -66,7 +58,7 @@ Public Class PlanRebuildJobsTests
     Public Sub NewSPOPlanByProfession_RebuiltFor9Classes_OpensInANewWindow()
         ' A new СПО по профессии plan (no hours in its general-education cycle, so the command is
         ' offered); the rebuilt copy, one year longer, is shown in a new window.
-        Dim rup As CRUP = plans.PlanWindow("&new", NewAndOpenedPlanTests.SPOPlan("rbNPO")).myRUP
+        Dim rup As CRUP = PlanWindow("&new", NewPlan("tpSPO", "rbNPO")).myRUP
         Assert.False(rup.MyWS.HasSPO_BlockOOP())
         Dim years As Integer = rup.MyPlanRow.СрокОбучения
 

@@ -4,16 +4,10 @@
 ''' the course tab lists the disciplines, and the schedule's summary shows the theory weeks of each course.
 ''' </summary>
 Public Class PlanTabsJobsTests
-    Implements IDisposable
-
-    Private ReadOnly files As New PlanFileJobsTests()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        files.Dispose()
-    End Sub
+    Inherits PlanWindows
 
     Private Function NewBachelorPlan() As frnMain
-        Return files.PlanWindow("&new", AddressOf PlanFileJobsTests.CreateBachelorPlan)
+        Return PlanWindow("&new", AddressOf CreateBachelorPlan)
     End Function
 
     ''' <summary>Б1's compulsory part (Б1.О).</summary>

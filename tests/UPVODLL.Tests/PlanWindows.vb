@@ -1,0 +1,40 @@
+''' <summary>
+''' Plan windows (frnMain) as the start makes them, offline: for a new plan ("&amp;new", DialogNewPlan answered)
+''' or a plan file ("&amp;fopen" path). The windows and the test's plan file go when the test ends.
+''' </summary>
+Public MustInherit Class PlanWindows
+    Implements IDisposable
+
+    Protected ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
+    Protected ReadOnly windows As New List(Of frnMain)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        windows.ForEach(Sub(f) f.Dispose())
+        IO.File.Delete(file)
+    End Sub
+
+    ''' <summary>A plan window for Main.file_name (offline, as the start window sets); the program's dialogs and messages are answered by answer.</summary>
+    Friend Function PlanWindow(fileName As String, Optional answer As Action(Of Form) = Nothing) As frnMain
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, fileName)
+        Dim frm As frnMain = Answering(Function() New frnMain(True), answer)
+        windows.Add(frm)
+        Return frm
+    End Function
+
+    ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
+    Friend Shared Sub CreateBachelorPlan(f As Form)
+        NewPlan("tpVO")(f)
+    End Sub
+
+    ''' <summary>DialogNewPlan on its tab kind with the given radio buttons checked, then "Создать".</summary>
+    Friend Shared Function NewPlan(kind As String, ParamArray checks As String()) As Action(Of Form)
+        Return Sub(f)
+                   CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
+                   For Each c In checks
+                       CType(f.Controls.Find(c, True)(0), RadioButton).Checked = True
+                   Next
+                   CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+               End Sub
+    End Function
+End Class
