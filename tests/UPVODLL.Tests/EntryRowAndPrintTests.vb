@@ -3,23 +3,12 @@
 ''' list dialog reaches the plan, and each tab the print job prints shows its preview.
 ''' </summary>
 Public Class EntryRowAndPrintTests
-    Implements IDisposable
+    Inherits PlanWindows
 
     Private ReadOnly frm As frnMain
 
     Public Sub New()
-        ' The start's "new plan": DialogNewPlan with its defaults for higher education, "Создать".
-        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, "&new")
-        frm = Answering(Function() New frnMain(True), Sub(f)
-                                                          If TypeOf f IsNot DialogNewPlan Then f.Close() : Return
-                                                          CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
-                                                          CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                                      End Sub)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        frm.Dispose()
+        frm = PlanWindow("&new", AddressOf CreateBachelorPlan)
     End Sub
 
     <Fact>

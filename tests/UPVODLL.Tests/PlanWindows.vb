@@ -8,7 +8,7 @@ Public MustInherit Class PlanWindows
     Protected ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_plan_" & Guid.NewGuid().ToString("N") & ".plx")
     Protected ReadOnly windows As New List(Of frnMain)
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         windows.ForEach(Sub(f) f.Dispose())
         IO.File.Delete(file)
     End Sub
@@ -27,9 +27,10 @@ Public MustInherit Class PlanWindows
         NewPlan("tpVO")(f)
     End Sub
 
-    ''' <summary>DialogNewPlan on its tab kind with the given radio buttons checked, then "Создать".</summary>
+    ''' <summary>DialogNewPlan on its tab kind with the given radio buttons checked, then "Создать"; other modal forms are closed.</summary>
     Friend Shared Function NewPlan(kind As String, ParamArray checks As String()) As Action(Of Form)
         Return Sub(f)
+                   If TypeOf f IsNot DialogNewPlan Then f.Close() : Return
                    CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
                    For Each c In checks
                        CType(f.Controls.Find(c, True)(0), RadioButton).Checked = True

@@ -5,7 +5,7 @@
 ''' the workspace's message for a plan without a direction code, and the global check's result window.
 ''' </summary>
 Public Class TemplateJobsTests
-    Implements IDisposable
+    Inherits PlanWindows
 
     Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
     Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_tpl_" & Guid.NewGuid().ToString("N"))
@@ -28,16 +28,11 @@ Public Class TemplateJobsTests
             IO.File.Copy(IO.Path.Combine(shipped, name), target) : written.Add(target)
         Next
         ' The start's "new plan": DialogNewPlan, higher education with its defaults (bachelor, full-time).
-        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        MainModule.GetField("file_name").SetValue(Nothing, "&new")
-        frm = Answering(Function() New frnMain(True), Sub(f)
-                                                          CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
-                                                          CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                                      End Sub)
+        frm = PlanWindow("&new", AddressOf CreateBachelorPlan)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        frm.Dispose()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         If savedPaths Is Nothing Then IO.File.Delete(paths) Else IO.File.WriteAllText(paths, savedPaths)
         written.ForEach(AddressOf IO.File.Delete)
         IO.Directory.Delete(folder, True)
