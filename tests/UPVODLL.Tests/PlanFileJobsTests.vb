@@ -33,10 +33,7 @@ Public Class PlanFileJobsTests
     Public Sub NewPlan_EveryTabOfThePlanWindowOpens(kind As String)
         ' A new plan of each kind of education as DialogNewPlan makes it with its defaults. Entering a tab
         ' fills it (title, schedule, plan, courses, summary, competences ...); an error there fails the test.
-        Dim frm As frnMain = PlanWindow("&new", Sub(f)
-                                                    CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find(kind, True)(0), TabPage)
-                                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                                End Sub)
+        Dim frm As frnMain = PlanWindow("&new", NewPlan(kind))
         Answering(Function()
                       frm.Show() ' with the demo-mode notice of a program without a licence
                       Return True

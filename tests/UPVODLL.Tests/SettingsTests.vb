@@ -3,13 +3,14 @@
 ''' writes and reads through INI, and the spelling switch, kept under the key the start makes.
 ''' </summary>
 Public Class SettingsTests
-    Implements IDisposable
+    Inherits PlanWindows
 
     Private Shared ReadOnly MainModule As Type = GetType(frnMain).Assembly.GetType("UPVODLL.Main")
     Private Shared ReadOnly AOC As Reflection.FieldInfo = GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("AOC")
     Private ReadOnly paramFile As String = CStr(MainModule.GetMethod("CorPath").Invoke(Nothing, {"Dat\Param.ini"}))
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         IO.File.Delete(paramFile)
         MainModule.GetField("RuHunspell").SetValue(Nothing, Nothing)
         AOC.SetValue(Nothing, True)
@@ -42,13 +43,7 @@ Public Class SettingsTests
         Activator.CreateInstance(Reflection.Assembly.Load("PlanEditor").GetType("PlanEditor.My.MyApplication"))
         Dim dict As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "Dict", "ru_RU")
         MainModule.GetField("RuHunspell").SetValue(Nothing, New NHunspell.Hunspell(dict & ".aff", dict & ".dic"))
-        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
-        MainModule.GetField("file_name").SetValue(Nothing, "&new")
-        Using frm As frnMain = Answering(Function() New frnMain(True), Sub(f)
-                                                                           ' DialogNewPlan: a higher education plan with its defaults.
-                                                                           CType(f.Controls.Find("TabEduType", True)(0), TabControl).SelectedTab = CType(f.Controls.Find("tpVO", True)(0), TabPage)
-                                                                           CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                                                       End Sub)
+        Using frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
             Answering(Function()
                           frm.Show() ' with the demo-mode notice of a program without a licence
                           Return True
