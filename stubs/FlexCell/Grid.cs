@@ -609,11 +609,7 @@ namespace FlexCell
                 if (rows[r].visible)
                     text.AppendLine(string.Join("\t", Enumerable.Range(0, cols.Count).Where(i => cols[i].visible)
                         .Select(i => { Rectangle? m = MergeOf(r, i); return m.HasValue && (m.Value.Y != r || m.Value.X != i) ? "" : RawCell(r, i).text.Replace("\n", " "); })).TrimEnd('\t'));
-            using (var f = new Form { Text = "Предварительный просмотр", Width = 900, Height = 700 })
-            {
-                f.Controls.Add(new TextBox { Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, Dock = DockStyle.Fill, Text = text.ToString(), Font = new Font(FontFamily.GenericMonospace, 9f) });
-                f.ShowDialog(FindForm());
-            }
+            DevExpress.XtraPrinting.PrintPreview.ShowDialog(FindForm(), null, text.ToString());
         }
     }
 }
