@@ -909,22 +909,22 @@ namespace WindowsFormsApplication1
                     dir += "\\";
                 }
                 userManagelPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
-                userManagelPr.Start();
+                NagruzkaCheck.OpenDoc(userManagelPr);
             }
             catch (Exception)
             {
                 try
                 {
                     Process userManagelPr = new Process();
-                    // The path is cut after the last backslash, so it already ends with one and
-                    // the check below is a no-op.
-                    string dir = Process.GetCurrentProcess().MainModule.FileName.Substring(0, Process.GetCurrentProcess().MainModule.FileName.LastIndexOf("\\") + 1);
+                    // The folder of the exe (under Mono the process's main module is mono itself); the
+                    // check below adds the separator.
+                    string dir = Application.StartupPath;
                     if (dir.LastIndexOf("\\") != (dir.Length - 1))
                     {
                         dir += "\\";
                     }
                     userManagelPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
-                    userManagelPr.Start();
+                    NagruzkaCheck.OpenDoc(userManagelPr);
                     
                 }
                 catch (Exception exc)

@@ -86,7 +86,7 @@ namespace WindowsFormsApplication1
         /// Starts the document. Mono's shell execute does not start xdg-open, so on Unix the
         /// document is handed to it as a file path.
         /// </summary>
-        private static void OpenDoc(System.Diagnostics.Process proc)
+        internal static void OpenDoc(System.Diagnostics.Process proc)
         {
             if (Environment.OSVersion.Platform == PlatformID.Unix)
             {

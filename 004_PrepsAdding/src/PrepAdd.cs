@@ -1352,27 +1352,41 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 }
 
                 myProc.StartInfo.FileName = sURL + @"Doc\PrepsAdding.docx";
-                myProc.Start();
+                OpenDoc(myProc);
             }
             catch (Exception)
             {
                 try
                 {
                     Process myProc = new Process();
-                    string sURL = Process.GetCurrentProcess().MainModule.FileName.Substring(0, Process.GetCurrentProcess().MainModule.FileName.LastIndexOf(@"\") + 1);
+                    // The folder of the exe (under Mono the process's main module is mono itself).
+                    string sURL = Application.StartupPath;
                     if (sURL.LastIndexOf(@"\") != sURL.Length - 1)
                     {
                         sURL += @"\";
                     }
 
                     myProc.StartInfo.FileName = sURL + @"Doc\PrepsAdding.docx";
-                    myProc.Start();
+                    OpenDoc(myProc);
                 }
                 catch (Exception ex)
                 {
                     MessageBox.Show(ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Hand);
                 }
             }
+        }
+
+        /// <summary>
+        /// Starts the document. Mono's shell execute does not start xdg-open, so on Unix the
+        /// document is handed to it as a file path.
+        /// </summary>
+        internal static void OpenDoc(Process proc)
+        {
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+            {
+                proc.StartInfo = new ProcessStartInfo("xdg-open", "\"" + proc.StartInfo.FileName.Replace('\\', '/') + "\"") { UseShellExecute = false };
+            }
+            proc.Start();
         }
         #endregion Form methods
 

@@ -756,7 +756,7 @@ namespace PrepsAdding
 					path += "\\";
 				}
 				pr.StartInfo.FileName = path + "Doc\\PrepsAdding.docx";
-				pr.Start();
+				PrepAdd.OpenDoc(pr);
 			}
 
 			catch (Exception)
@@ -764,13 +764,13 @@ namespace PrepsAdding
 				try
 				{
 					Process pr = new Process();
-					string path = Process.GetCurrentProcess().MainModule.FileName.Substring(0, Process.GetCurrentProcess().MainModule.FileName.LastIndexOf("\\") + 1);
+					string path = Application.StartupPath;
 					if (path.LastIndexOf("\\") != path.Length - 1)
 					{
 						path += "\\";
 					}
 					pr.StartInfo.FileName = path + "Doc\\PrepsAdding.docx";
-					pr.Start();
+					PrepAdd.OpenDoc(pr);
 				}
 
 				catch (Exception ex)
