@@ -107,9 +107,10 @@ Partial Public Class frnMain
             End If
 
             ' The plan rows go into the level tables of the plan grid, as frnMain.16.vb does for a
-            ' rebuilt plan.
-            If rup IsNot Nothing AndAlso Not isBlank Then
-                rup.ModulPlan.ImportInfoFromPlanInTables(False, isNewDS, False)
+            ' rebuilt plan. A blank plan's caller fills them (cBuildPlanOZ, cRebuildPlanZ) into the
+            ' column formulas made here.
+            If rup IsNot Nothing Then
+                If Not isBlank Then rup.ModulPlan.ImportInfoFromPlanInTables(False, isNewDS, False)
                 For i As Integer = 1 To rup.CountLevel
                     rup.CreateColumnsExpression(rup.myPlanDS.Tables("СтрокиПлана_Уровень" & i.ToString))
                 Next
