@@ -1,0 +1,80 @@
+''' <summary>
+''' Part-time copies of a full-time plan (issue 23): Сервис → Создать план заочной (frmParamForPlanZ) or очно-заочной
+''' (frmParamForPlanOZ) ф.о. на базе плана очной ф.о., behind the licence gate: the dialog frnMain opens there, with
+''' its defaults (заочная: by courses, 3 sessions), OK.
+''' </summary>
+Public Class PartTimeCopyTests
+    Inherits PlanWindows
+
+    ''' <summary>Lectures (work kind 101) of each discipline: its semester in the full-time plan and its hours.</summary>
+    Private Shared ReadOnly Disciplines As (Name As String, Semester As Integer, Hours As Decimal)() = {("Математика", 1, 72D), ("История", 1, 54D), ("Физика", 2, 36D), ("Химия", 2, 18D)}
+
+    ''' <summary>The full-time bachelor plan with the disciplines in Б1's compulsory part, saved and opened.</summary>
+    Private Function FullTimePlan() As frnMain
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        For Each d In Disciplines
+            rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, d.Name, True, 0, 0)
+            rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 101, d.Hours, 1, d.Semester)
+        Next
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Return PlanWindow("&fopen" & file)
+    End Function
+
+    ''' <summary>The copy dialog answered OK; the new plan's window.</summary>
+    Private Function Copy(dlg As Form) As frnMain
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   If f Is dlg Then CType(f.Controls.Find("btnOk", True)(0), Button).PerformClick() Else f.Close()
+                                               End Sub)
+        Dim made As frnMain = CObj(dlg).FFormMainNew
+        windows.Add(made)
+        Return made
+    End Function
+
+    ''' <summary>A discipline's cell in a column of the План tab's grid.</summary>
+    Private Shared Function Cell(frm As frnMain, name As String, column As String) As Object
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("Name"), name))
+        Return grid.GetRowCellValue(handle, grid.Columns(column))
+    End Function
+
+    ''' <summary>The Свод tab as entering it fills it: the contact hours of all blocks under "Сем. N".</summary>
+    Private Shared Function SummaryContactHours(frm As frnMain, semester As Integer) As String
+        frm.Designer.DPivotTbl.FillData()
+        Dim fg = frm.Designer.DPivotTbl.Grid
+        Dim total As Integer = Enumerable.Range(1, fg.Rows - 1).First(Function(r) fg.Cell(r, 2).Text = "Итого по всем блокам")
+        Return fg.Cell(total, Enumerable.Range(0, fg.Cols).First(Function(c) fg.Cell(1, c).Text = "Сем. " & semester)).Text
+    End Function
+
+    ''' <summary>Semester 1's lectures in course 1's winter session (2), semester 2's in its summer session (3), and all in the course column.</summary>
+    Private Shared Sub AssertCourseAndSessionHours(frm As frnMain)
+        For Each d In Disciplines
+            Assert.Equal(CObj(d.Hours), Cell(frm, d.Name, "Лек_S" & d.Semester + 1))
+            Assert.Equal(CObj(d.Hours), Cell(frm, d.Name, "Лек1"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExtramuralCopy_ShowsTheHoursInCourseAndSessionColumnsAndTheSummary()
+        Dim made As frnMain = Copy(New frmParamForPlanZ(FullTimePlan()))
+        AssertCourseAndSessionHours(made)
+        ' Course 1 is the заочная plan's semester 1: 72 + 54 + 36 + 18.
+        Assert.Equal("180", SummaryContactHours(made, 1))
+    End Sub
+
+    <Fact>
+    Public Sub ExtramuralCopy_SavedAndOpened_ShowsTheSameHours()
+        Dim made As CRUP = Copy(New frmParamForPlanZ(FullTimePlan())).myRUP
+        Assert.True(Answering(Function() made.SaveToFile(file)))
+        AssertCourseAndSessionHours(PlanWindow("&fopen" & file))
+    End Sub
+
+    <Fact>
+    Public Sub EveningCopy_ShowsItsContactHoursPerSemester()
+        Dim made As frnMain = Copy(New frmParamForPlanOZ(FullTimePlan()))
+        For Each d In Disciplines
+            Assert.Equal(CObj(d.Hours), Cell(made, d.Name, "ЧасовАуд" & d.Semester))
+        Next
+        Assert.Equal({"126", "54"}, {SummaryContactHours(made, 1), SummaryContactHours(made, 2)})
+    End Sub
+End Class
