@@ -26,7 +26,7 @@ Public Class DSPlanMod
         For Each c As String In New String() {"ID", "IDParent", "IDPart", "IDBlock", "IDParentBlk", "IDPPBlock", "SIDPart", "IDProfil", "LevelNum", "TypeObject", "VidObject", "TypePr"}
             t.Columns.Add(c, GetType(Integer))
         Next
-        t.Columns.Add("Name", GetType(String))
+        t.Columns.Add("Name", GetType(String)).DefaultValue = ""
         t.Columns.Add("Index", GetType(String))
         For Each c As String In New String() {"IsNotEmpty", "IsSelect", "IsDiff", "IsPhizk", "IsNotStandartWeek", "IsWithoutZET"}
             t.Columns.Add(c, GetType(Boolean))
