@@ -83,8 +83,8 @@ namespace SOLBEFEN
         public enum EduProgramm { Basic = 1, Deep = 2, Базовая = 1, Углубленная = 2 }
         /// <summary>Программа подготовки.</summary>
         public enum EduProgs { AcademicProg = 1, AppliedProg = 2 }
-        /// <summary>Вид работ аттестационной работы: свой номер вне кодов СправочникВидыРабот.</summary>
-        public enum VZTypesList { ВидВЗ_АттестационнаяРабота = 2000 }
+        /// <summary>Вид работ, чьи столбцы в сетке плана начинаются с "Часов" (107 самостоятельная работа: ЧасовСР, как CPlanModule.ImportInfoInTable).</summary>
+        public enum VZTypesList { ВидВЗ_АттестационнаяРабота = 107 }
         /// <summary>Виды работ переаттестации (СправочникВидыРабот: 4 курсовой проект, 7 домашняя контрольная работа).</summary>
         public enum VTypeWork { ВыполнениеИДК = 7, КурсПроект = 4 }
         /// <summary>Виды работ (СправочникВидыРабот): 107 самостоятельная работа.</summary>
