@@ -229,7 +229,7 @@ namespace DevExpress.XtraBars
         public int EditHeight { get; set; }
         public object EditValue { get => editValue; set { if (Equals(editValue, value)) return; editValue = value; foreach (var t in shown) Update(t); if (Manager?.IsLoading != true) EditValueChanged?.Invoke(this, EventArgs.Empty); } }
         public event EventHandler EditValueChanged;
-        /// <summary>A check editor shows as a button that toggles EditValue; other editors as a read-only text of EditValue.</summary>
+        /// <summary>A check editor shows as a button that toggles EditValue; other editors as a read-only text of EditValue as the editor displays it.</summary>
         internal override ToolStripItem CreateStripItem(BarItemLink link, bool inMenu)
         {
             if (Edit is DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit)
@@ -253,7 +253,7 @@ namespace DevExpress.XtraBars
             t.Enabled = Enabled;
             t.Visible = Visibility != BarItemVisibility.Never && Visibility != BarItemVisibility.OnlyInCustomizing;
             t.ToolTipText = Caption;
-            t.Text = Convert.ToString(EditValue);
+            t.Text = Edit != null ? Edit.GetDisplayText(EditValue) : Convert.ToString(EditValue);
             if (EditWidth > 0) t.Width = EditWidth;
         }
     }

@@ -275,13 +275,14 @@ namespace DevExpress.XtraEditors.Repository
             var parts = ValuesOf(value);
             foreach (var i in Items) i.CheckState = parts.Contains(Convert.ToString(i.Value)) ? CheckState.Checked : CheckState.Unchecked;
         }
-        /// <summary>The descriptions of the items whose values the edit value holds.</summary>
+        /// <summary>The descriptions of the items whose values the edit value holds; a value no item has shows as itself.</summary>
         public override string GetDisplayText(object editValue)
         {
             FillFromDataSource();
             var parts = ValuesOf(editValue);
-            var shown = Items.Where(i => parts.Contains(Convert.ToString(i.Value))).Select(i => i.ToString()).ToList();
-            return ApplyCustomDisplayText(editValue, shown.Count > 0 || Items.Count > 0 ? string.Join(SeparatorChar + " ", shown) : string.Join(SeparatorChar + " ", parts));
+            var shown = Items.Where(i => parts.Contains(Convert.ToString(i.Value))).Select(i => i.ToString())
+                .Concat(parts.Where(p => !Items.Any(i => Convert.ToString(i.Value) == p))).ToList();
+            return ApplyCustomDisplayText(editValue, string.Join(SeparatorChar + " ", shown));
         }
         public CheckedListBoxItemCollection GetItems() => Items;
     }
