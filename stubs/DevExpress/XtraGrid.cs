@@ -185,7 +185,7 @@ namespace DevExpress.XtraGrid
         {
             var v = View;
             if (v == null || initCount > 0 || syncing || IsDisposed) return;
-            if (pushing) { RequestSync(); return; } // the hosted grid is still committing the edit (Mono faults on rows rebuilt under it)
+            if (pushing) { syncAfterPush = true; return; } // the hosted grid is still committing the edit (Mono faults on rows rebuilt under it): synced once the push ends
             syncing = true;
             try
             {
@@ -341,11 +341,19 @@ namespace DevExpress.XtraGrid
             if (!ve.Valid) { MessageBox.Show(ve.ErrorText); return; }
             if (h == NewItemRowHandle) v.BeginNewItem();
             v.RaiseCellValueChanging(h, c, ve.Value);
+            var row = v.IsDataRow(h) ? v.GetDataRow(h) : null;
+            row?.BeginEdit(); // the user's change is made in the row's edit, which its change handlers may cancel (CancelUpdateCurrentRow)
             pushing = true;
-            try { v.SetRowCellValue(h, c, ve.Value); } finally { pushing = false; }
+            try { v.SetRowCellValue(h, c, ve.Value); }
+            finally
+            {
+                pushing = false;
+                if (row != null && row.HasVersion(System.Data.DataRowVersion.Proposed)) row.EndEdit();
+                if (syncAfterPush) { syncAfterPush = false; RequestSync(); }
+            }
             editedRow = h;
         }
-        bool pushing;
+        bool pushing, syncAfterPush;
 
         int editedRow = InvalidRowHandle;
         /// <summary>Leaving a row the user edited: ValidateRow decides whether the row may be left.</summary>
