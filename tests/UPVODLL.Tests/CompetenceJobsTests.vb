@@ -1,6 +1,8 @@
+Imports DevExpress.XtraGrid.Views.Grid
+
 ''' <summary>
-''' Competences of a new higher-education plan in its plan window (tab Компетенции): an index typed into
-''' Справочник компетенций and emptied again.
+''' Competences of a new higher-education plan (no direction chosen yet) in its plan window, tab Компетенции:
+''' indexes typed into Справочник компетенций, and a discipline's "Формируемые компетенции" dialog.
 ''' </summary>
 Public Class CompetenceJobsTests
     Inherits PlanWindows
@@ -18,16 +20,15 @@ Public Class CompetenceJobsTests
         Return frm
     End Function
 
-    ''' <summary>An index typed into a row of Справочник компетенций (the stand-in's DataGridView), as a user types it; the messages it shows.</summary>
-    Private Shared Function TypeIndex(frm As frnMain, row As Integer, text As String) As List(Of String)
-        Dim list = frm.Designer.DCmpt.GridList
-        Dim cells = list.GridControl.Controls.OfType(Of DataGridView)().Single()
-        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is list.Columns("ШифрКомпетенции")).Index
+    ''' <summary>A value typed into a cell of a grid (the stand-in's DataGridView), as a user types it; the messages it shows.</summary>
+    Private Shared Function TypeInto(view As GridView, row As Integer, field As String, value As Object) As List(Of String)
+        Dim cells = view.GridControl.Controls.OfType(Of DataGridView)().Single()
+        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is view.Columns(field)).Index
         Dim messages As New List(Of String)
         Answering(Function()
                       cells.Focus()
                       cells.CurrentCell = cells.Rows(row).Cells(column)
-                      cells.Rows(row).Cells(column).Value = text
+                      cells.Rows(row).Cells(column).Value = value
                       Application.DoEvents()
                       Return True
                   End Function, Sub(f)
@@ -37,27 +38,79 @@ Public Class CompetenceJobsTests
         Return messages
     End Function
 
-    ''' <summary>The grid row of Справочник компетенций that shows the index.</summary>
-    Private Shared Function RowShowing(frm As frnMain, index As String) As Integer
-        Dim list = frm.Designer.DCmpt.GridList
-        Dim cells = list.GridControl.Controls.OfType(Of DataGridView)().Single()
-        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is list.Columns("ШифрКомпетенции")).Index
-        Return Enumerable.Range(0, cells.RowCount).Where(Function(r) CStr(cells.Rows(r).Cells(column).Value) = index).DefaultIfEmpty(-1).First()
+    ''' <summary>The grid row that shows the text in the field's column, or -1.</summary>
+    Private Shared Function RowShowing(view As GridView, field As String, text As String) As Integer
+        Dim cells = view.GridControl.Controls.OfType(Of DataGridView)().Single()
+        Dim column As Integer = cells.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is view.Columns(field)).Index
+        Return Enumerable.Range(0, cells.RowCount).Where(Function(r) CStr(cells.Rows(r).Cells(column).Value) = text).DefaultIfEmpty(-1).First()
+    End Function
+
+    ''' <summary>A competence typed into the new-entry row (the last) of Справочник компетенций, with its wording if given; the row left and its group opened.</summary>
+    Private Shared Function TypeCompetence(frm As frnMain, index As String, Optional wording As String = Nothing) As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow
+        Dim list As GridView = frm.Designer.DCmpt.GridList
+        TypeInto(list, list.GridControl.Controls.OfType(Of DataGridView)().Single().RowCount - 1, "ШифрКомпетенции", index)
+        list.UpdateCurrentRow()
+        list.ExpandAllGroups()
+        Application.DoEvents()
+        If wording IsNot Nothing Then TypeInto(list, RowShowing(list, "ШифрКомпетенции", index), "Наименование", wording)
+        Return frm.myRUP.PlanDS.ПланыКомпетенции.Single(Function(c) c.ШифрКомпетенции = index)
     End Function
 
     <Fact>
     Public Sub EmptiedIndex_IsRefusedWithItsMessage_AndTheCompetenceKeepsIt()
         Dim frm As frnMain = CompetenceTab()
-        Dim cells = frm.Designer.DCmpt.GridList.GridControl.Controls.OfType(Of DataGridView)().Single()
-        ' УК-1 typed into the new-entry row (the last), the row left; its group opened.
-        TypeIndex(frm, cells.RowCount - 1, "УК-1")
-        frm.Designer.DCmpt.GridList.UpdateCurrentRow()
-        frm.Designer.DCmpt.GridList.ExpandAllGroups()
-        Application.DoEvents()
-        Dim competence = frm.myRUP.PlanDS.ПланыКомпетенции.Single()
+        Dim competence = TypeCompetence(frm, "УК-1")
+        Dim list As GridView = frm.Designer.DCmpt.GridList
 
-        Assert.Equal({"Индекс компетенции не может быть пустой строкой."}, TypeIndex(frm, RowShowing(frm, "УК-1"), ""))
+        Assert.Equal({"Индекс компетенции не может быть пустой строкой."}, TypeInto(list, RowShowing(list, "ШифрКомпетенции", "УК-1"), "ШифрКомпетенции", ""))
         Assert.Equal("УК-1", competence.ШифрКомпетенции)
-        Assert.NotEqual(-1, RowShowing(frm, "УК-1"))
+        Assert.NotEqual(-1, RowShowing(list, "ШифрКомпетенции", "УК-1"))
+    End Sub
+
+    <Fact>
+    Public Sub CompetenceWithItsIndexOnly_IsOfferedForADiscipline()
+        ' Математика's cell of competences in the plan grid opens "Формируемые компетенции"; the indexes it offers.
+        Dim frm As frnMain = CompetenceTab()
+        TypeCompetence(frm, "УК-1")
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim math = grid.GetDataRow(PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика"))
+        Dim offered As New List(Of String)
+        Answering(Function()
+                      frm.myRUP.ModulPlan.CheckedCmpt(math)
+                      Return True
+                  End Function, Sub(f)
+                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
+                                    offered.AddRange(Enumerable.Range(0, view.DataRowCount).Select(Function(h) CStr(view.GetDataRow(h)("ШифрКомпетенции"))))
+                                    f.Close()
+                                End Sub)
+        Assert.Equal({"УК-1"}, offered)
+    End Sub
+
+    <Fact>
+    Public Sub CompetencesTickedForMathematics_AreLinkedAndShown()
+        ' On the plan, which has no direction yet: УК-1 ticked in Математика's "Формируемые компетенции", OK.
+        Dim frm As frnMain = CompetenceTab()
+        Dim competence = TypeCompetence(frm, "УК-1", "Способен осуществлять поиск информации")
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim math = grid.GetDataRow(PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика"))
+        Answering(Function()
+                      frm.myRUP.ModulPlan.CheckedCmpt(math)
+                      Return True
+                  End Function, Sub(f)
+                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
+                                    TypeInto(view, RowShowing(view, "ШифрКомпетенции", "УК-1"), "Select", True)
+                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                End Sub)
+
+        Dim link = frm.myRUP.PlanDS.ПланыКомпетенцииДисциплины.Single()
+        Assert.Equal({competence.Код, CInt(math("ID"))}, {link.КодКомпетенции, link.КодСтроки})
+        Assert.Equal("УК-1", math("Cmpt"))
+        ' Распределение компетенций shows it on Математика's row.
+        Dim tabs = CType(frm.Controls.Find("tabCmpt", True)(0), TabControl)
+        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Распределение компетенций")
+        Application.DoEvents()
+        Dim nodes As Func(Of IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode), IEnumerable(Of DevExpress.XtraTreeList.Nodes.TreeListNode)) = Nothing
+        nodes = Function(level) level.SelectMany(Function(n) {n}.Concat(nodes(n.Nodes)))
+        Assert.Equal("УК-1", nodes(frm.Designer.DCmpt.TlDisc.Nodes).Single(Function(n) Equals(n("Name"), "Математика"))("Cmpt"))
     End Sub
 End Class
