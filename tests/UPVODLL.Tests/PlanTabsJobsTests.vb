@@ -11,7 +11,7 @@ Public Class PlanTabsJobsTests
     End Function
 
     ''' <summary>Б1's compulsory part (Б1.О).</summary>
-    Private Shared Function CompulsoryPart(rup As CRUP) As DataRow
+    Friend Shared Function CompulsoryPart(rup As CRUP) As DataRow
         Return rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Номер")(0)
     End Function
 
