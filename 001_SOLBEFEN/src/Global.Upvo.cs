@@ -20,7 +20,7 @@ namespace SOLBEFEN
         /// <summary>Уровень образования (КодУровняОбразования, RUPInfo.EduForm).</summary>
         public enum EduForms { NPO = 6, SPO = 4, PhD = 7, ContinuingProfEducation = 13, Specialist = 1, Bachelor = 2, Master = 3, Intern = 11, Ordinator = 10, Not_Defined = 0, Assistant = 12 }
         /// <summary>Уровень образования (КодУровняОбразования).</summary>
-        public enum eTypeSpecial { Bacalavr = 2, Magistr = 3, specialist = 1, ordinary = 0 }
+        public enum eTypeSpecial { Bacalavr = 2, Magistr = 3, specialist = 1, ordinary = 10 }
         /// <summary>Уровень образования.</summary>
         public enum EduFormType { ASP = 7 }
         /// <summary>Форма обучения (коды ФормаОбучения 1-3).</summary>
@@ -81,8 +81,8 @@ namespace SOLBEFEN
         public enum TypePodch { По_выбору = 2, Практическое = 3 }
         /// <summary>Программа подготовки (ПрограммаПодготовки).</summary>
         public enum EduProgramm { Basic = 1, Deep = 2, Базовая = 1, Углубленная = 2 }
-        /// <summary>Программа подготовки.</summary>
-        public enum EduProgs { AcademicProg = 1, AppliedProg = 2 }
+        /// <summary>Программа подготовки (ПрограммаПодготовки уровня ВО: 3 академ., 4 приклад.).</summary>
+        public enum EduProgs { AcademicProg = 3, AppliedProg = 4 }
         /// <summary>Вид работ аттестационной работы: свой номер вне кодов СправочникВидыРабот.</summary>
         public enum VZTypesList { ВидВЗ_АттестационнаяРабота = 2000 }
         /// <summary>Виды работ переаттестации (СправочникВидыРабот: 4 курсовой проект, 7 домашняя контрольная работа).</summary>
@@ -113,12 +113,13 @@ namespace SOLBEFEN
         public enum ОбъектПерезачисления { Перезачтено = 1 }
         /// <summary>Комиссия ГИА.</summary>
         public enum DIGA_TYPE { ГАК = 1, ГЭК = 2, Вуз = 3 }
-        public enum EduBase { ОО = 1, База11 = 2, SO = 3, ELNENO = 4 }
+        /// <summary>База обучения (КодБазы, СправочникБазы): основное общее 1 (НПО), 3 (СПО); среднее общее 2 (НПО), 4 (СПО).</summary>
+        public enum EduBase { ОО = 1, База11 = 3, SO = 2, ELNENO = 4 }
         /// <summary>Период показа.</summary>
         public enum CShowPeriod { Semestr = 1, Session = 2 }
         public enum eVidNagruzka { Audit = 1 }
-        /// <summary>Типы циклов: свои номера вне кодов ТипБлока.</summary>
-        public enum CTypeCycles { cPrakt = 500, cProfil = 501 }
+        /// <summary>Типы циклов: cProfil - вариативные части (ТипБлока 3), строки которых относятся к профилю; cPrakt - свой номер вне кодов ТипБлока.</summary>
+        public enum CTypeCycles { cPrakt = 500, cProfil = 3 }
         /// <summary>Строки форм контроля (коды CPlan.ControlsColl): 2 зачет; внешние - свои номера.</summary>
         public enum ActRows { Zachet = 2, ExternalExam = 500, ExternalConsOlimp = 501 }
         /// <summary>Типы объектов, исключаемые из отбора строк плана: свои номера вне кодов ТипОбъекта.</summary>
@@ -177,10 +178,11 @@ namespace SOLBEFEN
         public enum TypeStructDataView { DepartmentDataView = 500, BlocksDataView = 501 }
         /// <summary>Виды работ ГИА (СправочникВидыРабот 52 руководство, 53 рецензирование).</summary>
         public enum ИГА { рук_работы = 52, реценз_рука_работы = 53 }
-        public enum EduFormEnum { A2 = 1, A3 = 2, A1 = 3 }
+        /// <summary>Уровень образования (КодУровняОбразования: 1 специалитет, 2 бакалавриат, 3 магистратура).</summary>
+        public enum EduFormEnum { A2 = 2, A3 = 3, A1 = 1 }
 
-        /// <summary>Тип объекта блока (ПланыЦиклы.ТипОбъекта): 1 модули, 5 блоки по выбору; трек, цикл и блок - свои номера.</summary>
-        public enum TipObj { Модуль = 1, ДВ_ДВ = 5, Трек = 7, Цикл = 8, Блок = 9 }
+        /// <summary>Тип объекта: строк плана (ПланыСтроки) 1 модули, 5 блоки по выбору; частей (ПланыЦиклы) 2 дисциплин (Цикл), 3 практик (Блок); трек - свой номер.</summary>
+        public enum TipObj { Модуль = 1, ДВ_ДВ = 5, Трек = 7, Цикл = 2, Блок = 3 }
         /// <summary>Тип блока (ТипБлока): 1 главный, 5 неопределенный (частный).</summary>
         public enum TipCikla { Блок = 1, частный = 5 }
         /// <summary>Символы графика (код вида деятельности: 5 практика).</summary>

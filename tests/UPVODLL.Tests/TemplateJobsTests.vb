@@ -113,6 +113,15 @@ Public Class TemplateJobsTests
     End Sub
 
     <Fact>
+    Public Sub OPOP_OfAnOrdinaturaPlan_NamesItsLevel()
+        ' A new plan of ordinatura (DialogNewPlan, ВО, Ординатура).
+        Dim ord As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbOrd"))
+        Answered(AddressOf ord.myRUP.CreateOPOP_General)
+        Dim text As String = IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single())
+        Assert.Contains("Уровень ординатура: программа ординатуры", text)
+    End Sub
+
+    <Fact>
     Public Sub AdditionalTemplate_IsWrittenWithThePlansDisciplines()
         FillTitle()
         Dim shown = Answered(AddressOf frm.myRUP.CreateSpecTemplate)
