@@ -43,20 +43,24 @@ Public Class PlanKindJobsTests
         Try
             For Each p In {("rbSPO", NewPlan("tpSPO"), 1), ("rbeB", NewPlan("tpVO"), 3)}
                 Dim frm As frnMain = PlanWindow("&new", p.Item2)
-                frm.Controls.Find("ProgramEdit", True)(0).GetType().GetProperty("EditValue").SetValue(frm.Controls.Find("ProgramEdit", True)(0), p.Item3)
+                Dim program As Object = frm.Controls.Find("ProgramEdit", True)(0)
+                program.EditValue = p.Item3
                 files(p.Item1) = IO.Path.Combine(folder, "upvodll_prog_" & Guid.NewGuid().ToString("N") & ".plx")
                 Assert.True(Answering(Function() frm.myRUP.SaveToFile(files(p.Item1))))
             Next
             Dim tags As New List(Of String)
             Dim dlg As New DialogOpenFile()
             AddHandler dlg.Shown, Sub()
-                                      CType(dlg.Controls.Find("rbPathUsers", True)(0), RadioButton).Checked = True
-                                      For Each level In {"rbSPO", "rbeB"}
-                                          CType(dlg.Controls.Find(level, True)(0), RadioButton).Checked = True
-                                          CType(dlg.Controls.Find("ListViewFiles", True)(0), ListBox).SelectedItem = IO.Path.GetFileName(files(level))
-                                          tags.Add(dlg.Controls.Find("lblEduType", True)(0).Text)
-                                      Next
-                                      dlg.Close()
+                                      Try
+                                          CType(dlg.Controls.Find("rbPathUsers", True)(0), RadioButton).Checked = True
+                                          For Each level In {"rbSPO", "rbeB"}
+                                              CType(dlg.Controls.Find(level, True)(0), RadioButton).Checked = True
+                                              CType(dlg.Controls.Find("ListViewFiles", True)(0), ListBox).SelectedItem = IO.Path.GetFileName(files(level))
+                                              tags.Add(dlg.Controls.Find("lblEduType", True)(0).Text)
+                                          Next
+                                      Finally
+                                          dlg.Close()
+                                      End Try
                                   End Sub
             Answering(Function() dlg.ShowDialog(), Sub(f)
                                                        If f IsNot dlg Then f.Close()
