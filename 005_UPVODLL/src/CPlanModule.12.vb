@@ -448,7 +448,7 @@ Partial Public Class CPlanModule
                 Next
 
                 ' When no week records exist, weeks are derived for every semester that has
-                ' hours. This applies to dispersed ПП items and to research practice at
+                ' hours. This applies to practices not dispersed and to research practice at
                 ' SPO/NPO level. For items without credits, total hours count instead of
                 ' credits.
                 If rowsWeeks.Length = 0 _

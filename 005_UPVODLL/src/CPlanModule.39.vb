@@ -48,7 +48,7 @@ Partial Public Class CPlanModule
                         row.Item("TypeObject") = CType(SOLBEFEN.Global.TypeObject.DV, SOLBEFEN.Global.TypeObject) Then
                         If row.Item("LevelNum") < fRUP.CountLevel Then
                             ' GIA and DV rows above the deepest level take these hours as the sum
-                            ' over their next-level children. Work-kind rows are left out, and in
+                            ' over their next-level children. Alternatives not chosen are left out, and in
                             ' an OOP block only rows matching the profile filter count.
                             valueNPr = CType(GetValueIsDBNull(Me(row.Item("LevelNum") + 1).Compute("Sum(ЧасовСР" & FullSRSStr & "_S" & (C - 1) * CountS + I & ")", "IDParent=" & row.Item("ID") & " and VidObject<>" & SOLBEFEN.Global.VidObject.ObjectVidWork & GetSPO3pFilter(False, False) & If(OOP, " and " & RUP.DefFilterOOPCode("IDProfil", 0), ""))), Decimal)
                             row.Item("ЧасовСР" & FullSRSStr & "_S" & (C - 1) * CountS + I) = SetValueIsDBNull(valueNPr)

@@ -40,7 +40,7 @@ Partial Public Class CPlanModule
 
         If dr("TypeObject") = TypeObject.Модуль Or dr("TypeObject") = TypeObject.Дисциплина Then
             ' The session column index is (C - 1) * CountS + S. For example, with CountS = 2, C =
-            ' 2 and S = 1, the column is ЧасовИтого_S3. Control rows are left out of the sum.
+            ' 2 and S = 1, the column is ЧасовИтого_S3. Alternatives not chosen (VidObject 3) are left out of the sum.
             dblHoursSumSPO = GetValueIsDBNull(Me(vLevelNum + 1).Compute("Sum(ЧасовИтого_S" & (C - 1) * CountS + S & ")", "IDParent=" & vID & " and VidObject<>" & TypeObject.ПланСтрокаКонтроля & GetSPO3pFilter(False, False) & If(IsNo3p, " and " & RUP.DefFilterOOPCode("IDProfil", 0), "")))
             dr("ЧасовИтого_S" & (C - 1) * CountS + S) = SetValueIsDBNull(dblHoursSumSPO)
         End If
