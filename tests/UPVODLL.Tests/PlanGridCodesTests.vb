@@ -78,11 +78,11 @@ Public Class PlanGridCodesTests
 
     <Fact>
     Public Sub ModuleTotal_LeavesOutTheAlternativeNotChosen()
-        ' A module in Б1's compulsory part with two disciplines, the second an alternative not chosen (ВидОбъекта 3,
-        ' as DialogNewAltBlock and the tracks mark one); 1 and 3 з.е. typed as the grid's ZETExp cell passes them on.
+        ' An elective block (ТипОбъекта 5, as DialogNewAltBlock makes one) in Б1's compulsory part with two disciplines,
+        ' the second an alternative not chosen (ВидОбъекта 3); 1 and 3 з.е. typed as the grid's ZETExp cell passes them on.
         Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
         Dim part As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
-        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 1, 1, 1, "Модуль", True, 0, 0)
+        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 5, 1, 1, "Модуль", True, 0, 0)
         Dim m As DataRow = rup.ModulPlan.Item(1).Rows.Find(rup.ModulPlan.ID_Module)
         For Each d In {(1, 1D), (3, 3D)}
             rup.ModulPlan.AddNewObject(CLng(m("ID")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 2, d.Item1, 2, "Дисциплина " & d.Item1, True, 0, 0)
