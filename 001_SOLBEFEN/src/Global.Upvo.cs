@@ -97,8 +97,8 @@ namespace SOLBEFEN
         public enum HourTypes { ХорошееБезобразие = 1000, Часов_Ср = 107 }
         /// <summary>Тип часов (СправочникТипаЧасов: 2 интерактивные, 4 электронные).</summary>
         public enum HoursTypes { ИнтеракПрактика = 2, ДистанционнаяРабота = 4 }
-        /// <summary>Фильтры колонок видов работ.</summary>
-        public enum VidRabFilters { НеВыбрано = 1, Аудиторные = 2, АудиторныеНеОбязательные = 3 }
+        /// <summary>Столбцы итоговых часов в сетке плана (Main.GetColumnVZColl: 1000 итого, 1002 контактные, 1003 аудиторные).</summary>
+        public enum VidRabFilters { НеВыбрано = 1000, Аудиторные = 1002, АудиторныеНеОбязательные = 1003 }
         public enum CxCType { Normal = 1, KandEx = 2, GosEx = 3 }
         /// <summary>Типы работ (КодТипРабот): свои номера вне кодов СправочникТипаРабот.</summary>
         public enum TypesWorkShortID { КонтрольWithОтчет = 500, КонтрольWithZachet = 501 }
