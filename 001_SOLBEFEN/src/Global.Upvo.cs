@@ -169,7 +169,7 @@ namespace SOLBEFEN
         /// <summary>Вид компетенции (как CmptType: 1 ОК, 3 ПК, 5 УК).</summary>
         public enum eTypeCompetention { universal = 5, General = 1, Professional = 3 }
         /// <summary>Вид сокращения плана (CRups.TypeReduce).</summary>
-        public enum TypeReduce { ReduceImestrs = 1, ReduceControls = 2 }
+        public enum TypeReduce { ReduceImestrs = 2, ReduceControls = 1 }
         public enum TableColumn { Консультации = 1, TemplateString = 2, TypePr = 3, Вес_дисциплины = 4 }
         /// <summary>Тип параметра программы (CParamMng: 1 пути к каталогам, 3 титульный лист).</summary>
         public enum PARAM_TYPE { PARAM_TITLE = 3, PARAM_PATH = 1 }
