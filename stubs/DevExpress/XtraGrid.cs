@@ -56,6 +56,9 @@ namespace DevExpress.XtraGrid
             Grid.CellClick += OnCellClick;
             Grid.CellBeginEdit += OnCellBeginEdit;
             Grid.RowValidating += OnRowValidating;
+            // Mono's grid drops its cell editor while the editor holds the focus, and the focus then leaves the grid and comes back,
+            // raising Enter on the containers above it (a tab page): as in the real grid, the focus stays in the grid as the editor closes.
+            Grid.CellValidating += (s, e) => { if (Grid.EditingControl != null && Grid.EditingControl.ContainsFocus) Grid.Focus(); };
             Grid.ColumnHeaderMouseClick += OnHeaderClick;
             Grid.SelectionChanged += OnSelectionChanged;
             Grid.DataError += (s, e) => e.ThrowException = false;
