@@ -8,8 +8,7 @@ Public Class ProtokolTests
     Private ReadOnly file As String = IO.Path.Combine(IO.Path.GetTempPath(), "upvodll_prot_" & Guid.NewGuid().ToString("N") & ".plx")
     ' The program looks for its templates in Dat beside the running exe (Main.CorPath); under the test
     ' runner that is the runner's folder, so the shipped general template is put there for the run.
-    Private ReadOnly dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
-    Private ReadOnly madeDat As Boolean = Not IO.Directory.Exists(dat)
+    Private Shared ReadOnly dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
     Private ReadOnly written As New List(Of String)
     Private ReadOnly rup As CRUP
 
@@ -39,20 +38,29 @@ Public Class ProtokolTests
         Dim RI As New SOLBEFEN.RUPInfo(file, Nothing, False, False)
         rup = New CRUP(New SOLBEFEN.clsWorkSpace(Not RI.NewDS, RI.EduForm, RI.GOS, "", "", "", True, Nothing), RI.EduForm, RI.FormType, RI.GOS, RI.CountC, RI.CountI, RI.CountD, RI.CountS, RI.MagM3, False, RI.NewDS, RI.Military, False, False, 0, 0)
         Assert.True(rup.LoadFromFile(file, RI.NewDS))
-        PutTemplate("ProtokolReport.frx", IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(CRUP).Assembly.Location), "Dat", "ProtokolReport.frx")))
+        PutGeneralTemplate(written)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         IO.File.Delete(file)
-        written.ForEach(AddressOf IO.File.Delete)
-        If madeDat Then IO.Directory.Delete(dat)
+        Remove(written)
     End Sub
 
-    Private Sub PutTemplate(name As String, text As String)
+    ''' <summary>The shipped general template laid in Dat for the run (see PutTemplate).</summary>
+    Friend Shared Sub PutGeneralTemplate(laid As List(Of String))
+        PutTemplate("ProtokolReport.frx", IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(CRUP).Assembly.Location), "Dat", "ProtokolReport.frx")), laid)
+    End Sub
+
+    ''' <summary>A template laid in Dat unless one lies there; what is laid (the file, Dat if made) goes first on laid, for Remove.</summary>
+    Private Shared Sub PutTemplate(name As String, text As String, laid As List(Of String))
         Dim f = IO.Path.Combine(dat, name)
         If IO.File.Exists(f) Then Return
-        IO.Directory.CreateDirectory(dat)
-        IO.File.WriteAllText(f, text) : written.Add(f)
+        If Not IO.Directory.Exists(dat) Then IO.Directory.CreateDirectory(dat) : laid.Insert(0, dat)
+        IO.File.WriteAllText(f, text) : laid.Insert(0, f)
+    End Sub
+
+    Friend Shared Sub Remove(laid As List(Of String))
+        laid.ForEach(Sub(p) If IO.File.Exists(p) Then IO.File.Delete(p) Else IO.Directory.Delete(p))
     End Sub
 
     ''' <summary>Runs the job; the window it opens (report or message) is read and closed.</summary>
@@ -81,7 +89,7 @@ Public Class ProtokolTests
 
     <Fact>
     Public Sub VariantTemplate_IsLoadedAndFilled()
-        PutTemplate("ProtokolReport_GALRARO.frx", IO.File.ReadAllText(IO.Path.Combine(dat, "ProtokolReport.frx")).Replace("ПРОТОКОЛ", "ПРОТОКОЛ GALRARO"))
+        PutTemplate("ProtokolReport_GALRARO.frx", IO.File.ReadAllText(IO.Path.Combine(dat, "ProtokolReport.frx")).Replace("ПРОТОКОЛ", "ПРОТОКОЛ GALRARO"), written)
         Dim text = Shown(AddressOf rup.CreateProtokol_GALRARO)
         Assert.Contains("ПРОТОКОЛ GALRARO", text)
         Assert.Contains("Математика", text)
