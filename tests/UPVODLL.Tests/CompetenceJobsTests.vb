@@ -10,13 +10,7 @@ Public Class CompetenceJobsTests
     ''' <summary>A new bachelor plan's window shown on its tab Компетенции (Справочник компетенций).</summary>
     Private Function CompetenceTab() As frnMain
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
-        Answering(Function()
-                      frm.Show()
-                      Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
-                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Компетенции")
-                      Application.DoEvents()
-                      Return True
-                  End Function)
+        EnterTab(frm, "Компетенции")
         Return frm
     End Function
 

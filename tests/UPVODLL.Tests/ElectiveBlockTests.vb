@@ -20,16 +20,11 @@ Public Class ElectiveBlockTests
             grid.SetRowCellValue(handle(""), grid.Columns("Name"), d.Item1)
             grid.SetRowCellValue(handle(d.Item1), grid.Columns("Лек1"), d.Item2)
         Next
-        Dim uc = frm.Controls.Find("UcPlan1", True)(0)
-        Dim item = CType(uc.GetType().GetProperty("tsbCreateNewBlockAltD", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(uc), ToolStripItem)
-        Answering(Function()
-                      item.PerformClick()
-                      Return True
-                  End Function, Sub(f)
-                                    CType(f.Controls.Find("rbAltBlockInVariateBlock", True)(0), RadioButton).Checked = True
-                                    CType(f.Controls.Find("LookUpEditBlock", True)(0), DevExpress.XtraEditors.LookUpEdit).EditValue = part
-                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                End Sub)
+        PlanCommand(frm, "tsbCreateNewBlockAltD", Sub(f)
+                                                      CType(f.Controls.Find("rbAltBlockInVariateBlock", True)(0), RadioButton).Checked = True
+                                                      CType(f.Controls.Find("LookUpEditBlock", True)(0), DevExpress.XtraEditors.LookUpEdit).EditValue = part
+                                                      CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                  End Sub)
         Dim block As DataRow = rup.ModulPlan(1).Select("TypeObject=5")(0)
         Assert.Equal("Дисциплины (модули) по выбору 1 (ДВ.1)", block("Name"))
         Dim row = Function(name As String, level As Integer) rup.ModulPlan(level).Select("Name='" & name & "'")(0)

@@ -75,16 +75,11 @@ Public Class PlanFileJobsTests
     Public Sub PlanView_SemesterCreditsTickedAndOK_ShowTheirColumns()
         ' План -> Настроить вид плана (ucPlan's command): "з.е." ticked, OK; the grid shows the semesters' з.е. columns.
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
-        Dim uc = frm.Controls.Find("UcPlan1", True)(0)
-        Dim item = CType(uc.GetType().GetProperty("tsbSetViewPlan", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(uc), ToolStripItem)
-        Answering(Function()
-                      item.PerformClick()
-                      Return True
-                  End Function, Sub(f)
-                                    If TypeOf f IsNot DialogSetViewPlan Then f.Close() : Return
-                                    CType(f.Controls.Find("chkZET", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
-                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                End Sub)
+        PlanCommand(frm, "tsbSetViewPlan", Sub(f)
+                                               If TypeOf f IsNot DialogSetViewPlan Then f.Close() : Return
+                                               CType(f.Controls.Find("chkZET", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                               CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                           End Sub)
         Assert.True(frm.Designer.DPlanModule.MainGrid.Columns("ZET1").Visible)
     End Sub
 

@@ -63,13 +63,7 @@ Public Class PlanTabsJobsTests
         grid.SetRowCellValue(handle, grid.Columns(CType(frm.myRUP.Plan.CollVZ(1), cVidZan).AttrH & "1"), 72D)
 
         ' The course tab entered in the plan window shows course 1: its disciplines follow the header "ДИСЦИПЛИНЫ (МОДУЛИ)".
-        Answering(Function()
-                      frm.Show()
-                      Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
-                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "Курс")
-                      Application.DoEvents()
-                      Return True
-                  End Function)
+        EnterTab(frm, "Курс")
         Dim fg = frm.Designer.DCourse.Grid
         Dim header As Integer = Enumerable.Range(0, fg.Rows).First(Function(r) Enumerable.Range(0, fg.Cols).Any(Function(c) fg.Cell(r, c).Text = "ДИСЦИПЛИНЫ (МОДУЛИ)"))
         Assert.Contains(Enumerable.Range(header + 1, fg.Rows - header - 1), Function(r) fg.Row(r).Visible AndAlso Enumerable.Range(0, fg.Cols).Any(Function(c) fg.Cell(r, c).Text = "Математика"))

@@ -22,6 +22,27 @@ Public MustInherit Class PlanWindows
         Return frm
     End Function
 
+    ''' <summary>The plan window shown (its modal notices answered or closed) and its tab page entered, found by its text or name.</summary>
+    Friend Shared Sub EnterTab(frm As frnMain, page As String)
+        Answering(Function()
+                      frm.Show()
+                      Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
+                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = page OrElse p.Name = page)
+                      Application.DoEvents()
+                      Return True
+                  End Function)
+    End Sub
+
+    ''' <summary>A command of the plan tab's menus (a ToolStripItem of ucPlan) clicked; its dialogs handed to answer.</summary>
+    Friend Shared Sub PlanCommand(frm As frnMain, item As String, answer As Action(Of Form))
+        Dim uc = frm.Controls.Find("UcPlan1", True)(0)
+        Dim command = CType(uc.GetType().GetProperty(item, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(uc), ToolStripItem)
+        Answering(Function()
+                      command.PerformClick()
+                      Return True
+                  End Function, answer)
+    End Sub
+
     ''' <summary>DialogNewPlan: higher education (tab ВО) with its defaults, bachelor, full-time, ФГОС ВО 3++; "Создать".</summary>
     Friend Shared Sub CreateBachelorPlan(f As Form)
         NewPlan("tpVO")(f)

@@ -8,13 +8,7 @@ Public Class PracticalTrainingTests
 
     ''' <summary>The plan window shown, its tab Практ. подготовка entered and "Отобразить все строки" clicked; the tab's grid.</summary>
     Private Shared Function PracticalTrainingTab(frm As frnMain) As DevExpress.XtraGrid.Views.Grid.GridView
-        Answering(Function()
-                      frm.Show()
-                      Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
-                      tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Name = "tpPrPreparing")
-                      Application.DoEvents()
-                      Return True
-                  End Function)
+        EnterTab(frm, "tpPrPreparing")
         TabBar(frm).Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Отобразить все строки").PerformClick()
         Return frm.Designer.DPrPreparing.Grid
     End Function
@@ -42,6 +36,15 @@ Public Class PracticalTrainingTests
         view.SetRowCellValue(handle, view.Columns(column), value)
     End Sub
 
+    ''' <summary>Математика typed into Б1.О of the plan grid with 72 hours, 36 of them lectures, in semester 1; its row's handle.</summary>
+    Private Shared Function Mathematics(frm As frnMain) As Integer
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim h As Integer = PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика")
+        grid.SetRowCellValue(h, grid.Columns("ЧасовИтого1"), 72D)
+        grid.SetRowCellValue(h, grid.Columns("Лек1"), 36D)
+        Return h
+    End Function
+
     Private Shared Function Hours(rup As CRUP, id As Object, kind As Integer, type As Integer, course As Integer, semester As Integer) As Decimal
         Dim sum As Object = rup.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & CStr(id) & " and КодВидаРаботы=" & kind & " and КодТипаЧасов=" & type & " and Курс=" & course & " and Семестр=" & semester)
         Return If(IsDBNull(sum), 0D, CDec(sum))
@@ -53,9 +56,7 @@ Public Class PracticalTrainingTests
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim h As Integer = PlanTabsJobsTests.AddDiscipline(frm, rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Номер")(0), "Математика")
-        grid.SetRowCellValue(h, grid.Columns("ЧасовИтого1"), 72D)
-        grid.SetRowCellValue(h, grid.Columns("Лек1"), 36D)
+        Dim h As Integer = Mathematics(frm)
         Dim id As Object = grid.GetDataRow(h)("ID")
         rup.ModulPlan.UpdateZET(CInt(id), 2D, 1, 1)
 
@@ -110,9 +111,7 @@ Public Class PracticalTrainingTests
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim h As Integer = PlanTabsJobsTests.AddDiscipline(frm, rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Номер")(0), "Математика")
-        grid.SetRowCellValue(h, grid.Columns("ЧасовИтого1"), 72D)
-        grid.SetRowCellValue(h, grid.Columns("Лек1"), 36D)
+        Dim h As Integer = Mathematics(frm)
         Dim id As Object = grid.GetDataRow(h)("ID")
 
         ' The dialog: interactive hours by percent, lectures and self-study at 50%; electronic hours fixed, 10 of lectures; OK.

@@ -9,13 +9,7 @@ Public Class ScheduleClickTests
         GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
         GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, "&new")
         Using frm As frnMain = Answering(Function() New frnMain(True), Sub(f) CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick())
-            Dim tabs = CType(frm.Controls.Find("TabMain", True)(0), TabControl)
-            Answering(Function()
-                          frm.Show()
-                          tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().First(Function(p) p.Text = "График")
-                          Application.DoEvents()
-                          Return True
-                      End Function)
+            PlanWindows.EnterTab(frm, "График")
             Dim schedule As CGDGyp = frm.Designer.DGYP
             Dim g As FlexCell.Grid = schedule.Grid
             ' The third week of the first course: the block below the course's first row (tagged course, term, week).
