@@ -67,7 +67,7 @@ Public Class CompetenceJobsTests
         Dim frm As frnMain = CompetenceTab()
         TypeCompetence(frm, "УК-1")
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim math = grid.GetDataRow(PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика"))
+        Dim math = grid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
         Dim offered As New List(Of String)
         Answering(Function()
                       frm.myRUP.ModulPlan.CheckedCmpt(math)
@@ -86,7 +86,7 @@ Public Class CompetenceJobsTests
         Dim frm As frnMain = CompetenceTab()
         Dim competence = TypeCompetence(frm, "УК-1", "Способен осуществлять поиск информации")
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim math = grid.GetDataRow(PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика"))
+        Dim math = grid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
         Answering(Function()
                       frm.myRUP.ModulPlan.CheckedCmpt(math)
                       Return True

@@ -12,14 +12,11 @@ Public Class ContactHoursTests
     Private Shared Function Typed(frm As frnMain, partNo As Integer, name As String, ParamArray cells As (String, Object)()) As Integer
         Dim part As DataRow = frm.myRUP.PlanDS.ПланыЦиклы.Select("Номер=" & partNo)(0)
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim row = Function(h As Integer) grid.GetDataRow(h)
-        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) row(h) IsNot Nothing AndAlso Equals(row(h)("IDPart"), part("Код")) AndAlso Equals(row(h)("Name"), ""))
-        grid.SetRowCellValue(handle, grid.Columns("Name"), name)
-        handle = Enumerable.Range(0, grid.RowCount).First(Function(h) row(h) IsNot Nothing AndAlso Equals(row(h)("Name"), name))
+        Dim handle As Integer = AddDiscipline(frm, part, name)
         For Each c In cells
             grid.SetRowCellValue(handle, grid.Columns(c.Item1), c.Item2)
         Next
-        Return CInt(row(handle)("ID"))
+        Return CInt(grid.GetDataRow(handle)("ID"))
     End Function
 
     ''' <summary>The row's hours of a kind of work (КодВидаРаботы) by course and semester: "course.semester=hours".</summary>

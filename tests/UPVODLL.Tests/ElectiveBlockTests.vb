@@ -13,12 +13,11 @@ Public Class ElectiveBlockTests
         ' semester 1; Блок -> Создать блок по выбору (DialogNewAltBlock) in that part.
         Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
         Dim rup As CRUP = frm.myRUP
-        Dim part As Integer = CInt(rup.PlanDS.ПланыЦиклы.Select("ТипБлока=3 and ТипОбъекта=2")(0)("Код"))
+        Dim partRow As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=3 and ТипОбъекта=2")(0)
+        Dim part As Integer = CInt(partRow("Код"))
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim handle = Function(name As String) Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part) AndAlso Equals(grid.GetDataRow(h)("Name"), name))
         For Each d In {("А", 36D), ("Б", 54D), ("В", 72D)}
-            grid.SetRowCellValue(handle(""), grid.Columns("Name"), d.Item1)
-            grid.SetRowCellValue(handle(d.Item1), grid.Columns("Лек1"), d.Item2)
+            grid.SetRowCellValue(AddDiscipline(frm, partRow, d.Item1), grid.Columns("Лек1"), d.Item2)
         Next
         PlanCommand(frm, "tsbCreateNewBlockAltD", Sub(f)
                                                       CType(f.Controls.Find("rbAltBlockInVariateBlock", True)(0), RadioButton).Checked = True

@@ -26,18 +26,12 @@ Public Class GlobalCheckJobsTests
     Private Shared Sub AddPractice(frm As frnMain, name As String, kind As Integer, column As String, value As Decimal)
         Dim part As DataRow = frm.myRUP.PlanDS.ПланыЦиклы.Select("Номер=2001")(0)
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim row = Function(h As Integer) grid.GetDataRow(h)
-        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) row(h) IsNot Nothing AndAlso Equals(row(h)("IDPart"), part("Код")) AndAlso Equals(row(h)("Name"), ""))
-        Answering(Function()
-                      grid.SetRowCellValue(handle, grid.Columns("Name"), name)
-                      Return True
-                  End Function, Sub(f)
-                                    If TypeOf f IsNot DialogTypePr Then f.Close() : Return
-                                    Dim edit As Object = f.Controls.Find("editTypePr", True)(0)
-                                    edit.EditValue = kind
-                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                End Sub)
-        handle = Enumerable.Range(0, grid.RowCount).First(Function(h) row(h) IsNot Nothing AndAlso Equals(row(h)("Name"), name))
+        Dim handle As Integer = AddDiscipline(frm, part, name, Sub(f)
+                                                                   If TypeOf f IsNot DialogTypePr Then f.Close() : Return
+                                                                   Dim edit As Object = f.Controls.Find("editTypePr", True)(0)
+                                                                   edit.EditValue = kind
+                                                                   CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                                               End Sub)
         grid.SetRowCellValue(handle, grid.Columns(column), value)
     End Sub
 

@@ -5,16 +5,9 @@
 Public Class PlanGridCodesTests
     Inherits PlanWindows
 
-    ''' <summary>The grid row of name typed into the empty row of the part (the program's questions closed).</summary>
+    ''' <summary>The grid row of name typed into the empty row of the part.</summary>
     Private Shared Function Typed(frm As frnMain, part As DataRow, name As String) As DataRow
-        Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part("Код")) AndAlso Equals(grid.GetDataRow(h)("Name"), ""))
-        Dim row As DataRow = grid.GetDataRow(handle)
-        Answering(Function()
-                      grid.SetRowCellValue(handle, grid.Columns("Name"), name)
-                      Return True
-                  End Function)
-        Return row
+        Return frm.Designer.DPlanModule.MainGrid.GetDataRow(AddDiscipline(frm, part, name))
     End Function
 
     ''' <summary>A value typed into the row's cell of the plan grid.</summary>

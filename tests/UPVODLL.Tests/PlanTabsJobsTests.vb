@@ -10,19 +10,6 @@ Public Class PlanTabsJobsTests
         Return PlanWindow("&new", AddressOf CreateBachelorPlan)
     End Function
 
-    ''' <summary>Б1's compulsory part (Б1.О).</summary>
-    Friend Shared Function CompulsoryPart(rup As CRUP) As DataRow
-        Return rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Номер")(0)
-    End Function
-
-    ''' <summary>A name typed into the part's empty row of the plan grid, as a user adds a discipline; the new row's handle.</summary>
-    Friend Shared Function AddDiscipline(frm As frnMain, part As DataRow, name As String) As Integer
-        Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part("Код")) AndAlso Equals(grid.GetDataRow(h)("Name"), ""))
-        grid.SetRowCellValue(handle, grid.Columns("Name"), name)
-        Return Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("Name"), name))
-    End Function
-
     <Fact>
     Public Sub TwoDisciplinesAddedToAPart_GetTheirOwnIndexes()
         Dim frm As frnMain = NewBachelorPlan()

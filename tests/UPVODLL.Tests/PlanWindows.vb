@@ -22,6 +22,22 @@ Public MustInherit Class PlanWindows
         Return frm
     End Function
 
+    ''' <summary>Б1's compulsory part (Б1.О).</summary>
+    Friend Shared Function CompulsoryPart(rup As CRUP) As DataRow
+        Return rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false", "Номер")(0)
+    End Function
+
+    ''' <summary>A name typed into the part's empty row of the plan grid, as a user adds a discipline (the program's dialogs handed to answer, or closed); the new row's handle.</summary>
+    Friend Shared Function AddDiscipline(frm As frnMain, part As DataRow, name As String, Optional answer As Action(Of Form) = Nothing) As Integer
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("IDPart"), part("Код")) AndAlso Equals(grid.GetDataRow(h)("Name"), ""))
+        Answering(Function()
+                      grid.SetRowCellValue(handle, grid.Columns("Name"), name)
+                      Return True
+                  End Function, answer)
+        Return Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("Name"), name))
+    End Function
+
     ''' <summary>The plan window shown (its modal notices answered or closed) and its tab page entered, found by its text or name.</summary>
     Friend Shared Sub EnterTab(frm As frnMain, page As String)
         Answering(Function()

@@ -39,7 +39,7 @@ Public Class PracticalTrainingTests
     ''' <summary>Математика typed into Б1.О of the plan grid with 72 hours, 36 of them lectures, in semester 1; its row's handle.</summary>
     Private Shared Function Mathematics(frm As frnMain) As Integer
         Dim grid = frm.Designer.DPlanModule.MainGrid
-        Dim h As Integer = PlanTabsJobsTests.AddDiscipline(frm, PlanTabsJobsTests.CompulsoryPart(frm.myRUP), "Математика")
+        Dim h As Integer = AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика")
         grid.SetRowCellValue(h, grid.Columns("ЧасовИтого1"), 72D)
         grid.SetRowCellValue(h, grid.Columns("Лек1"), 36D)
         Return h
