@@ -108,7 +108,7 @@ Public Class frmPrPreparingHours
         Me.DesRUP.DPlanModule.MainGrid.BeginDataUpdate()
 
         'Распределяем часы практической подготовки по дисциплинам.
-        DistrPrPreparingHours([Global].VidObject.Дисциплина, Me.tlbDiscVZPrPreparingPercent, Me.rbtPercentPrPrepDisc.Checked, Me.chkIsDiscHasPK.Checked, False, Me.chkRoundToInt.Checked)
+        DistrPrPreparingHours([Global].TypeObject.Дисциплина, Me.tlbDiscVZPrPreparingPercent, Me.rbtPercentPrPrepDisc.Checked, Me.chkIsDiscHasPK.Checked, False, Me.chkRoundToInt.Checked)
         'Распределяем часы практической подготовки по практикам
         DistrPrPreparingHours([Global].VidObject.Практика, Me.tlbPractVZPrPreparingPercent, Me.rbtPercentPrPrepPract.Checked, Me.chkIsPractHasPK.Checked, False, Me.chkRoundToInt.Checked)
         'Распределяем часы практической подготовки по НИР

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Practical training and interactive/electronic hours (issues 25 and 27) on new plans: the tab Практ. подготовка, эл. часы
+''' Practical training and interactive/electronic hours (issues 25, 27 and 31) on new plans: the tab Практ. подготовка, эл. часы
 ''' lists the plan's disciplines with their з.е. and keeps the hours typed there; the practical-training dialog
 ''' (frmPrPreparingHours) and the interactive/electronic distribution (frmElectInterHours) write their hours into the plan and its grid.
 ''' </summary>
@@ -78,9 +78,9 @@ Public Class PracticalTrainingTests
     End Sub
 
     <Fact>
-    Public Sub PracticalTrainingDialog_PutsItsHoursIntoThePracticesNIRAndGIA()
+    Public Sub PracticalTrainingDialog_PutsItsHoursIntoTheDisciplinesPracticesNIRAndGIA()
         ' A postgraduate plan (its dialog shows the NIR group): a practice with 108 hours of self-study, an NIR with 216 and
-        ' a GIA row with 72, in semester 2 of course 1.
+        ' a GIA row with 72, in semester 2 of course 1; Математика typed into 2.1 of the plan grid with 36 hours of lectures in semester 1.
         Dim frm As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbAsp"))
         Dim rup As CRUP = frm.myRUP
         Dim ids As New List(Of Integer)
@@ -91,10 +91,15 @@ Public Class PracticalTrainingTests
             rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 107, made(3), 1, 2)
             ids.Add(rup.ModulPlan.ID_Disc)
         Next
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim h As Integer = AddDiscipline(frm, rup.PlanDS.ПланыЦиклы.Select("Номер=2001")(0), "Математика")
+        grid.SetRowCellValue(h, grid.Columns("Лек1"), 36D)
+        Dim id As Object = grid.GetDataRow(h)("ID")
 
-        ' The dialog: self-study at 50% for practices, 100% for NIR, 25% for GIA; OK.
+        ' The dialog: lectures at 50% for disciplines; self-study at 50% for practices, 100% for NIR, 25% for GIA; OK.
         PlanToolButton(frm, "tsbtPrPreparingHours", Sub(f)
                                                          If f.Name <> "frmPrPreparingHours" Then f.Close() : Return
+                                                         Tick(f, "GridControlDiscPrPreparing", 101, "PrPreparingPercent", 50)
                                                          Tick(f, "GridControlPractPrPreparing", 107, "PrPreparingPercent", 50)
                                                          Tick(f, "GridControlNIRPrPreparing", 107, "PrPreparingPercent", 100)
                                                          Tick(f, "GridControlGIAPrPreparing", 107, "PrPreparingPercent", 25)
@@ -103,6 +108,7 @@ Public Class PracticalTrainingTests
         Dim expected = {54D, 216D, 18D}
         Assert.Equal(expected, ids.Select(Function(i) Hours(rup, i, 107, 5, 1, 2)))
         Assert.Equal(expected, ids.Select(Function(i) CDec(rup.ModulPlan.Item(1).Select("ID=" & i)(0)("ЧасовСРPrPreparing2"))))
+        Assert.Equal({18D, 18D}, {Hours(rup, id, 101, 5, 1, 1), CDec(grid.GetDataRow(h)("ЛекPrPreparing1"))})
     End Sub
 
     <Fact>
