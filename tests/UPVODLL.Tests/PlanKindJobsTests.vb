@@ -132,4 +132,51 @@ Public Class PlanKindJobsTests
                                 End Sub)
         Assert.Equal({New String() {"Модуль 2"}, New String() {"Модуль 3"}}, offered)
     End Sub
+
+    <Fact>
+    Public Sub PostgraduatePlanOf2022_WithAResearchTheme_OpensAgain()
+        ' A postgraduate plan (ФГТ 2022): Научная деятельность typed into its block of the plan grid with 3 з.е. in
+        ' semester 1 (a practice-like row, its weeks stored); План научной деятельности: a theme added to it for
+        ' course 1, semester 1, 3 з.е. (dlgAddTheme, its period through dlgAddPeriod). Saved and opened, the plan
+        ' window shows the theme; ИА has no ГЭК sub-tab, as no hours are of commission type 2.
+        Dim frm As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbAsp"))
+        Dim rup As CRUP = frm.myRUP
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        grid.SetRowCellValue(AddDiscipline(frm, rup.PlanDS.ПланыЦиклы.Select("СтарыйКод=8")(0), "Научная деятельность"), grid.Columns("ZET1"), 3D)
+        EnterTab(frm, "tpNIRAsp")
+        Dim tree = CType(frm.Controls.Find("tNIR", True)(0), DevExpress.XtraTreeList.TreeList)
+        tree.FocusedNode = tree.FindNode(Function(n) TypeOf n.Tag Is NIRPlanItem)
+        Dim click = Sub(owner As Object, item As String) CType(owner.GetType().GetProperty(item, Any).GetValue(owner), ToolStripItem).PerformClick()
+        Dim answer As Action(Of Form) = Nothing
+        answer = Sub(f)
+                     Dim period = Application.OpenForms.OfType(Of dlgAddPeriod)().FirstOrDefault()
+                     If period IsNot Nothing Then
+                         Dim terms As Object = period.Controls.Find("chkCmbImestr", True)(0)
+                         terms.Properties.Items(0).CheckState = CheckState.Checked
+                         period.Controls.Find("txtZE", True)(0).Text = "3"
+                         CType(period.AcceptButton, Button).PerformClick()
+                     ElseIf TypeOf f Is dlgAddTheme Then
+                         f.Controls.Find("txtTheme", True)(0).Text = "Обзор литературы"
+                         ' Its period dialog, shown from this answer, is answered by a timer of its own.
+                         Answering(Function()
+                                       click(f, "tsbAdd")
+                                       Return True
+                                   End Function, answer)
+                         CType(f.AcceptButton, Button).PerformClick()
+                     Else
+                         f.Close()
+                     End If
+                 End Sub
+        Answering(Function()
+                      click(frm.Controls.Find("UcNIRAsp1", True)(0), "tsbAdd")
+                      Return True
+                  End Function, answer)
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+
+        Dim opened As frnMain = PlanWindow("&fopen" & file)
+        EnterTab(opened, "tpNIRAsp")
+        Dim theme = CType(opened.Controls.Find("tNIR", True)(0), DevExpress.XtraTreeList.TreeList).FindNode(Function(n) TypeOf n.Tag Is NIRComponent)
+        Assert.Equal({"Обзор литературы", "3"}, {theme.GetDisplayText("Name"), theme.GetDisplayText("ZE")})
+        Assert.Equal({"tpIGA_GAK"}, CType(opened.Controls.Find("TabIGA", True)(0), TabControl).TabPages.Cast(Of TabPage)().Select(Function(p) p.Name))
+    End Sub
 End Class
