@@ -151,7 +151,7 @@ Partial Public Class CPlanModule
                 If IsDBNull(r("КодРодителя")) AndAlso r("УровеньВложения") > 1 Then
                     r.Delete()
                 Else
-                    ImportRowInTbl(r, isConvertToGos_3_plus Or r.ТипОбъекта = TypeObject.Группа, False)
+                    ImportRowInTbl(r, isConvertToGos_3_plus Or r.ТипОбъекта = TypeObject.Группа, isNotUpdateHours)
                 End If
             Next
         Next

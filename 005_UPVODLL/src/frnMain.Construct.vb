@@ -107,10 +107,11 @@ Partial Public Class frnMain
             End If
 
             ' The plan rows go into the level tables of the plan grid, as frnMain.16.vb does for a
-            ' rebuilt plan. A blank plan's caller fills them (cBuildPlanOZ, cRebuildPlanZ) into the
-            ' column formulas made here.
+            ' rebuilt plan: without writing the grid's totals back into the plan, since their column
+            ' formulas are made after. A blank plan's caller fills them (cBuildPlanOZ, cRebuildPlanZ)
+            ' into the column formulas made here.
             If rup IsNot Nothing Then
-                If Not isBlank Then rup.ModulPlan.ImportInfoFromPlanInTables(False, isNewDS, False)
+                If Not isBlank Then rup.ModulPlan.ImportInfoFromPlanInTables(False, isNewDS, True)
                 For i As Integer = 1 To rup.CountLevel
                     rup.CreateColumnsExpression(rup.myPlanDS.Tables("СтрокиПлана_Уровень" & i.ToString))
                 Next

@@ -130,4 +130,29 @@ Public Class PlanFileJobsTests
         Assert.Equal("100", texts(0))
         Assert.DoesNotContain("72", texts)
     End Sub
+
+    <Fact>
+    Public Sub PlanGridCreditsAndHours_OpenedAndSavedAgain_StayInThePlan()
+        ' In the plan grid of a new bachelor plan: three disciplines of Б1's compulsory part with their
+        ' з.е. and hours in semesters 1, 2 and 3, saved as .plx.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim disciplines = {("Математика", 1, 3D, 108D), ("Физика", 2, 2D, 72D), ("Химия", 3, 4D, 144D)}
+        For Each d In disciplines
+            Dim handle = AddDiscipline(frm, CompulsoryPart(frm.myRUP), d.Item1)
+            grid.SetRowCellValue(handle, grid.Columns("ZET" & d.Item2), d.Item3)
+            grid.SetRowCellValue(handle, grid.Columns("ЧасовИтого" & d.Item2), d.Item4)
+        Next
+        Assert.True(Answering(Function() frm.myRUP.SaveToFile(file)))
+
+        ' Opened as the start opens a file, saved and opened again: the plan's ЗЕТфакт/ЧасовПоПлану and the
+        ' grid's totals of each discipline.
+        Dim expected = {"3/108 3/108", "2/72 2/72", "4/144 4/144"}
+        For Each pass In {1, 2}
+            Dim opened As CRUP = PlanWindow("&fopen" & file).myRUP
+            Assert.Equal(expected, disciplines.Select(Function(d) (opened.PlanDS.ПланыСтроки.Select("Дисциплина='" & d.Item1 & "'")(0), opened.ModulPlan.Item(1).Select("Name='" & d.Item1 & "'")(0))).
+                Select(Function(r) CDec(r.Item1("ЗЕТфакт")) & "/" & CDec(r.Item1("ЧасовПоПлану")) & " " & CDec(r.Item2("ZETFact")) & "/" & CDec(r.Item2("HPlanItogo"))).ToArray())
+            Assert.True(Answering(Function() opened.SaveToFile(file)))
+        Next
+    End Sub
 End Class
