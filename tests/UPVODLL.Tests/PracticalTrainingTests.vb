@@ -18,15 +18,6 @@ Public Class PracticalTrainingTests
         Return frm.Controls.Find("UcPrPrepHours1", True)(0).Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of ToolStrip)()).Single()
     End Function
 
-    ''' <summary>The button of the plan tab's tool bar clicked; its dialog handed to answer.</summary>
-    Private Shared Sub PlanToolButton(frm As frnMain, name As String, answer As Action(Of Form))
-        Dim strip = CType(frm.Controls.Find("tsPlan1", True)(0), ToolStrip)
-        Answering(Function()
-                      strip.Items.Find(name, True)(0).PerformClick()
-                      Return True
-                  End Function, answer)
-    End Sub
-
     ''' <summary>A kind of work ticked in a dialog's grid with a value in its value column.</summary>
     Private Shared Sub Tick(f As Form, gridControl As String, kind As Integer, column As String, value As Object)
         Dim control As Object = f.Controls.Find(gridControl, True)(0)
@@ -97,14 +88,14 @@ Public Class PracticalTrainingTests
         Dim id As Object = grid.GetDataRow(h)("ID")
 
         ' The dialog: lectures at 50% for disciplines; self-study at 50% for practices, 100% for NIR, 25% for GIA; OK.
-        PlanToolButton(frm, "tsbtPrPreparingHours", Sub(f)
-                                                         If f.Name <> "frmPrPreparingHours" Then f.Close() : Return
-                                                         Tick(f, "GridControlDiscPrPreparing", 101, "PrPreparingPercent", 50)
-                                                         Tick(f, "GridControlPractPrPreparing", 107, "PrPreparingPercent", 50)
-                                                         Tick(f, "GridControlNIRPrPreparing", 107, "PrPreparingPercent", 100)
-                                                         Tick(f, "GridControlGIAPrPreparing", 107, "PrPreparingPercent", 25)
-                                                         CType(f.Controls.Find("bOK", True)(0), Button).PerformClick()
-                                                     End Sub)
+        PlanCommand(frm, "tsbtPrPreparingHours", Sub(f)
+                                                     If f.Name <> "frmPrPreparingHours" Then f.Close() : Return
+                                                     Tick(f, "GridControlDiscPrPreparing", 101, "PrPreparingPercent", 50)
+                                                     Tick(f, "GridControlPractPrPreparing", 107, "PrPreparingPercent", 50)
+                                                     Tick(f, "GridControlNIRPrPreparing", 107, "PrPreparingPercent", 100)
+                                                     Tick(f, "GridControlGIAPrPreparing", 107, "PrPreparingPercent", 25)
+                                                     CType(f.Controls.Find("bOK", True)(0), Button).PerformClick()
+                                                 End Sub)
         Dim expected = {54D, 216D, 18D}
         Assert.Equal(expected, ids.Select(Function(i) Hours(rup, i, 107, 5, 1, 2)))
         Assert.Equal(expected, ids.Select(Function(i) CDec(rup.ModulPlan.Item(1).Select("ID=" & i)(0)("ЧасовСРPrPreparing2"))))
@@ -121,16 +112,16 @@ Public Class PracticalTrainingTests
         Dim id As Object = grid.GetDataRow(h)("ID")
 
         ' The dialog: interactive hours by percent, lectures and self-study at 50%; electronic hours fixed, 10 of lectures; OK.
-        PlanToolButton(frm, "tsbtInterElectHours", Sub(f)
-                                                        If f.Name <> "frmElectInterHours" Then f.Close() : Return
-                                                        Dim byPercent As Object = f.Controls.Find("chkPercentInterEdit", True)(0), byHours As Object = f.Controls.Find("chkHoursElectEdit", True)(0)
-                                                        byPercent.Checked = True
-                                                        Tick(f, "GridControlPInter", 101, "InterPercent", 50)
-                                                        Tick(f, "GridControlPInter", 107, "InterPercent", 50)
-                                                        byHours.Checked = True
-                                                        Tick(f, "GridControlHElect", 101, "ElectHours", 10)
-                                                        CType(f.Controls.Find("bOK", True)(0), Button).PerformClick()
-                                                    End Sub)
+        PlanCommand(frm, "tsbtInterElectHours", Sub(f)
+                                                    If f.Name <> "frmElectInterHours" Then f.Close() : Return
+                                                    Dim byPercent As Object = f.Controls.Find("chkPercentInterEdit", True)(0), byHours As Object = f.Controls.Find("chkHoursElectEdit", True)(0)
+                                                    byPercent.Checked = True
+                                                    Tick(f, "GridControlPInter", 101, "InterPercent", 50)
+                                                    Tick(f, "GridControlPInter", 107, "InterPercent", 50)
+                                                    byHours.Checked = True
+                                                    Tick(f, "GridControlHElect", 101, "ElectHours", 10)
+                                                    CType(f.Controls.Find("bOK", True)(0), Button).PerformClick()
+                                                End Sub)
         Assert.Equal({18D, 18D, 10D}, {Hours(rup, id, 101, 2, 1, 1), Hours(rup, id, 107, 2, 1, 1), Hours(rup, id, 101, 4, 1, 1)})
         Assert.Equal({18D, 18D, 10D}, {CDec(grid.GetDataRow(h)("ЛекInter1")), CDec(grid.GetDataRow(h)("ЧасовСРInter1")), CDec(grid.GetDataRow(h)("ЛекDist1"))})
     End Sub
