@@ -139,7 +139,7 @@ namespace SOLBEFEN.Plan
             SqlDataAdapter da = new SqlDataAdapter(Global.GetSelectCommand(plds.Планы) +
                 " WHERE Код = " + ID.ToString(), cnn);
             da.Fill(plds.Планы);
-            if (plds.Планы.Count == 0) return;
+            if (plds.Планы.FindByКод(ID) == null) return;
             dataR = plds.Планы.FindByКод(ID);
 
             SqlDataAdapter da1 = new SqlDataAdapter(Global.GetSelectCommand(plds.ПараметрыПлана) +
