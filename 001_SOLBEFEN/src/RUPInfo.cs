@@ -575,7 +575,7 @@ namespace SOLBEFEN
                 AppName = Global.GetStrAttrib(xndocument2, "ИмяПриложения");
                 AppDate = Global.GetStrAttrib(xndocument2, "ДатаВерсииПриложения");
                 Year = Global.GetStrAttrib(xndocument2, "ГодОбучения");
-                i_countC = (short)Global.GetValAttrib(xndocument3, "ЧислоКурсов");
+                i_countC = (short)Global.GetValAttrib(xndocument2, "ЧислоКурсов");
                 CountI = (short)Global.GetValAttrib(xndocument2, "ЧислоСеместров");//(!OldVer)
                 CountS = (int)Global.GetValAttrib(xndocument2, "ЧислоСессий");//(!OldVer)
 
@@ -614,7 +614,7 @@ namespace SOLBEFEN
                         break;
                     default:
                         i_countC = 7;
-                        return;
+                        break;
                 }
             }
 
@@ -759,7 +759,7 @@ namespace SOLBEFEN
                 //выделяем данные для загрузки
                 if (xndocument != null)
                 {
-                    s_formtype = Global.GetStrAttrib(xndocument, "ФормаОбучения");
+                    s_formtype = Global.GetStrAttrib(xndocument, "ФормаОбучения").ToLower();
                     XmlNode xnTitle = xdoc.SelectSingleNode("//Документ/План/Титул");
                     if (xnTitle == null)
                     {
