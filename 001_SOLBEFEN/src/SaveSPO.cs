@@ -217,11 +217,10 @@ namespace SOLBEFEN
             curNode = PlanXML.SelectSingleNode("//Document/RUP_Info");
             verFile = (int)GetValA(curNode, "version_number");
             // Older files are refused only for extended-database plans that are not "onf" files.
-            // The message string is built but not returned, so the caller gets no text.
+            // The message is thrown, so the caller gets it as the result text.
             if (verFile<1011 && SYSABEX && !NPO)
             {
-                string.Concat(PlanName, " создан в ранней версии приложения UpSPOGosInsp (ниже 1.0.0.11)!!! Необходимо пересохранить его в приложении версии  1.0.0.11 или более поздней.");
-                return 0;
+                throw new Exception(string.Concat(PlanName, " создан в ранней версии приложения UpSPOGosInsp (ниже 1.0.0.11)!!! Необходимо пересохранить его в приложении версии  1.0.0.11 или более поздней."));
             }
 
             Zaoch = PlanName.IndexOf("zsf") > 0;
@@ -249,9 +248,8 @@ namespace SOLBEFEN
                     DataTable tblMin = OpenTable("SELECT MIN(Код) AS Min FROM Планы");
                     // A plan whose year is numeric gets a new negative key one below the smallest
                     // existing key: with a minimum of -7 the new key is -8, with a minimum of 5 it
-                    // is -6. On an empty table Min is null, NotNull turns it into an empty string
-                    // and Convert.ToDecimal throws.
-                    tblPlan.Rows[0]["Код"] = -1 * Math.Abs(Convert.ToDecimal(NotNull(tblMin.Rows[0]["Min"]))) - 1;
+                    // is -6. On an empty table Min is null and is taken as 0, so the key is -1.
+                    tblPlan.Rows[0]["Код"] = -1 * Math.Abs(Convert.ToDecimal(tblMin.Rows[0]["Min"] == DBNull.Value ? "0" : NotNull(tblMin.Rows[0]["Min"]))) - 1;
                     PlanId = Convert.ToInt32(tblPlan.Rows[0]["Код"]);
                     tblPlan.Rows[0]["Корень"] = 1;
                     // The numeric year is kept as the user number of the plan, so this call relies
@@ -566,11 +564,11 @@ namespace SOLBEFEN
                     curCource["ЭлементовГИА"] = GetValA(Row, "CWE_GIA");
                     curCource["ЭлементовПодгГИА"] = GetValA(Row, "CWE_GIAprepare");
                     curCource["ЭлементовЛабСессий"] = GetValA(Row, "CWE_Ses");
-                    xPath = "//Document/Title/GYP/Course[@num='" + curCourse.ToString() + "']/Imestr[0]";
+                    xPath = "//Document/Title/SummaryData/Course[@num='" + curCourse.ToString() + "']/Imestr[1]";
                     Node = PlanXML.SelectSingleNode(xPath);
                     curCource["НачалоУчебнГода"] = GetValA(Node, "numFirstWeek");
 
-                    UpdateTable(rsCources);
+                    int courseCode = UpdateTable(rsCources);
                     if (!Zaoch)
                     {
                         foreach (XmlNode ImestrRow in Row.ChildNodes)
@@ -578,10 +576,9 @@ namespace SOLBEFEN
                             if (ImestrRow.NodeType == XmlNodeType.Element)
                             {
                                 curAdvCource = rsAdvCources.Rows.Add();
-                                // The course key is copied from the new row itself, so it is
-                                // whatever default the table gives the key column before the row
-                                // is saved.
-                                curAdvCource["КодКурса"] = curAdvCource["Код"];
+                                // The course key is the key returned when the course row was
+                                // saved.
+                                curAdvCource["КодКурса"] = courseCode;
                                 step++;
                                 curAdvCource["Номер"] = GetValA(ImestrRow, "num");
                                 curAdvCource["ЭлементовЧистогоТО"] = GetValA(ImestrRow, "CWE_TOpure");
@@ -595,7 +592,7 @@ namespace SOLBEFEN
                     else
                     {
                         curAdvCource = rsAdvCources.Rows.Add();
-                        curAdvCource["КодКурса"] = curAdvCource["Код"];
+                        curAdvCource["КодКурса"] = courseCode;
                         curAdvCource["Номер"] = curCourse;
                         curAdvCource["ЭлементовЧистогоТО"] = GetValA(Row, "CWE_TOpure");
                         curAdvCource["ЭлементовТО"] = GetValA(Row, "CWE_TO");
@@ -969,16 +966,16 @@ namespace SOLBEFEN
                         {
                             if (RootNode.Name == "practice")
                             {
-                                // For extramural plans the course is num / numSem + num % numSem:
+                                // For extramural plans the course is (num - 1) / numSem + 1:
                                 // with 2 semesters per course, semester 3 gives 1 + 1 = 2 and
-                                // semester 4 gives 2 + 0 = 2. numSem of zero throws
+                                // semester 4 gives 1 + 1 = 2. numSem of zero throws
                                 // DivideByZeroException.
-                                Hours["Курс"] = (num / numSem + (num % numSem));
+                                Hours["Курс"] = ((num - 1) / numSem + 1);
                                 Hours["Семестр"] = num;
                             }
                             else
                             {
-                                Hours["Курс"] = (num / numSem)+(num % numSem);
+                                Hours["Курс"] = ((num - 1) / numSem) + 1;
                                 Hours["Семестр"] = num;
                             }
                         }
@@ -1250,8 +1247,9 @@ namespace SOLBEFEN
             DataTable rsSpecWork = OpenTable("SELECT * FROM ПланыСпецРаботы WHERE 1=0");
             int i = 1;
 
-            // A missing section gives a null node and throws here, so later special works are not
-            // saved.
+            // A missing section gives a null node, and nothing is saved for it.
+            if (curXMLNode == null)
+                return;
             foreach (XmlNode nWorks in curXMLNode.ChildNodes)
             {
                 if (GetValA(nWorks, "cmk") > 0)
