@@ -20,9 +20,8 @@ namespace SOLBEFEN.WorkData
             string cmdFlNm = "curcommand.xml";
             // Keeps the file name up to and including its last underscore and appends
             // "Tables.xml"; for "dir\plan_v2.xml" this gives "plan_Tables.xml". GetDirectoryName
-            // returns no trailing separator, so the directory and the name are joined with no
-            // backslash between them.
-            flNm = System.IO.Path.GetDirectoryName(flNm) + System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Tables.xml";
+            // returns no trailing separator, so Path.Combine joins the directory and the name.
+            flNm = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(flNm), System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Tables.xml");
             
 
             //Получение информации о текущей базе данных.
@@ -56,7 +55,7 @@ namespace SOLBEFEN.WorkData
             process.Dispose();
 
             //Формирование имени файла с объектами базы данных.
-            flNm = System.IO.Path.GetDirectoryName(flNm) + System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Objects.xml";
+            flNm = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(flNm), System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Objects.xml");
 
 
             //Копирование информации о текущих объектах базы данных.
@@ -86,7 +85,7 @@ namespace SOLBEFEN.WorkData
             process.Dispose();
 
             //Формирование имени файла с мета описанием таблиц базы данных
-            string flMeta = System.IO.Path.GetDirectoryName(flNm) + System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Lists.xml";
+            string flMeta = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(flNm), System.IO.Path.GetFileName(flNm).Substring(0, System.IO.Path.GetFileName(flNm).LastIndexOf("_") + 1) + "Lists.xml");
             flNm = "";
             foreach (char it in flMeta)
             {
