@@ -94,29 +94,31 @@ namespace SOLBEFEN
                             case 1: //ВО
                                 switch (num)
                                 {
-                                    case 1: int_num = 1; continue;
-                                    case 2: int_num = 2; continue;
+                                    case 1: int_num = 1; break;
+                                    case 2: int_num = 2; break;
                                     case 3:
                                     case 4:
-                                    case 5: int_num = 3; continue;
-                                    case 6: int_num = 10; continue;
-                                    case 7: int_num = 4; continue;
+                                    case 5: int_num = 3; break;
+                                    case 6: int_num = 10; break;
+                                    case 7: int_num = 4; break;
                                     default:
-                                        continue;
+                                        break;
                                 }
+                                break;
                             case 2: //СПО
                                 switch (num)
                                 {
-                                    case 1: int_num = 1; continue;
-                                    case 2: int_num = 2; continue;
+                                    case 1: int_num = 1; break;
+                                    case 2: int_num = 2; break;
                                     case 3:
-                                    case 4: int_num = 3; continue;
-                                    case 5: int_num = 14; continue;
-                                    case 6: int_num = 10; continue;
-                                    case 7: int_num = 4; continue;
+                                    case 4: int_num = 3; break;
+                                    case 5: int_num = 14; break;
+                                    case 6: int_num = 10; break;
+                                    case 7: int_num = 4; break;
                                     default:
-                                        continue;
+                                        break;
                                 }
+                                break;
                             case 3: //магистратура
                                 // A master's block whose abbreviation contains НИР is always
                                 // treated as block 5, whatever its Ном.
@@ -126,22 +128,23 @@ namespace SOLBEFEN
                                     // Master's blocks 1 and 2 keep their own numbers for the MagM3
                                     // layout or when the plan is practical; otherwise they move
                                     // down one position.
-                                    case 1: int_num = plan.MagM3 || practical ? 1 : 0; continue;
-                                    case 2: int_num = plan.MagM3 || practical ? 2 : 1; continue;
-                                    case 3: int_num = plan.MagM3 ? 3 : 2; continue;
-                                    case 4: int_num = 2; continue;
-                                    case 5: int_num = 14; continue;
-                                    case 6: int_num = 10; continue;
+                                    case 1: int_num = plan.MagM3 || practical ? 1 : 0; break;
+                                    case 2: int_num = plan.MagM3 || practical ? 2 : 1; break;
+                                    case 3: int_num = plan.MagM3 ? 3 : 2; break;
+                                    case 4: int_num = 2; break;
+                                    case 5: int_num = 14; break;
+                                    case 6: int_num = 10; break;
                                     default:
-                                        continue;
+                                        break;
                                 }
+                                break;
                             default:
-                                continue;
+                                break;
                         }
                     }
                     // A level that has no case here, or a number the inner switch does not list,
                     // leaves int_num at 0. The lookup below then searches for СтарыйКод = 0.
-                    switch (plan.dataR.КодУровняОбразования)
+                    else switch (plan.dataR.КодУровняОбразования)
                     {
                         case 7: //аспирантура
                             // Generations above 3 (for example 3.5 or 3.75) use the newer block
