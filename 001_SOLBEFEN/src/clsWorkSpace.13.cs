@@ -937,9 +937,9 @@ namespace SOLBEFEN
                     //Если план не указал факт контроля - ищем по семестровому
                     if (!plan.fact_ctrl)
                     {
-                        for (i1 = 1; i1 < plan.dataR.ЧислоКурсов; i1++)
+                        for (i1 = 1; i1 <= plan.dataR.ЧислоКурсов; i1++)
                         {
-                            for (i2 = 1; i2 < plan.dataR.СеместровНаКурсе; i2++)
+                            for (i2 = 1; i2 <= plan.dataR.СеместровНаКурсе; i2++)
                             {
                                 string str = node_attrib.InnerXml.ToUpper();
                                 sVal = Global.GetStrImestrNum((i1 - 1) * plan.dataR.СеместровНаКурсе + i2);
@@ -951,7 +951,7 @@ namespace SOLBEFEN
                                 {
                                     for (i3 = 0; i3 < str.Length; i3++)
                                     {
-                                        if (str.Substring(i3) == sVal)
+                                        if (str.Substring(i3, 1) == sVal)
                                         {
                                             DataRow[] dre = plds.ПланыНовыеЧасы.Select("КодОбъекта=" + row.Код + " and КодВидаРаботы=" + iCountX + " and Курс=" + i1 + " and Семестр=" + i2 +
                                                 " and " + String.IsNullOrEmpty("Количество").ToString() + "=false and ((Сессия is null) or (Сессия = 0))");
@@ -1028,7 +1028,7 @@ namespace SOLBEFEN
                                         int distNum = (int)Global.GetValAttrib(cRaspNode, "Ном");
                                         int cafNum = (int)Global.GetValAttrib(cRaspNode, "Кафедра");
                                         int stdNum = (int)Global.GetValAttrib(cRaspNode, "Студентов");
-                                        if (cRabRow[cRabNum - 1] != null)
+                                        if (cRabNum <= cRabRow.Length && cRabRow[cRabNum - 1] != null)
                                             AddDistr((int)cRabRow[cRabNum - 1]["Код"], cafNum, stdNum, 0,
                                                 0, 0, 0, 0, 0, false, 0, "");
                                     }
