@@ -181,7 +181,7 @@ namespace SOLBEFEN
                         // Under the 3.5 standard, thesis preparation goes into the attestation
                         // block, the variable sub-block if the node is marked variable and the
                         // basic one otherwise.
-                        drC = plds.ПланыЦиклы.Select("ТипОбъекта=" + (int)Global.Граф.ИтоговаяГосА + " and ТипБлока=" + (OPD == true ? 3 : 2));
+                        drC = plds.ПланыЦиклы.Select("КодПлана=" + plan.ID + " and ТипОбъекта=" + (int)Global.Граф.ИтоговаяГосА + " and ТипБлока=" + (OPD == true ? 3 : 2));
                         
                         if (drC.Length == 0)
                         {
@@ -586,9 +586,8 @@ namespace SOLBEFEN
                     if (drrr.Length != 0)
                     {
                         var drwP = plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
-                        // These hour rows are keyed to the plan's discipline code, not to the row
-                        // just created above.
-                        drwP.КодОбъекта = plan.ID_Disc;
+                        // These hour rows are keyed to the row just created above.
+                        drwP.КодОбъекта = drw.Код;
                         drwP.КодВидаРаботы = (int)Global.ВидРаботы.ПланЗЭТ;
                         drwP.Курс = (short)K;
                         drwP.Семестр = (byte)S;
@@ -609,7 +608,7 @@ namespace SOLBEFEN
                         if (ChasvZet > 0)
                         {
                             drwP = plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
-                            drwP.КодОбъекта = plan.ID_Disc;
+                            drwP.КодОбъекта = drw.Код;
                             drwP.КодВидаРаботы = (int)Global.ВидРаботы.Самостоятельноечасы;
                             drwP.Курс = (short)K;
                             drwP.Семестр = (byte)S;
