@@ -141,14 +141,14 @@ namespace SOLBEFEN
         {
             if (sds == null) sds = plds;
             var data = FindDiscs(su, sds);
-            if (data != null) return data;
+            if (data != null && data.Length > 0) return data;
             // The fallback scans rows of the same object type and compares names with
             // Global.EqualText at level 2. The first hit is then used as the key for an exact-name
             // lookup.
             foreach (dsSOLBEFEN.ПланыСтрокиRow it in sds.ПланыСтроки.Select(su.IsТипОбъектаNull() ? "ТипОбъекта is null" : "ТипОбъекта = " + su.ТипОбъекта))
                 if (Global.EqualText(it.Дисциплина, su.Дисциплина, 2))
                     return FindDiscs(it, sds);
-            return null;
+            return data;
         }
 
         private dsSOLBEFEN.ПланыСтрокиRow[] FindDiscs(dsSOLBEFEN.ПланыСтрокиRow su, dsSOLBEFEN sds = null)
