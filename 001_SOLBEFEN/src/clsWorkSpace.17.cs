@@ -129,6 +129,7 @@ public partial class clsWorkSpace : IDisposable
                             " AND ISNULL(Курс, 0) = " + vCr.ToString() + " AND ISNULL(Семестр, 0) = " + vSemN.ToString() + " AND ISNULL(Сессия, 0) = 0")) / 6;
                         if (vNum > 0)
                         {
+                            double vBudget = vNum;
                             // Cells marked PracticeNotUse in the plan's graph for this course and
                             // semester are turned into StateExams cells, in week order, until the
                             // budget runs out. With 6 parts per week each cell takes 1 from the
@@ -138,8 +139,8 @@ public partial class clsWorkSpace : IDisposable
                                 "Курс ASC, Семестр ASC, НомерНедели ASC, НомерЧастиНедели ASC"))
                             {
                                 г.КодВидаДеятельности = (int)enDeyatType.StateExams;
-                                vNum -= 6 / г.КоличествоЧастейВНеделе;
-                                if (vNum <= 0)
+                                vBudget -= 6.0 / г.КоличествоЧастейВНеделе;
+                                if (vBudget <= 0)
                                     break;
                             }
                         }
