@@ -202,10 +202,11 @@ namespace SOLBEFEN
         public DateTime FirstDateIm(int C, int I, int BeginYear)
         {
             DataRow[] rows = this.plds.ПланыГрафикиЯчейки.Select("Курс=" + C.ToString() + " and Семестр=" + I.ToString() + " and НомерНедели=1");
-            // Min over an empty selection returns DBNull, and Convert.ToInt32 then throws. A
-            // course or semester with no week-1 cells therefore fails here, before the rows.Length
-            // check below is ever reached.
-            int firstPart = Convert.ToInt32(this.plds.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" + C.ToString() + " and Семестр=" + I.ToString() + " and НомерНедели=1"));
+            // Min over an empty selection returns DBNull, which is read as part 0. A course or
+            // semester with no week-1 cells then reaches the rows.Length check below and keeps
+            // the default date.
+            object minFirstPart = this.plds.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" + C.ToString() + " and Семестр=" + I.ToString() + " and НомерНедели=1");
+            int firstPart = (minFirstPart != DBNull.Value) ? Convert.ToInt32(minFirstPart) : 0;
             int partDays = 0;
             DateTime time = new DateTime(BeginYear, 9, 1);
             if (rows.Length != 0)
@@ -457,7 +458,7 @@ namespace SOLBEFEN
                     foreach (DataRow row in rows)
                     {
                         (from r in ((dsSOLBEFEN.ПланыСтрокиRow) row).GetПланыНовыеЧасыRows()
-                         where (r.IsКурсNull() || (r.Курс != course)) && (r.IsСеместрNull() || (r.Семестр != semester)) && ((r.IsКодВидаРаботыNull() == false) && swIds.Contains(r.КодВидаРаботы))
+                         where ((r.IsКурсNull() || (r.Курс != course)) || (r.IsСеместрNull() || (r.Семестр != semester))) && ((r.IsКодВидаРаботыNull() == false) && swIds.Contains(r.КодВидаРаботы))
                          select r).ToList<dsSOLBEFEN.ПланыНовыеЧасыRow>().ForEach(delegate (dsSOLBEFEN.ПланыНовыеЧасыRow r) {
                              r.Курс = course;
                              r.Семестр = semester;
