@@ -170,6 +170,7 @@ namespace SOLBEFEN
             System.Data.DataRow rw = null;
 
             bool inmultiselect = false;
+            bool changed = false;
 
             Rs = plds.ПланыНовыеЧасы.Select(
                 "КодОбъекта=" + pr.Код.ToString()
@@ -193,6 +194,7 @@ namespace SOLBEFEN
                     NhRow.Дней = d;
                     NhRow.Переаттестовано = false;
                     plds.ПланыНовыеЧасы.Rows.Add(NhRow);
+                    changed = true;
                     // Non-mixed rows get only the hours row. The return also skips the sibling
                     // propagation at the end of the method.
                     if (pr.ТипОбъекта != 3) //смешанный
@@ -217,6 +219,7 @@ namespace SOLBEFEN
                     {
                         Rs[0]["Недель"] = w;
                         Rs[0]["Дней"] = d;
+                        changed = true;
                         // For non-mixed rows the split rows are not touched and the sibling
                         // propagation below is skipped.
                         if (pr.ТипОбъекта != 3) //смешанный
@@ -252,12 +255,12 @@ namespace SOLBEFEN
                 if (rw != null)
                     inmultiselect = (int)Global.GetValueIsDBNull(rw["Multiselect"]) > 0;
             }
-            // For a row of kind 2 the same weeks and days are pushed to every sibling under the
-            // same parent, except level-view rows. This does not happen when the plan allows
+            // For a row of kind 2 whose weeks or days changed, they are pushed to every sibling under
+            // the same parent, except level-view rows. This does not happen when the plan allows
             // siblings to differ, when the parent is a multiselect, or when the row has a
             // re-credit type. Each sibling is itself of kind 2 only if its own data says so, and
             // only then does the recursion continue from it.
-            if (pr.ВидОбъекта == 2)
+            if (pr.ВидОбъекта == 2 && changed)
                 if (
                   (PParamRow.IsIsNotEqualsOtherNull() || PParamRow.IsNotEqualsOther == false)
                   && !inmultiselect
