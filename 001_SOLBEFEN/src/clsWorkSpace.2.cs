@@ -570,14 +570,14 @@ namespace SOLBEFEN
                 {
                     newRow.КодРодителя = fak_dr.Код;
                 }
-                // A missing ЦМК flag gives type 7. The value 8 is set only when the flag is true.
+                // A missing ЦМК flag gives type 6. The value 7 is set only when the flag is true.
                 if (rws.IsЦМКNull())
                 {
-                    newRow.КодТипаСтрЕд = 7;
+                    newRow.КодТипаСтрЕд = 6;
                 }
                 else
                 {
-                    newRow.КодТипаСтрЕд = rws.ЦМК ? 8 : 7;
+                    newRow.КодТипаСтрЕд = rws.ЦМК ? 7 : 6;
                 }
                 newRow.РуководительДолжность = "Заведующий кафедрой";
                 if (!rws.IsЗавКафедройNull())
