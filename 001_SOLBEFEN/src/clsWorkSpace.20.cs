@@ -159,30 +159,31 @@ namespace SOLBEFEN
                                 }
                                 else if (is_stud_year && cnt11 != null && cnt11.Length > 3 && cnt11[3].GetType() == typeof(List<DataRow>))
                                 {
+                                    int fsum = 0, psum = 0;
                                     foreach (DataRow dr8 in cnt11[3] as List<DataRow>)
                                     {
                                         if ((int)Global.GetValueIsDBNull(dr["Type"]) == 1)
                                         {
-                                            dr["Fact" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораБФакт"]);
-                                            dr["Plan" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораБ"]);
+                                            dr["Fact" + i.ToString()] = fsum += (int)Global.GetValueIsDBNull(dr8["ПланНабораБФакт"]);
+                                            dr["Plan" + i.ToString()] = psum += (int)Global.GetValueIsDBNull(dr8["ПланНабораБ"]);
                                             dr["RUP" + i.ToString()] = DBNull.Value;
                                         }
                                         else if ((int)Global.GetValueIsDBNull(dr["Type"]) == 2)
                                         {
-                                            dr["Fact" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораКомФакт"]);
-                                            dr["Plan" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораКом"]);
+                                            dr["Fact" + i.ToString()] = fsum += (int)Global.GetValueIsDBNull(dr8["ПланНабораКомФакт"]);
+                                            dr["Plan" + i.ToString()] = psum += (int)Global.GetValueIsDBNull(dr8["ПланНабораКом"]);
                                             dr["RUP" + i.ToString()] = DBNull.Value;
                                         }
                                         else if ((int)Global.GetValueIsDBNull(dr["Type"]) == 3)
                                         {
-                                            dr["Fact" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораИностранцыФакт"]);
-                                            dr["Plan" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораИностранцы"]);
+                                            dr["Fact" + i.ToString()] = fsum += (int)Global.GetValueIsDBNull(dr8["ПланНабораИностранцыФакт"]);
+                                            dr["Plan" + i.ToString()] = psum += (int)Global.GetValueIsDBNull(dr8["ПланНабораИностранцы"]);
                                             dr["RUP" + i.ToString()] = DBNull.Value;
                                         }
                                         else if ((int)Global.GetValueIsDBNull(dr["Type"]) == 4)
                                         {
-                                            dr["Fact" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораИнДогФакт"]);
-                                            dr["Plan" + i.ToString()] = Global.GetValueIsDBNull(dr8["ПланНабораИнДог"]);
+                                            dr["Fact" + i.ToString()] = fsum += (int)Global.GetValueIsDBNull(dr8["ПланНабораИнДогФакт"]);
+                                            dr["Plan" + i.ToString()] = psum += (int)Global.GetValueIsDBNull(dr8["ПланНабораИнДог"]);
                                             dr["RUP" + i.ToString()] = DBNull.Value;
                                         }
                                     }
