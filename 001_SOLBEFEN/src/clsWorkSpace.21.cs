@@ -242,7 +242,7 @@ namespace SOLBEFEN
                 float z1 = ZETElectDisc(PRow, (int)typeDiscСycle.Fizcult);
                 // The elective physical-education share is a percentage floored to one decimal.
                 // For example, 2 of 7 credits gives 28.571…, which prints as 28.5.
-                float z2 = (float)(z1 * 100) / ZetBase;
+                float z2 = ZetBase == 0 ? 0 : (float)(z1 * 100) / ZetBase;
                 SetCellValue(report, "Cell60", z1.ToString());
                 SetCellValue(report, "Cell64", (Math.Floor(z2 * 10) / 10).ToString());
             }
