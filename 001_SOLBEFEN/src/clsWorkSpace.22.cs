@@ -27,7 +27,7 @@ namespace SOLBEFEN
             string FltCmptType = "";
             string AddDiscipliness = "";
             if (cmpt_type == 1)   // Общекультурные
-                FltCmptType = "ШифрКомпетенции like 'ок%' OR ШифрКомпетенции like 'ok%'";
+                FltCmptType = "(ШифрКомпетенции like 'ок%' OR ШифрКомпетенции like 'ok%')";
             else if (cmpt_type == 2)  // Общепрофессиональные
                 FltCmptType = "ШифрКомпетенции like 'опк%'";
             else if (cmpt_type == 3)  // Профессиональные
