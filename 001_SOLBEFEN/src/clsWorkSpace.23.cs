@@ -651,7 +651,7 @@ From НагрузкаПреподРаботодатель INNER JOIN Препо�
                         // queried once per course.
                         dtMTOD = Global.FillDT("SELECT Планы.Код As PlanID, ПланыСтроки.Код As DiscID, ПланыСтроки.ДисциплинаКод, ПланыСтроки.Дисциплина, rpTitle.titleId, rpContent.rpMTOD, rpContent.rpSoftware " +
                                 "FROM rpTitle INNER JOIN rpContent ON rpTitle.rpdId = rpContent.rpdId RIGHT OUTER JOIN Планы INNER JOIN ПланыСтроки ON Планы.Код = ПланыСтроки.КодПлана ON rpTitle.rupRowID = ПланыСтроки.Код " +
-                                "WHERE Планы.Код = " + PRow.Код + " AND Планы.ИмяФайла = '" + PRow.ИмяФайла.Replace("'", "''") + "' AND (ПланыСтроки.ТипОбъекта IN(2, 3, 4, 6)) AND ISNULL(rpTitle.hide, 0) = 0" +
+                                "WHERE Планы.Код = " + PRow.Код + (PRow.IsИмяФайлаNull() ? " AND Планы.ИмяФайла IS NULL" : " AND Планы.ИмяФайла = '" + PRow.ИмяФайла.Replace("'", "''") + "'") + " AND (ПланыСтроки.ТипОбъекта IN(2, 3, 4, 6)) AND ISNULL(rpTitle.hide, 0) = 0" +
                                 "ORDER BY ПланыСтроки.ДисциплинаКод");
                         foreach (dsSOLBEFEN.ПланыЦиклыRow drC in plds.ПланыЦиклы.Select("ТипОбъекта IN (2, 3, 6)" + (spo ? " OR ТипБлока = 4" : ""), "Номер ASC")) // Программа
                             foreach (dsSOLBEFEN.ПланыСтрокиRow drRow in plds.ПланыСтроки.Select("КодПлана = " + PRow.Код + " AND КодБлока = " + drC.Код + " AND ТипОбъекта <> 1 AND ТипОбъекта <> 5 AND Дисциплина <> '' AND " +
