@@ -150,7 +150,7 @@ namespace SOLBEFEN
       {
         // The file name is the plan file name plus the active programme code, so saving the same
         // plan and profile again replaces the earlier file.
-        save_path = save_path + "\\" + this.PRow.ИмяФайла + "_Индикаторы достижений (" + this.PRow.КодАктивногоООП + ").docx";
+        save_path = save_path + "\\" + this.PRow.ИмяФайла + "_Индикаторы достижений (" + this.PRow["КодАктивногоООП"].ToString() + ").docx";
         try
         {
           Word2007Export export = new Word2007Export() { Wysiwyg = false, MatrixBased = true };
@@ -277,7 +277,7 @@ namespace SOLBEFEN
         ids.ForEach(id => s_part = s_part + (s_part != "" ? " OR " : "") + "КодБлока = " + id.ToString());
         if (s_part != "") s_part = " AND (" + s_part + ")";
         object rslt = plds.ПланыСтроки.Compute("Sum(ТрудоемкостьКредитов)", "КодПлана = " + p.Код.ToString() +
-          " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+          " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
           " AND СчитатьВПлане = 1 AND ТипОбъекта <> " + 1.ToString() +
           " AND ТипОбъекта <> " + 5.ToString() +
           " AND ВидОбъекта <> " + 3.ToString() +
@@ -326,7 +326,7 @@ namespace SOLBEFEN
       // the rest return 0.
       if (!p.IsКодУровняОбразованияNull() && p.КодУровняОбразования != 2 && p.КодУровняОбразования != 1) return 0;
       object rslt = plds.ПланыСтроки.Compute("Sum(ТрудоемкостьКредитов)", "КодПлана = " + p.Код.ToString() +
-        " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+        " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
         " AND СчитатьВПлане = 1 AND ТипОбъекта <> " + 1.ToString() +
         " AND ВидОбъекта <> " + 3.ToString() +
         " AND (Дисциплина like '%Физическая%' AND Дисциплина like '%культур%')");
@@ -341,7 +341,7 @@ namespace SOLBEFEN
     {
       if (!p.IsКодУровняОбразованияNull() && p.КодУровняОбразования != 2 && p.КодУровняОбразования != 1) return 0;
       object rslt = plds.ПланыСтроки.Compute("Sum(ЧасовПоЗЕТ)", "КодПлана = " + p.Код.ToString() +
-        " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+        " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
         " AND СчитатьВПлане = 1 AND ТипОбъекта <> " + 1.ToString() +
         " AND ВидОбъекта <> " + 3.ToString() +
         " AND (ПризнакФизкультуры = 1 OR СчитатьБезЗЕТ = 1)");
@@ -371,7 +371,7 @@ namespace SOLBEFEN
         // ТрудоемкостьКредитов.
         DataRow[] eds_rows = plds.ПланыСтроки.Select("СчитатьВПлане = 1 AND ТипОбъекта<>" + 5.ToString() +
           " and ВидОбъекта=" + 2.ToString() + 
-          " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+          " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
           s_folder);
         foreach (dsSOLBEFEN.ПланыСтрокиRow row in eds_rows)
           if (!WasteRow(row, eds_rows))
@@ -421,7 +421,7 @@ namespace SOLBEFEN
         s_part = s_part + ")";
         string s_plan = "";
         foreach (DataRow row in plds.ПланыСтроки.Select("КодПлана = " + p.Код.ToString() +
-          " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+          " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
           " AND СчитатьВПлане = 1 AND (ТипОбъекта = " + 2.ToString() + " OR ТипОбъекта = " + 4.ToString() + ")" +
           " AND ВидОбъекта <> " + 3.ToString() +
           " AND ПризнакФизкультуры = 0 AND СчитатьБезЗЕТ = 0 " +
@@ -472,7 +472,7 @@ namespace SOLBEFEN
         s_part = s_part + ")";
         string s_plan = "";
         foreach (DataRow row in plds.ПланыСтроки.Select("КодПлана = " + p.Код.ToString() +
-          " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" +
+          " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" +
           " AND СчитатьВПлане = 1 AND (ТипОбъекта <> " + 1.ToString() + " AND ТипОбъекта <> " + 5.ToString() + ")" +
           " AND ВидОбъекта <> " + 3.ToString() + s_part))
           s_plan = s_plan + (s_plan != "" ? "," : "") + row["Код"].ToString();
@@ -530,7 +530,7 @@ namespace SOLBEFEN
       foreach (int id in ids) s_ids = s_ids + (s_ids != "" ? "," : "") + id.ToString();
       if (s_ids != "") s_ids = " AND Код IN (" + s_ids + ")";
       rslt = plds.ПланыСтроки.Compute("Sum(ТрудоемкостьКредитов)", "КодПлана = " + p.Код.ToString() +
-        " AND (КодООП is NULL OR КодООП = " + p.КодООП.ToString() + " OR КодООП = " + p.КодАктивногоООП.ToString() + ")" + s_ids);
+        " AND (КодООП is NULL OR КодООП = " + (p.IsКодООПNull() ? 0 : p.КодООП).ToString() + " OR КодООП = " + (p.IsКодАктивногоООПNull() ? 0 : p.КодАктивногоООП).ToString() + ")" + s_ids);
       if (rslt == DBNull.Value) return 0;
       else return Convert.ToSingle(rslt);
     }
