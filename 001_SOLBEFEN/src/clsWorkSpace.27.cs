@@ -40,7 +40,7 @@ namespace SOLBEFEN
 
                     // проверяем, если существует строка для текущего плана и текущего родительского объекта
                     c = (int)Global.GetValueIsDBNull(
-                            Global.ExecuteScalar($"Select TOP(1) ID From PreemInfo Where PlanID = {PRow.Код}"));
+                            Global.ExecuteScalar($"Select TOP(1) ID From PreemInfo Where PlanID = {PRow.Код} AND ParentID = {row.ParentID}"));
 
                     // создаем новую строку
                     if (c == 0)
@@ -59,7 +59,7 @@ namespace SOLBEFEN
                                                   $"{(row.IsPlanOOPNull() ? "" : ", PlanOOP = " + row.PlanOOP)}" +
                                                   $"{(row.IsParentOOPNull() ? "" : ", ParentOOP = " + row.ParentOOP)}" +
                                                   $"{(row.IsTypeNull() ? "" : ", Type = " + row.Type)}" +
-                                                  $" WHERE Код = {c}", null);
+                                                  $" WHERE ID = {c}", null);
                 }
             }
             catch
@@ -550,7 +550,7 @@ namespace SOLBEFEN
             int en = (int)Global.GetValueIsDBNull(plds.ПланыНовыеЧасы.Compute("Min(Курс)", $"КодОбъекта = {pi.Код}"));
             int em = (int)Global.GetValueIsDBNull(plds.ПланыНовыеЧасы.Compute("Max(Курс)", $"КодОбъекта = {pi.Код}"));
             if (delta < 0)
-                delta = Math.Min(en - 1, Math.Abs(delta)) * -1;
+                delta = Math.Max(0, Math.Min(en - 1, Math.Abs(delta))) * -1;
             else
                 delta = Math.Min(CountC - em, delta);
             if (delta == 0) return;
