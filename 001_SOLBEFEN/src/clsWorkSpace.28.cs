@@ -134,7 +134,7 @@ namespace SOLBEFEN
             this.cnn = cnn;
             this.tnn = tnn;
             if (row.RowState == DataRowState.Added || row.RowState == DataRowState.Modified)     // это для вставки Минимальной даты
-                foreach (DataColumn col in tbl.Columns)
+                foreach (DataColumn col in row.Table.Columns)
                     if (col.DataType == typeof(DateTime))
                         CorrectDate(row, col.ColumnName);
 
@@ -190,6 +190,8 @@ namespace SOLBEFEN
                 else
                     cmdTypeCmd[cmdType] = new DbCommand[] { getCmdTypeCmd[cmdType](cnn, tnn, row) };
             }
+            foreach (DbCommand c in cmdTypeCmd[cmdType])
+                if (c != null) { c.Connection = cnn; c.Transaction = tnn; }
             return cmdTypeCmd[cmdType];
         }
 
@@ -259,9 +261,9 @@ namespace SOLBEFEN
             foreach (DataColumn col in tbl.Columns)
                 if (colsInDB.Contains(col.ColumnName))
                 {
-                    // A unique auto-increment column is left out of the column list and returned
-                    // through an Int32 output parameter set from SCOPE_IDENTITY.
-                    if (col.Unique && col.AutoIncrement)
+                    // Unless IDENTITY_INSERT is on, a unique auto-increment column is left out of the
+                    // column list and returned through an Int32 output parameter set from SCOPE_IDENTITY.
+                    if (col.Unique && col.AutoIncrement && !IDENTITY_INSERT)
                     {
                         ident = col.ColumnName;
                         DbParameter par = cmd.AddParameter(col, DataRowVersion.Current, ParameterDirection.Output);
@@ -293,6 +295,8 @@ namespace SOLBEFEN
             {
                 bl1.Append("; SELECT @"); bl1.Append(ident); bl1.Append(" = SCOPE_IDENTITY()");
             }
+            if (IDENTITY_INSERT)
+                bl1.Append("; SET IDENTITY_INSERT " + tbl.TableName + " OFF");
 
             cmd.CommandText = bl1.ToString();
 
