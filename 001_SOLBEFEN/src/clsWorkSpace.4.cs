@@ -142,6 +142,9 @@ namespace SOLBEFEN
                     MsgBox?.Invoke("Ошибка", "Поставщик Microsoft.Jet.OLEDB.4.0 не зарегистрирован на локальном компьютере", MessageBoxButtons.OK, MessageBoxIcon.Stop);
                     return false;
                 }
+                bool constr = plds.EnforceConstraints;
+                DataTable bakCmpt = null;
+                DataTable bakPlCmpt = null;
                 try
                 {
                     // Everything is read into a detached temporary table first, so a read failure
@@ -149,7 +152,8 @@ namespace SOLBEFEN
                     ImportCmptFromMDB(oop.Код, tmpCmptDt, false);
 
                     // удалить все перед загрузкой
-                    bool constr = plds.EnforceConstraints;
+                    bakCmpt = plds.Компетенции.Copy();
+                    bakPlCmpt = plds.ПланыКомпетенции.Copy();
                     // Constraints are turned off while the handbook is cleared, because
                     // ПланыКомпетенции rows still point at the old competences until they are
                     // rebound below.
@@ -235,21 +239,36 @@ namespace SOLBEFEN
                             }
                         }
                     }
-                    // This last pass deletes every plan row whose КодКомпетенции points into the
-                    // handbook just loaded. It runs after all matching and rebinding above.
-                    foreach (dsSOLBEFEN.ПланыКомпетенцииRow r in plds.ПланыКомпетенции)
+                    // This last pass deletes every plan row whose КодКомпетенции does not point into
+                    // the handbook just loaded. It runs after all matching and rebinding above.
+                    foreach (dsSOLBEFEN.ПланыКомпетенцииRow r in plds.ПланыКомпетенции.Select())
                     {
-                        if (!r.IsКодКомпетенцииNull() && plds.Компетенции.FindByКод(r.КодКомпетенции) != null)
+                        if (!r.IsКодКомпетенцииNull() && plds.Компетенции.FindByКод(r.КодКомпетенции) == null)
                         {
                             r.Delete();
                         }
                     }
-                    // Constraints are only turned back on when the try block completes; after an
-                    // exception the catch returns with EnforceConstraints still false.
+                    // Constraints are turned back on here; after an exception the catch puts back
+                    // the saved rows and the previous setting.
                     plds.EnforceConstraints = constr;
                 }
                 catch
                 {
+                    if (bakCmpt != null)
+                    {
+                        plds.EnforceConstraints = false;
+                        plds.ПланыКомпетенции.Clear();
+                        plds.Компетенции.Clear();
+                        foreach (DataRow br in bakCmpt.Rows)
+                        {
+                            plds.Компетенции.ImportRow(br);
+                        }
+                        foreach (DataRow br in bakPlCmpt.Rows)
+                        {
+                            plds.ПланыКомпетенции.ImportRow(br);
+                        }
+                    }
+                    plds.EnforceConstraints = constr;
                     MsgBox?.Invoke("Ошибка", "Произошла ошибка чтения. Данные не были загружены.", MessageBoxButtons.OK, MessageBoxIcon.Stop);
 
                     return false;
