@@ -570,7 +570,14 @@ namespace SOLBEFEN
             XmlDocument xDoc = new XmlDocument();
             // With no resolver, loading the old file fetches no external DTDs or entities.
             xDoc.XmlResolver = null;
-            xDoc.Load(file_name);
+            try
+            {
+                xDoc.Load(file_name);
+            }
+            catch (XmlException)
+            {
+                return null;
+            }
             return xDoc;
         }
         /// <summary>
@@ -790,6 +797,8 @@ namespace SOLBEFEN
         {
             foreach (dsSOLBEFEN.ПланыКомпетенцииRow row in myds.ПланыКомпетенции)
             {
+                if (row.RowState == DataRowState.Deleted)
+                    continue;
                 // Commas in competency codes become dots, so "1,2" is written as "1.2".
                 if (row.ШифрКомпетенции.IndexOf(",") != -1)
                     row.ШифрКомпетенции = row.ШифрКомпетенции.Replace(",", ".");
