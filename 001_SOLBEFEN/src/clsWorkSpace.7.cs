@@ -391,7 +391,7 @@ namespace SOLBEFEN
                 if (PRow.IsКодТипаПланаNull()) PRow.КодТипаПлана = 0;
                 // For files from version 40047 or earlier, ООП rows with negative codes are marked
                 // Added so they are treated as new rows.
-                if (PRow.НомерВерсииПриложения <= 40047)
+                if (!PRow.IsНомерВерсииПриложенияNull() && PRow.НомерВерсииПриложения <= 40047)
                     foreach (dsSOLBEFEN.ООПRow r in plds.ООП)
                         if (r.RowState != DataRowState.Deleted && r.RowState != DataRowState.Detached && r.Код < 0 && r.RowState != DataRowState.Added)
                             Global.SetRowStatus(r, DataRowState.Added);
