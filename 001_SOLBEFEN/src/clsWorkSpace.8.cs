@@ -738,21 +738,21 @@ namespace SOLBEFEN
                     continue;
                 }
                 // Matching runs from strict to loose: both names, then the full name, then a
-                // substring. Names are inlined without escaping quotes. Rows that match nothing
+                // substring. Names are inlined with quotes escaped. Rows that match nothing
                 // lose their links and are removed.
-                rs = dt.Select("Полное_название = '" + row.Полное_название + "' AND Краткое_Название = '" + row.Краткое_Название + "'");
+                rs = dt.Select("Полное_название = '" + row.Полное_название.Replace("'", "''") + "' AND Краткое_Название = '" + row.Краткое_Название.Replace("'", "''") + "'");
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
                     continue;
                 }
-                rs = dt.Select("Полное_название = '" + row.Полное_название + "'");
+                rs = dt.Select("Полное_название = '" + row.Полное_название.Replace("'", "''") + "'");
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
                     continue;
                 }
-                rs = dt.Select("Полное_название like '%" + row.Полное_название + "%'");
+                rs = dt.Select("Полное_название like '%" + row.Полное_название.Replace("'", "''") + "%'");
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
@@ -790,13 +790,13 @@ namespace SOLBEFEN
                     continue;
                 }
                 // A missing abbreviation matches directory rows where it is null or empty.
-                rs = dt.Select("Факультет = '" + row.Факультет + "' AND " + (!row.IsСокращениеNull() ? "Сокращение = '" + row.Сокращение + "'" : "ISNULL(Сокращение, '') = ''"));
+                rs = dt.Select("Факультет = '" + row.Факультет.Replace("'", "''") + "' AND " + (!row.IsСокращениеNull() ? "Сокращение = '" + row.Сокращение.Replace("'", "''") + "'" : "ISNULL(Сокращение, '') = ''"));
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
                     continue;
                 }
-                rs = dt.Select("Факультет = '" + row.Факультет + "'");
+                rs = dt.Select("Факультет = '" + row.Факультет.Replace("'", "''") + "'");
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
@@ -804,13 +804,13 @@ namespace SOLBEFEN
                 }
                 // The faculty name is also tried as a directory abbreviation or alias, and finally
                 // as a substring with the word "факультет" or its type removed.
-                rs = dt.Select("Сокращение = '" + row.Факультет.Trim() + "' OR Псевдоним = '" + row.Факультет.Trim() + "'");
+                rs = dt.Select("Сокращение = '" + row.Факультет.Trim().Replace("'", "''") + "' OR Псевдоним = '" + row.Факультет.Trim().Replace("'", "''") + "'");
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
                     continue;
                 }
-                rs = dt.Select("Факультет like '%" + row.Факультет.Replace("факультет", "").Trim() + "%'" + (row["Тип"].ToString() != "" ? " OR Факультет like '%" + row.Факультет.Replace(row["Тип"].ToString(), "").Trim() + "%'" : ""));
+                rs = dt.Select("Факультет like '%" + row.Факультет.Replace("факультет", "").Trim().Replace("'", "''") + "%'" + (row["Тип"].ToString() != "" ? " OR Факультет like '%" + row.Факультет.Replace(row["Тип"].ToString(), "").Trim().Replace("'", "''") + "%'" : ""));
                 if (rs.Length != 0)
                 {
                     Global.ReplacedLink(row, rs[0]);
