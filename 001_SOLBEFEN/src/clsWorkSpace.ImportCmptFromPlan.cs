@@ -126,7 +126,7 @@ namespace SOLBEFEN
                         try {
                             // Subitems are copied only when the source has a non-zero
                             // professional-standard mode, and take the parent's activity kind.
-                            if(Global.GetValueIsDBNull(sws.PParamRow["ProfStdMode"]) != 0) {
+                            if(sws.PParamRow != null && Global.GetValueIsDBNull(sws.PParamRow["ProfStdMode"]) != 0) {
                                 foreach(DataRow rw2 in sws.plds.ПланыКомпетенции.Select("КодРодителя=" + rw.Код +
                                     (option_select && sws.plds.ПланыКомпетенции.Columns["Select"] != null ? " and Select" : ""))) {
                                     dsSOLBEFEN.ПланыКомпетенцииRow rw3 = Global.ImportRow((dsSOLBEFEN.ПланыКомпетенцииRow)rw2, plds.ПланыКомпетенции, arFields, false) as dsSOLBEFEN.ПланыКомпетенцииRow;
@@ -146,7 +146,7 @@ namespace SOLBEFEN
                         // An already existing competence keeps its identity; only its name is
                         // refreshed, and missing subitems are added under it.
                         row1["Наименование"] = rw["Наименование"];
-                        if(Global.GetValueIsDBNull(sws.PParamRow["ProfStdMode"]) != 0) {
+                        if(sws.PParamRow != null && Global.GetValueIsDBNull(sws.PParamRow["ProfStdMode"]) != 0) {
                             dsSOLBEFEN.ПланыКомпетенцииRow rw3 = null;
                             foreach(dsSOLBEFEN.ПланыКомпетенцииRow rw2 in sws.plds.ПланыКомпетенции.Select("КодРодителя=" + rw.Код +
                                 (option_select && sws.plds.ПланыКомпетенции.Columns["Select"] != null ? " and Select" : ""))) {
