@@ -50,7 +50,7 @@ namespace SOLBEFEN
                 case 6:
                     // Plans of type 3.5 must not receive a fact-based calendar from a
                     // later-standard plan.
-                    if (PRow.ТипГОСа == 3.5 && sws.PRow.ТипГОСа > 3.5 && sws.PParamRow.TypeGYP == 1) {
+                    if (PRow.ТипГОСа == 3.5 && sws.PRow.ТипГОСа > 3.5 && !sws.PParamRow.IsTypeGYPNull() && sws.PParamRow.TypeGYP == 1) {
                         if (MsgBox != null)
                             MsgBox("Ошибка операции", "Импорт графика невозможен, так как в планы ФГОС-3+ нельзя импортировать фактический календарный график.",
                                 MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -158,7 +158,7 @@ namespace SOLBEFEN
                     object computeValue = plds.ПланыГрафикиЯчейки.Compute("Max(DateElementGYP)", "Курс = " + lastCourse1);
                     // With no dated cells the date stays at DateTime's minimum, so generation then
                     // starts from its day after.
-                    if (computeValue != null) dt = Convert.ToDateTime(computeValue);
+                    if (computeValue != null && !(computeValue is DBNull)) dt = Convert.ToDateTime(computeValue);
                     dt = dt.AddDays(1);
                     for (int kurs = lastCourse1 + 1; kurs <= PRow.ЧислоКурсов; kurs++) {
                         DateTime CourseStartDate = dt;
