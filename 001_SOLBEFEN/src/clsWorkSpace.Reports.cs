@@ -462,7 +462,7 @@ namespace SOLBEFEN
                     if(is2024)
                         cl9.RowSpan = nr;
 
-                    if (asOldK)
+                    if (asOldK && !is2024)
                     {
                         cl6.RowSpan = nr;
                         cl7.RowSpan = nr;
