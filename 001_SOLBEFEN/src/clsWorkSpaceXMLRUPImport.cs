@@ -342,7 +342,7 @@ namespace SOLBEFEN
                                 // added to the table here.
                                 if ((plan.dataR.КодУровняОбразования == (int)DataBase.EducationLevel.Бакалавриат ||
                                     plan.dataR.КодУровняОбразования == (int)DataBase.EducationLevel.Специалитет)
-                                    && oldv && (int)dRow["Код"] == (int)TypeObject.Физкультура)
+                                    && oldv && (bool)dRow["Физкультура"])
                                 {
                                     dsSOLBEFEN.ПланыСтрокиRow vrDisc = plds.ПланыСтроки.NewПланыСтрокиRow();
                                     vrDisc.ДисциплинаКод = valueIdentif;
@@ -544,7 +544,7 @@ namespace SOLBEFEN
                                             {
                                                 blockCh = blockRow; // if ФТД есть факультативы, ДВ, ПРАКТИКИ в план новые будет вставлять в ФТД
                                             }
-                                            if ((int)blockRow["ТипОбъекта"] == (int)TypeObject.Итоговая_аттестация)
+                                            if (blockRow["ТипОбъекта"] != DBNull.Value && (int)blockRow["ТипОбъекта"] == (int)TypeObject.Итоговая_аттестация)
                                             {
                                                 blockChs = plds.ПланыЦиклы.Select("КодРодителя=" + blockRow["Код"] + " and ТипБлока=" + (int)TypeBlock.Block2);
                                                 if (blockChs.Length > 0)
@@ -625,7 +625,7 @@ namespace SOLBEFEN
                                     // An other-disciplines block always takes its rows into its
                                     // type-3 child, or into itself. This overrides any section
                                     // chosen in the switch above.
-                                    if ((int)blockRow["СтарыйКод"] == (int)TypeOldBlock.ПрочиеДисциплины) //ФТД (средн мед прочие дисциплины)
+                                    if (blockRow["СтарыйКод"] != DBNull.Value && (int)blockRow["СтарыйКод"] == (int)TypeOldBlock.ПрочиеДисциплины) //ФТД (средн мед прочие дисциплины)
                                     {
                                         blockChs = plds.ПланыЦиклы.Select("КодРодителя=" + blockRow["Код"] + " and ТипБлока=" + (int)TypeBlock.Block3);
                                         if (blockChs.Length > 0)
@@ -641,7 +641,7 @@ namespace SOLBEFEN
 
                                 // State exam and practice blocks always take rows directly,
                                 // whatever section was chosen before.
-                                if ((int)blockRow["СтарыйКод"] == (int)TypeOldBlock.ГосЭкзамен || (int)blockRow["СтарыйКод"] == (int)TypeOldBlock.Практика)
+                                if (Global.GetValueIsDBNull(blockRow["СтарыйКод"]) == (int)TypeOldBlock.ГосЭкзамен || Global.GetValueIsDBNull(blockRow["СтарыйКод"]) == (int)TypeOldBlock.Практика)
                                 {
                                     blockCh = blockRow;
                                 }
