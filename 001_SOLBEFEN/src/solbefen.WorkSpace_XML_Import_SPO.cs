@@ -615,14 +615,15 @@ namespace SOLBEFEN {
                 int all_wk = 0;
                 if (plan.GraphFact != null){
                     // For pre-diploma practice under older application versions, the weeks come
-                    // from the schedule cells of activity 45. all_wk is counted in days and keeps
-                    // growing across terms, so every later term carries the earlier days forward.
+                    // from the schedule cells of activity 45. all_wk is counted in days and is
+                    // counted afresh for each term.
                     for (kr = 1; kr <= plan.dataR.ЧислоКурсов; kr++) {
                         for (sem = 1; sem <= plan.dataR.СеместровНаКурсе; sem++) {
                             DR_чс = plds.ПланыГрафикиЯчейки.Select("КодГрафика = " + plan.GraphFact.ID + " AND Курс = " + kr + " AND Семестр = " + sem
                                 + " AND КодВидаДеятельности = " + 45);
                             if (DR_чс.Length > 0) {
                                 //Не ведется учет по неделям, так как нужно суммировать по разным графикам
+                                all_wk = 0;
                                 foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow DR_pg in DR_чс)
                                     all_wk += 6 / DR_pg.КоличествоЧастейВНеделе;
                                 newRow_nh = plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
