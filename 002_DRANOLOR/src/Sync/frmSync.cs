@@ -317,6 +317,7 @@ namespace DRANOLOR.Sync
                         if (gvDS.GetSelectedRows()[i] >= 0)
                         {
                             dr = gvDS.GetDataRow(gvDS.GetSelectedRows()[i]);
+                            drs = dr.RowState;
                             // Only rows the local data regards as existing in the database are
                             // checked for a missing original. Added rows go straight to SaveRow.
                             if (dr.RowState == DataRowState.Unchanged || dr.RowState == DataRowState.Modified)
