@@ -54,7 +54,7 @@ namespace DRANOLOR.XTreeList
 
         /// <summary>
         /// For a "[note]" node, each cell before the last returns no brick and adds its width plus
-        /// 2 to w. The last cell then grows leftwards over them and shows column 0's value.
+        /// 2 to w. The last cell then grows leftwards over them and shows the first visible column's value.
         /// </summary>
         protected override IBrick CreateCellBrick(CellInfo cell, TreeListNode node)
         {
@@ -62,12 +62,12 @@ namespace DRANOLOR.XTreeList
             int lastColumn;
             lastColumn = treeList.VisibleColumns.Count - 1;
             if(node.Tag?.ToString() == "[note]")  {
-                if(cell.Column.AbsoluteIndex == 0) {
+                if(cell.Column.VisibleIndex == 0) {
                     brick = null;
-                    w = w + cell.EditorViewInfo.Bounds.Width + 2;
+                    w = cell.EditorViewInfo.Bounds.Width + 2;
                     MergedCell = cell;
                 }
-                else if (cell.Column.AbsoluteIndex == lastColumn) {
+                else if (cell.Column.VisibleIndex == lastColumn) {
                     brick.Sides = BorderSide.All;
                     Rectangle r = cell.EditorViewInfo.Bounds;
                     // Example: widths 100 and 80 before a 60-wide last cell give w = 184. The cell
@@ -75,9 +75,9 @@ namespace DRANOLOR.XTreeList
                     r.X = r.X - w;
                     r.Width = r.Width + w;
                     r.Inflate(1, 1);
-                    // Column 0 must already have been visited in this row; otherwise MergedCell is
-                    // null here.
-                    brick.Text = MergedCell.Value.ToString();
+                    // If the first visible column was not visited in this row, or its value is
+                    // null, the text is empty.
+                    brick.Text = MergedCell?.Value?.ToString() ?? string.Empty;
                     cell.SetBounds(r, new System.Windows.Forms.Padding(0));                    
                     MergedCell = null;
                     w = 0;
