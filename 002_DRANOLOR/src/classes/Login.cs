@@ -283,6 +283,7 @@ namespace DRANOLOR.classes
             }
             catch (Exception ex)
             {
+                SOLBEFEN.Global.userName = "";
                 MessageBox.Show("Произошла ошибка при попытке аутентификации по паролю: " + ex.Message,
                     "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
