@@ -6,6 +6,7 @@ using System.Drawing;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
 using System.Linq;
+using System.Globalization;
 using SOLBEFEN;
 using DevExpress.XtraGrid.Views.Grid;
 using DevExpress.XtraEditors.Controls;
@@ -159,9 +160,9 @@ namespace DRANOLOR
                 string str = Convert.IsDBNull(e.Value) ? "" : e.Value.ToString();
                 //если только цифры
                 float val = 0;
-                // float.TryParse uses the current culture here; the replacement lets a dot-decimal
-                // culture read comma input.
-                if (str != "" && float.TryParse(str.Replace(",", "."), out val))
+                // float.TryParse uses the invariant culture here, so after the replacement both
+                // comma and dot input read the same in any system culture.
+                if (str != "" && float.TryParse(str.Replace(",", "."), NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out val))
                 {
                     e.Value = val;
                 }
