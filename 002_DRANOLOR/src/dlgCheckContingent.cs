@@ -163,12 +163,14 @@ namespace DRANOLOR
             // lonely_ws from the second. The other stays null, and StartOperation returns at once
             // if both are null.
             clsWorkSpace ws;
+            bool hideKP = false;
             // Access rights are applied only in single-plan mode, because only there is a PRow to
             // check. With a list of plans every tab stays visible, whatever the rights on each
             // plan.
             if (lonely_ws != null && lonely_ws.PRow!=null)
             {
                 clsFunctions cf = Global.AccessPlan(lonely_ws.PRow, rds);
+                hideKP = cf.HideKP;
                 if (cf.HideContingent) tabControl1.TabPages.Remove(tGeneral);
                 if (cf.HidePractice) tabControl1.TabPages.Remove(tPractice);
                 if (cf.HideGIA) tabControl1.TabPages.Remove(tGIA);
@@ -190,11 +192,10 @@ namespace DRANOLOR
             chkContingent_Dek.Visible = is_check;
             pMaxStInGr.Visible = is_check;
             chkEqualsWeekPract.Visible = is_check;
-            // These visibility settings run after the access-rights block and override it. For
-            // example, gbKPMove shown here in distribution mode becomes visible even if HideKP hid
-            // it above. Any rights-based hiding must come after this block to stick.
-            gbKP.Visible = is_check;
-            gbKPMove.Visible = !is_check;
+            // These visibility settings run after the access-rights block. The coursework groups
+            // keep the HideKP restriction applied above.
+            gbKP.Visible = is_check && !hideKP;
+            gbKPMove.Visible = !is_check && !hideKP;
             gbContEquals.Visible = !is_check;
             chkNotDistrGIAComis.Visible = is_check;
             chkNotDistrComisVKR.Visible = !is_check;
