@@ -250,6 +250,7 @@ namespace DRANOLOR
         }
         private void tsbSelAll_Click(object sender, EventArgs e)
         {
+            if (dtable == null) return;
             foreach (DataRow r in dtable.Rows)
             {
                 // Reading or writing a field of a deleted or detached row throws, so such rows are
@@ -261,6 +262,7 @@ namespace DRANOLOR
 
         private void tsbUnselAll_Click(object sender, EventArgs e)
         {
+            if (dtable == null) return;
             foreach (DataRow r in dtable.Rows)
             {
                 if ((r.RowState != DataRowState.Deleted) && (r.RowState != DataRowState.Detached))
@@ -322,6 +324,7 @@ namespace DRANOLOR
             List<dsSOLBEFEN.ПланыСтрокиRow> l = new List<dsSOLBEFEN.ПланыСтрокиRow>();
             // Outside competency-card mode this always returns an empty list.
             if (!IsCmpt) return l;
+            if (dtable == null) return l;
             foreach (dsSOLBEFEN.ПланыСтрокиRow r in dtable.Select("", "", DataViewRowState.ModifiedCurrent))
                 l.Add(r);
             return l;
