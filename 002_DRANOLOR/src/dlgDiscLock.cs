@@ -344,7 +344,7 @@ namespace DRANOLOR
         private void tsbUnselectSel_Click(object sender, EventArgs e)
         {
             foreach (string t in PlanObjects.Keys)
-                if (PlanObjects[t].Focused)
+                if (PlanObjects[t].IsFocused)
                     PlanObjects[t]?.UnSelectSel();
         }
 
