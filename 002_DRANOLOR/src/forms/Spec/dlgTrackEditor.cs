@@ -350,8 +350,12 @@ namespace DRANOLOR.forms.Spec
                     // иначе убираем этот элемент
                     scOOP.Panel1Collapsed = false;
                     scOOP.Panel2Collapsed = true;
+                    // A profile that is not a child of this programme is dropped.
+                    dsSOLBEFEN.ООПRow current = SelectedProfile;
+                    if (current != null && (current.IsКодРодительскогоООПNull() || current.КодРодительскогоООП != oop.Код))
+                        lookProfile.EditValue = null;
                     // The list holds the active child specialties of this programme, plus the
-                    // currently selected profile even if it is inactive or belongs elsewhere, so
+                    // currently selected profile even if it is inactive, so
                     // the editor can still display its value.
                     lookProfile.Properties.DataSource = new DataView(DT_OOP,
                         "(ISNULL(Используется, 0) = 1 And КодРодительскогоООП = " + oop.Код.ToString() + ")" +
