@@ -244,7 +244,7 @@ namespace DRANOLOR
                             // they cannot collide with stored positive keys. For example, if MIN
                             // is 12, id becomes 0 and the key is -1; if MIN is -3, the key is -4.
                             obj = ws.plds.ВидыДеятельности.Compute("MIN(Код)", "");
-                            if (obj != null)
+                            if (obj != null && obj != DBNull.Value)
                             {
                                 id = Convert.ToInt32(obj);
                             }
@@ -309,7 +309,7 @@ namespace DRANOLOR
                             r_cmpt["Тип"] = leditTCmpt.EditValue != null ? leditTCmpt.EditValue : DBNull.Value;
                             id = 0;
                             obj = ws.plds.Компетенции.Compute("MIN(Код)", "");
-                            if (obj != null)
+                            if (obj != null && obj != DBNull.Value)
                             {
                                 id = Convert.ToInt32(obj);
                             }
@@ -365,7 +365,7 @@ namespace DRANOLOR
                     r_cmpt = DataR as dsSOLBEFEN.КомпетенцииRow;
                     // The check runs with the new index text but the old programme key, before any
                     // field is overwritten.
-                    if (!CheckUniqueCmpt(r_cmpt.КодООП, true)) //Компетенция с идентичным индексом уже существует
+                    if (!r_cmpt.IsКодООПNull() && !CheckUniqueCmpt(r_cmpt.КодООП, true)) //Компетенция с идентичным индексом уже существует
                     {
                         e.Cancel = true;
                         return;
