@@ -64,6 +64,7 @@ namespace DRANOLOR
             if (parent != 0) FillTarget();
 
             FillSource();
+            if (opt == 3) FillBaseData();
 
             FillData();
             #endregion
@@ -478,7 +479,7 @@ namespace DRANOLOR
         {
             if (parent_oop == null) return "";
             string res = "";
-            if (parent_oop.УровеньОбразования != Convert.ToInt32(cmbLevel.SelectedValue))
+            if ((parent_oop.IsУровеньОбразованияNull() ? 3 : parent_oop.УровеньОбразования) != Convert.ToInt32(cmbLevel.SelectedValue))
                 res = "Уровень образования в профиле не соответствует уровню образования родительской ООП!";
             if (parent_oop.ТипГОСа != Convert.ToSingle(cmbGOS.SelectedValue))
                 res += (res != "" ? "\r\n" : "") + "Тип ГОСа в профиле не соответствует типу ГОСа родительской ООП!";
