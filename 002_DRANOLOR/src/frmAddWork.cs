@@ -192,9 +192,10 @@ namespace DRANOLOR
             {
                 // Codes are allocated by range: forms of assessment take MAX(Код) below 49 plus
                 // one, kinds of work take MAX(Код) between 101 and 999 plus one. If the range
-                // holds no rows, MAX yields DBNull and the conversion gives 0, so the new code is
-                // 1 rather than 101 for a kind of work.
-                int curCode = Convert.ToInt32(ws.plds.СправочникВидыРабот.Compute("MAX(Код)", fk ? "Код < 49" : "Код > 100 AND Код < 1000")) + 1;
+                // holds no rows, MAX yields DBNull and the new code is the first one of the range
+                // (1 for a form of assessment, 101 for a kind of work).
+                object maxCode = ws.plds.СправочникВидыРабот.Compute("MAX(Код)", fk ? "Код < 49" : "Код > 100 AND Код < 1000");
+                int curCode = (maxCode == DBNull.Value ? (fk ? 0 : 100) : Convert.ToInt32(maxCode)) + 1;
                 // The limit check follows the same ranges: if the highest form of assessment is
                 // 48, the next code 49 is refused; if the highest kind of work is 998, the next
                 // code 999 is refused.
