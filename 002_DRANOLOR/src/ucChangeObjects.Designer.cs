@@ -545,6 +545,7 @@ namespace DRANOLOR
             dt.Rows.Add("Нет");
             return dt;
         } }
+        private RepositoryItem riYesNo;
         public delegate void StartOperation(List<clsChangeObj> lstO, int typeop);
         public StartOperation Start;
         public delegate void CloseForm();
@@ -703,7 +704,7 @@ namespace DRANOLOR
 
                     foreach (clsChangeObj clCO2 in lstOb)
                     {
-                        if (clCO2.ObjectName == "СправочникВидыРабот" && clCO2.ObjectID1 == clCO.ObjectID2)
+                        if (clCO2.ObjectName == "СправочникВидыРабот" && object.Equals(clCO2.ObjectID1, clCO.ObjectID2))
                         {
                             clCO.OneWay = false;
                             break;
@@ -903,7 +904,7 @@ namespace DRANOLOR
                 if (dr != null && e.Column.FieldName == "ObjectName2" && dr["ObjectType"].ToString() == "ОдобренДата")
                     e.RepositoryItem = repDate;
                 else if (dr != null && e.Column.FieldName == "ObjectName2" && dr["ObjectType"].ToString() == "IsSevenDaysInLastWeekGYP")
-                    e.Column.ColumnEdit = Global.GetBaseLookUp(YesNoDT, "value", "value");
+                    e.RepositoryItem = riYesNo ?? (riYesNo = Global.GetBaseLookUp(YesNoDT, "value", "value"));
             }
         }
 
