@@ -55,22 +55,22 @@ namespace DRANOLOR
             }
             // A missing flag counts as false, so a column stays hidden unless the plan settings
             // switch it on. The toolbar check state is set to the same value so the two agree.
-            tList.Columns["ОсобыеУсловия"].Visible = ws.PParamRow["FlagVisibleSpecU"] != null ? (bool)ws.PParamRow["FlagVisibleSpecU"] : false;
-            bchiVisibleSpecU.Checked = ws.PParamRow["FlagVisibleSpecU"] != null ? (bool)ws.PParamRow["FlagVisibleSpecU"] : false;
+            tList.Columns["ОсобыеУсловия"].Visible = ws.PParamRow["FlagVisibleSpecU"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleSpecU"] : false;
+            bchiVisibleSpecU.Checked = ws.PParamRow["FlagVisibleSpecU"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleSpecU"] : false;
             // The title-page flags only move the check item from unchecked to checked, never the
             // other way.
-            if (ws.PParamRow["FlagVisibleDocNumDateMT"] != null ? (bool)ws.PParamRow["FlagVisibleDocNumDateMT"] : false)
+            if (ws.PParamRow["FlagVisibleDocNumDateMT"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleDocNumDateMT"] : false)
             {
                 bchiVisibleDocNumDateMT.Checked = (bool)ws.PParamRow["FlagVisibleDocNumDateMT"];
             };
-            if (ws.PParamRow["FlagVisibleDocNumDateMU"] != null ? (bool)ws.PParamRow["FlagVisibleDocNumDateMU"] : false)
+            if (ws.PParamRow["FlagVisibleDocNumDateMU"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleDocNumDateMU"] : false)
             {
                 bchiVisibleDocNumDateMU.Checked = (bool)ws.PParamRow["FlagVisibleDocNumDateMU"];
             };
-            tList.Columns["НаименованиеВидаПрофДеятельности"].Visible = ws.PParamRow["FlagVisibleVDforPS"] != null ? (bool)ws.PParamRow["FlagVisibleVDforPS"] : false;
-            bchiVisibleVD.Checked = ws.PParamRow["FlagVisibleVDforPS"] != null ? (bool)ws.PParamRow["FlagVisibleVDforPS"] : false;
-            tList.Columns["УровеньКвалификации"].Visible = ws.PParamRow["FlagVisibleKvalif"] != null ? (bool)ws.PParamRow["FlagVisibleKvalif"] : false;
-            bchiVisibleKvalif.Checked = ws.PParamRow["FlagVisibleKvalif"] != null ? (bool)ws.PParamRow["FlagVisibleKvalif"] : false;
+            tList.Columns["НаименованиеВидаПрофДеятельности"].Visible = ws.PParamRow["FlagVisibleVDforPS"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleVDforPS"] : false;
+            bchiVisibleVD.Checked = ws.PParamRow["FlagVisibleVDforPS"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleVDforPS"] : false;
+            tList.Columns["УровеньКвалификации"].Visible = ws.PParamRow["FlagVisibleKvalif"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleKvalif"] : false;
+            bchiVisibleKvalif.Checked = ws.PParamRow["FlagVisibleKvalif"] != DBNull.Value ? (bool)ws.PParamRow["FlagVisibleKvalif"] : false;
 
         }
 
@@ -889,9 +889,8 @@ namespace DRANOLOR
                             PSRow["МинюстНомер"] = chPSRow["МинюстНомер"];
                             PSRow["ПриказДата"] = chPSRow["ПриказДата"];
                             PSRow["ПриказНомер"] = chPSRow["ПриказНомер"];
-                            // The node is looked up by the standard's number within its group,
-                            // which can also match an Index cell of another level or group.
-                            node selNode = FindNode("Index", PSRow.НомерВГруппе);
+                            // The node is looked up by the standard's row, which is its tag.
+                            node selNode = tList.FindNode(n => n.Tag == PSRow);
                             if (selNode == null)
                             {
                                 // If no node is found, the group and generalized-function updates
