@@ -103,7 +103,7 @@ namespace DRANOLOR
 
                 // The group/individual value is only computed when this guard passes; otherwise
                 // fp.indiv keeps its default.
-                if (editIndiv.EditValue != DBNull.Value && editLevel.EditValue != null)
+                if (editIndiv.EditValue != DBNull.Value && editIndiv.EditValue != null)
                 {
                     if (editIndiv.Properties.Items[0].CheckState == System.Windows.Forms.CheckState.Checked)
                     {
