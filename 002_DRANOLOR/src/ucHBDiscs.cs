@@ -50,6 +50,7 @@ namespace DRANOLOR
 
         public void FillData(string query = "")
         {
+            bool firstLoad = disc_dt == null;
             if (disc_dt == null)
             {
                 disc_dt = new SOLBEFEN.dsSOLBEFEN.ПланыДисциплиныDataTable();
@@ -63,7 +64,7 @@ namespace DRANOLOR
             gcDS.DataSource = disc_dt;
             gvDS.Columns[0].SortIndex = 0;
 
-            if (query != "")
+            if (firstLoad)
             {
                 useInPlans = Global.NameFromList();
                 chkUseInPlans.EditValue = useInPlans;
@@ -439,8 +440,8 @@ namespace DRANOLOR
                 Save(false);
             }
            
-            // Passing an empty query reloads every entry and leaves the stored "use in plans" flag
-            // untouched; only a non-empty filter re-reads it. The year filter compares the first
+            // Passing an empty query reloads every entry; the stored "use in plans" flag is read
+            // only on the first load, so a reload keeps it untouched. The year filter compares the first
             // four characters of the plan's study year, so picking "2019-2020" keeps plans whose
             // year starts at 2019 or later.
             FillData(chkShowUnused.Checked ? "not exists(Select Код From ПланыСтроки Where КодДисциплины = ПланыДисциплины.Код" +
