@@ -354,6 +354,7 @@ namespace DRANOLOR
                 // Handles pending UI input so that a Stop click can be processed between plans.
                 Application.DoEvents();
                 msg = "";
+                resRP = SOLBEFEN.Global.SaveStatus.OK;
                 if (!in_progress) break; //Нажали кнопку "Стоп"
 
                 // The row being processed must be focused, because UpdateRow and UpdateCurrentRow
@@ -842,7 +843,7 @@ namespace DRANOLOR
         private void gvDS_CustomColumnDisplayText(object sender, DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs e)
         {
             if (e.IsForGroupRow) return;
-            DataRow dr = gvDS.GetDataRow(e.ListSourceRowIndex);
+            DataRow dr = gvDS.GetDataRow(gvDS.GetRowHandle(e.ListSourceRowIndex));
             if (dr == null) return;
 
             if (e.Column.FieldName == "Статус")
@@ -873,6 +874,7 @@ namespace DRANOLOR
                     {
                         if (System.Windows.Forms.MessageBox.Show("В списке задач имеются неоконченные задачи. Если Вы смените тип операции, эти задачи будут удалены. Продолжить?", "Подтвердите операцию", System.Windows.Forms.MessageBoxButtons.OKCancel, System.Windows.Forms.MessageBoxIcon.Question) == System.Windows.Forms.DialogResult.OK)
                             break;
+                        GUI_Tuning();
                         return;
                     }
                 
