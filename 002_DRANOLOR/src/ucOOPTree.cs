@@ -139,9 +139,8 @@ namespace DRANOLOR
 
         private void EditRow(bool message)
         {
-            // The check applies only while the tree has focus. Otherwise, a null focused node
-            // reaches GetDataRecordByNode.
-            if (tListOOP.FocusedNode == null && tListOOP.Focused)
+            // Without a focused node there is no record to edit.
+            if (tListOOP.FocusedNode == null)
             {
                 if (message)
                     XtraMessageBox.Show("Выберите запись, которую необходимо изменить!", "Отмена операции", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
@@ -1135,6 +1134,8 @@ namespace DRANOLOR
             dsSOLBEFEN.ВидыДеятельностиRow vd, src_vd;
             dsSOLBEFEN.КомпетенцииRow cmt, src_cmt;
             int new_code = 0;
+            Dictionary<int, int> vd_map = new Dictionary<int, int>();
+            Dictionary<int, int> cmt_map = new Dictionary<int, int>();
 
             // A profile can only be copied under a new parent. A profile selected on its own
             // returns null and is not duplicated, while its parent copies it through the recursion
@@ -1175,10 +1176,13 @@ namespace DRANOLOR
                 SOLBEFEN.Global.ImportDataRow(src_vd, vd);
                 vd.КодООП = trg_oop.Код;
                 ws.plds.ВидыДеятельности.AddВидыДеятельностиRow(vd);
+                vd_map[src_vd.Код] = vd.Код;
 
 
                 foreach(dsSOLBEFEN.КомпетенцииRow row_cmt in src_vd.GetКомпетенцииRows())
                 {
+                    if (Convert.ToString((row_cmt as DataRow)["КодООП"]) != src_oop.Код.ToString())
+                        continue;
                     src_cmt = row_cmt as dsSOLBEFEN.КомпетенцииRow;
                     cmt = ws.plds.Компетенции.NewКомпетенцииRow();
                     new_code = (int)SOLBEFEN.Global.GetValueIsDBNull(ws.plds.Компетенции.Compute("MIN(Код)", ""));
@@ -1188,6 +1192,7 @@ namespace DRANOLOR
                     cmt.КодООП = trg_oop.Код;
                     cmt.КодВидаДеятельности = vd.Код;
                     ws.plds.Компетенции.AddКомпетенцииRow(cmt);
+                    cmt_map[src_cmt.Код] = cmt.Код;
                 }
             }
             
@@ -1203,14 +1208,44 @@ namespace DRANOLOR
                 SOLBEFEN.Global.ImportDataRow(src_cmt, cmt);
                 cmt.КодООП = trg_oop.Код;
                 ws.plds.Компетенции.AddКомпетенцииRow(cmt);
+                cmt_map[src_cmt.Код] = cmt.Код;
             }
+            RemapCmptParents(trg_oop.Код, cmt_map);
 
             // Profiles are copied after the parent row has been added, so their
             // КодРодительскогоООП refers to a row that exists.
             foreach (dsSOLBEFEN.ООПRow row_oop in src_oop.GetООПRows())
-                DuplicateOOP(row_oop, trg_oop);
+            {
+                dsSOLBEFEN.ООПRow trg_prof = DuplicateOOP(row_oop, trg_oop);
+                if (trg_prof == null)
+                    continue;
+                // Profile competencies tied to the parent's activity types are linked to the
+                // copied activity types here.
+                foreach (dsSOLBEFEN.КомпетенцииRow row_cmt in ws.plds.Компетенции.Select("КодООП = " + row_oop.Код.ToString() + " AND КодВидаДеятельности is not null"))
+                {
+                    if (!vd_map.ContainsKey(row_cmt.КодВидаДеятельности))
+                        continue;
+                    cmt = ws.plds.Компетенции.NewКомпетенцииRow();
+                    new_code = (int)SOLBEFEN.Global.GetValueIsDBNull(ws.plds.Компетенции.Compute("MIN(Код)", ""));
+                    if (new_code > 0) new_code = 0;
+                    cmt.Код = --new_code;
+                    SOLBEFEN.Global.ImportDataRow(row_cmt, cmt);
+                    cmt.КодООП = trg_prof.Код;
+                    cmt.КодВидаДеятельности = vd_map[row_cmt.КодВидаДеятельности];
+                    ws.plds.Компетенции.AddКомпетенцииRow(cmt);
+                    cmt_map[row_cmt.Код] = cmt.Код;
+                }
+                RemapCmptParents(trg_prof.Код, cmt_map);
+            }
 
             return trg_oop;
+        }
+
+        private void RemapCmptParents(int oop_code, Dictionary<int, int> cmt_map)
+        {
+            foreach (dsSOLBEFEN.КомпетенцииRow row in ws.plds.Компетенции.Select("КодООП = " + oop_code.ToString() + " AND КодРодителя is not null"))
+                if (cmt_map.ContainsKey(row.КодРодителя))
+                    row.КодРодителя = cmt_map[row.КодРодителя];
         }
 
         private void bbiAutocheckSelected_ItemClick(object sender, DevExpress.XtraBars.ItemClickEventArgs e)
