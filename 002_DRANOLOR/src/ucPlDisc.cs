@@ -55,6 +55,7 @@ namespace DRANOLOR
             Filter.Init(this.ws, FilterStringChange, filt_kaf);
 
             // установить события после загрузки - чтобы ничего лишнего не вызывать...
+            this.ws.plds.ПланыСтроки.ColumnChanged -= ClSelectChanged;
             if (UsObjects != null)
             {
                 // Tracking is hooked up only after the first load and only when the caller passes
