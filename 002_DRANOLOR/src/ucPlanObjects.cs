@@ -716,6 +716,10 @@ namespace DRANOLOR
                                     i = Convert.ToInt32(r8["Курс"]);
                                     j = Convert.ToInt32(r8["Семестр"]);
                                     l = "[" + r7.Аббревиатура + ((i - 1) * countI + j).ToString() + "]";
+                                    if (gvInfo.Columns[l] == null)
+                                    {
+                                        continue;
+                                    }
                                     row[l] = r8["Количество"];
                                     gvInfo.Columns[l].Visible = SOLBEFEN.Global.GetValueIsDBNull(r8["Количество"]) > 0;
                                 }
