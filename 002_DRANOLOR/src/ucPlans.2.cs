@@ -506,6 +506,11 @@ namespace DRANOLOR
                         ws = new clsWorkSpace(prow.Код, null);
                         fn = Path.GetFileNameWithoutExtension(ws.PRow.ИмяФайла);
                         ext = Path.GetExtension(ws.PRow.ИмяФайла);
+                        if (ext.ToLower() == ".xml" && new string[] { ".plz", ".pli", ".plm" }.Contains(Path.GetExtension(fn).ToLower()))
+                        {
+                            ext = Path.GetExtension(fn) + ext;
+                            fn = Path.GetFileNameWithoutExtension(fn);
+                        }
                         cnt = 1;
                         while (Global.PlanExist(fn + "(" + cnt.ToString() + ")" + ext, ws.PRow["УчебныйГод"].ToString(), Global.cnn)) cnt++;
                         ws.PRow.ИмяФайла = fn + "(" + cnt.ToString() + ")" + ext;
