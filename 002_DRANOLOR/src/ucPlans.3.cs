@@ -288,6 +288,7 @@ namespace DRANOLOR
                 //1.1. Заменяем объекты в Планах            
                 foreach (clsChangeObj oCh in lstO)
                 {
+                    needCorrectLessons = false;
                     if (TypeOp == 0) // из справочника
                     {
                         if (oCh.ObjectName == "Факультеты") FacChange = true;
