@@ -57,12 +57,12 @@ namespace DRANOLOR
                             // merged.
                             if (u != null && old_row.КодОбъекта != u.Код)
                                 continue;
-                            // The key is a plain concatenation of field values with no separator.
-                            // For example, object 12 with work type 3 gives the same text as
-                            // object 1 with work type 23. Such rows are treated as duplicates.
-                            key = old_row["КодОбъекта"].ToString() + old_row["КодВидаРаботы"].ToString() +
-                                old_row["КодТипаЧасов"].ToString() +
-                                old_row["Курс"].ToString() + old_row["Семестр"].ToString() + old_row["Сессия"].ToString() + old_row["Переаттестовано"].ToString() +
+                            // The key joins the field values with a separator.
+                            // For example, object 12 with work type 3 gives different text from
+                            // object 1 with work type 23. Such rows are not treated as duplicates.
+                            key = old_row["КодОбъекта"].ToString() + "|" + old_row["КодВидаРаботы"].ToString() + "|" +
+                                old_row["КодТипаЧасов"].ToString() + "|" +
+                                old_row["Курс"].ToString() + "|" + old_row["Семестр"].ToString() + "|" + old_row["Сессия"].ToString() + "|" + old_row["Переаттестовано"].ToString() + "|" +
                                 old_row["ТипКомиссии"].ToString();
                             if (!hs.ContainsKey(key)) hs.Add(key, old_row);
                             else
