@@ -37,6 +37,7 @@ namespace DRANOLOR
         private int viewoption = 0;
 
         private bool without_cont_pl = false, without_cont_dek = false;
+        private string cur_add_filter = "";
 
         private bool multiselect = true;
         private string addQuery = "";
@@ -186,10 +187,10 @@ namespace DRANOLOR
             loaddata = true;
 
             // Init runs again on the first load or when the plan base is flagged as changed; that
-            // rebuilds ws and resets the state set by the earlier Init.
+            // rebuilds ws and keeps the query, ticked list, view option and select mode set by the earlier Init.
             if (ws == null || SOLBEFEN.Global.need_update_plbase)
             {
-                Init();
+                if (ws == null) { Init(); } else { Init(multiselect, addQuery, UsObjects, viewoption, year); }
                 SOLBEFEN.Global.need_update_plbase = false;
             }
 
@@ -314,6 +315,7 @@ namespace DRANOLOR
                 add_filter += (add_filter == "" ? "" : " and ") + "not exists(Select Код From Все_Группы Where Курс > 0 AND УчебныйГод = Планы.УчебныйГод " + " AND Учебный_План = Планы.ИмяФайла AND exists(Select Код From Все_Студенты Where Код_Группы = Все_Группы.Код AND Статус = 1))";
             }
 
+            cur_add_filter = add_filter;
             if (need_load)
             {
                 // On a forced update the top visible row is saved and restored so the grid does
@@ -649,7 +651,7 @@ namespace DRANOLOR
             views++;
             if (this.Visible && views > 1)
             {
-                LoadPlans("");
+                LoadPlans(cur_add_filter);
             }
         }
     }
