@@ -871,7 +871,7 @@ namespace DRANOLOR
                         }
                         // A form-of-control column is made visible only when the hours row carries
                         // a positive count. The bands are sized by BandsVisibility afterwards.
-                        gvInfo.Columns[Nm].Visible = SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0;
+                        if (SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0) gvInfo.Columns[Nm].Visible = true;
                     }
                 }
                 newRow["ZETFact"] = d.ЗЕТфакт;
@@ -911,7 +911,7 @@ namespace DRANOLOR
                             // RunDesignerBandColumns.
                             Nm = "[" + r.Аббревиатура + ((c - 1) * cntSems + s).ToString() + "]";
                             newRow[Nm] = pnrow["Количество"];
-                            gvInfo.Columns[Nm].Visible = SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0;
+                            if (SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0) gvInfo.Columns[Nm].Visible = true;
                         }
                     }
                 }
