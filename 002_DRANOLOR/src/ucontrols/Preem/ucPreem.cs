@@ -240,9 +240,9 @@ namespace DRANOLOR.ucontrols.Preem
             {
                 if (dr.RowState != DataRowState.Detached)
                 {
-                    // Added or modified rows whose ParentID is null are placeholders or cleared
-                    // links and are not counted here. Deleted rows always count as a change.
-                    if (dr.RowState == DataRowState.Deleted || (!dr.IsParentIDNull() && dr.RowState != DataRowState.Unchanged))
+                    // Added rows whose ParentID is null are placeholders and are not counted here.
+                    // Deleted and modified rows always count as a change.
+                    if (dr.RowState == DataRowState.Deleted || dr.RowState == DataRowState.Modified || (!dr.IsParentIDNull() && dr.RowState != DataRowState.Unchanged))
                     {
                         return true;
                     }
@@ -261,6 +261,8 @@ namespace DRANOLOR.ucontrols.Preem
                 XtraMessageBox.Show("Недостаточно прав! Сохранение доступно только администраторам", "Отмена операции", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 return;
             }
+
+            if (link_dt == null) { return; }
 
             // Goes backwards because Delete on an Added row removes it from the table, which would
             // shift the indices still to be visited.
@@ -750,7 +752,7 @@ namespace DRANOLOR.ucontrols.Preem
         // Устанавливает новое состояние связей между планами. Старые связи удаляются.
         private void SetLink(dsSOLBEFEN.ПланыRow parent, dsSOLBEFEN.ПланыRow child)
         {
-            if (child == null) { return; }
+            if (child == null || link_dt == null) { return; }
             // Получаем все связи у плана. У них должна быть только одна!
             DataRow[] r = link_dt.Select("PlanID = " + child["Код"].ToString());
             // Goes backwards so the extra rows can be deleted. Only the first row keeps the link,
