@@ -265,6 +265,7 @@ namespace DRANOLOR.ucontrols.Spec
         private void RejectChanges()
         {
             dt_tracks.RejectChanges();
+            dt_trackFilter.RejectChanges();
         }
 
         /// <summary>
