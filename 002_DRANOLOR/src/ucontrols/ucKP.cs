@@ -2,6 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Data;
 using System.Drawing;
+using System.Globalization;
 using System.Linq;
 using System.Windows.Forms;
 using SOLBEFEN;
@@ -215,7 +216,7 @@ namespace DRANOLOR.ucontrols
             // view has groups.
             if (this.gvKP.Columns["Курс"].GroupIndex < 0 && this.gvKP.GroupCount > 0)
             {
-                for (int i = 0; i <= this.gvKP.SortInfo.GroupCount; i++)
+                for (int i = 0; i < this.gvKP.SortInfo.GroupCount; i++)
                 {
                     gvKP.GroupSummarySortInfo.Add(Summary, DevExpress.Data.ColumnSortOrder.Ascending,
                                     this.gvKP.SortInfo[i].Column);
@@ -385,7 +386,7 @@ namespace DRANOLOR.ucontrols
             float val;
             if (value != "")
             {
-                if (float.TryParse(value.Replace(",", "."), out val))
+                if (float.TryParse(value.Replace(",", "."), NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out val))
                 {
                     e.Value = val;
                 }
