@@ -5,6 +5,7 @@ using System.ComponentModel;
 using System.Data;
 using System.Drawing;
 using System.Drawing.Drawing2D;
+using System.Globalization;
 using System.Windows.Forms;
 using SOLBEFEN;
 using DevExpress.Utils;
@@ -726,9 +727,9 @@ namespace DRANOLOR.ucontrols
                 // переделываем запятые на точки
                 string s = Convert.IsDBNull(e.Value) ? "" : e.Value.ToString();
                 decimal val;
-                // The comma is replaced by a point before parsing, but TryParse uses the current
+                // The comma is replaced by a point before parsing, and TryParse uses the invariant
                 // culture. Unparsable or empty input becomes DBNull.
-                if (s != "" && Decimal.TryParse(s.Replace(",", "."), out val) == true)
+                if (s != "" && Decimal.TryParse(s.Replace(",", "."), NumberStyles.Number, CultureInfo.InvariantCulture, out val) == true)
                     e.Value = val;
                 else
                     e.Value = DBNull.Value;
