@@ -720,7 +720,7 @@ namespace DRANOLOR.ucontrols
                 }
                 else if (e.Column.FieldName == "Часов")
                 {
-                    if ((Convert.ToInt32(row["Норматив"]) == 1) && this.ParentIsSpesFK)
+                    if (Convert.ToInt32(row["Норматив"]) == 1)
                     {
                         row["НормативНаПодгр"] = e.Value;
                         row["НормативНаСтуд"] = 0;
