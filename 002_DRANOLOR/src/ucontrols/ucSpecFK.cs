@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Drawing;
 using System.Linq;
+using System.Globalization;
 using System.Windows.Forms;
 using DevExpress.XtraGrid.Views.Base;
 using DevExpress.XtraEditors.Controls;
@@ -230,7 +231,7 @@ namespace DRANOLOR.ucontrols
             }
 
             float FloatValue = 0;
-            if (TestValue != "" && float.TryParse(TestValue.Replace(",", "."), out FloatValue))
+            if (TestValue != "" && float.TryParse(TestValue.Replace(",", "."), NumberStyles.Float, CultureInfo.InvariantCulture, out FloatValue))
                 e.Value = FloatValue;
             else
                 e.Value = DBNull.Value;
