@@ -22,9 +22,9 @@ namespace WindowsFormsApplication1
             InitializeComponent();
             for(int i =0; i < checkedListFields.Items.Count;i++)
             {
-                // Items listed in Data.ToHide start checked, and the list is then cleared so OK
+                // Items not listed in Data.ToHide start checked, and the list is then cleared so OK
                 // can rebuild it from scratch.
-                if (Data.ToHide.IndexOf(checkedListFields.Items[i].ToString()) != -1)
+                if (Data.ToHide.IndexOf(checkedListFields.Items[i].ToString()) == -1)
                 {
                     checkedListFields.SetItemChecked(i, true);
                 }
