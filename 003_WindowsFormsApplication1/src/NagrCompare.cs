@@ -22,6 +22,7 @@ namespace WindowsFormsApplication1
             string sSecurityID = "";
             int nRoleID = 0;
             int nUserID = 0;
+            SqlConnection connection = null;
             try
             {
 
@@ -32,7 +33,7 @@ namespace WindowsFormsApplication1
                 string sMachineSID = new SecurityIdentifier((byte[])directoryEntry.Children.Cast<DirectoryEntry>().First().InvokeGet("objectSID"), 0).AccountDomainSid.ToString();
 
                 string sql = "SELECT Код,Объект,Столбец FROM Роли WHERE Имя=@Role";
-                SqlConnection connection = new SqlConnection(ConnectionString());
+                connection = new SqlConnection(ConnectionString());
                 SqlDataAdapter dataAdapter = new SqlDataAdapter(sql, connection);
                 dataAdapter.SelectCommand.Parameters.AddWithValue("@Role", sRole ?? "");
                 connection.Open();
@@ -121,6 +122,11 @@ namespace WindowsFormsApplication1
                 // appended.
                 sPromt = sPromt + "При определении роли пользователя произошла ошибка " + ef.Message + "\r\n";
                 return false;
+            }
+            finally
+            {
+                if (connection != null)
+                    connection.Dispose();
             }
         }
 
