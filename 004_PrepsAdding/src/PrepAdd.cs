@@ -101,7 +101,8 @@ namespace PrepsAdding
             {
                 if (!string.IsNullOrEmpty(textBoxStavok.Text) && !string.IsNullOrEmpty(comboBoxKaf.Text))
                 {
-                    SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString());
+                    using (SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString()))
+                    {
                     SqlCommand sqlCommand = new SqlCommand();
                     sqlCommand.Connection = sqlConnection;
 
@@ -151,7 +152,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                     // passed to PostId.
                     if (Program.PrepPost(nIter).Count() > 1)
                     {
-                        sPost = comboBoxPost.SelectedText;
+                        sPost = comboBoxPost.Text;
                     }
                     else if (Program.PrepPost(nIter).Count() == 1)
                     {
@@ -254,7 +255,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
 
                     #region Add НагрузкаПреподНаучный
 
-                    if (comboBoxPost.Visible == true)
+                    if (comboBoxPost.Enabled == true)
                     {
                         // The pattern matches "научный сотрудник" with either a capital or a
                         // lower-case first letter. A row in НагрузкаПреподНаучный is written only
@@ -267,7 +268,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                             sqlCommand.ExecuteNonQuery();
                         }
                     }
-                    else if (comboBoxPost.Visible == false && Program.PrepPost(nIter).Length == 1)
+                    else if (comboBoxPost.Enabled == false && Program.PrepPost(nIter).Length == 1)
                     {
                         string sPost2 = Program.PrepPost(nIter)[0].Trim();
                         Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
@@ -289,6 +290,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                     DBCheck(count);
 
                     IfPrepExist();
+                    }
 
                 }
                 else
@@ -311,7 +313,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
         {
             try
             {
-                SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString());
+                using (SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString()))
+                {
                 SqlCommand sqlCommand = new SqlCommand();
                 sqlCommand.Connection = sqlConnection;
 
@@ -433,7 +436,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 #region Add НагрузкаПреподНаучный
 
                 dtUPD.Clear();
-                if (comboBoxPost.Visible == true)
+                if (comboBoxPost.Enabled == true)
                 {
                     Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
                     if (MyRegex4.Matches(comboBoxPost.SelectedText.Trim()).Count != 0)
@@ -449,7 +452,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                         }
                     }
                 }
-                else if (comboBoxPost.Visible == false && Program.PrepPost(nIter).Length == 1)
+                else if (comboBoxPost.Enabled == false && Program.PrepPost(nIter).Length == 1)
                 {
                     string sPost = Program.PrepPost(nIter)[0].Trim();
                     Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
@@ -521,6 +524,7 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                 DBCheck(count);
 
                 IfPrepExist();
+                }
 
             }
             catch (Exception ex)
@@ -541,7 +545,8 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                 // and no message is shown.
                 if (Data.PrepID != -1)
                 {
-                    SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString());
+                    using (SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString()))
+                    {
                     SqlCommand sqlCommand = new SqlCommand();
                     sqlCommand.Connection = sqlConnection;
 
@@ -569,6 +574,7 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                         MessageBox.Show("Запись добавлена", "Добавление информации в базу данных", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 
                         LoadProfDev();
+                    }
                     }
 
                 }
@@ -944,6 +950,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 if (Program.PrepPost(nIter).Length > 1)
                 {
                     comboBoxPost.Enabled = true;
+                    comboBoxPost.Items.Clear();
                     comboBoxPost.Items.AddRange(Program.PrepPost(nIter));
                 }
                 else
@@ -1298,6 +1305,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                     nDevIter = 0;
                     textBoxProfDev.Clear();
                     comboBoxPrepQual.Items.Clear();
+                    comboBoxPrepLevel.Items.Clear();
+                    comboBoxEmpQual.Items.Clear();
                     ButtonClick();
                     ProfDevButtonClick();
                 }
