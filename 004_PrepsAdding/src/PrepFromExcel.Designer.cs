@@ -194,7 +194,7 @@ namespace PrepsAdding
 							{
 								sMail = string.Empty;
 							}
-							selCom = "UPDATE       Преподаватели SET " + PrepImpExp.SetExp(genExp)[1] + ", " + PrepImpExp.SetExp(prepExp)[2] + sMail + ", ПолМуж = " + sMale + " WHERE(Фамилия LIKE '" + EscapeSql(sSurname) + "') AND(Имя LIKE '" + EscapeSql(sName) + "') AND(Отчество LIKE '" + EscapeSql(sPatronymic) + "') AND(CONVERT(varchar(max), ДатаРождения, 104) like '%" + sDOB.Replace('T', ' ') + "%') ";
+							selCom = "UPDATE       Преподаватели SET " + PrepImpExp.SetExp(genExp)[1] + ", " + PrepImpExp.SetExp(prepExp)[2] + sMail + (dtPreps.Columns.IndexOf("Пол") != -1 ? ", ПолМуж = " + sMale : "") + " WHERE(Фамилия LIKE '" + EscapeSql(sSurname) + "') AND(Имя LIKE '" + EscapeSql(sName) + "') AND(Отчество LIKE '" + EscapeSql(sPatronymic) + "') AND(CONVERT(varchar(max), ДатаРождения, 104) like '%" + sDOB.Replace('T', ' ') + "%') ";
 							Com.CommandText = selCom;
 							Com.ExecuteNonQuery();
 
@@ -493,7 +493,7 @@ namespace PrepsAdding
 								prepExp1 = "лет мес.";
 							}
 
-							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, МесяцевРаботы, ОбщийСтаж, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + sName.Substring(0, 1).Trim() + "." + sPatronymic.ToString().Substring(0, 1).Trim() + ".") + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
+							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, МесяцевРаботы, ОбщийСтаж, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
 							Com.CommandText = selCom;
 							Com.ExecuteNonQuery();
 
@@ -698,7 +698,7 @@ namespace PrepsAdding
 					string sName2 = gridViewEDU.GetRowCellValue(rows1[i], "Имя").ToString().Trim();
 					string sPatronymic2 = gridViewEDU.GetRowCellValue(rows1[i], "Отчество").ToString().Trim();
 					DateTime sDateOfBirth1 = Convert.ToDateTime(gridViewEDU.GetRowCellValue(rows1[i], "ДатаРождения"));
-					string sDOB1 = sDateOfBirth1.ToString("yyyy-MM-ddTHH:mm:ss");
+					string sDOB1 = sDateOfBirth1.ToString("dd.MM.yyyy");
 					string selCom = "SELECT Код FROM dbo.Преподаватели WHERE(Фамилия LIKE '" + EscapeSql(sSurname2) + "') AND(Имя LIKE '" + EscapeSql(sName2) + "') AND(Отчество LIKE '" + EscapeSql(sPatronymic2) + "') AND(CONVERT(varchar(max), ДатаРождения, 104) like '%" + sDOB1.Replace('T', ' ') + "%')";
 					DataTable dtPrepID = BaseConn.LoadTable(selCom);
 					if (dtPrepID.Rows.Count == 0)
