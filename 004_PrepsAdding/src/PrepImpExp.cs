@@ -254,15 +254,22 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
             {
                 string[] mass = split.Split(separator, StringSplitOptions.None);
                 // This split needs a year word before the months; "3 мес" alone yields one part,
-                // and mass[1] would be out of range.
-                short.TryParse(mass[0].Trim(), out years);
-                short.TryParse(mass[1].Trim(), out month);
+                // which is then read as the months.
+                if (mass.Length > 1)
+                {
+                    short.TryParse(mass[0].Trim(), out years);
+                    short.TryParse(mass[1].Trim(), out month);
+                }
+                else
+                {
+                    short.TryParse(mass[0].Trim(), out month);
+                }
             }
 
             string[] exps = new string[3];
             // Years and months quoted as a values list for an insert, e.g. "'5', '3'".
             exps[0] = "'" + years.ToString() + "', '" + month.ToString() + "'";
-            exps[1] = " МесяцевРаботы = '" + years.ToString() + "' , ОбщийСтаж = '" + month.ToString() + "' ";
+            exps[1] = " МесяцевРаботы = '" + month.ToString() + "' , ОбщийСтаж = '" + years.ToString() + "' ";
             exps[2] = " ПедСтаж = '" + years.ToString() + "' , ПедСтажМесяцев = '" + month.ToString() + "' ";
 
             return exps;
