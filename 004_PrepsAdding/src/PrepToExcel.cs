@@ -266,7 +266,7 @@ namespace PrepsAdding
             // 
             // gridColumnYearQual
             // 
-            this.gridColumnYearQual.Caption = "УчебныйГод";
+            this.gridColumnYearQual.Caption = "ГодПовышенияКвал";
             this.gridColumnYearQual.FieldName = "ГодПовышенияКвал";
             this.gridColumnYearQual.Name = "gridColumnYearQual";
             this.gridColumnYearQual.Visible = true;
