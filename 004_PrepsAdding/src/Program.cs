@@ -222,12 +222,13 @@ namespace PrepsAdding
                 var arrClass = docum.QuerySelectorAll("[itemprop='post']").ElementAt(count);
                 string[] postArr = new string[0];
 
-                // The test looks for '.', ';' and '/', but the split below uses '.', ',' and '/'.
+                // The split below also breaks at ',', but text whose only separator is a comma,
+                // as in a rate "(0,5)", takes the bracket branch below.
                 // The resize is overwritten by the assignment that follows it.
                 if (arrClass.TextContent.IndexOf('.') != -1 || arrClass.TextContent.IndexOf(';') != -1 || arrClass.TextContent.IndexOf('/') != -1)
                 {
-                    Array.Resize(ref postArr, arrClass.TextContent.Trim().Split('.', ';', '/').Length);
-                    postArr = arrClass.TextContent.Trim().Split('.', ',', '/');
+                    Array.Resize(ref postArr, arrClass.TextContent.Trim().Split('.', ',', ';', '/').Length);
+                    postArr = arrClass.TextContent.Trim().Split('.', ',', ';', '/');
                     for (int i = 0; i < postArr.Length; i++)
                     {
                         postArr[i] = postArr[i].Trim();
@@ -236,8 +237,8 @@ namespace PrepsAdding
                 else
                 {
                     // With no separators, posts are split at ')' and the bracket is restored on
-                    // any part that contains '('. Example: "Доцент (0.5)Профессор" gives "Доцент
-                    // (0.5)" and "Профессор".
+                    // any part that contains '('. Example: "Доцент (0,5)Профессор" gives "Доцент
+                    // (0,5)" and "Профессор".
                     string[] postArr2 = arrClass.TextContent.Trim().Split(')');
                     for (int i = 0; i < postArr2.Length; i++)
                     {
@@ -488,11 +489,10 @@ namespace PrepsAdding
                     if (!String.IsNullOrEmpty(s.Trim()))
                         strs.Add(s.Trim());
                 }
-                // With no records, strs.Count is 0, so arrPD[0] throws and the method returns
-                // null. arrPD is never returned.
+                // With no records, the list gets a single "Н/д" entry. arrPD is never returned.
                 string[] arrPD = new string[strs.Count];
-                if (arrPD[0] == null)
-                    arrPD[0] = "Н/д";
+                if (strs.Count == 0)
+                    strs.Add("Н/д");
                 return strs;
             }
             catch (Exception ex)
