@@ -261,9 +261,9 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                         // lower-case first letter. A row in НагрузкаПреподНаучный is written only
                         // for such posts.
                         Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                        if (MyRegex4.Matches(comboBoxPost.SelectedText.Trim()).Count != 0)
+                        if (MyRegex4.Matches(comboBoxPost.Text.Trim()).Count != 0)
                         {
-                            sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(comboBoxPost.SelectedText.Trim())}', '" + Data.PrepID.ToString() + "')";
+                            sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(comboBoxPost.Text.Trim())}', '" + Data.PrepID.ToString() + "')";
                             sqlCommand.CommandText = sCommand;
                             sqlCommand.ExecuteNonQuery();
                         }
@@ -439,14 +439,14 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 if (comboBoxPost.Enabled == true)
                 {
                     Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                    if (MyRegex4.Matches(comboBoxPost.SelectedText.Trim()).Count != 0)
+                    if (MyRegex4.Matches(comboBoxPost.Text.Trim()).Count != 0)
                     {
-                        sCommand = $@"SELECT        COUNT(*) AS Количество FROM dbo.НагрузкаПреподНаучный WHERE(Должность LIKE '%{SqlText(comboBoxPost.SelectedText.Trim())}%') AND(КодПреподавателя LIKE '{Data.PrepID.ToString()}')";
+                        sCommand = $@"SELECT        COUNT(*) AS Количество FROM dbo.НагрузкаПреподНаучный WHERE(Должность LIKE '%{SqlText(comboBoxPost.Text.Trim())}%') AND(КодПреподавателя LIKE '{Data.PrepID.ToString()}')";
                         dtUPD = BaseConn.LoadTable(sCommand);
 
                         if (Convert.ToInt32(dtUPD.Rows[0]["Количество"]) == 0)
                         {
-                            sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(comboBoxPost.SelectedText.Trim())}', '" + Data.PrepID.ToString() + "')";
+                            sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(comboBoxPost.Text.Trim())}', '" + Data.PrepID.ToString() + "')";
                             sqlCommand.CommandText = sCommand;
                             sqlCommand.ExecuteNonQuery();
                         }
@@ -481,7 +481,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                     string sPost = "NULL";
                     if (Program.PrepPost(nIter).Count() > 1)
                     {
-                        sPost = comboBoxPost.SelectedText;
+                        sPost = comboBoxPost.Text;
                     }
                     else if (Program.PrepPost(nIter).Count() == 1)
                     {
@@ -667,7 +667,7 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                         string sPost = "NULL";
                         if (Program.PrepPost(nIter).Count() > 1)
                         {
-                            sPost = comboBoxPost.SelectedText;
+                            sPost = comboBoxPost.Text;
                         }
                         else if (Program.PrepPost(nIter).Count() == 1)
                         {
