@@ -594,7 +594,8 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
         {
             try
             {
-                SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString());
+                using (SqlConnection sqlConnection = new SqlConnection(BaseConn.ConnectionString()))
+                {
                 SqlCommand sqlCommand = new SqlCommand();
                 sqlCommand.Connection = sqlConnection;
 
@@ -709,6 +710,7 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                 else
                 {
                     MessageBox.Show("Кафедра и(или) ставка не указаны! Обновление не произведено.", "Обновление информации в базе данных", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+                }
                 }
             }
             catch (Exception ex)
