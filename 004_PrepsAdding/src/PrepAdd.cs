@@ -115,7 +115,7 @@ namespace PrepsAdding
                     // form is the surname plus two initials, e.g. "Иванов Иван Петрович" gives
                     // "Иванов И.П.". Element 0 of SetExp is used for both the general and the
                     // teaching experience values.
-                    string sCommand = @"INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, МесяцевРаботы, ОбщийСтаж, ПедСтаж, ПедСтажМесяцев, ПолМуж) VALUES('" +
+                    string sCommand = @"INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ОбщийСтаж, МесяцевРаботы, ПедСтаж, ПедСтажМесяцев, ПолМуж) VALUES('" +
                                             SqlText(Program.PrepFIO(nIter).Split(' ')[0]) + " " + SqlText(Program.PrepFIO(nIter).Split(' ')[1].Substring(0, 1)) + "." + SqlText(Program.PrepFIO(nIter).Split(' ')[2].Substring(0, 1)) + ".', '" +
                                             SqlText(Program.PrepFIO(nIter).Split(' ')[0]) + "', '" +
                                             SqlText(Program.PrepFIO(nIter).Split(' ')[1]) + "', '" +
