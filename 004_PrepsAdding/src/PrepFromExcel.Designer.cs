@@ -493,7 +493,7 @@ namespace PrepsAdding
 								prepExp1 = "лет мес.";
 							}
 
-							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, МесяцевРаботы, ОбщийСтаж, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
+							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, ОбщийСтаж, МесяцевРаботы, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
 							Com.CommandText = selCom;
 							Com.ExecuteNonQuery();
 
