@@ -101,4 +101,14 @@ public class ExcelTests
             Assert.Equal(0.5, ws.Cell(3, 4).GetDouble());
         }
     }
+
+    [Fact]
+    public void ExperienceFromTheSheetGoesToItsColumns()
+    {
+        DataTable preps = PrepImpExp.LoadEDUFromExcel(Workbook(PrepHeads));
+
+        // The import's update of a found teacher: years in ОбщийСтаж, months in МесяцевРаботы.
+        Assert.Equal(" МесяцевРаботы = '2' , ОбщийСтаж = '30' ", PrepImpExp.SetExp(preps.Rows[1]["Стаж общий"].ToString())[1]);
+        Assert.Equal("'0', '3'", PrepImpExp.SetExp("3 мес.")[0]);
+    }
 }

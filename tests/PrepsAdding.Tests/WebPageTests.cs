@@ -4,6 +4,7 @@ using System.Net;
 using System.Net.Sockets;
 using System.Text;
 using System.Threading.Tasks;
+using AngleSharp;
 using PrepsAdding;
 using Xunit;
 
@@ -70,5 +71,16 @@ public class WebPageTests
         {
             listener.Stop();
         }
+    }
+
+    [Fact]
+    public async Task SplitsPostsAtSemicolonsButNotARateWithADecimalComma()
+    {
+        // The page as ConnectAsync's AngleSharp context reads it, without a server.
+        Program.docum = await BrowsingContext.New(Configuration.Default).OpenAsync(r => r.Content(@"<table>
+<tr><td itemprop=""post"">Доцент; Старший научный сотрудник</td></tr><tr><td itemprop=""post"">Доцент (0,5)Профессор</td></tr></table>"));
+
+        Assert.Equal(new[] { "Доцент", "Старший научный сотрудник" }, Program.PrepPost(0));
+        Assert.Equal(new[] { "Доцент (0,5)", "Профессор" }, Program.PrepPost(1));
     }
 }

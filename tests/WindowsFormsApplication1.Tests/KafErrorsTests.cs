@@ -35,4 +35,17 @@ public class KafErrorsTests
         using (KafErrors form = new KafErrors())
             Assert.Equal(new[] { "Кузнецов К.К." }, Shown(form));
     }
+
+    [Fact]
+    public void ColumnDialogKeepsTheHiddenColumnsOnOk()
+    {
+        Data.ToHide.Clear();
+        Data.ToHide.Add("Курс");
+        using (EditColumns dialog = new EditColumns())
+        {
+            dialog.Show();
+            dialog.Controls.OfType<Button>().Single(b => b.Text == "ОК").PerformClick();
+        }
+        Assert.Equal(new[] { "Курс" }, Data.ToHide);
+    }
 }
