@@ -957,9 +957,8 @@ namespace DRANOLOR
                     {
                         if (!subDestRow.Equals(subChRow))
                         {
-                            // The node is found by the current Шифр before ImportDataRow can
-                            // change it, so a renumbered function is still located.
-                            node nn = FindNode("Index", subDestRow.Шифр);
+                            // The node is looked up by the function's row, which is its tag.
+                            node nn = tList.FindNode(n => n.Tag == subDestRow);
                             SOLBEFEN.Global.ImportDataRow(subChRow, subDestRow);
                             if (nn == null)
                             {
