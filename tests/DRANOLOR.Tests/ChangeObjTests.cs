@@ -1,3 +1,8 @@
+using System.Collections.Generic;
+using System.Data;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.XtraGrid;
 using DRANOLOR.classes;
 using Xunit;
 
@@ -18,6 +23,21 @@ namespace DRANOLOR.Tests
         public void IsCorrect_Rules(string name, object id1, object id2, int disc, string discName, int expected)
         {
             Assert.Equal(expected, new clsChangeObj(name, "Код", id1, id2, disc, discName).IsCorrect());
+        }
+
+        /// <summary>Two kinds of work swapped with each other in the list: the plans take both as a swap, neither as a one-way change.</summary>
+        [Fact]
+        public void SwappedWorkKinds_AreNotOneWay()
+        {
+            var uc = new ucChangeObjects();
+            var list = (DataTable)uc.Controls.Find("gcChngObj", true).OfType<GridControl>().Single().DataSource;
+            list.Rows.Add("СправочникВидыРабот", "Код", 101, 102);
+            list.Rows.Add("СправочникВидыРабот", "Код", 102, 101);
+            List<clsChangeObj> taken = null;
+            uc.Start = (l, op) => taken = l;
+            uc.Controls.Find("toolStrip1", true).OfType<ToolStrip>().Single().Items["tsbStart"].PerformClick();
+            Assert.Equal(2, taken.Count);
+            Assert.All(taken, o => Assert.False(o.OneWay));
         }
     }
 }
