@@ -894,7 +894,7 @@ namespace DRANOLOR
                             // layout produces a name for which no grid column was created.
                             Nm = "[" + r.Аббревиатура + "_S" + ((c - 1) * cntSes + s1).ToString() + "]";
                             newRow[Nm] = pnrow["Количество"];
-                            gvInfo.Columns[Nm].Visible = SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0;
+                            if (SOLBEFEN.Global.GetValueIsDBNull(pnrow["Количество"]) > 0) gvInfo.Columns[Nm].Visible = true;
                         }
                     }
                 }
