@@ -700,6 +700,10 @@ namespace DRANOLOR
                                     i = Convert.ToInt32(r6["Курс"]);
                                     j = Convert.ToInt32(r6["Сессия"]);
                                     l = "[" + r5.Аббревиатура + "_S" + ((i - 1) * countS + j).ToString() + "]";
+                                    if (gvInfo.Columns[l] == null)
+                                    {
+                                        continue;
+                                    }
                                     row[l] = r6["Количество"];
                                     gvInfo.Columns[l].Visible = SOLBEFEN.Global.GetValueIsDBNull(r6["Количество"]) > 0;
                                 }
