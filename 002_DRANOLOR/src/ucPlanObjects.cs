@@ -670,9 +670,9 @@ namespace DRANOLOR
                                 {
                                     row[l] = row[l]?.ToString() + SOLBEFEN.Global.GetStrImestrNum((i - 1) * countI + j);
                                 }
-                                // Visibility follows the last matching record, so a later record
-                                // with a zero count can hide a column shown by an earlier one.
-                                gvInfo.Columns[l].Visible = SOLBEFEN.Global.GetValueIsDBNull(r4["Количество"]) > 0;
+                                // A column is shown once any record has a positive count; a later
+                                // record with a zero count does not hide it again.
+                                if (SOLBEFEN.Global.GetValueIsDBNull(r4["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
                             }
                         }
                         if (!r2.IsЗЕТфактNull())
@@ -705,7 +705,7 @@ namespace DRANOLOR
                                         continue;
                                     }
                                     row[l] = r6["Количество"];
-                                    gvInfo.Columns[l].Visible = SOLBEFEN.Global.GetValueIsDBNull(r6["Количество"]) > 0;
+                                    if (SOLBEFEN.Global.GetValueIsDBNull(r6["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
                                 }
                             }
                         }
@@ -725,7 +725,7 @@ namespace DRANOLOR
                                         continue;
                                     }
                                     row[l] = r8["Количество"];
-                                    gvInfo.Columns[l].Visible = SOLBEFEN.Global.GetValueIsDBNull(r8["Количество"]) > 0;
+                                    if (SOLBEFEN.Global.GetValueIsDBNull(r8["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
                                 }
                             }
                         }
