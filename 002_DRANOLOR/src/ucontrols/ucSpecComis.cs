@@ -3,6 +3,7 @@ using System.Data;
 using System.Windows.Forms;
 using System.Linq;
 using System.Drawing;
+using System.Globalization;
 using DevExpress.XtraGrid.Views.Grid;
 using SOLBEFEN;
 using DRANOLOR.Properties;
@@ -334,7 +335,7 @@ namespace DRANOLOR.ucontrols
                 decimal val_d = 0;
                 // Commas are turned into dots before parsing. Empty or unparsable text is stored
                 // as null.
-                if (val != "" && decimal.TryParse(val.Replace(",", "."), out val_d))
+                if (val != "" && decimal.TryParse(val.Replace(",", "."), NumberStyles.Number, CultureInfo.InvariantCulture, out val_d))
                     e.Value = val_d;
                 else
                     e.Value = DBNull.Value;
