@@ -401,7 +401,7 @@ namespace DRANOLOR
         {
             if (e.IsForGroupRow) return;
 
-            DataRow dr = gvChngObj.GetDataRow(e.ListSourceRowIndex);
+            DataRow dr = gvChngObj.GetDataRow(gvChngObj.GetRowHandle(e.ListSourceRowIndex));
             if (dr == null) return;
             if (e.Column.FieldName == "Status")
             {
