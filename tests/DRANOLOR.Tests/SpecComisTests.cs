@@ -30,6 +30,23 @@ namespace DRANOLOR.Tests
             Assert.Equal(59, rows[0]["КодВидаРаботы"]);
         }
 
+        /// <summary>Hours typed for a member counted per subgroup (kind 59) go to the subgroup normative, none per student.</summary>
+        [Fact]
+        public void HoursOfASubgroupMemberGoToTheSubgroupNormative()
+        {
+            var ws = GiaPlan("giahours");
+            var uc = new ucSpecComis();
+            uc.FillData(ws, 0);
+            uc.AddSpecComis(1);
+            var view = (GridView)uc.Controls.Find("gcSpecComis", true).OfType<GridControl>().Single().MainView;
+            var member = (SOLBEFEN.dsSOLBEFEN.ПланыРазбиенияRow)view.GetDataRow(0);
+            Assert.Equal("", ws.AddMemberGIA(1, 1, 59, 0, member));
+            uc.FillData(ws, 0);
+            view.SetRowCellValue(Enumerable.Range(0, view.DataRowCount).First(i => view.GetDataRow(i) == member), "Часов", 4m);
+            Assert.Equal(4.0, member.НормативНаПодгр);
+            Assert.Equal(0.0, member.НормативНаСтуд);
+        }
+
         /// <summary>A plan whose ГИА row the tab's commissions hang on.</summary>
         static SOLBEFEN.clsWorkSpace GiaPlan(string name)
         {
