@@ -975,7 +975,7 @@ namespace SOLBEFEN
                                             break;
                                         else
                                         {
-                                            if (str.Substring(i3 - 1) == sVal)
+                                            if (str.Substring(i3 - 1, 1) == sVal)
                                             {
                                                 DataRow[] dre = plds.ПланыНовыеЧасы.Select("КодОбъекта=" + row.Код + " and КодВидаРаботы=" + iCountX + " and Курс=" + i1 + " and Семестр=" + i2 +
                                                     " and " + String.IsNullOrEmpty("Количество").ToString() + "=false and ((Сессия is null) or (Сессия = 0))");
