@@ -79,7 +79,7 @@ Partial Public Class CPlanModule
         Dim v As Integer = 0
         Dim d1 As Date = CDate("01.09." & BeginYear.ToString())
         Dim nRows() As SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow = RUP.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & C & " and Семестр=" & I & " and НомерНедели=1")
-        Dim CountParts As Integer = Me.RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & C & " and Семестр=" & I & " and НомерНедели=1")
+        Dim CountParts As Integer = GetValueIsDBNull(Me.RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & C & " and Семестр=" & I & " and НомерНедели=1"))
         Dim d2 As Date
         If nRows.Length > 0 Then
             ' Integer assignment rounds to even, so 4 parts gives 6 / 4 = 1.5, stored as 2. With a
