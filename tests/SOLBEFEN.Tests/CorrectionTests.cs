@@ -37,5 +37,24 @@ namespace SOLBEFEN.Tests
             var ws3 = PlanFileTests.SaveAndLoad(ws2);
             Assert.Single(ws3.plds.ПланыНовыеЧасы.Where(h => h.КодВидаРаботы == 51));
         }
+
+        [Fact]
+        public void LoadFromFile_GivesElectivePracticesOfOneGroupTheSameWeeks()
+        {
+            var ws = PlanFileTests.NewPlan(out var block);
+            // Two distributed practices to choose from (ВидОбъекта 2) under one elective group.
+            var group = PlanFileTests.AddRow(ws, block, "Практики по выбору", 5);
+            foreach (string name in new[] { "Практика А", "Практика Б" })
+            {
+                var pr = PlanFileTests.AddRow(ws, block, name, 3);
+                pr.ВидОбъекта = 2; pr.КодРодителя = group.Код; pr.РассредПрактика = true;
+                PlanFileTests.AddHours(ws, pr.Код, 2, (int)clsWorkSpace.EduFormat.Практика, 3);
+            }
+            var ws2 = PlanFileTests.SaveAndLoad(ws);
+            // 3 units at 1.5 a week give each 2 weeks; pushing them to the other practice ends once nothing changes.
+            var weeks = ws2.plds.ПланыНовыеЧасы.Where(h => h.КодВидаРаботы == (int)clsWorkSpace.EduFormat.ПрактикаВНедели).ToList();
+            Assert.Equal(2, weeks.Count);
+            Assert.All(weeks, h => { Assert.Equal(2f, h.Недель); Assert.Equal(0f, h.Дней); });
+        }
     }
 }
