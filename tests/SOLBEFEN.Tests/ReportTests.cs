@@ -42,5 +42,22 @@ namespace SOLBEFEN.Tests
                 Directory.Delete(dir, true);
             }
         }
+
+        [Fact]
+        public void LastDateIm_EndOfCourseWhoseNextCourseHasNoGraphYet()
+        {
+            var ws = PlanFileTests.NewPlan(out _);
+            // Only course 1 of the four has its graph filled: term 1 from week 1, term 2 from week 23.
+            foreach (byte sem in new byte[] { 1, 2 })
+            {
+                var c = ws.plds.ПланыГрафикиЯчейки.NewПланыГрафикиЯчейкиRow();
+                c.КодГрафика = ws.PRow.КодГрафика; c.Курс = 1; c.Семестр = sem; c.НомерНедели = 1; c.НомерЧастиНедели = 1;
+                c.КоличествоЧастейВНеделе = 1; c.НомерПервойНедели = (short)(sem == 1 ? 1 : 23); c.КодВидаДеятельности = 1;
+                ws.plds.ПланыГрафикиЯчейки.AddПланыГрафикиЯчейкиRow(c);
+            }
+            Assert.Equal(new DateTime(2025, 2, 1), ws.LastDateIm(1, 1, 2024));
+            // Course 2 has no week-1 cells, so course 1 ends the day before the default 1 September.
+            Assert.Equal(new DateTime(2025, 8, 31), ws.LastDateIm(1, 2, 2024));
+        }
     }
 }
