@@ -56,5 +56,15 @@ namespace SOLBEFEN.Tests
             Assert.Equal(2, weeks.Count);
             Assert.All(weeks, h => { Assert.Equal(2f, h.Недель); Assert.Equal(0f, h.Дней); });
         }
+
+        [Fact]
+        public void LoadFromFile_PlanWithoutAppVersion_Loads()
+        {
+            var ws = PlanFileTests.NewPlan(out var block);
+            ws.PRow.SetНомерВерсииПриложенияNull();
+            PlanFileTests.AddRow(ws, block, "Математика", 2);
+            var ws2 = PlanFileTests.SaveAndLoad(ws);
+            Assert.Equal("Математика", ws2.plds.ПланыСтроки.Single().Дисциплина);
+        }
     }
 }

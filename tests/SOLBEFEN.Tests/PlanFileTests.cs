@@ -95,5 +95,21 @@ namespace SOLBEFEN.Tests
             Assert.Equal(4, ws2.plds.ПланыНовыеЧасы.Count);
             Assert.Equal(72f, ws2.plds.ПланыНовыеЧасы.Where(r => r.КодВидаРаботы == 101).Sum(r => r.Количество));
         }
+
+        [Fact]
+        public void SaveToFile_AfterACompetenceIsDeleted_KeepsTheOthers()
+        {
+            var ws = NewPlan(out _);
+            foreach (string code in new[] { "УК-1", "УК-2" })
+            {
+                var c = ws.plds.ПланыКомпетенции.NewПланыКомпетенцииRow();
+                c.КодПлана = ws.PRow.Код; c.ШифрКомпетенции = code; c.Наименование = code;
+                ws.plds.ПланыКомпетенции.AddПланыКомпетенцииRow(c);
+            }
+            var ws2 = SaveAndLoad(ws);
+            ws2.plds.ПланыКомпетенции.Single(c => c.ШифрКомпетенции == "УК-1").Delete();
+            var ws3 = SaveAndLoad(ws2);
+            Assert.Equal(new[] { "УК-2" }, ws3.plds.ПланыКомпетенции.Select(c => c.ШифрКомпетенции).ToArray());
+        }
     }
 }
