@@ -103,7 +103,7 @@ Partial Public Class CGDPlanModule
             fExists = Not vColumn.IsMain AndAlso iVal = 0
             ' For plans saved at application version 40233 or later, only the hide list counts.
             ' Older plans also hide non-main control columns that have zero hours.
-            If fRUP.MyPlanRow.НомерВерсииПриложения >= 40233 Then
+            If GetValueIsDBNull(fRUP.MyPlanRow("НомерВерсииПриложения")) >= 40233 Then
                 vColumn.IsVisible = r.Length = 0
                 ColumnsColl(vColumn.Name).IsVisible = r.Length = 0
             Else
