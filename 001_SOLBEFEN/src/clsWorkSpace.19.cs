@@ -296,7 +296,7 @@ namespace SOLBEFEN
               ", (Select Count(Код) From Все_Студенты Where Код_Группы = Все_Группы.Код AND Статус = 1 AND ISNULL(Иностранец, 0) = 0 AND УслОбучения = 3) As ПланНабораКомФакт " +
               ", (Select Count(Код) From Все_Студенты Where Код_Группы = Все_Группы.Код AND Статус = 1 AND ISNULL(Иностранец, 0) = 1 AND УслОбучения IN (1, 2, 5)) As ПланНабораИностранцыФакт " +
               ", (Select Count(Код) From Все_Студенты Where Код_Группы = Все_Группы.Код AND Статус = 1 AND ISNULL(Иностранец, 0) = 1 AND УслОбучения = 3) As ПланНабораИнДогФакт " +
-              "  From Все_Группы Where Курс > 0 AND УчебныйГод = '" + PRow["УчебныйГод"].ToString().Replace("'", "''") + "' AND Учебный_План = '" + (PRow.ИмяФайла ?? "").Replace("'", "''") + "' " +
+              "  From Все_Группы Where Курс > 0 AND УчебныйГод = '" + PRow["УчебныйГод"].ToString().Replace("'", "''") + "' AND Учебный_План = '" + (PRow.IsИмяФайлаNull() ? "" : PRow.ИмяФайла).Replace("'", "''") + "' " +
               "AND IsNull(КодООП, 0) = " + prof.ToString(), null);
         }
 
