@@ -111,5 +111,34 @@ namespace SOLBEFEN.Tests
             var ws3 = SaveAndLoad(ws2);
             Assert.Equal(new[] { "УК-2" }, ws3.plds.ПланыКомпетенции.Select(c => c.ШифрКомпетенции).ToArray());
         }
+
+        [Fact]
+        public void ImportGrafFromPlan_TakesScheduleOfLaterStandardPlanFile()
+        {
+            // An SPO plan of standard 4 whose parameters leave the schedule type unset.
+            var src = NewPlan(out _);
+            src.PRow.КодУровняОбразования = 6;
+            src.PRow.ТипГОСа = 4f;
+            var cell = src.plds.ПланыГрафикиЯчейки.NewПланыГрафикиЯчейкиRow();
+            cell.КодГрафика = src.PRow.КодГрафика; cell.Курс = 1; cell.Семестр = 1; cell.НомерПервойНедели = 1;
+            cell.НомерНедели = 1; cell.НомерЧастиНедели = 1; cell.КоличествоЧастейВНеделе = 1; cell.КодВидаДеятельности = 1;
+            src.plds.ПланыГрафикиЯчейки.AddПланыГрафикиЯчейкиRow(cell);
+            string file = Path.Combine(Path.GetTempPath(), "solbefen_test_" + Guid.NewGuid().ToString("N") + ".plx");
+            try
+            {
+                Assert.True(src.SaveToFile(file));
+                var ws = NewPlan(out _);
+                ws.PRow.КодУровняОбразования = 6;
+                var par = ws.plds.ПараметрыПлана.NewПараметрыПланаRow();
+                par.КодПлана = ws.PRow.Код;
+                ws.plds.ПараметрыПлана.AddПараметрыПланаRow(par);
+                ws.ImportGrafFromPlan(file);
+                Assert.Equal(1, ws.plds.ПланыГрафикиЯчейки.Single().КодВидаДеятельности);
+            }
+            finally
+            {
+                File.Delete(file);
+            }
+        }
     }
 }

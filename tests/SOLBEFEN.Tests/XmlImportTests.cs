@@ -73,5 +73,24 @@ namespace SOLBEFEN.Tests
                 File.Delete(deps);
             }
         }
+
+        [Fact]
+        public void RUPInfoMini_ReadsCapitalisedPartTimeForm()
+        {
+            // The open dialog's file list reads plans with the mini read and filters them by form.
+            string file = Path.Combine(Path.GetTempPath(), "solbefen_test_" + Guid.NewGuid().ToString("N") + ".xml");
+            File.WriteAllText(file, Plan.Replace("ФормаОбучения=\"очная\"", "ФормаОбучения=\"Заочная\""));
+            try
+            {
+                var info = new RUPInfo(file, null, true, false);
+                Assert.False(info.FError);
+                Assert.Equal(2, info.FormType);
+            }
+            finally
+            {
+                File.Delete(file);
+            }
+        }
+
     }
 }
