@@ -58,4 +58,21 @@ Public Class SettingsTests
             Assert.Equal("Отключить проверку орфографии", switch.Caption)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PlanViewSaved_OpenedAgain_KeepsAHiddenColumn()
+        ' План -> Настроить вид плана: "Индекс" unticked and the view kept with the plan, OK; saved as .plx.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        PlanCommand(frm, "tsbSetViewPlan", Sub(f)
+                                               If TypeOf f IsNot DialogSetViewPlan Then f.Close() : Return
+                                               CType(f.Controls.Find("chkSaveParam", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = True
+                                               CType(f.Controls.Find("chkIndex", True)(0), DevExpress.XtraEditors.CheckEdit).Checked = False
+                                               CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                           End Sub)
+        Assert.True(Answering(Function() frm.myRUP.SaveToFile(file)))
+        ' Opened as the start opens a file: its window comes up with the plan's view.
+        Dim grid = PlanWindow("&fopen" & file).Designer.DPlanModule.MainGrid
+        Assert.False(grid.Columns("Index").Visible)
+        Assert.True(grid.Columns("Cmpt").Visible)
+    End Sub
 End Class
