@@ -7,7 +7,7 @@ namespace SOLBEFEN
     /// <summary>
     /// Перечисления, константы и функции, которые часть 005 (UPVODLL) называет без имени класса
     /// (проектный импорт SOLBEFEN.Global). Значения - коды справочников, как их задают заполнения
-    /// по умолчанию (clsWorkSpace.2.cs, clsWorkSpace.cs) и сравнения в коде; прочим членам - свои номера.
+    /// по умолчанию (clsWorkSpace.Directories.cs, clsWorkSpace.cs) и сравнения в коде; прочим членам - свои номера.
     /// </summary>
     public partial class Global
     {

@@ -14,7 +14,7 @@ namespace SOLBEFEN.Tests
         {
             Assert.Equal(0, (int)Global.GetValueIsDBNull(DBNull.Value));
             Assert.Equal(0, (int)Global.GetValueIsDBNull(null));
-            // Callers compare two field values with == / != (clsWorkSpace.20.cs): boxed equals must compare values.
+            // Callers compare two field values with == / != (clsWorkSpace.ContEquals.cs): boxed equals must compare values.
             object a = 5, b = 5;
             Assert.True(Global.GetValueIsDBNull(a) == Global.GetValueIsDBNull(b));
             // A float sum cast to double (clsWorkSpace.Reports.cs) works through the same call.
