@@ -1,6 +1,6 @@
 Partial Public Class CPlanModule
 
-    ' The plan's own members that CreateGYP_IUP (CPlanModule.62.vb) uses directly.
+    ' The plan's own members that CreateGYP_IUP (CPlanModule.CreateGYP.vb) uses directly.
 
     Private ReadOnly Property PlanDS() As dsSOLBEFEN
         Get
