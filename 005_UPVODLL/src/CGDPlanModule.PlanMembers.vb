@@ -16,7 +16,7 @@ Partial Public Class CGDPlanModule
         End Set
     End Property
 
-    ' The plan's members the row styling (CGDPlanModule.13.vb, .18.vb) uses directly.
+    ' The plan's members the row styling (CGDPlanModule.RowCellStyle.vb, .CustomSummary.vb) uses directly.
 
     Private ReadOnly Property RUP() As CRUP
         Get
