@@ -106,7 +106,7 @@ Partial Public Class frnMain
                 rup = OpenPlan(fn, RI, isNewDS)
             End If
 
-            ' The plan rows go into the level tables of the plan grid, as frnMain.16.vb does for a
+            ' The plan rows go into the level tables of the plan grid, as frnMain.RebuildPlan.vb does for a
             ' rebuilt plan: without writing the grid's totals back into the plan, since their column
             ' formulas are made after. A blank plan's caller fills them (cBuildPlanOZ, cRebuildPlanZ)
             ' into the column formulas made here.
@@ -126,7 +126,7 @@ Partial Public Class frnMain
 
     ''' <summary>
     ''' A new plan from the choices made in DialogNewPlan. A calendar schedule is set up as
-    ''' bbiCalendarGYP_ItemClick (frnMain.23.vb) does it.
+    ''' bbiCalendarGYP_ItemClick (frnMain.CalendarGYP.vb) does it.
     ''' </summary>
     Private Function NewPlan(ByVal dlg As DialogNewPlan) As CRUP
         Dim eduForm As Integer = dlg.GetEduForm()

@@ -11,7 +11,7 @@ Namespace My
             Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\MM&IS Laboratory\Setup").Close()
             IsSingleInstance = False
             EnableVisualStyles = True
-            ' "New" and "Open" in a plan window open one more window (frnMain.5.vb); the program
+            ' "New" and "Open" in a plan window open one more window (frnMain.OpenSave.vb); the program
             ' ends with the last of them.
             ShutdownStyle = ApplicationServices.ShutdownMode.AfterAllFormsClose
         End Sub

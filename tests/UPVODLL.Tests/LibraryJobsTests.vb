@@ -85,7 +85,7 @@ Public Class LibraryJobsTests
         If put Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "TitlePrintFormNew.flx"), tpl)
         Try
             Using frm As frnMain = PlanWindow()
-                ' As frnMain's Excel copy (frnMain.8.vb) has the title written.
+                ' As frnMain's Excel copy (frnMain.ExportSections.vb) has the title written.
                 frm.Designer.DTitle.Print(True, 1, file)
                 Assert.Contains(frm.myRUP.Title.RUPText, IO.File.ReadAllText(file))
             End Using

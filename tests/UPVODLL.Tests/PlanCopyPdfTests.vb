@@ -1,7 +1,7 @@
 Imports PdfSharp.Pdf
 
 ''' <summary>
-''' The plan's PDF copy as frnMain makes it behind its licence check (frnMain.8.vb ExportPDForExcel): each section
+''' The plan's PDF copy as frnMain makes it behind its licence check (frnMain.ExportSections.vb ExportPDForExcel): each section
 ''' printed to its PDF file, then the files joined page by page by frnMain.CopyPagesPDF into one document.
 ''' </summary>
 Public Class PlanCopyPdfTests
