@@ -11,7 +11,7 @@ Public MustInherit Class CheckSamples
 End Class
 
 Namespace Global.CBRS.Common
-    ''' <summary>ПланыСтроки.ТипОбъекта of the rows the IUP checks compare (clMINOTIX.7.vb).</summary>
+    ''' <summary>ПланыСтроки.ТипОбъекта of the rows the IUP checks compare (clMINOTIX.CheckKaf.vb).</summary>
     Public Enum TypesObjRUP
         Discipline = 2
         Practice = 3
