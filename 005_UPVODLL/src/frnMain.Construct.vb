@@ -91,7 +91,7 @@ Partial Public Class frnMain
                 rup = NewPlan(dlgNew)
             ElseIf fn.StartsWith("&newplantrack") Then
                 ' "&newplantrack<track>|<source>": the source is a file path or the plan's code in the
-                ' database (ucPlan.9.vb); the new plan keeps only that track's rows.
+                ' database (ucPlan.ZoomAndTracks.vb); the new plan keeps only that track's rows.
                 Dim p() As String = fn.Substring("&newplantrack".Length).Split("|"c)
                 rup = If(IO.File.Exists(p(1)), OpenPlan(p(1), Nothing, isNewDS), LoadPlanFromDB(CInt(p(1))))
                 If rup IsNot Nothing Then
