@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs on new and opened plans of the plan editor (issue 16): each starts from a plan window (frnMain)
+''' Jobs on new and opened plans of the plan editor: each starts from a plan window (frnMain)
 ''' as the start makes it for a new plan or a plan file, and runs the command's own code to its result.
 ''' </summary>
 Public Class NewAndOpenedPlanTests

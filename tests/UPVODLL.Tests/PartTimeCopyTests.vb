@@ -1,5 +1,5 @@
 ''' <summary>
-''' Part-time copies of a full-time plan (issue 23): Сервис → Создать план заочной (frmParamForPlanZ) or очно-заочной
+''' Part-time copies of a full-time plan: Сервис → Создать план заочной (frmParamForPlanZ) or очно-заочной
 ''' (frmParamForPlanOZ) ф.о. на базе плана очной ф.о., behind the licence gate: the dialog frnMain opens there, with
 ''' its defaults (заочная: by courses, 3 sessions), OK.
 ''' </summary>

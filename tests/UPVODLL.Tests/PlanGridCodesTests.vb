@@ -1,5 +1,5 @@
 ''' <summary>
-''' The plan grid's stored codes (issue 25, plan grid; issue 27, з.е. typed into the grid): a new bachelor plan
+''' The plan grid's stored codes (the plan grid; з.е. typed into the grid): a new bachelor plan
 ''' made through DialogNewPlan in a plan window, values typed into its grid as a user types them.
 ''' </summary>
 Public Class PlanGridCodesTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Practical training and interactive/electronic hours (issues 25, 27 and 31) on new plans: the tab Практ. подготовка, эл. часы
+''' Practical training and interactive/electronic hours on new plans: the tab Практ. подготовка, эл. часы
 ''' lists the plan's disciplines with their з.е. and keeps the hours typed there; the practical-training dialog
 ''' (frmPrPreparingHours) and the interactive/electronic distribution (frmElectInterHours) write their hours into the plan and its grid.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraGrid.Views.BandedGrid
 
 ''' <summary>
-''' Переаттестация of an individual plan detailed by semesters (issues 25 and 27), on a new plan made
+''' Переаттестация of an individual plan detailed by semesters, on a new plan made
 ''' through DialogNewPlan, saved and opened in a plan window as the start opens a file.
 ''' </summary>
 Public Class ReattestationTests
