@@ -1,4 +1,0 @@
-Partial Class frnMain
-    Inherits System.Windows.Forms.Form
-
-End Class
