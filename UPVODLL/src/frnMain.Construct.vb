@@ -1,6 +1,6 @@
 Imports SOLBEFEN
 
-' The start program (005_UPVODLL/start, assembly PlanEditor) sets Main.file_name and Main.RuHunspell.
+' The start program (UPVODLL/start, assembly PlanEditor) sets Main.file_name and Main.RuHunspell.
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("PlanEditor")>
 
 Partial Public Class frnMain
