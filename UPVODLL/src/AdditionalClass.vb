@@ -206,6 +206,7 @@ Public Class cNews
                     Dim Ar() As String = t_items.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
                     For i As Integer = 0 To Ar.Length - 1
                         If Ar(i) = Me.ID Then
+                            regNodeUsers.Close()
                             Return True
                         End If
                     Next
