@@ -226,21 +226,21 @@ Public Class CDisplayedSummaryIntoRow
                     e.Appearance.DrawBackground(e.Graphics, e.Cache, r)
                     ' Every drawn total repeats the separator at the right edge of the fixed-left
                     ' area, so the background fill cannot hide it.
-                    e.Graphics.DrawLine(New Pen(Color.Black, 1), gridInfo.ViewRects.FixedLeft.Right - 1, r.Top, gridInfo.ViewRects.FixedLeft.Right - 1, r.Bottom)
+                    e.Graphics.DrawLine(Pens.Black, gridInfo.ViewRects.FixedLeft.Right - 1, r.Top, gridInfo.ViewRects.FixedLeft.Right - 1, r.Bottom)
 
                     ' In this grid, ZETExp and ZETPereatt get a double line on their left edge,
                     ' and HoursItogo gets one on its right. HoursPereatt gets single lines on both
                     ' edges.
                     If view Is vDRUP.DReduceNew.Grid Then
                         If item.FieldName = "ZETExp" Or item.FieldName = "ZETPereatt" Or item.FieldName = "HoursItogo" Or item.FieldName = "HoursPereatt" Then
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vLeft - 1, r.Top, vLeft - 1, r.Bottom)
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight - 1, r.Top, vRight - 1, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vLeft - 1, r.Top, vLeft - 1, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vRight - 1, r.Top, vRight - 1, r.Bottom)
                         End If
                         If item.FieldName = "ZETExp" Or item.FieldName = "ZETPereatt" Then
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vLeft, r.Top, vLeft, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vLeft, r.Top, vLeft, r.Bottom)
                         End If
                         If item.FieldName = "HoursItogo" Then
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight, r.Top, vRight, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vRight, r.Top, vRight, r.Bottom)
                         End If
                     Else
                         ' Any view other than DReduceNew.Grid must be a BandedGridView, or the
@@ -248,21 +248,21 @@ Public Class CDisplayedSummaryIntoRow
                         ' lie wholly right of the fixed area.
                         If TryCast(view, BandedGridView).Columns(item.FieldName).OwnerBand.Fixed Or _
                             (TryCast(view, BandedGridView).Columns(item.FieldName).OwnerBand.Fixed = FixedStyle.None And r.X > gridInfo.ViewRects.FixedLeft.Right And vLeft - 1 >= gridInfo.ViewRects.FixedLeft.Right) Then
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vLeft - 1, r.Top, vLeft - 1, r.Bottom)
-                            If (vRight <> gridInfo.ViewRects.FixedLeft.Right - 1) Then e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight - 1, r.Top, vRight - 1, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vLeft - 1, r.Top, vLeft - 1, r.Bottom)
+                            If (vRight <> gridInfo.ViewRects.FixedLeft.Right - 1) Then e.Graphics.DrawLine(Pens.Black, vRight - 1, r.Top, vRight - 1, r.Bottom)
                         End If
                         ' And binds tighter than Or. The last clause therefore means the last
                         ' visible total-hours column while VisSokrColumn(False) is True.
                         If view Is vDRUP.DPlanModule.MainGrid AndAlso ((item.FieldName = "ZETFact" And view.Columns(item.FieldName).Visible And view.Columns("HinZET").Visible) _
                             Or (item.FieldName = "ZETExp" And view.Columns(item.FieldName).Visible And Not view.Columns("ZETFact").Visible) _
                             Or item.FieldName = vDRUP.DPlanModule.LastItogHoursColVisible And vDRUP.DPlanModule.VisSokrColumn(False) = True) Then
-                            e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight - 1, r.Top, vRight - 1, r.Bottom)
+                            e.Graphics.DrawLine(Pens.Black, vRight - 1, r.Top, vRight - 1, r.Bottom)
                             ' For the last total-hours column the second line goes inside the cell
                             ' at vRight - 2; for the others it goes at vRight.
                             If item.FieldName = vDRUP.DPlanModule.LastItogHoursColVisible Then
-                                e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight - 2, r.Top, vRight - 2, r.Bottom)
+                                e.Graphics.DrawLine(Pens.Black, vRight - 2, r.Top, vRight - 2, r.Bottom)
                             Else
-                                e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight, r.Top, vRight, r.Bottom)
+                                e.Graphics.DrawLine(Pens.Black, vRight, r.Top, vRight, r.Bottom)
                             End If
                         End If
                         ' With no sessions (CountS = 0), vZET is empty and the session-column test
@@ -275,8 +275,8 @@ Public Class CDisplayedSummaryIntoRow
                             Or item.FieldName = vDRUP.DPlanModule.FirstItogHoursColVisible() Or item.FieldName = "Kaf" Or item.FieldName = "Cmpt" Or item.FieldName = vDRUP.DPlanModule.FirstControlColVisible Or (InStr(item.FieldName, vZET) > 0 And vZET <> "" And InStr(item.FieldName, "HPlan") = 0 And InStr(item.FieldName, "Inter") = 0 And InStr(item.FieldName, "Dist") = 0 And InStr(item.FieldName, "PrPreparing") = 0) Then
                             If TryCast(view, BandedGridView).Columns(item.FieldName).OwnerBand.Fixed Or _
                                 (TryCast(view, BandedGridView).Columns(item.FieldName).OwnerBand.Fixed = FixedStyle.None And r.X > gridInfo.ViewRects.FixedLeft.Right And vLeft >= gridInfo.ViewRects.FixedLeft.Right) Then
-                                e.Graphics.DrawLine(New Pen(Color.Black, 1), vLeft, r.Top, vLeft, r.Bottom)
-                                e.Graphics.DrawLine(New Pen(Color.Black, 1), vRight - 1, r.Top, vRight - 1, r.Bottom)
+                                e.Graphics.DrawLine(Pens.Black, vLeft, r.Top, vLeft, r.Bottom)
+                                e.Graphics.DrawLine(Pens.Black, vRight - 1, r.Top, vRight - 1, r.Bottom)
                             End If
                         End If
                     End If
