@@ -152,7 +152,7 @@ Public Class CCourse
     Public ReadOnly Property SymbolsSumm() As Integer
         Get
             Dim summ As Integer = 0
-            For j As Integer = 1 To fGYP.CountI
+            For j As Integer = 1 To fCountItems
                 summ = summ + Me.IMestr(j).SymbolsSumm
             Next
 
@@ -390,7 +390,7 @@ Public Class CCourse
             ' 7 each unit is one day. For example, with MaxCountD 3 and 4 units this is 1 week
             ' and 2 days. The remainder is always below MaxCountD, so these cases cover every
             ' nonzero remainder. Any other MaxCountD gives 0 days.
-            Dim oneW As Integer = CWU_sym Mod Me.ParentGYP.MaxCountD
+            Dim oneW As Integer = If(Me.ParentGYP.MaxCountD <> 0, CWU_sym Mod Me.ParentGYP.MaxCountD, 0)
             Dim days As Integer = 0
             Select Case Me.ParentGYP.MaxCountD
                 Case 2
