@@ -245,9 +245,9 @@ Public Class CGDNorms
         With fGrid
             For r = 0 To myNorms.ParentRUP.CountC - 1 'Курс
                 .Cell(r + RowsC.FirstC, ColsC.Дней).Text = If(myNorms(r) = 0, "", myNorms(r).ToString)
-                .Cell(r + RowsC.FirstC, ColsC.Дорога).Text = If(myNorms.Doroga(r) = 0, "", myNorms.Doroga(r).ToString)
                 ' A course with no session days keeps no travel days in the norms.
                 If myNorms(r) = 0 And myNorms.Doroga(r) > 0 Then myNorms.Doroga(r) = 0
+                .Cell(r + RowsC.FirstC, ColsC.Дорога).Text = If(myNorms.Doroga(r) = 0, "", myNorms.Doroga(r).ToString)
                 ' Weekends are whole weeks of session days, truncated: 20 days give 2.
                 SetSingleValueInCell(.Cell(r + RowsC.FirstC, ColsC.Выходные), Fix(myNorms(r) / 7))
                 FillExZach()
@@ -480,7 +480,7 @@ Public Class CGDNorms
     End Sub
     Private Sub ReCalcItogHours()
         With fGrid
-            Dim Сумма As Integer = 0
+            Dim Сумма As Single = 0
 
             ' Контроль is the last column in this loop, so the total-row cells it reads
             ' (ОстатокЧасов, ЧасовЭкз, АудПоПлану) are already summed by the time it is computed.
@@ -488,10 +488,10 @@ Public Class CGDNorms
                 Сумма = 0
                 If col <> ColsC.Контроль Then
                     For Row = 3 To RowsCItogo - 1
-                        Сумма += .Cell(Row, col).IntegerValue
+                        Сумма += .Cell(Row, col).SingleValue
                     Next
                 Else
-                    Сумма = .Cell(RowsCItogo, ColsC.ОстатокЧасов).IntegerValue + If(GetValueIsDBNull(myNorms.ParentRUP.PlanParamRow("flagExToAud200")), .Cell(RowsCItogo, ColsC.ЧасовЭкз).IntegerValue * 9, 0) - .Cell(RowsCItogo, ColsC.АудПоПлану).IntegerValue
+                    Сумма = .Cell(RowsCItogo, ColsC.ОстатокЧасов).SingleValue + If(GetValueIsDBNull(myNorms.ParentRUP.PlanParamRow("flagExToAud200")), .Cell(RowsCItogo, ColsC.ЧасовЭкз).SingleValue * HoursInDay, 0) - .Cell(RowsCItogo, ColsC.АудПоПлану).SingleValue
                 End If
                 SetSingleValueInCell(.Cell(RowsCItogo, col), Сумма)
             Next
@@ -537,8 +537,8 @@ Public Class CGDNorms
         Dim vGrid As FlexCell.Grid = fGrid
         RemoveHandler_Grid()
 
-        ' Here a zero or null parameter falls back to 9 for every plan type.
-        Me.HoursInDay = If(GetValueIsDBNull(myNorms.ParentRUP.PlanParamRow("HoursInDayForRezervZ")) = 0, 9, myNorms.ParentRUP.PlanParamRow("HoursInDayForRezervZ"))
+        ' Here a zero or null parameter falls back to 8 for SPO/NPO plans and 9 otherwise.
+        Me.HoursInDay = If(GetValueIsDBNull(myNorms.ParentRUP.PlanParamRow("HoursInDayForRezervZ")) = 0, If(myNorms.ParentRUP.EduSPO_NPO, 8, 9), myNorms.ParentRUP.PlanParamRow("HoursInDayForRezervZ"))
         FillExZach()
         FillAudHours()
 
@@ -551,7 +551,7 @@ Public Class CGDNorms
         Try
             Rebuild()
             ' Rebuild runs first so the copied screen grid holds current values.
-            Dim fPrintGrid As New FlexCell.Grid
+            Using fPrintGrid As New FlexCell.Grid
             With fPrintGrid
                 flagPrinting = True
                 ' Print layout: rows 0–5 are hour norms, row 6 a spacer, rows 7–10 control norms,
@@ -569,7 +569,7 @@ Public Class CGDNorms
 
                 .Range(0, 0, .Rows - 1, .Cols - 1).Locked = False
                 .Range(0, 0, .Rows - 1, .Cols - 1).BackColor = Color.White
-                For i = 0 To 15
+                For i = 0 To If(PDes.RUP.asZaochF, r, 15)
                     ' Heading rows 0, 7 and 12 span to lastCol. Other rows leave lastCol free for
                     ' the value.
                     If i = 0 Or i = 7 Or i = 12 Then
@@ -705,6 +705,7 @@ Public Class CGDNorms
                 .AutoRedraw = True
                 .Refresh()
             End With
+            End Using
         Catch ex As Exception
             MsgBox("Не удалось напечатать лист Нормы", MsgBoxStyle.Exclamation, "Ошибка печати")
         End Try
