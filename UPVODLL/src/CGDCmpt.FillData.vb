@@ -128,6 +128,7 @@ Partial Public Class CGDCmpt
                 If Not hide Then strs &= If(strs <> "", " OR ", "") & "КодСтроки = " & cr.Код
             End If
         Next
+        If strs = "" Then strs = "КодСтроки Is Null AND КодСтроки Is Not Null"
 
         Dim col As GridColumn = GridObject.Columns("КодПрофиля")
         Dim col2 As GridColumn = GridObject.Columns("КодСтроки")
