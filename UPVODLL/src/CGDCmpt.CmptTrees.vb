@@ -92,7 +92,7 @@ Partial Public Class CGDCmpt
                             ' Порядок order.
                             Dim rowsCmptDisc = (From it As dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow In
                                                     myPlanMod.RUP.PlanDS.ПланыКомпетенцииДисциплины
-                                                Where it.КодКомпетенции = cmptr_row.Код _
+                                                Where it.RowState <> DataRowState.Deleted AndAlso it.КодКомпетенции = cmptr_row.Код _
                                                     AndAlso row_i.Contains(it.КодСтроки) _
                                                 Order By it("Порядок")).ToArray
 
