@@ -228,6 +228,7 @@ Partial Public Class CGDCmpt
         End If
         Dim indexOTF As Integer = 0
         Dim nodeOTF As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
+        Dim dictOTF As New Dictionary(Of Integer, DevExpress.XtraTreeList.Nodes.TreeListNode)
         ' One TF list serves all OTFs of this call, so each TF is appended at most once per call.
         Dim vListTF As New List(Of Integer)
         ' For an indicator whose link row names an OTF, the parent competency's links are read,
@@ -237,7 +238,7 @@ Partial Public Class CGDCmpt
                                                                     If(vCmptRow.IsКодРодителяNull = False AndAlso vPSRow.IsКодОТФNull = False, vCmptRow.КодРодителя, vCmptRow.Код) & filtOTF, "ШифрОТФ ASC")
         For Each ОТФCmptPs As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow In rowsCmptPs
             ' vListOTF is passed ByRef and only grows, so an OTF already shown by an earlier call
-            ' is not appended again. Its TFs are still processed.
+            ' is not appended again. Its TFs are processed only under a node appended in this call.
             If Not vListOTF.Contains(ОТФCmptPs.КодОТФ) Then
                 KeyNode += 1
                 ' indexOTF numbers the new OTF nodes 1, 2, 3 within this call and goes into the
@@ -248,6 +249,9 @@ Partial Public Class CGDCmpt
                                                             ОТФCmptPs.псОбобщенныеФункцииRow("ОбобщеннаяФункция"), "", "", False, indexOTF}, parent_node)
                 nodeOTF.Tag = vTag
                 vListOTF.Add(ОТФCmptPs.КодОТФ)
+                dictOTF(ОТФCmptPs.КодОТФ) = nodeOTF
+            Else
+                dictOTF.TryGetValue(ОТФCmptPs.КодОТФ, nodeOTF)
             End If
             AddNewTFNode(nodeOTF, ОТФCmptPs, vCmptRow, "{TF}", vListTF)
         Next
