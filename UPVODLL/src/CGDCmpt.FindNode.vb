@@ -300,6 +300,7 @@ Partial Public Class CGDCmpt
     Private Sub fTreeListDisc_DoubleClick(sender As Object, e As EventArgs) Handles fTreeListDisc.DoubleClick
         Dim Tl As DevExpress.XtraTreeList.TreeList = TryCast(sender, DevExpress.XtraTreeList.TreeList)
         Dim vNode = Tl.FocusedNode
+        If vNode Is Nothing Then Exit Sub
         ' Block, part and VB nodes have no competence card.
         If vNode.Tag = "{Block}" Or vNode.Tag = "{Part}" Or vNode.Tag = "{VB}" Then
             Exit Sub
@@ -322,6 +323,7 @@ Partial Public Class CGDCmpt
             myPlanMod.RUP.needToUpdateCmpt_DistrCmpt = True
             myPlanMod.RUP.needToUpdateCmpt_ListCmpt = True
         End If
+        frm.Dispose()
     End Sub
     Public Sub CmptCard(ByVal vID As Integer, ByVal vName As String)
         Dim frm As New DialogCompetence(myPlanMod, vID) With { _
@@ -331,6 +333,7 @@ Partial Public Class CGDCmpt
         If frm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             myPlanMod.RUP.needToUpdateCmpt_DistrCmpt = True
         End If
+        frm.Dispose()
     End Sub
 
     Public Sub CmptPSCard(ByVal vID As Integer)
@@ -340,5 +343,6 @@ Partial Public Class CGDCmpt
         If frm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             myPlanMod.RUP.needToUpdateCmpt_DistrCmpt = True
         End If
+        frm.Dispose()
     End Sub
 End Class
