@@ -185,9 +185,9 @@ Partial Public Class CGDCmpt
             Dim dSortVodStart As SortedList(Of Integer, Integer) = New SortedList(Of Integer, Integer)
             ' Each activity type gets a block of 1000 in ascending code order, and rows count from
             ' 1 inside it. Example: types 2 and 5 with three and two rows get 1, 2, 3 and 1001,
-            ' 1002. Blocks stay apart only while a group holds at most 1000 rows. The sort names
-            ' only the activity type, so old numbers do not order rows within a group.
-            For Each dr As ПланыКомпетенцииRow In myPlanMod.RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя Is null", "КодВидаДеятельности ASC")
+            ' 1002. Blocks stay apart only while a group holds at most 1000 rows. Within a group,
+            ' rows keep the order of their old numbers.
+            For Each dr As ПланыКомпетенцииRow In myPlanMod.RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя Is null", "КодВидаДеятельности ASC, Номер ASC")
                 KodVD = Main.GetValueIsDBNull(dr("КодВидаДеятельности"))
                 If Not dSortVodStart.ContainsKey(KodVD) Then
                     iRow = 1
@@ -267,6 +267,16 @@ Partial Public Class CGDCmpt
             If MsgBox("Вы действительно хотите удалить из списка " & If(TlCmpt.FocusedNode.Tag = "{Cmpt}", "компетенцию с индикаторами ", "индикатор ") & rowCmpt.ШифрКомпетенции & If(TlCmpt.FocusedNode.Tag = "{Indicator}", " компетенции " & TlCmpt.FocusedNode.ParentNode("ШифрКомпетенции"), "") & "?", MsgBoxStyle.YesNo, "Подтверждение") = MsgBoxResult.No Then Exit Sub
             Dim flagError As Boolean = False
             Dim fNodeObj As TreeListNode = Nothing
+            'Проверяем запреты на редактирование для элементов, реализуемых в дисциплинах/практиках, которые не входят в набор сформированный во вкладке "Содержание"
+            Dim rowsCD1() As ПланыКомпетенцииДисциплиныRow = rowCmpt.GetПланыКомпетенцииДисциплиныRows()
+            Dim flagError1 As Boolean = False
+            For Each r As ПланыКомпетенцииДисциплиныRow In rowsCD1
+                Dim rowPS As ПланыСтрокиRow = r.ПланыСтрокиRow
+                If RUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & rowPS.Код & " and КодЗапрета=" & 3).Length > 0 Then
+                    flagError1 = True
+                    Exit For
+                End If
+            Next
             If TlCmpt.FocusedNode.Tag = "{Cmpt}" Then
                 'Проверяем запреты на редактирование для компетенций, реализуемой в дисциплинах/практиках, которые не входят в набор сформированный во вкладке "Содержание"
                 Dim row() As DataRow = RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & rowCmpt.Код)
@@ -281,7 +291,7 @@ Partial Public Class CGDCmpt
                     Next
                     If flagError Then Exit For
                 Next
-                If Not flagError Then
+                If Not flagError And Not flagError1 Then
 
                     Dim rows() As DataRow = RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & rowCmpt.Код)
                     For Each itemCmpt As ПланыКомпетенцииRow In rows
@@ -306,16 +316,6 @@ Partial Public Class CGDCmpt
                 End If
             End If
 
-            'Проверяем запреты на редактирование для элементов, реализуемых в дисциплинах/практиках, которые не входят в набор сформированный во вкладке "Содержание"
-            Dim rowsCD1() As ПланыКомпетенцииДисциплиныRow = rowCmpt.GetПланыКомпетенцииДисциплиныRows()
-            Dim flagError1 As Boolean = False
-            For Each r As ПланыКомпетенцииДисциплиныRow In rowsCD1
-                Dim rowPS As ПланыСтрокиRow = r.ПланыСтрокиRow
-                If RUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & rowPS.Код & " and КодЗапрета=" & 3).Length > 0 Then
-                    flagError1 = True
-                    Exit For
-                End If
-            Next
             If Not flagError And Not flagError1 Then
                 For Each rowCD As ПланыКомпетенцииДисциплиныRow In rowsCD1
 
@@ -468,10 +468,11 @@ Partial Public Class CGDCmpt
             printableComponentLink1.ShowPreviewDialog()
         Else
             Try
-                ' A new PrinterSettings gives the default printer. Printing errors are ignored.
+                ' A new PrinterSettings gives the default printer. Printing errors are shown to the user.
                 Dim PrinterSettings1 As New System.Drawing.Printing.PrinterSettings
                 printableComponentLink1.Print(PrinterSettings1.PrinterName)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "Ошибка печати", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         If RUP.TypeWorkIndicator = 0 Then
