@@ -83,7 +83,8 @@ Partial Public Class CGDCmpt
                     ' A new PrinterSettings carries the default printer's name.
                     Dim settings As New System.Drawing.Printing.PrinterSettings()
                     link1.Print(settings.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
@@ -155,7 +156,8 @@ Partial Public Class CGDCmpt
                 Try
                     Dim settings As New System.Drawing.Printing.PrinterSettings()
                     link1.Print(settings.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
@@ -221,7 +223,8 @@ Partial Public Class CGDCmpt
                 Try
                     Dim settings As New System.Drawing.Printing.PrinterSettings()
                     link1.Print(settings.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
@@ -328,11 +331,11 @@ Partial Public Class CGDCmpt
             Dim nX As Integer = p.X
             Dim nY As Integer = p.Y
             Dim lFirst As Boolean
-            ' Compares the click X with the editor width to decide whether the caret is nearer the
+            ' Compares the click X with the editor's midpoint to decide whether the caret is nearer the
             ' start or the end of the text. The SendKeys steps that follow then move, collapse,
             ' nudge and re-extend the selection, so that the word under the click ends up
             ' selected.
-            lFirst = nX < editor.Bounds.Width 'ближе к началу слова или к концу
+            lFirst = nX < editor.Bounds.X + editor.Bounds.Width \ 2 'ближе к началу слова или к концу
             ' Передвижение внутри редактора редактируемого поля на требуемую позицию
             SendKeys.SendWait(If(lFirst, "^+{Right}", "^+{Left}"))
             ' Сброс выделения в требуемую сторону
@@ -349,7 +352,7 @@ Partial Public Class CGDCmpt
             hi = tree.CalcHitInfo(e.Point)
             ' Spelling menu items are added only for a node flagged with an error and only when
             ' NotOrpho is off.
-            If hi?.Node.Item("IsOrphoError") And Not NotOrpho Then
+            If hi?.Node?.Item("IsOrphoError") And Not NotOrpho Then
                 Dim CmptStr As String
                 CmptStr = GetStrValueIsDBNull(hi.Node.Item("Наименование"))
                 PDes.DPlanModule.CreateMenu(e.Menu, CmptStr)
