@@ -85,6 +85,8 @@ Partial Public Class CGDCmpt
                         e.Node.SetValue("IsOrphoError", bhasError)
                     End If
                 Catch exept As Exception
+                    MessageBox.Show(exept.Message, "Предупреждение", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    e.Node.SetValue(e.Column, RowCmpt(e.Column.FieldName))
                 End Try
             End If
         End If
@@ -100,6 +102,7 @@ Partial Public Class CGDCmpt
         ' Вызывает карточку компетенции, которая сдержит индикатор и осязательный элемент при структуре компетенция-индикатор-эл. К.
         Dim Mytree As TreeList = TryCast(sender, TreeList)
         Dim CurNode As TreeListNode = Mytree.FocusedNode
+        If CurNode Is Nothing Then Exit Sub
         Dim curTag As String = GetStrValueIsDBNull(CurNode.Tag)
         Dim row_ПланыКомпетенции As DataRow = Nothing
 
@@ -146,9 +149,9 @@ Partial Public Class CGDCmpt
         ' Это для того чтобы при клике на число активного потока уходил фокус с
         ' предыдущего грида, если до этого он в него не попал, так как клик происходил
         Dim GridView As GridView = TryCast(sender, GridView)
-        ' The focused detail view's SourceRowHandle is the master row that owns it, so that same
+        ' The clicked detail view's SourceRowHandle is the master row that owns it, so that same
         ' row gets focus in GridList.
-        Dim sourceRowHanle As Integer = GridView.GridControl.FocusedView.SourceRowHandle
+        Dim sourceRowHanle As Integer = GridView.SourceRowHandle
         GridView.GridControl.FocusedView = GridList
         GridList.FocusedRowHandle = sourceRowHanle
     End Sub
@@ -282,8 +285,8 @@ Partial Public Class CGDCmpt
             Dim myEditor As BaseEdit = myView.ActiveEditor
             If Not myEditor Is Nothing Then
                 Dim pt As Point = e.Point
-                ' bTop is true when the click falls within the editor's width.
-                Dim bTop = pt.X < myEditor.Bounds.Width
+                ' bTop is true when the click falls in the left half of the editor.
+                Dim bTop = pt.X < myEditor.Bounds.X + myEditor.Bounds.Width \ 2
                 ' Выделяем текст в редакторе в зависимости от точки клика мыши с расчетом на то, что клик не приведет к сдвигу позиции курсора в редакторе
                 System.Windows.Forms.SendKeys.SendWait(If(bTop, "^+{Right}", "^+{Left}"))
                 System.Windows.Forms.SendKeys.SendWait(If(bTop, "{Right}", "{Left}"))
