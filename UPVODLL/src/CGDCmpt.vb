@@ -227,8 +227,10 @@ Partial Public Class CGDCmpt
         End If
         ' A failed service call is only reported. The method goes on with whatever rows the table
         ' holds.
+        Dim importOk As Boolean = False
         Try
             RUP.MyWS.importCmpt(RUP.MyPlanRow, Nothing)
+            importOk = True
         Catch ex As Exception
             MessageBox.Show("Во время выполнения операции произошла ошибка!" + vbNewLine + ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
@@ -263,11 +265,10 @@ Partial Public Class CGDCmpt
         If FlagChangeIndMode OrElse (RUP.PlanDS.Компетенции.Select("КодРодителя is not null").Length > 0 AndAlso RUP.IndicatorMode <> IndicatorType.empty) Then
             PDes.Form.ChangeIndicatorMode(RUP.IndicatorMode)
         End If
-        ' Success is judged by all rows in ПланыКомпетенции, so rows present before this import
-        ' also count.
-        If RUP.PlanDS.ПланыКомпетенции.Rows.Count > 0 Then
+        ' Success is judged by a completed service call and the competency rows processed above.
+        If importOk AndAlso rows.Length > 0 Then
             MsgBox("Импорт компетенций выполнен успешно!", MsgBoxStyle.Information, "Сообщение")
-        Else
+        ElseIf importOk Then
             MsgBox("Не найдены компетенции для " + RUP.OOPRow.Шифр + "!", MsgBoxStyle.Information, "Сообщение")
         End If
     End Sub
