@@ -388,7 +388,7 @@ Public Class CGDDiagramma
                         SearchKey &= ")"
                     End If
                 End If
-                If myPlan.RUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & MyDisc.Код & " and " & SearchKey).Length > 0 Then
+                If SearchKey <> "" AndAlso myPlan.RUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & MyDisc.Код & " and " & SearchKey).Length > 0 Then
                     CmptIsFiltered = True
                     Exit For
                 End If
@@ -510,7 +510,10 @@ Public Class CGDDiagramma
                         ' КодАктивногоООП. Rows without a profile are always kept.
                         If Not MDCr.IsКодПрофиляNull AndAlso
                             GetValueIsDBNull(MDCr("КодПрофиля")) <> GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодООП")) AndAlso
-                            GetValueIsDBNull(MDCr("КодПрофиля")) <> GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) Then Continue For
+                            GetValueIsDBNull(MDCr("КодПрофиля")) <> GetValueIsDBNull(myPlan.RUP.MyPlanRow("КодАктивногоООП")) Then
+                            mDChr += 1
+                            Continue For
+                        End If
 
                         Dim RCH As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = myPlan.RUP.PlanDS.ПланыКомпетенции.FindByКод(MDCr.КодКомпетенции)
                         If Not RCH.IsКодРодителяNull Then
@@ -661,7 +664,7 @@ Public Class CGDDiagramma
         With fGrid
             .AutoRedraw = False
 
-            Dim tmpRw As Integer = 0 'первая пустая строка в диаграмме
+            Dim tmpRw As Integer = .Rows 'первая пустая строка в диаграмме
 
             Dim RwFullFound As Boolean = False
             'Определяем 1 пустую строку на диаграмме
@@ -675,8 +678,8 @@ Public Class CGDDiagramma
                 If RwFullFound Then
                     Exit For
                 End If
-                ' tmpRw ends as the topmost hidden row. It stays 0 when the bottom row is used,
-                ' and the restore loop then runs over every row.
+                ' tmpRw ends as the topmost hidden row. It stays at Rows when the bottom row is
+                ' used, and the restore loop then changes no row.
                 tmpRw = Rw
                 .Row(Rw).Visible = False
             Next
@@ -831,6 +834,7 @@ Public Class CGDDiagramma
                 fGrid.Row(Rw_ItogN).Visible = False
                 fGrid.Row(Rw_Summ).Visible = False
             End If
+            DFCV.Dispose()
         Else
             IDCmptList.Clear()
             FillData()
