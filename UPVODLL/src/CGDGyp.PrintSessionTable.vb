@@ -47,7 +47,10 @@ Partial Public Class CGDGyp
                 End If
             End If
         Next
-        If result = False Then Return 0
+        If result = False Then
+            AddHandler_Grid(fGridPrint, tmpstr)
+            Return 0
+        End If
 
         ' The title row. It is placed RowsC_PrintGYPSesTHeaderSize rows below the last row already
         ' in the grid.
@@ -241,8 +244,8 @@ Partial Public Class CGDGyp
 
             Next
             nStart = nStart - 1
-            fGrid.Range(SubHeaderRow, H + weebstart, fGrid.Rows - 1, nStart).Borders(FlexCell.EdgeEnum.Inside) = FlexCell.LineStyleEnum.Thin
-            fGrid.Range(SubHeaderRow, H + weebstart, fGrid.Rows - 1, nStart).Borders(FlexCell.EdgeEnum.Outside) = FlexCell.LineStyleEnum.Thin
+            fGrid.Range(SubHeaderRow, H + (weebstart - 1) * D + 1, fGrid.Rows - 1, nStart).Borders(FlexCell.EdgeEnum.Inside) = FlexCell.LineStyleEnum.Thin
+            fGrid.Range(SubHeaderRow, H + (weebstart - 1) * D + 1, fGrid.Rows - 1, nStart).Borders(FlexCell.EdgeEnum.Outside) = FlexCell.LineStyleEnum.Thin
 
         Next
 
