@@ -662,16 +662,20 @@ NextsC:
 
         ' The holiday rows follow the same switch, and the duration row also keeps any earlier
         ' hide.
-        fGrid_PivotTable.Row(RowFirst_Kanikuly).Visible = myGYP.RUP.TypeViewGYPPivot = 0
-        fGrid_PivotTable.Row(RowLast_Kanikuly).Visible = fGrid_PivotTable.Row(RowLast_Kanikuly).Visible AndAlso myGYP.RUP.TypeViewGYPPivot = 1
+        If RowFirst_Kanikuly > 0 Then
+            fGrid_PivotTable.Row(RowFirst_Kanikuly).Visible = myGYP.RUP.TypeViewGYPPivot = 0
+            fGrid_PivotTable.Row(RowLast_Kanikuly).Visible = fGrid_PivotTable.Row(RowLast_Kanikuly).Visible AndAlso myGYP.RUP.TypeViewGYPPivot = 1
+        End If
 
         fGrid_PivotTable.Row(RowsC_LineVisokos).Visible = Not myGYP.RUP.IsNewGYP AndAlso myGYP.RUP.TypeViewGYPPivot = 1
         fGrid_PivotTable.Row(RowsC_DlitelnostUchebnogoGoda).Visible = Not myGYP.RUP.Settings.Print.GYP_HideEdu AndAlso myGYP.RUP.TypeViewGYPPivot = 0 AndAlso Not myGYP.RUP.EduSPO_NPO
 
         ' The symbol's own row shows in view 0 or without FlagExDaysInGYP. The added row shows
         ' only in view 1 with that flag, and only if it was not hidden before.
-        fGrid_PivotTable.Row(RowFirst_NDeliv).Visible = myGYP.RUP.TypeViewGYPPivot = 0 OrElse Not myGYP.RUP.PlanParamRow.FlagExDaysInGYP
-        fGrid_PivotTable.Row(RowLast_NDeliv).Visible = fGrid_PivotTable.Row(RowLast_NDeliv).Visible AndAlso myGYP.RUP.TypeViewGYPPivot = 1 AndAlso myGYP.RUP.PlanParamRow.FlagExDaysInGYP
+        If RowFirst_NDeliv > 0 Then
+            fGrid_PivotTable.Row(RowFirst_NDeliv).Visible = myGYP.RUP.TypeViewGYPPivot = 0 OrElse Not myGYP.RUP.PlanParamRow.FlagExDaysInGYP
+            fGrid_PivotTable.Row(RowLast_NDeliv).Visible = fGrid_PivotTable.Row(RowLast_NDeliv).Visible AndAlso myGYP.RUP.TypeViewGYPPivot = 1 AndAlso myGYP.RUP.PlanParamRow.FlagExDaysInGYP
+        End If
 
         'Авт. число студентов (контингент)
         '--
@@ -768,7 +772,9 @@ NextsC:
                         ' those rows only.
                         Dim iRInd As Integer = iR - StartCourseRow(FirstActiveCRow)
                         If e.Row = 1 + iRInd - 1 Then
-                            e.Graphics.FillRectangle(New SolidBrush(fGrid.BackColorFixedSel), e.Bounds)
+                            Using selBrush As New SolidBrush(fGrid.BackColorFixedSel)
+                                e.Graphics.FillRectangle(selBrush, e.Bounds)
+                            End Using
                         End If
                     Next
 
@@ -804,6 +810,8 @@ NextsC:
                         ' This must run before any further drawing on e.Graphics, or later fills
                         ' would be rotated too.
                         e.Graphics.ResetTransform()
+                        myFont.Dispose()
+                        FStr.Dispose()
 
                         ' Stops the grid's own drawing of this cell.
                         e.Handled = True
