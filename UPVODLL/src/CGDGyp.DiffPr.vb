@@ -78,6 +78,7 @@ Partial Public Class CGDGyp
                 Dim f As Font = New Font(.Cell(e.Row, e.Col).Font.FontFamily, .Cell(e.Row, e.Col).Font.Size * .PageSetup.Zoom / 100, .Cell(e.Row, e.Col).Font.Style)
                 e.Graphics.DrawString(.Cell(e.Row, e.Col).Text, f, Brushes.Black, _
                     New Rectangle(0, 0, e.Bounds.Height, e.Bounds.Width), MyStringFormat)
+                f.Dispose()
                 ' Must reset before the marker drawing below, which uses unrotated cell bounds.
                 e.Graphics.ResetTransform()
                 e.Handled = True
@@ -240,6 +241,8 @@ Partial Public Class CGDGyp
         End Select
 
         e.Graphics.DrawString(sym, MyFont, brush, dxSym, dySym, MyStringFormat)
+        MyFont.Dispose()
+        MyStringFormat.Dispose()
     End Sub
 
     Private Sub fGrid_RowColChange(ByVal Sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs) Handles fGrid.RowColChange
@@ -418,12 +421,12 @@ Partial Public Class CGDGyp
         Dim c As String = fGrid.Cell(vCRow + 1, fGrid.Selection.FirstCol)?.Tag
         If c Is Nothing Then Exit Sub
         vCourse = GetCourseInTag(c) : vImestr = GetIMestrInTag(c)
-        ' Course and semester come from the first selected column only and are reused for every
-        ' column; only the week index is read per column.
+        ' Course, semester and week index are read from each column's own tag.
         For icl As Integer = fGrid.Selection.FirstCol To fGrid.Selection.LastCol
             c = fGrid.Cell(vCRow + 1, icl)?.Tag
             ' Stops at the first column without a cell below the course row.
             If c Is Nothing Then Exit For
+            vCourse = GetCourseInTag(c) : vImestr = GetIMestrInTag(c)
             vWeek = GetWeekIndexInTag(c)
             Dim vWeekItem As CWeekItem = Nothing
             If vCourse >= 0 And vImestr > 0 Then
@@ -431,15 +434,17 @@ Partial Public Class CGDGyp
                 ' column.
                 Try
                     vWeekItem = myGYP.Item(vCourse)(vImestr)(vWeek)
+                    Dim Step1 As Integer = 6 / vWeekItem.CountD
                     For irw As Integer = fGrid.Selection.FirstRow To fGrid.Selection.LastRow
-                        If vWeekItem.Item(irw - vCRow) Is Nothing Then Continue For
-                        Dim ShawedPr() As SOLBEFEN.dsSOLBEFEN.HideElementGYPRow = myGYP.RUP.PlanDS.HideElementGYP.Select("IdCellGYP=" & vWeekItem.Item(irw - vCRow).Код & " and IdTypePr=" & vTypePr)
+                        Dim vIdx As Integer = (irw - vCRow) \ Step1 + If((irw - vCRow) Mod Step1 > 0, 1, 0)
+                        If vWeekItem.Item(vIdx) Is Nothing Then Continue For
+                        Dim ShawedPr() As SOLBEFEN.dsSOLBEFEN.HideElementGYPRow = myGYP.RUP.PlanDS.HideElementGYP.Select("IdCellGYP=" & vWeekItem.Item(vIdx).Код & " and IdTypePr=" & vTypePr)
                         If bHideDiffPr Then
                             ' Adds an entry only when none exists for this cell and type, so
                             ' repeated hiding adds no duplicates.
                             If ShawedPr.Length = 0 Then
                                 Dim dm As SOLBEFEN.dsSOLBEFEN.HideElementGYPRow = myGYP.RUP.PlanDS.HideElementGYP.NewHideElementGYPRow
-                                dm.IdCellGYP = vWeekItem.Item(irw - vCRow).Код
+                                dm.IdCellGYP = vWeekItem.Item(vIdx).Код
                                 dm.IdTypePr = vTypePr
                                 myGYP.RUP.PlanDS.HideElementGYP.AddHideElementGYPRow(dm)
                             End If
