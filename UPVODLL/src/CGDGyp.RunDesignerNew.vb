@@ -102,10 +102,10 @@ Partial Public Class CGDGyp
             lastDay = myGYP.LastDate(myGYP.ActiveCourse, myGYP.ActiveImestr)
         Else
             ' A course that is not the last ends the day before the next course starts; the last
-            ' course keeps the date found from its cells.
+            ' course keeps the date found from its cells, or without dated cells ends with its last semester.
             lastDay = If(myGYP.ActiveCourse < myGYP.CountC,
                          DateAdd(DateInterval.Day, -1, myGYP.FirstDate(myGYP.ActiveCourse + 1, 1)),
-                         lastDay)
+                         If(lastDay = Date.MinValue, myGYP.LastDate(myGYP.ActiveCourse, CountI), lastDay))
         End If
 
         Dim weekCnt As Integer 'для высчитывания количества дней//Недель в выбранном учебном году
