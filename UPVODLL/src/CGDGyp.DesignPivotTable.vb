@@ -26,11 +26,10 @@ Partial Public Class CGDGyp
             '//Вставка заголовка
             If myGYP.RUP.IsNewGYP Then RwPT_First = RwPT_LastDate + 1
             ' Every symbol gets two rows: its own row and the hidden "в том числе ДО" row below
-            ' it. The constants leave spare rows for the extra rows added after codes 1, 3 and 12.
-            ' With 10 symbols and Symbol(12) present, RwPT_Edu = RwPT_First + 20 - 1 + 4 + 1 + 1 =
-            ' RwPT_First + 25. Reserved rows that stay unused, including those counted for skipped
+            ' it. Spare rows are added for the extra rows written after codes 1, 3 and 12.
+            ' Reserved rows that stay unused, including those counted for skipped
             ' code 13 symbols, are hidden after the loop.
-            RwPT_Edu = RwPT_First + myGYP.SymbolsColl.Count * 2 - 1 + 4 + If(myGYP.Symbol(12) Is Nothing, 0, 1) + 1
+            RwPT_Edu = RwPT_First + myGYP.SymbolsColl.Count * 2 - 1 + PivotExtraRows() + If(myGYP.Symbol(12) Is Nothing, 0, 1) + 1
             RwPT_Itogo = RwPT_Edu + 1
             RwPT_ItogoDays = RwPT_Itogo + 1
             RwPT_Visokos = RwPT_ItogoDays + 1
@@ -416,7 +415,7 @@ Partial Public Class CGDGyp
 
                     For i As Integer = 1 To CountI
                         .Column(sC + i - 1).Width = If(myGYP.RUP.IsNewGYP, 75, If(myGYP.RUP.EduOO, 55, 52))
-                        Dim PeriodTxt As String = myGYP.RUP.Settings.PeriodAbbr
+                        Dim PeriodTxt As String = myGYP.RUP.Settings.PeriodAbbr + " "
                         If myGYP.RUP.EduOO Then PeriodTxt = If(CountI = 2, "п/годие ", "четв. ")
                         ' Terms are numbered across years. Course 3 with CountI = 2 gives 5 and 6
                         ' for i = 1 and 2. School plans restart at 1 each year.
@@ -525,6 +524,17 @@ Partial Public Class CGDGyp
     ''' </summary>
     Private Function FirstColToCourse(ByVal C As Integer) As Integer
         Return ClPT_First + (C - 1) * (CountI + 1)
+    End Function
+    ''' <summary>
+    ''' Upper bound of the rows written after codes 1 and 3 besides their own and "ДО" rows.
+    ''' </summary>
+    Private Function PivotExtraRows() As Integer
+        Dim n As Integer = 1
+        For Each code As Integer In New Integer() {4, 18, 5, 45, 43}
+            If Not myGYP.Symbol(code) Is Nothing Then n += 1
+        Next
+        If myGYP.RUP.EduSPO_NPO AndAlso Not myGYP.Symbol(15) Is Nothing Then n += 2
+        Return n
     End Function
     ''' <summary>
     ''' Gives the course total column, which is FirstColToCourse(C) + CountI.
