@@ -205,8 +205,11 @@ Partial Public Class CGDGyp
                 Course = GetCourseInTag(StrCnt)
                 Imestr = GetIMestrInTag(StrCnt)
 
-                ' An untagged column ends the whole insert, and FillData is skipped.
-                If Course = 0 And Imestr = 0 Then Exit Sub
+                ' An untagged column ends the whole insert; cells already changed are still shown.
+                If Course = 0 And Imestr = 0 Then
+                    FillData()
+                    Exit Sub
+                End If
                 iWeek = GetWeekIndexInTag(StrCnt)
 
                 Dim frW As Integer = 1
