@@ -51,9 +51,9 @@ Partial Public Class CGDGyp
                         ' Week numbers past 52 spill into the next course row, and numbers below 1
                         ' into the previous one. For example, week 55 of course 1 lands in column
                         ' 3 of course 2, and week 0 of course 2 lands in column 52 of course 1.
-                        ' The loops stop at course 0 and at CountC.
+                        ' The loops stop at course 0 and just past CountC.
                         If weekCol > 52 Then
-                            Do While Course < CountC And Course >= 0 And weekCol > 52
+                            Do While Course <= CountC And Course >= 0 And weekCol > 52
                                 weekCol -= 52
                                 Course += 1
                             Loop
@@ -538,7 +538,7 @@ Partial Public Class CGDGyp
                                     End If
                                 End If
 
-                                For clr As Integer = 1 + (Dl - 1) * NeedMerge + DeltaR + deltaCourse To Dl * NeedMerge + DeltaR + deltaCourse
+                                For clr As Integer = RowF + (Dl - 1) * NeedMerge To RowF + Dl * NeedMerge - 1
                                     ' Symbol code 15 is drawn in red, and every other code in
                                     ' black.
                                     .Cell(clr, weekCol).ForeColor = If((Symb.Code = 15), System.Drawing.Color.FromArgb(214, 47, 41), System.Drawing.Color.Black)
