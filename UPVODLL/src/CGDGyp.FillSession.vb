@@ -232,10 +232,11 @@ Partial Public Class CGDGyp
                 fGridSession.Column(((C - 1) * CountS * 2) + (sess - 1) * 2 + 1).Visible = False
                 fGridSession.Column(((C - 1) * CountS * 2) + (sess - 1) * 2 + 2).Visible = False
             Next
+        Else
+            For sess As Integer = 1 To CountS
+                FillSession(C, sess)
+            Next
         End If
-        For sess As Integer = 1 To CountS
-            FillSession(C, sess)
-        Next
         myGYP.RUP.ModulPlan.ReCalcDayOnSession(C)
         AddHandler_SesGrid(s)
     End Sub
@@ -422,7 +423,7 @@ Partial Public Class CGDGyp
                     .Cell(row_symDO, ClPT_Itog).FontItalic = True
                 End If
                 .Row(row_sym).AutoFit()
-                .Row(row_symDO).AutoFit()
+                If row_symDO > 0 Then .Row(row_symDO).AutoFit()
             End If
         End With
     End Sub
