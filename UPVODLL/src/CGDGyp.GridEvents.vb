@@ -58,10 +58,10 @@ Partial Public Class CGDGyp
                 If dtwb.Year <= 999 Then dtwb = gBuf.Cell(e.Row, e.Col).Text & "0"
                 ' Years outside 1945 to the current year plus 100 fall back to 1945, keeping the
                 ' month and day.
-                If dtwb.Year < 1945 Or dtwb.Year > Date.Now.Year + 100 Then dtwb = dtwb.Month & "/" & dtwb.Day & "/1945"
+                If dtwb.Year < 1945 Or dtwb.Year > Date.Now.Year + 100 Then dtwb = New DateTime(1945, dtwb.Month, dtwb.Day)
                 ' A start on or before the previous session's end moves to the next day, so 14 Jan
                 ' becomes 15 Jan.
-                If dtwb < prdtwb Then dtwb = DateAdd(DateInterval.Day, 1, prdtwb)
+                If dtwb <= prdtwb Then dtwb = DateAdd(DateInterval.Day, 1, prdtwb)
             End If
             ' An empty cell passes the default date.
             myGYP.RUP.ModulPlan.UpdateBeginSession(Cs, Ss, dtwb)
