@@ -305,9 +305,8 @@ Partial Public Class CGDGyp
 
 
                         Dim f1 As String = CorPath(fileSheetName)
-                        ' Every "pdf" in the path is replaced, directory names included, not just
-                        ' the extension.
-                        Dim f2 = f1.Replace("pdf", "xls")
+                        ' Only the extension of the path is changed; directory names stay as they are.
+                        Dim f2 = IO.Path.ChangeExtension(f1, "xls")
 
                         .ExportToExcel(f2, True, True)
 
@@ -341,6 +340,7 @@ Partial Public Class CGDGyp
 
                             .ExportToPdf(f1)
                         End With
+                        f3.Dispose()
 
 
                     End If
@@ -360,6 +360,9 @@ Partial Public Class CGDGyp
                 IsPrint = False
 
 
+            Else
+                AddHandler_Grid(fGridPrint, Cur_fGrid_Handler)
+                IsPrint = False
             End If
         End With
     End Sub
@@ -518,6 +521,7 @@ Partial Public Class CGDGyp
             .Row(1).AutoFit()
 
             GetHeigthRow = .Row(1).Height
+            .Dispose()
         End With
 
     End Function
