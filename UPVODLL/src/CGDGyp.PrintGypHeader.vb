@@ -50,7 +50,7 @@ Partial Public Class CGDGyp
             For k As Integer = 0 To s.Length - 1
                 ' A space is counted after every word but the last. A word wider than the range
                 ' gets a line of its own and is not split further.
-                If ws + g.MeasureString(s(k), fnt).Width + If(k = (s.Length - 1), 0, w_space) <= rangeW Then
+                If k = 0 OrElse ws + g.MeasureString(s(k), fnt).Width + If(k = (s.Length - 1), 0, w_space) <= rangeW Then
                     ws += g.MeasureString(s(k), fnt).Width + If(k = (s.Length - 1), 0, w_space)
                 Else
                     lines += 1
@@ -58,6 +58,7 @@ Partial Public Class CGDGyp
                 End If
             Next
         Next
+        g.Dispose()
         ' Empty text gives 0 lines and returns defh. For example, 3 wrapped lines with a font
         ' height of 15 give 45, above the default of 18.
         rheigth = Math.Max(lines * (fnt.Height), rheigth)
@@ -237,7 +238,7 @@ Partial Public Class CGDGyp
                 End If
                 If myGYP.RUP.Settings.Print.GYP_HeaderSettings.PrintApprove OrElse myGYP.RUP.Settings.Print.GYP_HeaderSettings.PrintESign Then
                     PrintUtv(bRow)
-                Else
+                ElseIf myGYP.RUP.Settings.Print.GYP_HeaderSettings.PrintOOP OrElse myGYP.RUP.Settings.Print.GYP_HeaderSettings.PrintProfile Then
                     ' This hides the two rows above the last one. When the OOP block was added,
                     ' these are its empty rows reserved for the approval block.
                     .Row(.Rows - 3).Visible = False
