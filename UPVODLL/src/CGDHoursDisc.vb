@@ -663,7 +663,7 @@ Public Class CGDHoursDisc
             If (GetValueIsDBNull(vRow("ZET" & CStr((C - 1) * fCountI + I))) = 0 AndAlso Not vRow("IsNotStandartWeek")) OrElse
                 vRow("TypeObject") = TypeObject.Module OrElse vRow("TypeObject") = TypeObject.Concentr OrElse
                 (vRow("VidObject") = VidObject.Category AndAlso (Not fModPlan.IsMultiselect(vRow)) AndAlso (Not fModPlan.IsDVnotEquals(vRow)) AndAlso
-            fModPlan.RUP.PlanParamRow.IsNotEqualsOther) Then
+            (Not fModPlan.RUP.PlanParamRow.IsNotEqualsOther)) Then
 
                 LockedCell(1 + (C - 1) * fCountI + (C - 1) * fCountS + I, ClWeek, True, Drawing.Color.Gainsboro, cPaleGreen)
                 LockedCell(1 + (C - 1) * fCountI + (C - 1) * fCountS + I, ClDay, True, Drawing.Color.Gainsboro, cPaleGreen)
