@@ -1132,7 +1132,7 @@ Public Class CGDIGA
                             If KafID <> 0 Then Item(iCurCol).КодКафедры = KafID
 
                             Dim itemFirstComis As CIgaBaseItem = myIGA.GetActivManItem(iTypeComis)
-                            If itemFirstComis IsNot Nothing AndAlso Item.Stud(iCurCol) <> itemFirstComis.Stud(iCurCol) Then
+                            If itemFirstComis IsNot Nothing AndAlso iCompCode <> 59 AndAlso Item.Stud(iCurCol) <> itemFirstComis.Stud(iCurCol) Then
                                 Item.Stud(iCurCol) = itemFirstComis.Stud(iCurCol)
                             End If
                             FillDataItemRange(e.Row, iCurCol, Item) 'Если уже есть инф. о кафедре - просто обновляем
@@ -1216,6 +1216,7 @@ Public Class CGDIGA
     Public Sub Print(Optional flagPreview As Boolean = True, Optional CopyT As Integer = 0, Optional fileSheetName As String = "")
         With fGrid
             Dim s As String = RemoveHandler_Grid()
+            Try
 
             .Range(0, 0, 0, .Cols - 1).Borders(EdgeEnum.Top) = LineStyleEnum.Thin
 
@@ -1299,13 +1300,15 @@ Public Class CGDIGA
                 .Print()
             End If
 
+            Finally
             For i As Integer = 0 To .Rows - 1
-                If .Cell(i, ClItemCode).IntegerValue = -1 Then
+                If .Cell(i, ClItemCode).IntegerValue = -1 AndAlso Not ((.Cell(i, ClComponentCode).IntegerValue = 56 Or .Cell(i, ClComponentCode).IntegerValue = 58) AndAlso myIGA.GetCountActivItem(.Cell(i, ClTypeComis).IntegerValue, .Cell(i, ClComponentCode).IntegerValue) >= 1) Then
                     .Row(i).Visible = True
                 End If
             Next
 
             Me.AddHandler_Grid(s)
+            End Try
         End With
     End Sub
 
