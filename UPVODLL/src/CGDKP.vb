@@ -149,7 +149,7 @@ Public Class CGDKP
             "Курс", fGrid.Columns("КодРодителя"), String.Empty)
 
         If fGrid.Columns("Курс").GroupIndex < 0 And fGrid.GroupCount > 0 Then
-            For i As Integer = 0 To fGrid.SortInfo.GroupCount Step 1
+            For i As Integer = 0 To fGrid.SortInfo.GroupCount - 1 Step 1
                 fGrid.GroupSummarySortInfo.Add(SummaryItem, DevExpress.Data.ColumnSortOrder.Ascending, _
                     fGrid.SortInfo(i).Column)
             Next i
@@ -307,6 +307,7 @@ Public Class CGDKP
         ' The handler is detached while the document is built so the edit colours are not printed.
         ' It is attached again at the end, after any export or print.
         RemoveHandler fGrid.RowCellStyle, AddressOf fGrid_RowCellStyle
+        Try
 
         link.Landscape = True
 
@@ -327,17 +328,19 @@ Public Class CGDKP
             If flagPreview Then
                 link.ShowPreviewDialog()
             Else
-                ' Errors from printing to the default printer are ignored.
                 Try
                     Dim ps As New PrinterSettings
                     link.Print(ps.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
+        Finally
         ' The grid's active filter is cleared after every preview, print or export.
         CType(fGrid, DevExpress.XtraGrid.Views.Base.ColumnView).ActiveFilter.Clear()
         AddHandler fGrid.RowCellStyle, AddressOf fGrid_RowCellStyle
+        End Try
 
         flagPrinting = False
     End Sub
