@@ -133,7 +133,8 @@ Public Class CGDKaf
 				Try
 					Dim servprint As New System.Drawing.Printing.PrinterSettings
 					PrLink.Print(servprint.PrinterName)
-				Catch
+				Catch ex As Exception
+					System.Windows.Forms.MessageBox.Show(ex.Message, strCaption, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
 				End Try
 			End If
 		End If
