@@ -483,6 +483,7 @@ Public Class CGDNIRAsp
                 Dim ps As New System.Drawing.Printing.PrinterSettings
                 p.Print(ps.PrinterName)
             Catch ex As Exception
+                MessageBox.Show("Не удалось выполнить печать: " & ex.Message)
             End Try
         End If
 
@@ -573,6 +574,8 @@ Public Class CGDNIRAsp
         If TypeOf (selNode.Tag) Is NIRComponent AndAlso Me.ViewMode = 1 Then
             selNode = selNode.ParentNode
             th_obj_1 = TryCast(selNode.Tag, NIRTheme)
+        ElseIf TypeOf (selNode.Tag) Is NIRTheme AndAlso Me.ViewMode = 1 Then
+            th_obj_1 = TryCast(selNode.Tag, NIRTheme)
         ElseIf Me.ViewMode = 0 Then
             Dim cm As NIRComponent = TryCast(selNode.Tag, NIRComponent)
             If Not cm Is Nothing Then
@@ -631,7 +634,15 @@ Public Class CGDNIRAsp
         If Me.ViewMode = 1 Then
             Me.tNIR.SetNodeIndex(selNode, Me.tNIR.GetNodeIndex(selNode) + st)
         ElseIf Me.ViewMode = 0 Then
+            Dim pn As DevExpress.XtraTreeList.Nodes.TreeListNode = selNode.ParentNode
+            Dim selTag As Object = selNode.Tag
             Me.UpdateData(CType(th_obj_1, NIRTheme))
+            ' The component nodes are recreated, so focus goes to the new node with the same tag.
+            If Not pn Is Nothing Then
+                For Each sn As DevExpress.XtraTreeList.Nodes.TreeListNode In pn.Nodes
+                    If sn.Tag Is selTag Then selNode = sn
+                Next
+            End If
         End If
 
         Me.tNIR.FocusedNode = selNode
