@@ -340,6 +340,7 @@ Public Class CGDOPStructure
         ' the document captures the grid as it is at that moment. All three are restored after
         ' output.
         flagPrinting = True
+        Try
 
         GV.LevelIndent = 0
         PDes.Form.UcOOPStruct1.bPlanning.Visible = False
@@ -364,16 +365,19 @@ Public Class CGDOPStructure
                     ' A new PrinterSettings carries the default printer's name.
                     Dim PrintSet As New PrinterSettings
                     pcl.Print(PrintSet.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show("Ошибка при печати." & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If
 
+        Finally
         PDes.Form.UcOOPStruct1.bPlanning.Visible = True
         ' -1 returns LevelIndent to the grid's default.
         GV.LevelIndent = -1
 
         flagPrinting = False
+        End Try
 
     End Sub
 
