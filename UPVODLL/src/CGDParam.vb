@@ -388,7 +388,9 @@ Public Class CGDParam
         ' Repaints the whole value column first, clearing the previous pair's highlight. Both rows
         ' turn Turquoise only when the partner row exists, and only the first partner found is
         ' marked.
-        fGrid.Range(1, ClValue, fGrid.Rows - 1, ClValue).BackColor = cPaleGreen
+        For r As Integer = 1 To fGrid.Rows - 1
+            fGrid.Cell(r, ClValue).BackColor = If(fGrid.Cell(r, ClLock).Text = CStr(True), Color.Gainsboro, cPaleGreen)
+        Next r
         If sOtherKey <> "" Then
             For i As Integer = 1 To fGrid.Rows - 1
                 If fGrid.Cell(i, ClKey).Text = sOtherKey Then
