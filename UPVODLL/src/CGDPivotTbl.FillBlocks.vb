@@ -56,7 +56,7 @@ Partial Public Class CGDPivotTbl
 
             ' Same condition that adds the "(включая изученные)" phrase, so the longer text gets
             ' 10 more.
-            If GetValueIsDBNull(Me.myRUP.PlanParamRow("Flag_KontPereatt")) And (GetValueIsDBNull(Me.myRUP.MyPlanRow("ИзученоКонтЧасов")) > 0) Then
+            If Otoraz And (GetValueIsDBNull(Me.myRUP.PlanParamRow("Flag_KontPereatt")) And (GetValueIsDBNull(Me.myRUP.MyPlanRow("ИзученоКонтЧасов")) > 0)) Then
                 .Row(Rw3KontDisc).Height += 10
             End If
 
