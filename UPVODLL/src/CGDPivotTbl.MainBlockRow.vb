@@ -211,6 +211,13 @@ Partial Public Class CGDPivotTbl
                 Case Else
                     zetForItog = CSng(myRUP.ModulPlan.ZETBlockItog(CLng(MyRow("Код")), 0, 0, False, False))
             End Select
+            If myRUP.EduSPO3p3pp Then
+                If Not MyRow Is Nothing Then
+                    AudForItog = CSng(myRUP.ModulPlan.HoursBlockAud(CLng(MyRow("Код")), 0, 0, 0, False))
+                Else
+                    AudForItog = CSng(myRUP.ModulPlan.HoursAudFullItogWithFTD(0, 0, 0, CBool(vTypeBlock = 12)))
+                End If
+            End If
 
             ' The norm cells are cleared in every mode, so a norm that is not rewritten below,
             ' such as a hidden maximum, shows empty.
@@ -305,9 +312,8 @@ Partial Public Class CGDPivotTbl
                     End If
                     SetSngValueInCell(.Cell(rFirst, 18), AudForItog)
                     ' Column 19 is the classroom total minus the part in column 20. For example,
-                    ' 1000 and 120 give 880. AudForItog is set only in this branch, so outside
-                    ' EduSPO3p3pp or with onlyZETNormFill it stays 0 for the classroom-minimum
-                    ' check below.
+                    ' 1000 and 120 give 880. AudForItog is set only under EduSPO3p3pp, so outside
+                    ' it stays 0 for the classroom-minimum check below.
                     SetSngValueInCell(.Cell(rFirst, 19), AudForItog - audOneFTD)
                     SetSngValueInCell(.Cell(rFirst, 20), audOneFTD)
                 End If
