@@ -148,7 +148,7 @@ Partial Public Class CGDPivotTbl
                         If (myRUP.ZaochF AndAlso myRUP.CountI = 1) OrElse (myRUP.OZF AndAlso myRUP.CountS > 0) Then
                             If oCntrlType.Code = 1 Then
                                 If Not myRUP.PlanParamRow.IsFlag_CntrlExNull AndAlso myRUP.PlanParamRow.Flag_CntrlEx Then
-                                    Max = Scnt > Main.GetValueIsDBNull(myRUP.PlanParamRow("CntrlExMax"))
+                                    Max = iScnt > Main.GetValueIsDBNull(myRUP.PlanParamRow("CntrlExMax"))
                                 End If
                             ElseIf oCntrlType.Code = 2 Or oCntrlType.Code = 3 Then
                                 If Not myRUP.PlanParamRow.IsFlag_CntrlZachNull AndAlso myRUP.PlanParamRow.Flag_CntrlZach Then
