@@ -388,7 +388,7 @@ Partial Public Class CGDPivotTbl
 
                 .FixedCols = 1
 
-                .FrozenCols = FirstCColToC3(1)
+                .FrozenCols = 15
 
                 ' Columns from 7 onward are unlocked here; header and summary ranges lock their
                 ' own cells afterwards.
