@@ -400,7 +400,7 @@ Partial Public Class CGDPivotTbl
                 ' Column 1's Tag holds the block's Код, set when the row was built. It is used
                 ' here as the ПланыЦиклы primary key.
                 Dim dr As DataRow = myRUP.PlanDS.ПланыЦиклы.Rows.Find(CInt(fGrid.Cell(e.Row, 1).Tag))
-                Dim s_min As Single = myRUP.ModulPlan.ZETBlockItog(CLng(dr("Код")), 0, 0, False, False)
+                Dim s_min As Single = If(dr Is Nothing, 0.0!, myRUP.ModulPlan.ZETBlockItog(CLng(dr("Код")), 0, 0, False, False))
                 Dim normMin As Single = .Cell(e.Row, 7).SingleValue
                 Dim normMax As Single = .Cell(e.Row, 8).SingleValue
 
@@ -443,7 +443,7 @@ Partial Public Class CGDPivotTbl
             With fGrid
                 Dim G_GUID As String = RemoveHandler_Grid()
                 Dim dr As DataRow = myRUP.PlanDS.ПланыЦиклы.Rows.Find(CInt(fGrid.Cell(e.Row, 1).Tag))
-                Dim audHours As Single = myRUP.ModulPlan.HoursBlockAud(CLng(dr("Код")), 0, 0, 0, False)
+                Dim audHours As Single = If(dr Is Nothing, 0.0!, myRUP.ModulPlan.HoursBlockAud(CLng(dr("Код")), 0, 0, 0, False))
                 Dim s_Min As Single = .Cell(e.Row, 15).SingleValue
                 If dr Is Nothing = True Then
                     AddHandler_Grid(G_GUID)
