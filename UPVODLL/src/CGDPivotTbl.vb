@@ -173,7 +173,7 @@ Partial Public Class CGDPivotTbl
                 MergeCells(2, ck1 + 3, 3, ck1 + 3, "Шт.", True)
                 MergeCells(2, ck1 + 1, 3, ck1 + 1, "Нед.", True)
 
-                .Range(.FixedRows, ck2, .Rows - 1, ck2).Borders(EdgeEnum.flexEdgeBottom) = LineStyleEnum.flexThin
+                .Range(.FixedRows, ck2, .Rows - 1, ck2).Borders(EdgeEnum.flexEdgeRight) = LineStyleEnum.flexThin
 
                 With .Column(ck1 + 0)
                     .Width = 0
