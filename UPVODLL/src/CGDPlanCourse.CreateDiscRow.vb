@@ -321,7 +321,10 @@ Partial Public Class CGDPlanCourse
             'Аналитики
             .Cell(R, ClIndex).Text = If(MyRow.ДисциплинаКод.Contains(" "), MyRow.ДисциплинаКод.Replace(" ", ""), MyRow.ДисциплинаКод)
             ' The index column only ever widens, to the widest code measured so far.
-            Dim x As System.Drawing.SizeF = .CreateGraphics.MeasureString(.Cell(R, ClIndex).Text, .Cell(R, ClIndex).Font)
+            Dim x As System.Drawing.SizeF
+            Using g As System.Drawing.Graphics = .CreateGraphics
+                x = g.MeasureString(.Cell(R, ClIndex).Text, .Cell(R, ClIndex).Font)
+            End Using
             If x.Width > .Column(ClIndex).Width Then .Column(ClIndex).Width = x.Width
             .Cell(R, ClName).Text = MyRow.Дисциплина
             ' "{none}" marks rows left out of plan totals: unselectable kinds, blocks, modules,
