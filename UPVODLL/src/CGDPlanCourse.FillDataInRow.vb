@@ -534,6 +534,10 @@ Partial Public Class CGDPlanCourse
                         For h As Integer = 1 To NXI
                             If asZaoch AndAlso h < NXI Then
                                 c = FirstColToSes(h)
+                                Dim cn As Integer = myPlanMod.ControlsCount_FactC(ct.Code, numC, 0, 0, h)
+                                .Cell(RwControlsMINOTIX + nn, c + ClI_nZET).Text = If(cn > 0, cn, "")
+                                .Row(RwControlsMINOTIX + nn).AutoFit()
+                                .Row(RwControlsMINOTIX + nn).Visible = .Row(RwControlsMINOTIX + nn).Visible Or cn > 0
                             Else
                                 c = FirstColToImestr(h)
                                 If (h = NXI) Then

@@ -51,10 +51,10 @@ Partial Public Class CPlanModule
 
     ''' <summary>
     ''' Counts control forms of one type for course C, or for semester Im of that course when Im
-    ''' &gt; 0 and CountS is 0. Only hours records outside sessions are counted. Complex controls
+    ''' &gt; 0 and CountS is 0. Only hours records of session Ses (0: outside sessions) are counted. Complex controls
     ''' are then adjusted in and out.
     ''' </summary>
-    Public ReadOnly Property ControlsCount_FactC(ByVal controlType As Integer, ByVal C As Integer, Optional ByVal Im As Integer = 0, Optional ByVal idProv As Integer = 0) As Integer
+    Public ReadOnly Property ControlsCount_FactC(ByVal controlType As Integer, ByVal C As Integer, Optional ByVal Im As Integer = 0, Optional ByVal idProv As Integer = 0, Optional ByVal Ses As Integer = 0) As Integer
         Get
             ControlsCount_FactC = 0
             Dim rowsF() As DataRow = RUP.PlanDS.ПланыЦиклы.Select("Факультативы=true")
@@ -81,7 +81,7 @@ Partial Public Class CPlanModule
             ' With no matching plan lines there is nothing to sum, and the result stays 0 before
             ' the complex-control adjustment.
             If OOPFilter <> "" Then
-                ControlsCount_FactC = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодВидаРаботы=" & controlType & " and КодТипаЧасов=" & 1 & OOPFilter & " and IsNull(Курс,0)=" & C & " and IsNull(Сессия,0)=0" & If(Im > 0 AndAlso RUP.CountS = 0, " and IsNull(Семестр,0)=" & Im, "")))
+                ControlsCount_FactC = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодВидаРаботы=" & controlType & " and КодТипаЧасов=" & 1 & OOPFilter & " and IsNull(Курс,0)=" & C & " and IsNull(Сессия,0)=" & Ses & If(Im > 0 AndAlso RUP.CountS = 0, " and IsNull(Семестр,0)=" & Im, "")))
             End If
             Dim vComlpex As КомплексныеФКRow = Nothing, RowPlan As ПланыСтрокиRow = Nothing
             ' Each linked discipline line of a non-ДВ complex control of this type that has
