@@ -20,7 +20,10 @@ Partial Public Class CGDPlanCourse
                 .Rows = intRow + 1
                 .Cell(intRow, Me.ClIndex).Text = myPr.ДисциплинаКод
                 ' The index column only ever widens to fit the longest code. It never shrinks.
-                Dim sz As SizeF = .CreateGraphics.MeasureString(.Cell(intRow, ClIndex).Text, .Cell(intRow, ClIndex).Font)
+                Dim sz As SizeF
+                Using g As Graphics = .CreateGraphics
+                    sz = g.MeasureString(.Cell(intRow, ClIndex).Text, .Cell(intRow, ClIndex).Font)
+                End Using
                 If sz.Width > .Column(Me.ClIndex).Width Then .Column(Me.ClIndex).Width = sz.Width
 
                 '-----Наименование дисциплины--------
