@@ -355,10 +355,10 @@ Partial Public Class CGDPlanCourse
             End If
         End If
 
+        Dim OldCourse As Integer = numC
         Do
             Try
                 flagPrinting = True
-                Dim OldCourse As Integer = numC
                 Dim widthReq As Integer = fGrid.Width
                 Dim ic As Integer
                 For Each ic In lstForPrint
@@ -426,9 +426,7 @@ Partial Public Class CGDPlanCourse
                             ' indexes still to be visited.
                             For i_c As Integer = fg.Cols - 1 To 0 Step -1
                                 If i_c <> ClKafName AndAlso Not fg.Column(i_c).Visible Then
-                                    If Not lstForPrint.Contains(i_c) Then
-                                        fg.Column(i_c).Delete()
-                                    End If
+                                    fg.Column(i_c).Delete()
 
                                     If i_c <= fz Then
                                         fz -= 1
@@ -440,11 +438,10 @@ Partial Public Class CGDPlanCourse
                             .ExportToExcel(Main.CorPath(fileSheetName.Replace("sheetCourse", "sheetCourse" & ic.ToString)), True, True)
                         ElseIf CopyT = 2 Then
                             Dim path = Main.CorPath(fileSheetName.Replace("sheetCourse", "sheetCourse" & ic.ToString))
-                            ' The intermediate Excel file path replaces every "pdf" in the path
-                            ' with "xls".
-                            Dim xlsFile = path.Replace("pdf", "xls")
+                            Dim xlsFile = IO.Path.ChangeExtension(path, "xls")
                             .ExportToExcel(xlsFile, True, True)
-                            Dim spread As DevExpress.XtraSpreadsheet.SpreadsheetControl = New frmSHeet().SpreadsheetControl1
+                            Using frmS As New frmSHeet()
+                            Dim spread As DevExpress.XtraSpreadsheet.SpreadsheetControl = frmS.SpreadsheetControl1
                             spread.LoadDocument(xlsFile)
                             spread.Document.Worksheets(0).ActiveView.Orientation = DevExpress.Spreadsheet.PageOrientation.Landscape
                             With spread.Document.Worksheets(0).ActiveView.Margins
@@ -481,6 +478,7 @@ Partial Public Class CGDPlanCourse
                                 End If
                             Next
                             spread.ExportToPdf(path)
+                            End Using
                         ElseIf flagPreview Then
                             .PrintPreview(True, True, True, 100, 0, 0, 0, 0)
                             PS = .PageSetup
@@ -502,6 +500,8 @@ Partial Public Class CGDPlanCourse
                     numtr += 1
                 Else
                     MsgBox("Не удалось напечатать Курс" & numC, MsgBoxStyle.Exclamation, "Ошибка печати")
+                    flagPrinting = False
+                    SetCourseNum(OldCourse)
                     Exit Do
                 End If
             End Try
