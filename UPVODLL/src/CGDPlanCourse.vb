@@ -59,7 +59,7 @@ Partial Public Class CGDPlanCourse
     ''' Offsets in this group are relative to the first column of a period block. The properties
     ''' call each other in a different order depending on flagForMINOTIX, and each chain must end
     ''' at a constant. Without the flag: HItog 1, HAud 2, then HEx, ZET, ET, Weeks. With it: ZET 1,
-    ''' then HItog, HAud, HEx, Weeks.
+    ''' ET 2, then HItog, HAud, HEx, Weeks.
     ''' </summary>
     Public ReadOnly Property ClI_nControl() As Int32
         Get
@@ -70,7 +70,7 @@ Partial Public Class CGDPlanCourse
     Public ReadOnly Property ClI_nHItog() As Int32
         Get
             If myPlan.RUP.flagForMINOTIX Then
-                Return Me.ClI_nZET + 1
+                Return Me.ClI_nET + 1
             Else
                 Return 1
             End If
