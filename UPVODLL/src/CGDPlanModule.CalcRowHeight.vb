@@ -44,6 +44,7 @@ Partial Public Class CGDPlanModule
             Else
                 e.RowHeight = 19 * sngGlobalKoeffMax
             End If
+            eFont.Dispose()
             Exit Sub
         End If
 
@@ -51,6 +52,7 @@ Partial Public Class CGDPlanModule
 
         If tDR IsNot Nothing Then
             Dim TypeObject As Object = tDR("TypeObject")
+            eFont.Dispose()
             If TypeObject = SOLBEFEN.[Global].TypeObject.Документ OrElse TypeObject = SOLBEFEN.[Global].TypeObject.Раздел OrElse TypeObject = SOLBEFEN.[Global].TypeObject.Файл Then
                 eFont = New Font(MainModFont.Name, DiscFont.Size, MainModFont.Style)
             ElseIf TypeObject = SOLBEFEN.[Global].TypeObject.Свойство Then
@@ -110,7 +112,7 @@ Partial Public Class CGDPlanModule
                     e.RowHeight = System.Math.Max(CurLinesCount * hRow - CurHeight * (CurLinesCount - 1), e.RowHeight)
                     If e.RowHeight <= hRow Then Continue For
 
-                ElseIf col.AppearanceCell.TextOptions.WordWrap <> DevExpress.Utils.WordWrap.Default Then
+                ElseIf col.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap Then
                     Dim strValue As String = grid.GetRowCellDisplayText(e.RowHandle, col)
                     Dim txtWidth As Single = grid.GetViewInfo.GInfo.Graphics.MeasureString(strValue, eFont).Width
                     ' The line ratio is kept to two decimals before the threshold test.
@@ -125,6 +127,7 @@ Partial Public Class CGDPlanModule
             End If
         Next
 
+        eFont.Dispose()
         Return
 
     End Sub
