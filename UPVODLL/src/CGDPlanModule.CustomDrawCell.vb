@@ -77,6 +77,7 @@ Partial Public Class CGDPlanModule
                     e.Graphics.FillRectangle(If(gv.IsRowSelected(e.RowHandle), _
                                           Brushes.MintCream, BrushCells), r)
                 End If
+                If Not BrushCells Is System.Drawing.Brushes.Gainsboro Then BrushCells.Dispose()
                 r = e.Bounds
                 r.Inflate(-1, 0)
                 e.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Near
@@ -89,8 +90,10 @@ Partial Public Class CGDPlanModule
                     Dim i As Integer = 0
                     Do
                         FontSize = e.Column.Width / sF.Width * FontSize
-                        sF = TextRenderer.MeasureText(GetStrValueIsDBNull(row("Index")), _
-                                                      New Font("Tahoma", FontSize))
+                        Using measureFont As New Font("Tahoma", FontSize)
+                            sF = TextRenderer.MeasureText(GetStrValueIsDBNull(row("Index")), _
+                                                          measureFont)
+                        End Using
                         i += 1
                     Loop While Not (sF.Width <= e.Column.Width Or i > 10)
                     e.Appearance.Font = New Font("Tahoma", FontSize)
@@ -284,7 +287,9 @@ Partial Public Class CGDPlanModule
                     End If
                 End If
                 ' The line is drawn 1 px left of the cell so it lies on the grid line.
-                e.Graphics.DrawLine(New Pen(System.Drawing.Color.Black, 1), e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+                Using linePen As New Pen(System.Drawing.Color.Black, 1)
+                    e.Graphics.DrawLine(linePen, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+                End Using
 
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
@@ -304,7 +309,9 @@ Partial Public Class CGDPlanModule
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)
-                e.Graphics.DrawLine(New Pen(System.Drawing.Color.Black, 2), e.Bounds.Left, e.Bounds.Top - 1, e.Bounds.Left, e.Bounds.Bottom + 1)
+                Using linePen As New Pen(System.Drawing.Color.Black, 2)
+                    e.Graphics.DrawLine(linePen, e.Bounds.Left, e.Bounds.Top - 1, e.Bounds.Left, e.Bounds.Bottom + 1)
+                End Using
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
             End If
@@ -313,7 +320,9 @@ Partial Public Class CGDPlanModule
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)
-                e.Graphics.DrawLine(New Pen(System.Drawing.Color.Black, 1), e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+                Using linePen As New Pen(System.Drawing.Color.Black, 1)
+                    e.Graphics.DrawLine(linePen, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+                End Using
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
             End If
@@ -324,7 +333,9 @@ Partial Public Class CGDPlanModule
                 e.Appearance.FillRectangle(e.Cache, r)
                 ' The line goes on the right edge only for the last visible total-hours column,
                 ' and only when the Sokr setting is on.
-                e.Graphics.DrawLine(New Pen(System.Drawing.Color.Black, 1), e.Bounds.Right, e.Bounds.Top - 1, e.Bounds.Right, e.Bounds.Bottom + 1)
+                Using linePen As New Pen(System.Drawing.Color.Black, 1)
+                    e.Graphics.DrawLine(linePen, e.Bounds.Right, e.Bounds.Top - 1, e.Bounds.Right, e.Bounds.Bottom + 1)
+                End Using
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
             End If
