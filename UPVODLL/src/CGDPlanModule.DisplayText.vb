@@ -22,6 +22,8 @@ Imports DevExpress.XtraPrinting.Drawing
 
 Partial Public Class CGDPlanModule
 
+  Private fFooterBoldFont As Font
+
   Private Sub CustomDrawGroupRow(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectCustomDrawEventArgs) Handles FMainGrid.CustomDrawGroupRow
     Dim aView As DevExpress.XtraGrid.Views.Grid.GridView
     aView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
@@ -200,7 +202,10 @@ Partial Public Class CGDPlanModule
       e.Appearance.BackColor = Color.LightSalmon
       e.Appearance.BackColor2 = Color.LightSalmon
     End If
-    e.Info.Appearance.Font = New Font("Arial", e.Info.Appearance.Font.Size, FontStyle.Bold)
+    If fFooterBoldFont Is Nothing OrElse fFooterBoldFont.Size <> e.Info.Appearance.Font.Size Then
+      fFooterBoldFont = New Font("Arial", e.Info.Appearance.Font.Size, FontStyle.Bold)
+    End If
+    e.Info.Appearance.Font = fFooterBoldFont
     e.Info.Appearance.TextOptions.VAlignment = VertAlignment.Center
 
     ' VB's AndAlso binds tighter than OrElse. This picks credit sums (ZET_ but not ZET_C), weekly
