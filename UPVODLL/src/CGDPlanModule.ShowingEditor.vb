@@ -94,7 +94,7 @@ Partial Public Class CGDPlanModule
                     ' use their own.
                     If dr.Item("LevelNum") > 1 Then
                         drParentBlock = fModPlan.Item(dr.Item("LevelNum") - 1).Rows.Find(dr.Item("IDParent"))
-                        rowPC = fRUP.PlanDS.ПланыЦиклы.FindByКод(CType(Main.GetValueIsDBNull(drParentBlock!IDBlock), Integer))
+                        If drParentBlock IsNot Nothing Then rowPC = fRUP.PlanDS.ПланыЦиклы.FindByКод(CType(Main.GetValueIsDBNull(drParentBlock!IDBlock), Integer))
                     Else
                         rowPC = fRUP.PlanDS.ПланыЦиклы.FindByКод(CType(Main.GetValueIsDBNull(dr!IDBlock), Integer))
                     End If
@@ -119,19 +119,18 @@ Partial Public Class CGDPlanModule
                     ' Even inside such a block, these cases are locked: nested vobjVidZat rows
                     ' that are not disciplines, vobjPrp rows, and top-level rows.
                     If dr.Item("LevelNum") > 1 AndAlso ((dr.Item("VidObject") = SOLBEFEN.Global.VidObject.vobjVidZat AndAlso dr.Item("TypeObject") <> SOLBEFEN.Global.TypeObject.TypeDisc) OrElse dr.Item("VidObject") = SOLBEFEN.Global.VidObject.vobjPrp) _
-                      OrElse (dr.Item("LevelNum") = 1 AndAlso rowPC_exist.ТипБлока = 4) Then
+                      OrElse (dr.Item("LevelNum") = 1 AndAlso (rowPC_exist Is Nothing OrElse rowPC_exist.ТипБлока = 4)) Then
                         e.Cancel = True
                         Exit Sub
                     End If
 
                 Else
-                    ' If drPart is Nothing, both Try blocks below leave their flags False. HinZET
-                    ' = 200 then does not set IsFllkltr either, because Or evaluates drPart first
-                    ' and that throws.
+                    ' If drPart is Nothing, isSportSR stays False and IsFllkltr is set by HinZET
+                    ' = 200 alone.
                     drPart = fRUP.PlanDS.ПланыЦиклы.Rows.Find(dr.Item("IDPart"))
 
                     Try
-                        IsFllkltr = drPart!Физкультура Or dr.Item("HinZET") = 200
+                        IsFllkltr = If(drPart Is Nothing, dr.Item("HinZET") = 200, drPart!Физкультура Or dr.Item("HinZET") = 200)
                     Catch ex As Exception
                         IsFllkltr = False
                     End Try
@@ -189,8 +188,7 @@ Partial Public Class CGDPlanModule
                         ' can only add a lock.
                         If dr.Item("TypeObject") = SOLBEFEN.Global.TypeObject.TypeSPred Or
                           dr.Item("TypeObject") = SOLBEFEN.Global.TypeObject.TypeRabOtch Or
-                          dr.Item("TypeObject") = SOLBEFEN.Global.TypeObject.TypeGR Or
-                          dr.Item("TypeObject") = SOLBEFEN.Global.TypeObject.TypeSpec Then
+                          dr.Item("TypeObject") = SOLBEFEN.Global.TypeObject.TypeGR Then
                             If Main.GetStrValueIsDBNull(dr("Name")) = "" And ViewG.FocusedColumn.FieldName <> "Name" Then
                                 'Не справочные параметры редактируются, если в строке заполняется название
                                 e.Cancel = True
