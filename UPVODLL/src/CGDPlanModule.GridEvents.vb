@@ -179,10 +179,10 @@ Partial Public Class CGDPlanModule
             ' Each wheel event moves exactly one SmallChange, whatever the size of Delta.
             If e.Delta > 0 Then
                 'один шаг вверх 
-                FVScrollBar.Value -= FVScrollBar.SmallChange
+                FVScrollBar.Value = Math.Max(FVScrollBar.Minimum, FVScrollBar.Value - FVScrollBar.SmallChange)
             Else
                 'один шаг вниз 
-                FVScrollBar.Value += FVScrollBar.SmallChange
+                FVScrollBar.Value = Math.Min(FVScrollBar.Maximum, FVScrollBar.Value + FVScrollBar.SmallChange)
             End If
             FMainGridControl.Location = New System.Drawing.Point(FMainGridControl.Location.X, -1 * FVScrollBar.Value)
 
@@ -246,7 +246,7 @@ Partial Public Class CGDPlanModule
         ' are skipped.
         If t.FocusedColumn.FieldName <> "IsSelect" Then Exit Sub
 
-        Dim rh As Integer = t.FocusedRowHandle
+        Dim rh As Integer = e.RowHandle
         If t.IsMasterRowEmpty(rh) Then
             Exit Sub
         End If
