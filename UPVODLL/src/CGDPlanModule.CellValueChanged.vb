@@ -28,6 +28,7 @@ Partial Public Class CGDPlanModule
             Case "Index"
                 ' Index edits are applied only in the Redact view mode.
                 If GetValueIsDBNull(fRUP.PlanParamRow.Item("TypeViewIndex")) <> TypeViewIndex.Redact Then
+                    AddHandler_Grid(view.GridControl.MainView, sTag, False)
                     Exit Sub
                 Else
                     fModPlan.ChangeIndex(dRow)
