@@ -58,7 +58,6 @@ Partial Public Class CGDPlanModule
                 ' Null field values add nothing to the sum.
                 If Not IsDBNull(e.FieldValue) And Not e.TotalValueReady Then
                     sumfield += Convert.ToDecimal(e.FieldValue)
-                    e.TotalValueReady = True
                 End If
             End If
         End If
