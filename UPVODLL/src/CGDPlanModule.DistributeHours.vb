@@ -244,9 +244,9 @@ Partial Public Class CGDPlanModule
                         If vRowP IsNot Nothing Then
 
                             fRUP.ModulPlan.UpdateObjectCmptProfil(vRowP)
-                        End If
 
-                        fModPlan.UpdateNumberBlockObject(vRowP.КодБлока, True, False, False, Nothing)
+                            fModPlan.UpdateNumberBlockObject(vRowP.КодБлока, True, False, False, Nothing)
+                        End If
 
                         fModPlan.UpdatePNumberObject()
                         fModPlan.SetIndexOfModAndDisc(vRow("LevelNum"), False, False)
