@@ -237,9 +237,9 @@ Partial Public Class CGDPlanModule
                 FMainGridControl.Location = New Point(FMainGridControl.Location.X, -FVScrollBar.Value)
             End If
             Dial.Hide()
-            Dial.Dispose()
             grid = Nothing
         End If
+        Dial.Dispose()
     End Sub
 
     Private Sub ChangeControlMod(ByRef vRow As DataRow)
