@@ -330,11 +330,11 @@ Partial Public Class CGDPlanModule
 		End If
 
 		'восстанавливаем состояние раскрытия главных строк
-		MainView.SetMasterRowExpanded(toMainViewIndex, expStateFromIndex)
-		MainView.SetMasterRowExpanded(FMainViewIndex, expStateToIndex)
+		MainView.SetMasterRowExpanded(toMainViewIndex, If(err, expStateToIndex, expStateFromIndex))
+		MainView.SetMasterRowExpanded(FMainViewIndex, If(err, expStateFromIndex, expStateToIndex))
 
 		AddHandler MainView.FocusedRowChanged, AddressOf FMainGrid_FocusedRowChanged
-		MainView.FocusedRowHandle = toMainViewIndex
+		MainView.FocusedRowHandle = If(err, FMainViewIndex, toMainViewIndex)
 		MainView.FocusedColumn = MainView.Columns("Name")
 		MainView.ShowEditor()
 	End Sub
