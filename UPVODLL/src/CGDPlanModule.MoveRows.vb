@@ -165,6 +165,7 @@ Partial Public Class CGDPlanModule
 
         If col.AbsoluteIndex < grid.Columns("ZET1").AbsoluteIndex Then
             MsgBox("Не выбран семестр! Перейдите в один из столбцов нужного семестра.", MsgBoxStyle.Exclamation, "Предупреждение")
+            Exit Sub
         End If
 
 
@@ -247,7 +248,7 @@ Partial Public Class CGDPlanModule
             End If
 
             ' A course hidden in the grid is shown again so the moved values stay visible.
-            Dim courseNewIdx As Integer = If(semestrNum = fModPlan.CountI, courseNum + iStep, courseNum)
+            Dim courseNewIdx As Integer = ((courseNum - 1) * fModPlan.CountI + semestrNum + iStep - 1) \ fModPlan.CountI + 1
             Dim isVisible As Boolean = False
 
             If courseNewIdx > 0 And courseNewIdx <= fModPlan.CountC AndAlso _
@@ -328,6 +329,7 @@ Partial Public Class CGDPlanModule
         ' Session columns start at ZET_S1. Anything to its left is not a session column.
         If col.AbsoluteIndex < grid.Columns("ZET_S1").AbsoluteIndex Then
             MsgBox("Не выбрана сессия! Перейдите в один из столбцов нужной сессии.", MsgBoxStyle.Exclamation, "Предупреждение")
+            Exit Sub
         End If
 
 
@@ -390,7 +392,7 @@ Partial Public Class CGDPlanModule
 
             End If
 
-            Dim courseNewIdx As Integer = If(semestrNum = fModPlan.CountS, courseNum + iStep, courseNum)
+            Dim courseNewIdx As Integer = ((courseNum - 1) * fModPlan.CountS + semestrNum + iStep - 1) \ fModPlan.CountS + 1
             Dim isVisible As Boolean = False
 
             If courseNewIdx > 0 And courseNewIdx <= fModPlan.CountC AndAlso _
