@@ -205,7 +205,7 @@ Partial Public Class CGDPlanModule
     Dim sGUIDL As SortedDictionary(Of String, String) = New SortedDictionary(Of String, String)
 
     For Each vGrid As DevExpress.XtraGrid.Views.Grid.GridView In Me.GridColl
-      sGUIDL.Add(vGrid.Name, RemoveHandler_Grid(vGrid, False))
+      sGUIDL.Add(vGrid.Name, RemoveHandler_Grid(vGrid, isCalculate))
     Next
 
     Return sGUIDL
