@@ -248,6 +248,7 @@ Partial Public Class CGDPlanModule
                         ' The shown column goes one place after the nearest visible column to its
                         ' left in absolute order. For example, if the nearest visible column on
                         ' the left has VisibleIndex 4, this column gets 5.
+                        IndexVisible = 0
                         For i As Integer = vGridMain.Columns(vColumnName).AbsoluteIndex - 1 To 0 Step -1
                             If vGridMain.Columns(i).Visible Then
                                 IndexVisible = vGridMain.Columns(i).VisibleIndex
