@@ -71,6 +71,7 @@ Partial Public Class CGDPlanModule
         Dim colW As DevExpress.XtraGrid.Columns.GridColumn
         'loop for all bandedgrids 
         Dim gi As DevExpress.XtraGrid.Views.Grid.GridView
+        Try
         ' Every change made to a view in this loop has a mirror in the restore loop below, under
         ' the same conditions and with the opposite sign. Widths are changed with += and -= rather
         ' than saved and reassigned, so any new adjustment here needs its exact reverse there, or
@@ -438,12 +439,14 @@ Partial Public Class CGDPlanModule
             options.TextExportMode = DevExpress.XtraPrinting.TextExportMode.Text
             ' Each cell of the xlsx export goes through op_CustomizeCell.
             AddHandler options.CustomizeCell, AddressOf op_CustomizeCell
-            PCL.ExportToXlsx(Main.CorPath(fileSheetName), options)
-
-            CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.BandPanel.BackColor = m(0)
-            CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.HeaderPanel.BackColor = m(1)
-            CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.GroupRow.BackColor = m(2)
-            CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.GroupFooter.BackColor = m(3)
+            Try
+                PCL.ExportToXlsx(Main.CorPath(fileSheetName), options)
+            Finally
+                CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.BandPanel.BackColor = m(0)
+                CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.HeaderPanel.BackColor = m(1)
+                CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.GroupRow.BackColor = m(2)
+                CType(Me.GridColl(1), DevExpress.XtraGrid.Views.BandedGrid.BandedGridView).AppearancePrint.GroupFooter.BackColor = m(3)
+            End Try
 
         ElseIf CopyT = 2 Then
             PCL.ExportToPdf(Main.CorPath(fileSheetName))
@@ -469,15 +472,17 @@ Partial Public Class CGDPlanModule
             tool.ShowPreviewDialog(PDes.Form, DevExpress.LookAndFeel.UserLookAndFeel.Default)
 
         Else
-            ' Prints to the default printer. Any exception is swallowed, so the restore steps
-            ' below still run.
+            ' Prints to the default printer. Any exception is shown to the user, so the restore
+            ' steps below still run.
             Try
                 Dim prsetting As New System.Drawing.Printing.PrinterSettings
                 PCL.Print(prsetting.PrinterName)
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         End If
 
+        Finally
         If fRUP.Settings.Print.Plan_ViewTypePercent AndAlso CopyT <> 1 Then
             ''Deleting some unbound columns and resize other columns
             DeleteUnboundColumns()
@@ -599,6 +604,7 @@ Partial Public Class CGDPlanModule
 
         'восстанавливаем значение комбо выбора масштабирования в плане
         PDes.Form.UcPlan1.ToolStripComboBoxZoomPercent.SelectedIndex = tmpSelInd
+        End Try
 
     End Sub
 
