@@ -55,7 +55,7 @@ Partial Public Class CGDPlanModule
             ' ExportToXlsx. This happens only when CopyT is 1.
             If CopyT = 1 Then
                 Constants.bToExcel = True
-                MainBandPanelColor = CType(GridColl(1), GridView).AppearancePrint.BandPanel.BackColor
+                MainBandPanelColor = CType(GridColl(1), BandedGridView).AppearancePrint.BandPanel.BackColor
                 SubBandPanelColor = CType(GridColl(1), GridView).AppearancePrint.HeaderPanel.BackColor
                 MainGroupRowStyleAppearanceColor = CType(GridColl(1), GridView).AppearancePrint.GroupRow.BackColor
                 MainGroupFooterStyleAppearanceColor = CType(GridColl(1), GridView).AppearancePrint.GroupFooter.BackColor
@@ -316,6 +316,7 @@ Partial Public Class CGDPlanModule
                     For semN = 1 To fRUP.CountI
                         ' The global semester number is (jj - 1) * CountI + semN. For example,
                         ' with CountI = 2, course 3 semester 2 is semester 6.
+                        flagV = Not (fRUP.Settings.HideCourse(jj))
                         If (fRUP.Settings.SaveParam And .PlanDS.СкрытьПериод.Select("КодПлана=" & fRUP.MyPlanRow.Код & " and Номер=" & ((jj - 1) * fModPlan.CountI + semN) & " and Тип=" & 1).Length > 0) Then
                             flagV = False
                         End If
@@ -440,25 +441,28 @@ Partial Public Class CGDPlanModule
                 pcomp.PrintingSystem.Document.ScaleFactor = 1
             End If
 
+            Try
             If CopyT = 1 Then
                 Dim xlsxOptions As XlsxExportOptions = New DevExpress.XtraPrinting.XlsxExportOptions()
                 xlsxOptions.ExportMode = XlsxExportMode.SingleFile
                 xlsxOptions.TextExportMode = TextExportMode.Text
                 ' The colours are restored only after the file has been written, because the
                 ' export reads the print appearance.
+                Try
                 pcomp.ExportToXlsx(Main.CorPath(fileSheetName), xlsxOptions)
 
-
+                Finally
                 CType(GridColl(1), BandedGridView).AppearancePrint.BandPanel.BackColor = MainBandPanelColor
                 CType(GridColl(1), BandedGridView).AppearancePrint.HeaderPanel.BackColor = SubBandPanelColor
                 CType(GridColl(1), BandedGridView).AppearancePrint.GroupRow.BackColor = MainGroupRowStyleAppearanceColor
                 CType(GridColl(1), BandedGridView).AppearancePrint.GroupFooter.BackColor = MainGroupFooterStyleAppearanceColor
+                End Try
             ElseIf CopyT = 2 Then
                 pcomp.ExportToPdf(Main.CorPath(fileSheetName))
 
             End If
 
-
+            Finally
             ChangeVisibleColumnsInGrid("", True)
 
             For Each grv As GridView In GridColl
@@ -514,6 +518,7 @@ Partial Public Class CGDPlanModule
             ' Group summaries are refreshed after the data update ends, so they reflect the
             ' restored layout.
             MainGrid.UpdateGroupSummary()
+            End Try
 
 
         End With
