@@ -79,6 +79,7 @@ Partial Public Class CGDPlanModule
     End Property
     Public Property VisInfoOnCourses() As Boolean
         Get
+            If fRUP.PlanParamRow Is Nothing Then Return False
             Return GetValueIsDBNull(fRUP.PlanParamRow("FlagInfoOnCourses"))
         End Get
         Set(value As Boolean)
@@ -147,7 +148,7 @@ Partial Public Class CGDPlanModule
             For Each Grid In GridColl
                 If fFlagEmptyRowsVis Then
                     ' Both spellings of the IsNotEmpty clause are removed.
-                    Grid.ActiveFilterString = Grid.ActiveFilterString.Replace("AND IsNotEmpty=true", "").Replace("And [IsNotEmpty] = True", "")
+                    Grid.ActiveFilterString = Grid.ActiveFilterString.Replace("AND IsNotEmpty=true", "").Replace("And [IsNotEmpty] = True", "").Replace("IsNotEmpty=true", "").Replace("[IsNotEmpty] = True", "")
                 Else
                     ' The existing filter is wrapped in parentheses so that an OR inside it cannot
                     ' bind across the added IsNotEmpty condition.
@@ -377,10 +378,9 @@ Partial Public Class CGDPlanModule
             If fModPlan.CountS > 0 Then
                 For i As Integer = 1 To fModPlan.CountC
                     For j As Integer = 1 To fModPlan.CountS
-                        ' The new state is ANDed with the column's current visibility, so this can
-                        ' only hide session control columns. It never shows one that is already
-                        ' hidden.
-                        ColumnsColl("Control_S" & ((i - 1) * fModPlan.CountS + j).ToString).IsVisible = value And ColumnsColl("Control_S" & ((i - 1) * fModPlan.CountS + j).ToString).IsVisible
+                        ' The new state is applied to every session control column, so this can
+                        ' both hide and show them.
+                        ColumnsColl("Control_S" & ((i - 1) * fModPlan.CountS + j).ToString).IsVisible = value
                     Next
                 Next
             End If
