@@ -329,7 +329,7 @@ End Sub
 		' match the object handed to DoDragDrop, or hi is Nothing and no drop is allowed.
 		Dim hi As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo = TryCast(e.Data.GetData(If(isMainView, GetType(DevExpress.XtraGrid.Views.BandedGrid.ViewInfo.BandedGridHitInfo), GetType(DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo))), DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo)
 		' A move is allowed only over a row other than the dragged one.
-		If hi IsNot Nothing AndAlso info.InRow And info.RowHandle <> hi.RowHandle Then e.Effect = DragDropEffects.Move
+		If hi IsNot Nothing AndAlso info.InRow AndAlso info.RowHandle <> hi.RowHandle Then e.Effect = DragDropEffects.Move
 	End Sub
 
 	''' <summary>
