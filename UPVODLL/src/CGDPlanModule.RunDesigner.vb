@@ -349,8 +349,8 @@ Partial Public Class CGDPlanModule
                 End If
 
                 Try
-                    ' A failed query leaves this editor without a data source. The error is not
-                    ' reported.
+                    ' A failed query leaves this editor without a data source. The error is shown
+                    ' to the user.
                     Dim tbl As DataTable = SOLBEFEN.[Global].FillDT("Select * From ПланыДисциплины Order by Дисциплина ASC")
                     vDV = New DataView(tbl)
                     ' Filters out deleted names only when the table has the Удалена column.
@@ -362,6 +362,7 @@ Partial Public Class CGDPlanModule
                     ' The name itself is the stored value, so cells hold text rather than a code.
                     .ValueMember = "Дисциплина"
                 Catch ex As Exception
+                    XtraMessageBox.Show(ex.Message)
                 End Try
             End With
         End If
