@@ -626,8 +626,8 @@ Partial Public Class CGDPlanModule
                             If colCtrl.IsMain Then
                                 'Экзамены: ET
                                 If fRUP.flagJALNETIX Then
-                                    AddChildColumnInModGrid(vGrid, gridExBand, colCourse.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), colCourse.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), colCourse.Abbr & ", е.т.", IIf(isSummary, colCourse.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), Nothing), True, 0)
-                                    vGrid.Columns(colCourse.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI)).Tag = colCourse.ID
+                                    AddChildColumnInModGrid(vGrid, gridExBand, colCtrl.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), colCtrl.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), colCtrl.Abbr & ", е.т.", IIf(isSummary, colCtrl.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI), Nothing), True, 0)
+                                    vGrid.Columns(colCtrl.Name & "ET" & CStr((CourseIndex - 1) * fModPlan.CountI + CountI)).Tag = colCtrl.ID
                                 End If
 
                                 If colCtrl.HasInter Then '---s
