@@ -284,9 +284,9 @@ Partial Public Class CGDPlanModule
                         ' Bands beyond those counts are left in place, so the counts must not
                         ' change between building and clearing. Inner bands are emptied and
                         ' removed before their course band.
-                        If .Bands("grCourseBand" + ic.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString) IsNot Nothing Then
-                            .Bands("grCourseBand" + ic.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString).Columns.Clear()
-                            .Bands("grCourseBand" + ic.ToString).Children.Remove(.Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString))
+                        If .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString) IsNot Nothing AndAlso .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString) IsNot Nothing Then
+                            .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString).Columns.Clear()
+                            .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Children.Remove(.Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Children("grZETBand" + ((ic - 1) * fModPlan.CountI + i).ToString))
                         End If
                         If .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString) IsNot Nothing Then
                             .Bands("grCourseBand" + ic.ToString).Children("grImBand" + i.ToString).Columns.Clear()
@@ -358,10 +358,10 @@ Partial Public Class CGDPlanModule
             If TypeOf rowInfo Is GridDataRowInfo Then
                 Dim iRow As DataRow = view.GetDataRow(rowInfo.RowHandle)
                 If Not view.IsMasterRowEmpty(rowInfo.RowHandle) And Not view.GetMasterRowExpanded(rowInfo.RowHandle) Then
-                    ' Only rows whose top edge lies between the grid location and the panel
-                    ' height are expanded. The rest stay collapsed, which keeps detail views
+                    ' Only rows whose top edge, shifted by the grid's scroll offset, lies
+                    ' within the panel height are expanded. The rest stay collapsed, which keeps detail views
                     ' to the visible area.
-                    If rowInfo.Bounds.Y > MainGridControl.Location.Y And rowInfo.Bounds.Y < TabPlan.SplitContainer2.Panel1.Height Then
+                    If rowInfo.Bounds.Y > -MainGridControl.Location.Y And rowInfo.Bounds.Y < TabPlan.SplitContainer2.Panel1.Height - MainGridControl.Location.Y Then
                         If iRow IsNot Nothing Then
                             view.SetMasterRowExpanded(rowInfo.RowHandle, Not (GetValueIsDBNull(iRow("IsCollapse"))))
                         Else
