@@ -112,7 +112,7 @@ Partial Public Class CGDPlanModule
 
                         gv.Columns(name2).Summary.Add(DevExpress.Data.SummaryItemType.Custom, localColumn.Name & CStr((i - 1) * fRUP.CountI + j))
 
-                        If fRUP.flagUGU AndAlso Not fRUP.asZaochF AndAlso localColumn.IsMain Then gv.Columns(localColumn.Name & "ET" & CStr((i - 1) * fRUP.CountI + j)).Summary.Add(DevExpress.Data.SummaryItemType.Custom, localColumn.Name & "ET" & CStr((i - 1) * fRUP.CountI + j))
+                        If fRUP.flagUGU AndAlso Not fRUP.asZaochF AndAlso localColumn.IsMain Then gv.Columns(localColumn.Name & "ET" & CStr((i - 1) * fModPlan.CountI + j)).Summary.Add(DevExpress.Data.SummaryItemType.Custom, localColumn.Name & "ET" & CStr((i - 1) * fRUP.CountI + j))
 
                         ' Only when the plan has no sessions does column ID 108 get its own set of
                         ' Empty rows, matching the rows added to the term's ZET column above.
