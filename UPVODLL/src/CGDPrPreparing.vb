@@ -458,7 +458,7 @@ Public Class CGDPrPreparing
                 rectF = e.Bounds
                 rectF.Inflate(-5, 0)
             End If
-            Dim rwRUPZapr As ПланыСтрокиRow = fRUP.PlanDS.ПланыСтроки.FindByКод(If(fRUP.TypeReduce = 2, r("IDDisc"), r("ID")))
+            Dim rwRUPZapr As ПланыСтрокиRow = fRUP.PlanDS.ПланыСтроки.FindByКод(r("IDDisc"))
             ' Rows marked not to count control get a green fill with a blue mark.
             If Not rwRUPZapr Is Nothing AndAlso GetValueIsDBNull(rwRUPZapr("НеСчитатьКонтроль")) Then 'Проверка на статус План-контроль
                 rectF = e.Bounds
@@ -525,7 +525,7 @@ Public Class CGDPrPreparing
             rectF.Inflate(1, 1)
             e.Appearance.FillRectangle(e.Cache, rectF)
             '
-            e.Graphics.DrawLine(New Pen(Color.Black, 1), e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+            e.Graphics.DrawLine(Pens.Black, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
             e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
             e.Handled = True
         End If
@@ -664,7 +664,7 @@ Public Class CGDPrPreparing
             ' Below the top level, the parent's per-semester totals are recomputed after the
             ' change. Specializations are excluded.
             If dRow("LevelNum") > 1 And rwDT("VidObject") <> VidObject.Специализация Then
-                fRUP.ModulPlan.FillImestrHoursVZ(rwDT("IDParent"), rwDT("LevelNum") - 1, fRUP.Plan.GetVZ(e.Column.Tag), GetValueIsDBNull(dRow("Course")), GetValueIsDBNull(dRow("Im")), TypeH.ПрПреп, False, fRUP.CountS > 0)
+                fRUP.ModulPlan.FillImestrHoursVZ(rwDT("IDParent"), rwDT("LevelNum") - 1, fRUP.Plan.GetVZ(e.Column.Tag), GetValueIsDBNull(dRow("Course")), GetValueIsDBNull(dRow("Im")), intTH, False, fRUP.CountS > 0)
             End If
         End If
         ' Commits the edited grid row once the plan tables have been updated.
@@ -675,6 +675,7 @@ Public Class CGDPrPreparing
     ''' is stored as DBNull, so cleared and zero cells look the same.
     ''' </summary>
     Private Sub fGrid_ValidatingEditor(ByVal sender As Object, ByVal e As BaseContainerValidateEditorEventArgs) Handles fGrid.ValidatingEditor
+        If TypeOf e.Value Is Boolean Then Exit Sub
         Dim str2 As String = If(IsDBNull(e.Value), "", e.Value)
         If Not str2 = "" Then
             str2 = Replace(str2, ",", ".")
@@ -729,13 +730,13 @@ Public Class CGDPrPreparing
         Dim dView As DataView = New DataView(NewTable)
         Dim fltStr = ""
         ' When not everything is shown, a row is kept only if its total is above 0 for at least
-        ' one visible hours form.
+        ' one visible hours form. With no visible hours form, the totals do not restrict the rows.
         If Not fRUP.ShowAllPrPrep Then
             If fRUP.Settings.VisibleOnlyHoursForm(5) Then fltStr = "IsNull(PrPreparingItogo,0)>0"
             If fRUP.Settings.VisibleOnlyHoursForm(4) Then fltStr = fltStr & If(fltStr = "", "", " or ") & "IsNull(DistItogo,0)>0"
             If fRUP.Settings.VisibleOnlyHoursForm(2) Then fltStr = fltStr & If(fltStr = "", "", " or ") & "IsNull(InterItogo,0)>0"
         End If
-        dView.RowFilter = "TypeObject<>" & TypeObject.Объединение & " and TypeObject<>" & TypeObject.Максимум & " and IsNotEmpty=true" & If(fRUP.ShowAllPrPrep, "", " and (" & fltStr & ")")
+        dView.RowFilter = "TypeObject<>" & TypeObject.Объединение & " and TypeObject<>" & TypeObject.Максимум & " and IsNotEmpty=true" & If(fRUP.ShowAllPrPrep OrElse fltStr = "", "", " and (" & fltStr & ")")
         ' A new view is bound on each call, so the current filter is applied to the rebuilt table.
         Grid.GridControl.DataSource = dView
     End Sub
@@ -761,7 +762,7 @@ Public Class CGDPrPreparing
         PCL.CreateDocument()
         PCL.PrintingSystem.Document.ScaleFactor = 1.0F
         ' CopyT 1 exports to a single XLS file and CopyT 2 exports to PDF. Any other value
-        ' previews or prints to the default printer, and print errors are swallowed.
+        ' previews or prints to the default printer, and print errors are shown to the user.
         If CopyT = 1 Then
             Dim XlsOptions As New XlsExportOptions
             XlsOptions.ExportMode = XlsExportMode.SingleFile
@@ -774,7 +775,8 @@ Public Class CGDPrPreparing
             Else
                 Try
                     PCL.Print(New PrinterSettings().PrinterName)
-                Catch
+                Catch ex As Exception
+                    XtraMessageBox.Show(ex.Message)
                 End Try
             End If
         End If
@@ -825,7 +827,7 @@ Public Class CGDPrPreparing
         Dim gView As GridView = TryCast(sender, GridView)
         Dim aColumn As GridColumn = TryCast(gView.GridControl.FocusedView, GridView).FocusedColumn
         Dim Item As GridColumnSummaryItem = e.Item
-        If gView.GetDataRow(e.RowHandle) Is Nothing Then Exit Sub
+        If e.SummaryProcess = CustomSummaryProcess.Calculate AndAlso gView.GetDataRow(e.RowHandle) Is Nothing Then Exit Sub
         Select Case e.SummaryProcess
             Case CustomSummaryProcess.Start
                 ' One accumulator is shared by all summary items and is reset at the start of
@@ -848,7 +850,6 @@ Public Class CGDPrPreparing
 
                 If Not IsDBNull(e.FieldValue) AndAlso Not e.TotalValueReady Then
                     sumfield += CSng(e.FieldValue)
-                    e.TotalValueReady = True
                 End If
 
             Case CustomSummaryProcess.Finalize
