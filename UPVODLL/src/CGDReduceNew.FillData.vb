@@ -63,9 +63,12 @@ Partial Public Class CGDReduceNew
                                         ' These are the other control forms of the semester, with
                                         ' the one already placed on NewRedRow excluded by Код.
                                         Dim rowsCont() As dsSOLBEFEN.ПланыНовыеЧасыRow = fRUP.PlanDS.ПланыНовыеЧасы.Select("Код<>" & rowsSPz(0).Код & " and КодОбъекта=" & rw("ID") & " and КодВидаРаботы<" & ViewWorks.zet & " and КодВидаРаботы>0 and Переаттестовано=false and IsNull(Курс,0)=" & j & " and IsNull(Семестр,0)=" & k & " and IsNull(Количество,0)>0 and КодТипаЧасов=" & HoursForm.Ochnaya, "КодВидаРаботы DESC")
-                                        ' With no further control forms, this row is the only one
-                                        ' and gets number 1.
-                                        If rowsCont.Length = 0 Then NewRedRow("Number") = 1
+                                        ' Unless recognition details numbered it, the main row gets
+                                        ' number 1, and copies for further control forms follow on.
+                                        If numberRow = 0 Then
+                                            NewRedRow("Number") = 1
+                                            numberRow = 1
+                                        End If
                                         For Each rwps As dsSOLBEFEN.ПланыНовыеЧасыRow In rowsCont
                                             ' Exam-type recognition records of this control type
                                             ' in the same course and semester already cover some
