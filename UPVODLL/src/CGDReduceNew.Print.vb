@@ -18,6 +18,8 @@ Partial Public Class CGDReduceNew
 
 
     Public Sub Print(Optional flagPreview As Boolean = True, Optional CopyT As Integer = 0, Optional fileSheetName As String = "")
+        Dim hidOc As Boolean = False
+        Dim prevFilter As String = Nothing
         Try
             Dim link As DevExpress.XtraPrinting.PrintableComponentLink = GetPrintableComponentLink()
             Dim pers = fGrid
@@ -36,9 +38,11 @@ Partial Public Class CGDReduceNew
             If fRUP.Settings.Print.Reduce_HideOc Then
                 fGrid.Columns("PzOcenka").Visible = False
                 fGrid.Columns("PzOcenka").OwnerBand.Visible = False
+                hidOc = True
             End If
             If fRUP.Settings.Print.Reduce_HideNotReduce Then
                 ' Keeps only rows with a nonzero PzType; null counts as 0.
+                prevFilter = fGrid.ActiveFilterString
                 fGrid.ActiveFilter.Add(fGrid.Columns("PzType"), New DevExpress.XtraGrid.Columns.ColumnFilterInfo("IsNull([PzType],0)<>0", ""))
             End If
 
@@ -64,26 +68,23 @@ Partial Public Class CGDReduceNew
                 If flagPreview Then
                     link.ShowPreviewDialog()
                 Else
-                    ' Prints to the default printer, and a print failure is ignored without a
-                    ' message.
-                    Try
-                        Dim prnName As New PrinterSettings
-                        link.Print(prnName.PrinterName)
-                    Catch
-                    End Try
+                    ' Prints to the default printer; a print failure is reported below.
+                    Dim prnName As New PrinterSettings
+                    link.Print(prnName.PrinterName)
                 End If
             End If
-            If fRUP.Settings.Print.Reduce_HideOc Then
+        Catch ex As Exception
+            MsgBox("Не удалось напечатать список переаттестованных дисциплин и практик", MsgBoxStyle.Exclamation, "Ошибка печати")
+        Finally
+            If hidOc Then
                 fGrid.Columns("PzOcenka").Visible = True
                 fGrid.Columns("PzOcenka").OwnerBand.Visible = True
             End If
-            If fRUP.Settings.Print.Reduce_HideNotReduce Then
-                ' Removes every filter on the view, not only the one added above.
-                fGrid.ActiveFilter.Clear()
+            If prevFilter IsNot Nothing Then
+                ' Puts back the filter the view had before printing.
+                fGrid.ActiveFilterString = prevFilter
             End If
             flagPrinting = False
-        Catch ex As Exception
-            MsgBox("Не удалось напечатать список переаттестованных дисциплин и практик", MsgBoxStyle.Exclamation, "Ошибка печати")
         End Try
     End Sub
 
