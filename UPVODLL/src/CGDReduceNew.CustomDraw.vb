@@ -2,6 +2,8 @@ Imports PlanDataSet = SOLBEFEN.dsSOLBEFEN
 Imports SOLBEFEN
 Partial Public Class CGDReduceNew
 
+    Private Shared ReadOnly IndexCellFont As New Font("Tahoma", 7)
+
     Private Sub fGrid_CustomDrawCell(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles fGrid.CustomDrawCell
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         Dim row As DataRow = view.GetDataRow(e.RowHandle)
@@ -23,7 +25,7 @@ Partial Public Class CGDReduceNew
             End If
             r = e.Bounds
             r.Inflate(-1, 0)
-            e.Appearance.Font = New Font("Tahoma", 7)
+            e.Appearance.Font = IndexCellFont
             e.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Near
 
             'Признак Дискриминации
@@ -109,7 +111,7 @@ Partial Public Class CGDReduceNew
 
             ' The black line one pixel left of the cell separates these columns from the ones
             ' before them.
-            e.Graphics.DrawLine(New System.Drawing.Pen(Color.Black, 1), e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
+            e.Graphics.DrawLine(Pens.Black, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
             e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
             e.Handled = True
         End If
@@ -196,8 +198,8 @@ Partial Public Class CGDReduceNew
         Dim FocusedComment As DevExpress.XtraGrid.Columns.GridColumn = CType(CType(view.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView), DevExpress.XtraGrid.Views.Base.ColumnView).FocusedColumn
         Dim item As DevExpress.XtraGrid.GridSummaryItem = TryCast(e.Item, DevExpress.XtraGrid.GridSummaryItem)
 
-        ' Rows with no data row are skipped at every stage, including Start and Finalize.
-        If view.GetDataRow(e.RowHandle) Is Nothing Then Exit Sub
+        ' Rows with no data row are skipped at the Calculate stage.
+        If e.SummaryProcess = DevExpress.Data.CustomSummaryProcess.Calculate AndAlso view.GetDataRow(e.RowHandle) Is Nothing Then Exit Sub
         If e.SummaryProcess = DevExpress.Data.CustomSummaryProcess.Start Then
             sumfield = 0
             Exit Sub
@@ -219,7 +221,6 @@ Partial Public Class CGDReduceNew
             If fRUP.TypeReduce = 2 Then cond = cond And GetValueIsDBNull(view.GetDataRow(e.RowHandle)("Number")) = 1
             If cond AndAlso Not (IsDBNull(e.FieldValue)) And Not (e.TotalValueReady) Then
                 sumfield += Convert.ToSingle(e.FieldValue)
-                e.TotalValueReady = True
             End If
         End If
         If e.SummaryProcess = DevExpress.Data.CustomSummaryProcess.Finalize Then
