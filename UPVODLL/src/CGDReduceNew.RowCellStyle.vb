@@ -176,9 +176,9 @@ Partial Public Class CGDReduceNew
 #End Region
 
     Private Sub fGrid_MouseDown(sender As Object, e As MouseEventArgs) Handles fGrid.MouseDown
-        Dim dr = TryCast(sender, GridView).GetDataRow(TryCast(sender, GridView).FocusedRowHandle)
         Dim gv As BandedGrid.BandedGridView = TryCast(sender, BandedGrid.BandedGridView)
         Dim ghi As Grid.ViewInfo.GridHitInfo = gv.CalcHitInfo(e.X, e.Y)
+        Dim dr = TryCast(sender, GridView).GetDataRow(If(ghi.InRowCell, ghi.RowHandle, TryCast(sender, GridView).FocusedRowHandle))
         If dr IsNot Nothing Then
             If ghi.InRowCell Then
                 Dim info As Grid.ViewInfo.GridCellInfo = TryCast(gv.GetViewInfo(), Grid.ViewInfo.GridViewInfo).GetGridCellInfo(ghi)
@@ -205,11 +205,13 @@ Partial Public Class CGDReduceNew
                         ' Only one in-place editor is shown at a time.
                         If edit_list IsNot Nothing Then
                             fGrid.GridControl.Controls.Remove(edit_list)
+                            edit_list.Dispose()
                             edit_list = Nothing
                         End If
                     Else
                         If edit IsNot Nothing Then
                             fGrid.GridControl.Controls.Remove(edit)
+                            edit.Dispose()
                             edit = Nothing
                         End If
                     End If
@@ -234,6 +236,7 @@ Partial Public Class CGDReduceNew
                         edit_list.EditValue = info.CellValue
                         If edit IsNot Nothing Then
                             fGrid.GridControl.Controls.Remove(edit)
+                            edit.Dispose()
                             edit = Nothing
                         End If
                         Exit Sub
@@ -241,10 +244,12 @@ Partial Public Class CGDReduceNew
                 Else
                     If edit IsNot Nothing Then
                         fGrid.GridControl.Controls.Remove(edit)
+                        edit.Dispose()
                         edit = Nothing
                     End If
                     If edit_list IsNot Nothing Then
                         fGrid.GridControl.Controls.Remove(edit_list)
+                        edit_list.Dispose()
                         edit_list = Nothing
                         Exit Sub
                     End If
