@@ -180,8 +180,8 @@ Partial Public Class CGDReduceNew
                                                     " and ТипЗачета=" & Main.GetValueIsDBNull(vRow("PzType"))), SOLBEFEN.dsSOLBEFEN.ПереаттестацияДеталиRow())
 
             ' With IDPereatt set, the filter narrows to that one record. Without it, every record
-            ' matching control type, course, semester and PzTypeControl is removed.
-            Dim vControlRows() As SOLBEFEN.dsSOLBEFEN.ПереаттестацияДеталиRow = CType(fRUP.PlanDS.ПереаттестацияДетали.Select(If(IsDBNull(vRow("IDPereatt")), "", "Код=" & Main.GetValueIsDBNull(vRow("IDPereatt")) & " and ") & _
+            ' of this plan row matching control type, course, semester and PzTypeControl is removed.
+            Dim vControlRows() As SOLBEFEN.dsSOLBEFEN.ПереаттестацияДеталиRow = CType(fRUP.PlanDS.ПереаттестацияДетали.Select(If(IsDBNull(vRow("IDPereatt")), "КодСтроки=" & vModRow("ID") & " and ", "Код=" & Main.GetValueIsDBNull(vRow("IDPereatt")) & " and ") & _
                                                                                              "КодВидаРабот=" & Main.GetValueIsDBNull(vRow("ControlType")) & _
                                                                                              " and IsNull(Курс,0)=" & vRow("Course") & _
                                                                                              " and IsNull(Семестр,0)=" & vRow("Im") & _
