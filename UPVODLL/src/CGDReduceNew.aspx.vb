@@ -110,7 +110,7 @@ Partial Public Class CGDReduceNew
             End If
             ' The message is built from NewSY and NewSM, which can differ from the values stored
             ' above. Russian plural forms: 2–4 take "года", 5 and more take "лет".
-            SrokObyuch = "Минимальный срок обучения составляет " & NewSY & If(NewSY > 1 AndAlso NewSY < 5, " года ", If(NewSY >= 5, " лет ", " год ")) & If(NewSM = 0, "", NewSM & If(NewSM >= 5, " месяцев", If(NewSM > 1, " месяца", " месяц")))
+            SrokObyuch = "Минимальный срок обучения составляет " & NewSY & If(NewSY > 1 AndAlso NewSY < 5, " года ", If(NewSY >= 5 OrElse NewSY = 0, " лет ", " год ")) & If(NewSM = 0, "", NewSM & If(NewSM >= 5, " месяцев", If(NewSM > 1, " месяца", " месяц")))
             PDes.Form.TitleSetSrokO("Рекомендуемый срок обучения составляет:", True, True, SrokObyuch)
 
             If fRUP.TypeReduce = 2 Then
@@ -126,6 +126,7 @@ Partial Public Class CGDReduceNew
 
                     Catch ex As Exception
                         MessageBox.Show("Ошибка при построении ИУП: " & vbNewLine & ex.Message & ex.StackTrace, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
                     End Try
 
                 End With
