@@ -593,11 +593,11 @@ Public Class CGDSpec
         Dim bChange As Boolean = False
 
         For j As Integer = DR.Length - 1 To 0 Step -1
-            If CheckCorrectOOP(DR(j)("Код"), DR(j)("КодООП")) = False Then
+            If CheckCorrectOOP(DR(j)("Код"), GetValueIsDBNull(DR(j)("КодООП"))) = False Then
                 bChange = False
                 If OOPs.Length > 0 Then
                     For Each oop As Integer In OOPs
-                        If GetValueIsDBNull(oop) <> GetValueIsDBNull(DR(j)("КодООП")) AndAlso CheckCorrectOOP(DR(j)("Код"), SetValueIsDBNull(oop)) Then
+                        If GetValueIsDBNull(oop) <> GetValueIsDBNull(DR(j)("КодООП")) AndAlso CheckCorrectOOP(DR(j)("Код"), oop) Then
                             DR(j)("КодООП") = SetValueIsDBNull(oop)
                             bChange = True
                             Exit For
