@@ -437,6 +437,7 @@ Public Class CGDTitle
             FR.Load(FRPath)
         Catch ex As Exception
             MsgBox("Ошибка загрузки файла '" & FRPath & "'", MsgBoxStyle.Critical, "Ошибка")
+            FR.Dispose()
             Return Nothing
         End Try
         If FR Is Nothing Then MessageBox.Show("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -478,12 +479,14 @@ Public Class CGDTitle
             ie.ImageFormat = FastReport.Export.Image.ImageExportFormat.Png
             ie.Resolution = 100
             FR.Export(ie, ms)
+            FR.Dispose()
             ms.Position = 0
 
             ' Image.FromStream needs its stream to stay open for the life of the image, so ms is
             ' not disposed here.
             Return Image.FromStream(ms)
         End If
+        FR.Dispose()
         Return Nothing
 
     End Function
@@ -515,6 +518,7 @@ Public Class CGDTitle
                     FR.Load(FRPath)
                 Catch ex As Exception
                     MsgBox("Ошибка загрузки файла '" & FRPath & "'", MsgBoxStyle.Critical, "Ошибка")
+                    FR.Dispose()
                     Exit Sub
                 End Try
                 If FR Is Nothing Then MessageBox.Show("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -582,7 +586,7 @@ Public Class CGDTitle
                 End If
                 '8.Инициалы Фамилия
                 'индивидуальный план  - если для данного курсанта составляется индивидуальный план
-                If .MyPlanRow.Индивидуальный Then
+                If Not .MyPlanRow.IsИндивидуальныйNull AndAlso .MyPlanRow.Индивидуальный Then
                     SetCellValue(FR, "txtIndividual", " индивидуальный план " & GetStrValueIsDBNull(.MyPlanRow("ФИО")))
                 Else
                     SetCellValue(FR, "txtIndividual", "")
@@ -677,10 +681,10 @@ Public Class CGDTitle
                 VisibleRow(FR, "rowFac", Not .Settings.Print.Title_HideFac)
 
                 '15.Квалификация выпускника
-                SetCellValue(FR, "txtQualif", If(.EduAsp And .OST < 3.5, "Квалификация (степень): ", "Квалификация: ") + .MyPlanRow.Квалификация)
+                SetCellValue(FR, "txtQualif", If(.EduAsp And .OST < 3.5, "Квалификация (степень): ", "Квалификация: ") + GetStrValueIsDBNull(.MyPlanRow("Квалификация")))
                 ' Row33 is hidden when the setting says so, and for MELRADEX also when the
                 ' qualification is empty.
-                VisibleRow(FR, "Row33", Not .Settings.Print.Title_HideKvalif AndAlso (Not .flagMELRADEX OrElse .MyPlanRow.Квалификация <> ""))
+                VisibleRow(FR, "Row33", Not .Settings.Print.Title_HideKvalif AndAlso (Not .flagMELRADEX OrElse GetStrValueIsDBNull(.MyPlanRow("Квалификация")) <> ""))
 
                 If Not .EduAsp AndAlso Not .EduOrd_Int AndAlso Not .EduAssist AndAlso .flagMELRADEX = False AndAlso Not .PlanParamRow.IsFlagShowProgrammInTitleNull AndAlso .PlanParamRow.FlagShowProgrammInTitle = True Then
                     Try
@@ -1218,6 +1222,7 @@ Public Class CGDTitle
                         FR.Print()
                     End If
                 End If
+                FR.Dispose()
 
             End If
         End With
@@ -1456,15 +1461,15 @@ Public Class CGDTitle
                     If IsDBNull(RUP.MyPlanRow("ДатаГОСа")) = False Then
                         .Cell(smesh + 22, 10 + addColEnd).Text += " от " & GetTextFromDate(CDate(GetValueIsDBNull(RUP.MyPlanRow("ДатаГОСа"))))
                     End If
-                    .Cell(smesh + 14, 4 + addColStart).Text = CStr(GetValueIsDBNull(RUP.MyPlanRow("КодПрофКафедры")))
+                    .Cell(smesh + 14, 4 + addColStart).Text = If(RUP.MyPlanRow.IsКодПрофКафедрыNull, "", "" & RUP.PlanDS.Кафедры.FindByКод(RUP.MyPlanRow.КодПрофКафедры)?("Название")?.ToString())
                     .Row(smesh + 14).AutoFit()
                     .Row(smesh + 14).Visible = Not RUP.Settings.Print.Title_HideKaf
                     Try
                         .Cell(smesh + 18, 4 + addColStart).Text = CStr(RUP.PlanDS.Факультеты.FindByКод(CInt(GetValueIsDBNull(RUP.MyPlanRow("КодФакультета")))).Факультет)
                     Catch
                     End Try
-                    .Row(smesh + 18 + addColEnd).AutoFit()
-                    .Row(smesh + 18 + addColEnd).Visible = Not RUP.Settings.Print.Title_HideFac
+                    .Row(smesh + 18).AutoFit()
+                    .Row(smesh + 18).Visible = Not RUP.Settings.Print.Title_HideFac
 
 
                     .Cell(smesh + 7, 9 + addColEnd).Text = CStr(If(GetValueIsDBNull(RUP.PlanParamRow("TypeNameEduType")) = 0, "по программе " & Title.EduType(False, False).ToLower, GetStrValueIsDBNull(RUP.MyPlanRow("EduTypeName"))))
@@ -1764,7 +1769,7 @@ Public Class CGDTitle
                         .Cell(strPS, 24 + addColEnd).Text = "Приказ Минтруда"
                     ElseIf Not GetValueIsDBNull(RUP.PlanParamRow("FlagVisibleDocNumDateMT")) And GetValueIsDBNull(RUP.PlanParamRow("FlagVisibleDocNumDateMU")) Then
                         .Range(strPS, 2 + addColStart, strPS, 23 + addColEnd).Merge()
-                        .Range(strPS, 23 + addColEnd, strPS, .Cols - 1).Merge()
+                        .Range(strPS, 24 + addColEnd, strPS, .Cols - 1).Merge()
                         .Cell(strPS, 24 + addColEnd).Alignment = AlignmentEnum.CenterCenter
                         .Cell(strPS, 24 + addColEnd).Text = "Зарегистрировано в Минюст"
                     Else
@@ -2031,14 +2036,10 @@ Public Class CGDTitle
                                                     End If
                                                     .Row(strPS + rw + zs).Height = 20
                                                 Next
-                                                ' The columns 13, 21 and 23 (+addColEnd) equal
-                                                ' strSign, strSign+8 and strSign+10 only when
-                                                ' strSign is 13+addColEnd, that is, outside the IO
-                                                ' template.
-                                                .Range(strPS + rw, 13 + addColEnd, strPS + rw + ss - 1, 23 + addColEnd).Locked = False
-                                                .Range(strPS + rw, 13 + addColEnd, strPS + rw + ss - 1, 13 + addColEnd).Merge()
-                                                .Range(strPS + rw, 21 + addColEnd, strPS + rw + ss - 1, 21 + addColEnd).Merge()
-                                                .Range(strPS + rw, 23 + addColEnd, strPS + rw + ss - 1, 23 + addColEnd).Merge()
+                                                .Range(strPS + rw, strSign, strPS + rw + ss - 1, strSign + 10).Locked = False
+                                                .Range(strPS + rw, strSign, strPS + rw + ss - 1, strSign).Merge()
+                                                .Range(strPS + rw, strSign + 8, strPS + rw + ss - 1, strSign + 8).Merge()
+                                                .Range(strPS + rw, strSign + 10, strPS + rw + ss - 1, strSign + 10).Merge()
                                             End If
                                         End If
                                         .Row(strPS + rw).Height = 20
@@ -2208,7 +2209,7 @@ Public Class CGDTitle
                         .Range(str + 2, 0, str + 2, .Cols - 1).Alignment = AlignmentEnum.CenterTop
 
 
-                        .Range(str + 1, addColEnd, str + 1, 6 + addColStart).Merge()
+                        .Range(str + 1, addColEnd, str + 1, 6 + addColEnd).Merge()
                         .Cell(str + 1, addColEnd).WrapText = True
                         .Cell(str + 1, addColEnd).Text = "УТВЕРЖДАЮ"
 
@@ -2406,14 +2407,15 @@ Public Class CGDTitle
                     Else
                         ' Readable PDF: the grid is exported to xls, loaded into a spreadsheet
                         ' control set to landscape with text-formatted cells, and exported to PDF
-                        ' from there. Every "pdf" in the full path is replaced, folder names
-                        ' included, and the xls file stays on disk.
+                        ' from there. The xls file takes the PDF path with its extension changed,
+                        ' and stays on disk.
                         Dim pdf_Path = CorPath(fileSheetName)
-                        Dim xls_Path = pdf_Path.Replace("pdf", "xls")
+                        Dim xls_Path = System.IO.Path.ChangeExtension(pdf_Path, "xls")
                         .ExportToExcel(xls_Path, True, True)
                         ' The form is created only to reach its spreadsheet control and is not
                         ' shown.
-                        Dim shCtrl As DevExpress.XtraSpreadsheet.SpreadsheetControl = CType(New frmSHeet, frmSHeet).SpreadsheetControl1
+                        Dim shFrm As New frmSHeet
+                        Dim shCtrl As DevExpress.XtraSpreadsheet.SpreadsheetControl = shFrm.SpreadsheetControl1
                         shCtrl.LoadDocument(xls_Path)
                         With shCtrl.Document.Worksheets(0)
                             .ActiveView.Orientation = DevExpress.Spreadsheet.PageOrientation.Landscape
@@ -2431,6 +2433,7 @@ Public Class CGDTitle
                             CorrectExcelPage(shCtrl.Document.Worksheets(0), sign_image, False)
                         End With
                         shCtrl.ExportToPdf(pdf_Path)
+                        shFrm.Dispose()
                     End If
                 Else
                     If flagPreview = True Then
@@ -2483,6 +2486,7 @@ Public Class CGDTitle
             Next
 
         Next
+        gs.Dispose()
         str_h = Math.Max(strs * fnt.Height, str_h)
 
         Return str_h
