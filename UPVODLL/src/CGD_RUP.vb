@@ -242,6 +242,7 @@ Public Class CGD_RUP
     ''' Designers are created before LoadToForm runs, and LoadToForm expects them to exist.
     ''' </summary>
     Sub CreateAndFillDesigners()
+        If (oRUP Is Nothing) Then Exit Sub
         Dim rStruct() As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow = Me.oRUP.PlanDS.ПланыВидыДеятельности.Select
         CreateDesigners()
         rStruct = Me.oRUP.PlanDS.ПланыВидыДеятельности.Select
@@ -251,6 +252,11 @@ Public Class CGD_RUP
     Sub CreateDesigners()
         ' Without a plan or a form this exits silently and leaves the designers as they were.
         If ((oRUP Is Nothing) Or (oForm Is Nothing)) Then Exit Sub
+        Dim frmKeep As frnMain = oForm
+        Dim rupKeep As CRUP = oRUP
+        Dispose()
+        oForm = frmKeep
+        oRUP = rupKeep
         Dim ctrFM As System.Windows.Forms.Control
         ' Only direct children of the form are visited. Grids nested inside user controls are not
         ' reset here.
