@@ -629,7 +629,7 @@ Public Class CGYP
     ''' </summary>
     Private ReadOnly Property nD_sym(ByVal CWU_sym As Integer) As Integer
         Get
-            Dim ost As Integer = CWU_sym Mod MaxCountD
+            Dim ost As Integer = If(MaxCountD <> 0, CWU_sym Mod MaxCountD, 0)
             Dim nD As Integer = 0
             Select Case MaxCountD
                 Case 2
@@ -1322,14 +1322,14 @@ Public Class CGYP
                     Dim drc() As ПланыГрафикиЯчейкиRow = RUP.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & ActiveCourse & " and Семестр=" & ActiveImestr & " and НомерНедели = " & maxNW2 & " and НомерЧастиНедели = " & maxCN)
                     If drc.Length > 0 Then
                         For k As Integer = drc(0).НомерЧастиНедели + 1 To drc(0).КоличествоЧастейВНеделе
-                            d1 = DateAdd(DateInterval.Day, 6 / drc(0).КоличествоЧастейВНеделе, daysNext)
+                            d1 = DateAdd(DateInterval.Day, 1, daysNext)
                             Dim newRow As ПланыГрафикиЯчейкиRow = RUP.PlanDS.ПланыГрафикиЯчейки.NewПланыГрафикиЯчейкиRow
                             ImportDataRow(drc(0), newRow, New String() {"Код"}, False, False)
                             newRow.НомерЧастиНедели = k
                             newRow.DateElementGYP = d1
                             RUP.PlanDS.ПланыГрафикиЯчейки.AddПланыГрафикиЯчейкиRow(newRow)
                             kDays += 6 / drc(0).КоличествоЧастейВНеделе
-                            daysNext = d1
+                            daysNext = DateAdd(DateInterval.Day, 6 / drc(0).КоличествоЧастейВНеделе - 1, d1)
                             If kDays = CountD Then
                                 Exit For
                             End If
@@ -1423,7 +1423,7 @@ Public Class CGYP
             If vImestr = CountI AndAlso vCourse < CountC Then
                 Dim drows3s As ПланыГрафикиСеместрыRow() = RUP.PlanDS.ПланыГрафикиСеместры.Select("КодГрафика=" & fRUP.MyPlanRow.КодГрафика & " and Курс=" & vCourse + 1 & " and Семестр=1")
                 Dim fDate As Date = DateAdd(DateInterval.Day, MaxCountD \ drows2(0).КоличествоЧастейВНеделе, drows2(0).DateElementGYP)
-                If drows3s.Length = 0 OrElse (drows3s.Length > 0 AndAlso Not drows3s(0).ДатаНачала = fDate AndAlso DatePart(DateInterval.Day, fDate, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) <> 7) Then
+                If drows3s.Length = 0 OrElse (drows3s.Length > 0 AndAlso Not drows3s(0).ДатаНачала = fDate AndAlso DatePart(DateInterval.Weekday, fDate, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) <> 7) Then
                     UpdateFirstDateGYP(vCourse + 1, 1, fDate)
                 End If
             End If
