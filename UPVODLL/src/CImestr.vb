@@ -192,7 +192,7 @@ Public Class CImestr
                             End If
                         Else
                             'выделение сессии переходящей на следующий учебный год
-                            Sd = StartDay - 52
+                            Sd2 = StartDay - 52
                             Sd1 = StartDay
                             If (Sd2 >= Week(1).Num And Sd2 <= CountW) Then
                                 SetSesInfo(S, Sd2, EndDay, StartEl, EndEl, SesViewOption)
@@ -260,6 +260,9 @@ Public Class CImestr
                 If (Me(vWS_).CountD <> 6) Then
                     Me(vWS_).UnMerge(6, True)
                     GetWeekEl(vDate, vWS, vEl)
+                Else
+                    vWS = Me(vWS_).Num
+                    vEl = vEl_
                 End If
             ElseIf vWS_ = 0 Then
                 vWS = 0
