@@ -310,7 +310,7 @@ Public Class CNormsManager
 
     ''' <summary>
     ''' Uses the same ЗаездыНормы row as DayOnCourse, with the same clamping and the same insert on
-    ''' read. A row created here gets 40 days for courses 1 and 2 and 50 afterwards.
+    ''' read. A row created here gets the same day defaults as DayOnCourse.
     ''' </summary>
     Public Property Doroga(ByVal ind As Integer) As Integer
         Get
@@ -330,7 +330,11 @@ Public Class CNormsManager
             Dim rNew As dsSOLBEFEN.ЗаездыНормыRow = fRUP.PlanDS.ЗаездыНормы.NewЗаездыНормыRow
             rNew.КодПлана = fRUP.MyPlanRow.Код
             rNew.Курс = ind + 1
-            rNew.Дней = If(ind < 2, 40, 50)
+            If fRUP.EduSPO_NPO Then
+                rNew.Дней = If(ind < 2, 30, 40)
+            Else
+                rNew.Дней = If(ind < 2, 40, 50)
+            End If
             rNew.Дорога = 1
             fRUP.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rNew)
             Return rNew.Дорога
@@ -355,7 +359,11 @@ Public Class CNormsManager
             Dim rNew As dsSOLBEFEN.ЗаездыНормыRow = fRUP.PlanDS.ЗаездыНормы.NewЗаездыНормыRow
             rNew.КодПлана = fRUP.MyPlanRow.Код
             rNew.Курс = ind + 1
-            rNew.Дней = If(ind < 2, 40, 50)
+            If fRUP.EduSPO_NPO Then
+                rNew.Дней = If(ind < 2, 30, 40)
+            Else
+                rNew.Дней = If(ind < 2, 40, 50)
+            End If
             rNew.Дорога = Value
             fRUP.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rNew)
 
