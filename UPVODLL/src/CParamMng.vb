@@ -257,7 +257,13 @@ Public Class CParamMng
 
                         If sFIO = "Nothing" Then sFIO = ""
 
-                        AddNewDopDolgn(pi, sDolgN, sFIO, sZvan, True, False)
+                        If fParamColl.Contains("sOtherDolgn" & pi.ToString) Then
+                            Me("sOtherDolgn" & pi.ToString).Value = sDolgN
+                            Me("sOtherZvan" & pi.ToString).Value = sZvan
+                            Me("sOtherName" & pi.ToString).Value = sFIO
+                        Else
+                            AddNewDopDolgn(pi, sDolgN, sFIO, sZvan, True, False)
+                        End If
 
                         pi = pi + 1
                     Else
@@ -329,6 +335,7 @@ Public Class CParamMng
                 CountDD = pi - 1
             End If
         Catch
+            MsgBox("Произошла ошибка чтения параметров. Данные загружены не полностью.", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Ошибка")
         End Try
     End Sub
 
@@ -435,6 +442,9 @@ Public Class CParamMng
                     End If
                 End If
             Next
+
+            If ldmkCommon IsNot Nothing Then ldmkCommon.Close()
+            If ldmk IsNot Nothing Then ldmk.Close()
 
             ' Removes local extra positions numbered from CountDD + 1 up to the first missing
             ' sDopDolgnN. With entries 1..4 in the file and CountDD = 2, entries 3 and 4 are
