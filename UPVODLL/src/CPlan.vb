@@ -724,7 +724,14 @@ Public Class CPlan
     ''' <remarks></remarks>
     Public Sub CheckContainVZ(ByVal ID As Integer)
         If Not CollVZ.Contains(ID.ToString) Then
-            CollVZ.Add(RUP.PlanDS.СправочникВидыРабот.FindByКод(ID), ID.ToString, CollVZ.Count - 1, Nothing)
+            Dim Rowrab As dsSOLBEFEN.СправочникВидыРаботRow = RUP.PlanDS.СправочникВидыРабот.FindByКод(ID)
+            If Rowrab Is Nothing Then Exit Sub
+            Dim vz As New cVidZan(Rowrab.Код, Rowrab.КодТипРабот, Rowrab.Название, _
+                                  CType(GetStrValueIsDBNull(Rowrab("Аббревиатура")), String), _
+                                  Rowrab.Контактный, Rowrab.Аудиторный, _
+                                  CType(GetStrValueIsDBNull(Rowrab("Аббревиатура")), String), _
+                                  Rowrab.HasInter, Rowrab.HasDistr, Rowrab.HasPrPreparing)
+            CollVZ.Add(vz, ID.ToString, If(CollVZ.Count > 1, CObj(CollVZ.Count - 1), Nothing), Nothing)
         End If
     End Sub
     ''' <summary>
