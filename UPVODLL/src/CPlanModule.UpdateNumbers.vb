@@ -131,7 +131,7 @@ Partial Public Class CPlanModule
                         Dim dro As DataRow = Me(r.УровеньВложения).Rows.Find(r.Код)
                         If dro IsNot Nothing Then dro("Number") = mynumber
 
-                        If newds.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and Дисциплина<>''", strSortUP).Length > 0 Then
+                        If newds.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0)", strSortUP).Length > 0 Then
                             If flagChildUpdate Then
                                 UpdateNumberChildObject(r, Nothing)
                             End If
