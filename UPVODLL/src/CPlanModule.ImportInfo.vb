@@ -136,7 +136,7 @@ Partial Public Class CPlanModule
             ' The code is rebuilt unless the view is Redact and a code is already stored. An
             ' empty name gives an empty code. The compare avoids touching the source row when
             ' the code is unchanged.
-            If GetValueIsDBNull(RUP.PlanParamRow("TypeViewIndex")) <> TypeViewIndex.Redact OrElse OrigRow("ДисциплинаКод") = "" Then
+            If GetValueIsDBNull(RUP.PlanParamRow("TypeViewIndex")) <> TypeViewIndex.Redact OrElse GetStrValueIsDBNull(OrigRow("ДисциплинаКод")) = "" Then
                 row("Index") = If(GetStrValueIsDBNull(.Item("Дисциплина")) = "", "", NewIndex(row("ID"), vLevelNum, True))
                 If Not .Item("ДисциплинаКод").Equals(row("Index")) Then
                     .Item("ДисциплинаКод") = row("Index")
@@ -146,7 +146,7 @@ Partial Public Class CPlanModule
             End If
             row("Name") = .Item("Дисциплина")
             ' The match ignores spaces and letter case.
-            If LCase(Replace(.Item("Дисциплина"), " ", "")) = "историяроссии" Then
+            If LCase(Replace(GetStrValueIsDBNull(.Item("Дисциплина")), " ", "")) = "историяроссии" Then
                 row("IsRusHistory") = True
             End If
             row("IsOrphoError") = HasOrphoError(row("Name").ToString, False)
@@ -415,7 +415,8 @@ Partial Public Class CPlanModule
                                 End If
                             End If
                             rows = RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & .Item("Код") & " and КодВидаРаботы=" & VID_RAB_ITOG_HOURS _
-                                                                    & " and КодТипаЧасов=" & HoursForm.ЧасыПоПланируЭкз & " and IsNull(Семестр,0)>0 and IsNull(Сессия,0)=0", "Курс ASC, Семестр ASC")
+                                                                    & " and КодТипаЧасов=" & HoursForm.ЧасыПоПланируЭкз & " and Курс=" & kurs _
+                                                                    & " and Семестр=" & semestr & " and IsNull(Семестр,0)>0 and IsNull(Сессия,0)=0", "Курс ASC, Семестр ASC")
                             If rows.Length > 0 Then
                                 row("ЧасовИтогоPj" & CStr((kurs - 1) * CountI + semestr)) = SetValueIsDBNull(rows(0).Item("Количество"))
                             End If
