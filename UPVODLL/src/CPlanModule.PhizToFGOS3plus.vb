@@ -83,7 +83,7 @@ Partial Public Class CPlanModule
                 End If
                 ' The old rows' ZET entries (work type 50) are dropped, so only hours are carried
                 ' into the new discipline.
-                rowsNewh = Me.RUP.PlanDS.ПланыНовыеЧасы.Select(ObjIDs & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1)
+                rowsNewh = Me.RUP.PlanDS.ПланыНовыеЧасы.Select(ObjIDs & " and КодВидаРаботы=" & 50)
                 For Each rowDel As dsSOLBEFEN.ПланыНовыеЧасыRow In rowsNewh
                     rowDel.Delete()
                 Next
