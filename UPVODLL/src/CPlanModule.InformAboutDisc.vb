@@ -56,7 +56,7 @@ Partial Public Class CPlanModule
         End If
         UpdateControlString = ""
         For Each ctr As CControlType In fRUP.Plan.ControlsColl
-            controlValue = GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", UpdateControlString & "КодОбъекта=" & row("ID") & " and КодВидаРаботы=" & ctr.Code &
+            controlValue = GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & row("ID") & " and КодВидаРаботы=" & ctr.Code &
                " and Курс=" & C & " and IsNull(Сессия,0)=" & S))
             ' Counts above 1 get a number prefix, e.g. two of a type with symbol X give "2X". A
             ' count of 1 gives "X" alone, and zero adds nothing.
