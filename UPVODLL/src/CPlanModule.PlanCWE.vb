@@ -429,8 +429,18 @@ Partial Public Class CPlanModule
     Public ReadOnly Property PlanLenDiff_Sum(Optional ByVal C As Integer = 0, Optional ByVal I As Integer = 0, Optional ByVal vTypePr As Integer = 0) As String
         Get
             Dim W As Integer = 0
-            ' Only C = 0 with I = 0 sums the whole plan; any other pair reads one semester.
-            Dim d As Integer = If(C = 0 AndAlso I = 0, PlanDaysDiff_Sum(vTypePr, 0), PlanCWE_Diff(vTypePr, C, I, 0, 0, False))
+            ' C = 0 with I = 0 sums the whole plan, and I = 0 alone sums every semester of course
+            ' C; any other pair reads one semester.
+            Dim d As Integer = 0
+            If C = 0 AndAlso I = 0 Then
+                d = PlanDaysDiff_Sum(vTypePr, 0)
+            ElseIf I = 0 Then
+                For ID As Integer = 1 To Me.CountI
+                    d += If(vTypePr = 0, PlanCWE_Dif(C, ID, 0, False), PlanCWE_Diff(vTypePr, C, ID, 0, 0, False))
+                Next
+            Else
+                d = If(vTypePr = 0, PlanCWE_Dif(C, I, 0, False), PlanCWE_Diff(vTypePr, C, I, 0, 0, False))
+            End If
             ' Days are folded into weeks here. For example, 15 days give 2 weeks and 3 days, shown
             ' as "2 1/2".
             If d >= 6 Then
