@@ -287,9 +287,11 @@ Partial Public Class CPlanModule
     ''' <remarks></remarks>
     Public Function HInW54_C(ByVal C As Integer, Optional ByVal ProfilID As Integer = 0) As Decimal
         Dim Result As Decimal = 0
-        ' Any -1 returned by HInW54_I is added into the sum as well.
+        ' Any -1 returned by HInW54_I is returned as is, without averaging.
         For iCount As Integer = 1 To CountI
-            Result += HInW54_I(C, iCount, ProfilID, 0, "")
+            Dim hSem As Decimal = HInW54_I(C, iCount, ProfilID, 0, "")
+            If hSem = -1 Then Return -1
+            Result += hSem
         Next iCount
         If fRUP.EduSPO_NPO Then
             ' Average over CountI semesters, rounded up to hundredths for SPO_NPO and to tenths
