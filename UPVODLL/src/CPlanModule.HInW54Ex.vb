@@ -10,7 +10,9 @@ Partial Public Class CPlanModule
         HInW54ex_C = 0
         Dim Sum As Decimal = 0
         For I As Integer = 1 To CountI
-            Sum += HInW54ex_I(C, I, ProfilID)
+            Dim hSem As Decimal = HInW54ex_I(C, I, ProfilID)
+            If hSem = -1 Then Return -1
+            Sum += hSem
         Next
         ' Rounds up to one decimal, or two for vocational plans. For example, a sum of 61 over
         ' CountI=2 gives Ceiling(305)/10 = 30.5.
@@ -183,7 +185,9 @@ Partial Public Class CPlanModule
     Public Function AudHInW32_pureTO_C(ByVal C As Integer, Optional ByVal isKontactR As Boolean = False, Optional ByVal ProfilID As Integer = 0) As Decimal
         AudHInW32_pureTO_C = 0
         For I As Integer = 1 To CountI
-            AudHInW32_pureTO_C += AudHInW32_pureTO_I(C, I, isKontactR, ProfilID)
+            Dim hSem As Decimal = AudHInW32_pureTO_I(C, I, isKontactR, ProfilID)
+            If hSem = -1 Then Return -1
+            AudHInW32_pureTO_C += hSem
         Next
         If Not fRUP.EduSPO_NPO Then
             AudHInW32_pureTO_C = Math.Ceiling(AudHInW32_pureTO_C * 10 / CountI) / 10
@@ -230,7 +234,7 @@ Partial Public Class CPlanModule
                 ' AndAlso binds tighter than OrElse. A column is subtracted when it has no
                 ' cVidZan, or when it is IsAud in contact mode, or InAudN otherwise.
                 If VZ Is Nothing OrElse (Not isKontactR OrElse VZ.IsAud) AndAlso (isKontactR OrElse VZ.InAudN) Then
-                    Sum -= GetValueIsDBNull(Me(j).Compute("Sum(" & CW.Name & CStr((C - 1) * CountI + I) & ")", "IsSelect=true " & If(RUP.EduSPO_NPO, "", "and IsWithoutZET=false and IsPhizk=false") & " and " & SS & " AND " & RUP.DefFilterOOPCode("IDProfil", ProfilID)))
+                    Sum -= GetValueIsDBNull(Me(j).Compute("Sum(" & CW.Name & CStr((C - 1) * CountI + I) & ")", "IsSelect=true " & If(RUP.EduSPO_NPO OrElse (RUP.EduDPO AndAlso RUP.IsWithoutZE), "", "and IsWithoutZET=false and IsPhizk=false") & " and " & SS & " AND " & RUP.DefFilterOOPCode("IDProfil", ProfilID)))
                 End If
             Next
         Next
@@ -282,7 +286,9 @@ Partial Public Class CPlanModule
     Public Function AudHInW32_TO_C(ByVal C As Integer, Optional ByVal isKontactR As Boolean = False, Optional ByVal ProfilID As Integer = 0) As Decimal
         AudHInW32_TO_C = 0
         For I As Integer = 1 To CountI
-            AudHInW32_TO_C += AudHInW32_TO_I(C, I, isKontactR, ProfilID)
+            Dim hSem As Decimal = AudHInW32_TO_I(C, I, isKontactR, ProfilID)
+            If hSem = -1 Then Return -1
+            AudHInW32_TO_C += hSem
         Next
         If Not fRUP.EduSPO_NPO Then
             AudHInW32_TO_C = Math.Ceiling(AudHInW32_TO_C * 10 / CountI) / 10
