@@ -51,7 +51,7 @@ Partial Public Class CPlanModule
                 ' registered type, when isKontactR is set and the type is IsAud, or when
                 ' isKontactR is clear and the type is InAudN.
                 If vlist Is Nothing OrElse (Not isKontactR OrElse vlist.IsAud) AndAlso (isKontactR OrElse vlist.InAudN) Then
-                    vAudHWold -= GetValueIsDBNull(Me(sem).Compute("Sum(" & vCl.Name & ((C - 1) * CountI + I).ToString() & ")", "IsSelect=True " & If(Not RUP.EduSPO_NPO, "And IsWithoutZET=False And IsPhizk=False", "") & " And " & query & " And " & RUP.DefFilterOOPCode("IDProfil", ProfilID)))
+                    vAudHWold -= GetValueIsDBNull(Me(sem).Compute("Sum(" & vCl.Name & ((C - 1) * CountI + I).ToString() & ")", "IsSelect=True " & If(Not RUP.EduSPO_NPO AndAlso (Not RUP.EduDPO OrElse Not RUP.IsWithoutZE), "And IsWithoutZET=False And IsPhizk=False", "") & " And " & query & " And " & RUP.DefFilterOOPCode("IDProfil", ProfilID)))
                 End If
             Next
         Next
