@@ -226,7 +226,7 @@ Partial Public Class CPlanModule
         ' before the division; a total above about 2.1 million hours throws OverflowException.
         res = CType(res * 1000, Integer) / 1000
 
-        If (CountNeds * 6 + CountDop) > 0 Then resp = Math.Ceiling(res * 6 * If(fRUP.EduSPO_NPO, 100, 10) / (CountNeds * 6 + CountDop)) / If(fRUP.EduSPO_NPO, 100, 10)
+        If (CountNeds * 6 + CountDop) > 0 Then resp = Math.Ceiling(res * 6 * If(fRUP.EduSPO_NPO, 100, 10) / (CountNeds * 6 + CountDop)) / If(fRUP.EduSPO_NPO, 100, 10) Else resp = 0
 
         Return resp
     End Function
