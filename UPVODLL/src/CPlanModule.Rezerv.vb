@@ -18,9 +18,9 @@ Partial Public Class CPlanModule
         ' the result negative.
         di = CType(fRUP.PlanDS.Заезды.Select("КодПлана=" & CStr(fRUP.MyPlanRow.Код) & " And Курс=" & CStr(C) & " And Сессия=" & CStr(S)), SOLBEFEN.dsSOLBEFEN.ЗаездыRow())
         If di.Length > 0 Then
-            ' A hours-per-day value that reads as 0 falls back to 9; for example, 12 days gives 12
-            ' * 9 = 108 hours.
-            all_h = CDec(GetValueIsDBNull(di(0)("Продолжительность")) * IIf(GetValueIsDBNull(RUP.PlanParamRow("HoursInDayForRezervZ")) = 0, 9, RUP.PlanParamRow("HoursInDayForRezervZ")))
+            ' A hours-per-day value that reads as 0 falls back to 8 for SPO/NPO plans and 9 otherwise;
+            ' for example, 12 days gives 12 * 9 = 108 hours.
+            all_h = CDec(GetValueIsDBNull(di(0)("Продолжительность")) * IIf(GetValueIsDBNull(RUP.PlanParamRow("HoursInDayForRezervZ")) = 0, If(RUP.EduSPO_NPO, 8, 9), RUP.PlanParamRow("HoursInDayForRezervZ")))
         End If
 
         Dim dr() As DataRow = RUP.PlanDS.ПланыЦиклы.Select("КодПлана=" & RUP.MyPlanRow("Код") & " And ТипБлока=" & SOLBEFEN.Global.TypeBlock.ДисциплиныПоВыбору)
@@ -68,7 +68,7 @@ Partial Public Class CPlanModule
                     For Each dr1 As DataRow In RUP.PlanDS.ВыбранныеВидыРабот
                         If dr1.RowState <> DataRowState.Deleted Then
                             Dim dr2 As SOLBEFEN.dsSOLBEFEN.СправочникВидыРаботRow = RUP.PlanDS.СправочникВидыРабот.FindByКод(CType(dr1, SOLBEFEN.dsSOLBEFEN.ВыбранныеВидыРаботRow).КодВидаРабот)
-                            If Not dr2 Is Nothing AndAlso dr2.Код <> 107 And dr2.Код <> 108 And Not dr2.Контактный And Not dr2.Аудиторный Then
+                            If Not dr2 Is Nothing AndAlso dr2.Код <> 107 AndAlso dr2.Код <> 108 AndAlso Not dr2.Контактный AndAlso Not dr2.Аудиторный Then
                                 all_h += GetValueIsDBNull(Me(i).Compute("Sum(" & RUP.Plan.GetVZ(dr2.Код).AttrH & "_S" & CStr((C - 1) * CountS + S) & ")", "IsSelect=True And " & s_where_disc & " And (IsNull(IDProfil,0) = " & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) & " Or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & ")"))
                             ElseIf GetValueIsDBNull(RUP.PlanParamRow("flagNotIncludeDistHinRezervZ")) AndAlso Not dr2 Is Nothing AndAlso dr2.Код <> 107 AndAlso dr2.HasDistr Then
                                 all_h += GetValueIsDBNull(Me(i).Compute("Sum(" & RUP.Plan.GetVZ(dr2.Код).AttrH & "Dist_S" & CStr((C - 1) * CountS + S) & ")", "IsSelect=True And " & s_where_disc & " And (IsNull(IDProfil,0) = " & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) & " Or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & ")"))
@@ -115,7 +115,7 @@ Partial Public Class CPlanModule
                     For Each dr1 As SOLBEFEN.dsSOLBEFEN.ВыбранныеВидыРаботRow In RUP.PlanDS.ВыбранныеВидыРабот
                         If dr1.RowState <> DataRowState.Deleted Then
                             Dim dr2 As SOLBEFEN.dsSOLBEFEN.СправочникВидыРаботRow = RUP.PlanDS.СправочникВидыРабот.FindByКод(dr1.КодВидаРабот)
-                            If Not dr2 Is Nothing AndAlso dr2.Код <> 107 And dr2.Код <> 108 And Not dr2.Аудиторный Then
+                            If Not dr2 Is Nothing AndAlso dr2.Код <> 107 AndAlso dr2.Код <> 108 AndAlso Not dr2.Аудиторный Then
                                 all_h += GetValueIsDBNull(Me(i).Compute("Sum(" & RUP.Plan.GetVZ(dr2.Код).AttrH & "_S" & CStr((C - 1) * CountS + S) & ")", "IsSelect=True And " & s_where_disc & " And (IsNull(IDProfil,0) = " & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) & " Or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & ")"))
                             End If
                             ' This check is separate from the one above, so one work type can add
