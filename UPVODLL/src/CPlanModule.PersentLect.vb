@@ -45,7 +45,7 @@ Partial Public Class CPlanModule
                             ' number added. A column must exist for every course from 1 to CountC,
                             ' or Compute throws.
                             HLec += GetValueIsDBNull(Me(Level).Compute("Sum(" & Me.ColumnsVZColl(DRWV.Код).Name & "_C" & c.ToString & ")",
-                                "(TypeObject=" & 2 & " Or TypeObject=" & 4 & ") And IsSelect=True And IsPhizk=False And " & DBlockStr & " And " & String.IsNullOrEmpty("HoursItogo") & "=False And (IsNull(IDProfil,0) = " & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) & " Or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & ")"))
+                                "(TypeObject=" & 2 & " Or TypeObject=" & 4 & ") And IsSelect=True And IsPhizk=False And " & DBlockStr & " And IsNull(Convert(HoursItogo, 'System.String'), '')<>'' And (IsNull(IDProfil,0) = " & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) & " Or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & ")"))
                         Next Level
 
                     End If
