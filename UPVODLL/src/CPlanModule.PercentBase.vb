@@ -140,7 +140,7 @@ Partial Public Class CPlanModule
             If (ParentPlan.OST = 3 And Not vBlockID = 1000) Or (ParentPlan.OST >= 3.5 And Not vBlockID = 1) Then
                 vResult = Math.Floor(vResult * 10) / 10
             Else
-                If vResult < 33 And vResult > 34 Then
+                If vResult < 33 Or vResult > 34 Then
                     vResult = Math.Floor(vResult)
                 Else
                     Dim v As Double
