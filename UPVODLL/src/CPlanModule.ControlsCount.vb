@@ -136,7 +136,9 @@ Partial Public Class CPlanModule
             If OOPFilter <> "" Then
                 OOPFilter &= ")"
             End If
-            ControlsCount_FactC = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодВидаРаботы=" & controlType & OOPFilter & " and IsNull(Курс,0)>0 and IsNull(Сессия,0)=0"))
+            If OOPFilter <> "" Then
+                ControlsCount_FactC = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодВидаРаботы=" & controlType & " and КодТипаЧасов=" & 1 & OOPFilter & " and IsNull(Курс,0)>0 and IsNull(Сессия,0)=0"))
+            End If
             Dim vComlpex As КомплексныеФКRow = Nothing, RowPlan As ПланыСтрокиRow = Nothing
             For Each r23 As Строки_КомплексныеФКRow In RUP.PlanDS.Строки_КомплексныеФК.Select("IsNull(Курс,0)>0")
                 If Not (r23.IsКодКомплекснойФКNull Or r23.IsКодСтрокиNull) Then
@@ -199,7 +201,7 @@ Partial Public Class CPlanModule
         For Each r As ПланыСтрокиRow In rows
             OOPFilter = OOPFilter & If(OOPFilter = "", " And (", " Or ") & "КодОбъекта=" & r.Код
         Next
-        If OOPFilter <> "" Then OOPFilter &= ")"
+        If OOPFilter <> "" Then OOPFilter &= ")" Else OOPFilter = " And КодОбъекта=0"
         Dim строка As Integer
         ControlsString_Fact = ""
         Try
@@ -236,7 +238,7 @@ Partial Public Class CPlanModule
                         End If
                     End If
                 Next
-                строка = строка + GetValueIsDBNull(RUP.PlanDS.КомплексныеФК.Compute("Count(Код)", "КодВидаРабот = " & [CType].Code & " AND " & RUP.DefFilterOOPCode("КодООП", 0) & " and ISNull(ISNULL(NotIncludeInSum,0) = 0,0) = 1 and IsNull(Курс,0)=" & C & If(Im > 0 AndAlso RUP.CountS = 0, " and IsNull(Семестр,0)=" & Im, "")))
+                строка = строка + GetValueIsDBNull(RUP.PlanDS.КомплексныеФК.Compute("Count(Код)", "КодВидаРабот = " & [CType].Code & " AND " & RUP.DefFilterOOPCode("КодООП", 0) & " and ISNull(ISNULL(NotIncludeInSum,0) = 0,0) = 1 and IsNull(Курс,0)=" & C & " AND ISNULL(Тип, 0) <> " & TypeУМК.ДВ & If(Im > 0 AndAlso RUP.CountS = 0, " and IsNull(Семестр,0)=" & Im, "")))
                 ' A total of 1 is written as the abbreviation alone.
                 If строка <> 0 Then
                     ControlsString_Fact += If(ControlsString_Fact <> "", " ", "") & [CType].Abbr
