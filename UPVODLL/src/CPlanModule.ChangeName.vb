@@ -150,7 +150,7 @@ Partial Public Class CPlanModule
                 f.ShowDialog()
                 f.Dispose()
             ElseIf RUP.EduSPO_NPO Then '_________СПО
-                If Not rowPC Is Nothing AndAlso rowPC.ТипБлока = 4 Then 'блок Практики 
+                If Not rowPC Is Nothing AndAlso Not rowPC.IsТипБлокаNull AndAlso rowPC.ТипБлока = 4 Then 'блок Практики 
                     Dim fDPrPS As DialogTypePr = Nothing
                     If lvlNum > 1 OrElse RUP.OST = 4.5 Then
                         If RowParent Is Nothing OrElse RowParent.Item("TypeObject") <> TypeObject.cBlock Then
@@ -188,7 +188,7 @@ Partial Public Class CPlanModule
                                             "IsNull(IDParent,0)=" & GetValueIsDBNull(row.Item("IDParent"))) & _
                                             " and TypeObject<>" & TypeObject.cBlock & _
                                             " and Number >= " & row.Item("Number") & _
-                                            " and ID <> " & row("ID"))
+                                            " and ID <> " & row("ID"), "Number")
                         For Each r As DataRow In CurRows
                             Number_MAX = Number_MAX + 1
                             r.Item("Number") = Number_MAX
