@@ -113,7 +113,7 @@ Partial Public Class CPlanModule
                     ' For work types 4 and 5 only rows with zero count are reused, so each
                     ' occurrence of a code gets its own row with count 1; other types add up on
                     ' the first matching row.
-                    rowCtrls = CType(fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & row.Item("ID") & " and КодВидаРаботы=" & vContr.Code & " and Курс=" & lKurs & " and Семестр=" & dCount & If(vContr.Code = 4 Or vContr.Code = 5, " and IsNull(Количество,0)=0", "")), SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow())
+                    rowCtrls = CType(fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & row.Item("ID") & " and КодВидаРаботы=" & vContr.Code & " and Курс=" & lKurs & " and Семестр=" & dCount & " and IsNull(Сессия,0)=0" & If(vContr.Code = 4 Or vContr.Code = 5, " and IsNull(Количество,0)=0", "")), SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow())
                     ' Counts every row of this semester, session and re-attested ones included, so
                     ' no new row is added once MaxCountInIMestr is reached.
                     Dim pereattsCount As Integer = fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & row.Item("ID") & " and КодВидаРаботы=" & vContr.Code & " and Курс=" & lKurs & " and Семестр=" & dCount).Length
