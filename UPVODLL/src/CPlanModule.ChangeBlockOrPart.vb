@@ -135,6 +135,7 @@ Partial Public Class CPlanModule
                 For Each r As DataRow In rowList
 
 
+                    If Object.Equals(r("ZETExp"), row("ZETExp")) Then Continue For
                     r("ZETExp") = row("ZETExp")
                     ChangeZETExp(r)
 
@@ -186,6 +187,7 @@ Partial Public Class CPlanModule
                                                         " and IsNotEmpty=true AND TypeObject <> " & TypeObject.Block)
 
                     For Each r As DataRow In rowList
+                        If Object.Equals(r("HinZET"), row("HinZET")) Then Continue For
                         r("HinZET") = row("HinZET")
                         ChangeHinZET(r)
                     Next
@@ -231,6 +233,7 @@ Partial Public Class CPlanModule
                                                             " and IsNotEmpty=true AND TypeObject <> " & TypeObject.Block)
 
                 For Each r As DataRow In rowList
+                    If Object.Equals(r("ZETPereatt"), row("ZETPereatt")) Then Continue For
                     r("ZETPereatt") = row("ZETPereatt")
                     ChangeZETPereatt(r)
                 Next
