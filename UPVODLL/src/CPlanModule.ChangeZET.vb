@@ -2,6 +2,9 @@ Imports SOLBEFEN
 
 Partial Public Class CPlanModule
 
+    Private mZETSiblingsBusy As Boolean = False
+    Private mHoursItogoSiblingsBusy As Boolean = False
+
 #Region "Расчет Недель и Дней"
 
     Public Sub ChangeZET(ByVal vColumnName As String, ByVal row As System.Data.DataRow, Optional ByVal vIsPj As Boolean = False)
@@ -33,7 +36,7 @@ Partial Public Class CPlanModule
             ' "ZET5" gives course 3, term 1.
             vI = CInt(Replace(vColumnName, "ZET", ""))
 
-            If IsSemestr > 0 Then
+            If IsSemestr Then
                 vC = (vI - 1) \ CountS + 1
                 vS = vI - (vC - 1) * CountS
             Else
@@ -82,8 +85,8 @@ Partial Public Class CPlanModule
             UpdateZETFact(row.Item("ID"), GetValueIsDBNull(row.Item("ZETFact")))
             row.EndEdit()
 
-            ' ((vC - 1) * CountI) + vS turns the course and term back into the flat column suffix.
-            UpdateHours(row("ID"), ViewWorks.Итого, CDec(GetValueIsDBNull(row.Item("ЧасовСР" & CStr(((vC - 1) * CountI) + vS)))), vC, vS, 1, IsSemestr, Nothing, False)
+            ' ((vC - 1) * CountI) + vS, or CountS for a session, turns the course and term back into the flat column suffix.
+            UpdateHours(row("ID"), ViewWorks.Итого, CDec(GetValueIsDBNull(row.Item(If(IsSemestr, "ЧасовСР_S" & CStr(((vC - 1) * CountS) + vS), "ЧасовСР" & CStr(((vC - 1) * CountI) + vS))))), vC, vS, 1, IsSemestr, Nothing, False)
 
             If Not vColumnName.Contains("ZET") OrElse RUP.CountS = 0 Then
                 UpdateAddonHoursSRS(row, vC, vS, IsSemestr)
@@ -94,16 +97,21 @@ Partial Public Class CPlanModule
             ' The value is copied only to filled sibling rows under the same parent, leaving out
             ' attestations, and only for a mixed PzType component that is neither multiselect nor
             ' DV-not-equal.
-            If row.Item("VidObject") = VidObject.Часть_составляющая AndAlso Not GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso GetValueIsDBNull(row("PzType")) = PzType.Смешанные Then
+            If Not mZETSiblingsBusy AndAlso row.Item("VidObject") = VidObject.Часть_составляющая AndAlso Not GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso GetValueIsDBNull(row("PzType")) = PzType.Смешанные Then
                 Dim selectstring As String = "ID<>" & row("ID") & " and IDParent=" & row("IDParent") & " and IsNotEmpty=true AND TypeObject <> " & TypeObject.Аттестация
                 Dim rowsChild() As System.Data.DataRow = Me.Item(row("LevelNum")).Select(selectstring)
 
                 Dim rowChild As DataRow
-                For Each rowChild In rowsChild
-                    ' vColNameZET keeps the "_S"/"Pj" form, which vColumnName has lost by now.
-                    rowChild.Item(vColNameZET) = row.Item(vColNameZET)
-                    ChangeZET(vColNameZET, rowChild, vIsPj)
-                Next
+                mZETSiblingsBusy = True
+                Try
+                    For Each rowChild In rowsChild
+                        ' vColNameZET keeps the "_S"/"Pj" form, which vColumnName has lost by now.
+                        rowChild.Item(vColNameZET) = row.Item(vColNameZET)
+                        ChangeZET(vColNameZET, rowChild, vIsPj)
+                    Next
+                Finally
+                    mZETSiblingsBusy = False
+                End Try
             End If
 
         End If
@@ -202,16 +210,21 @@ Partial Public Class CPlanModule
 
 
     Public Sub ChangeHoursItogo(ByVal vColumnName As String, ByVal row As System.Data.DataRow)
-        If row("VidObject") = VidObject.Часть_составляющая AndAlso Not GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso GetValueIsDBNull(row("PzType")) = PzType.Смешанные Then
+        If Not mHoursItogoSiblingsBusy AndAlso row("VidObject") = VidObject.Часть_составляющая AndAlso Not GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso GetValueIsDBNull(row("PzType")) = PzType.Смешанные Then
             Dim selectstring As String = "ID<>" & row("ID") & " and IDParent=" & row("IDParent") & " and IsNotEmpty=true AND TypeObject <> " & TypeObject.Аттестация
             Dim rowsChild() As System.Data.DataRow = Me.Item(row("LevelNum")).Select(selectstring)
 
             Dim rowChild As DataRow
-            For Each rowChild In rowsChild
-                rowChild.Item(vColumnName) = row.Item(vColumnName)
-                UpdateHoursPoZET(rowChild("ID"), GetValueIsDBNull(row.Item(vColumnName)))
-                ChangeHoursItogo(vColumnName, rowChild)
-            Next
+            mHoursItogoSiblingsBusy = True
+            Try
+                For Each rowChild In rowsChild
+                    rowChild.Item(vColumnName) = row.Item(vColumnName)
+                    UpdateHoursPoZET(rowChild("ID"), GetValueIsDBNull(row.Item(vColumnName)))
+                    ChangeHoursItogo(vColumnName, rowChild)
+                Next
+            Finally
+                mHoursItogoSiblingsBusy = False
+            End Try
         End If
 
     End Sub
