@@ -12,6 +12,9 @@ Partial Public Class CPlanModule
 
 #Region "Поля класса"
 
+    ' Set while an edited value is being copied to sibling electives.
+    Private mInSiblingHoursCopy As Boolean = False
+
 #End Region
 
 #Region "Methods"
@@ -313,20 +316,30 @@ Partial Public Class CPlanModule
 
             ' Equal electives: the value is copied to every other non-empty sibling under the same
             ' parent, and each copy runs this whole update again.
-            If row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not fRUP.PlanParamRow.IsNotEqualsVZ AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
-                For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
-                    dr.Item(vColumnName) = row.Item(vColumnName)
-                    ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
-                Next
+            If Not mInSiblingHoursCopy AndAlso row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not fRUP.PlanParamRow.IsNotEqualsVZ AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
+                mInSiblingHoursCopy = True
+                Try
+                    For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
+                        dr.Item(vColumnName) = row.Item(vColumnName)
+                        ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
+                    Next
+                Finally
+                    mInSiblingHoursCopy = False
+                End Try
             End If
 
             ' Same copying for ET columns, controlled by the IsNotEqualsOther plan flag instead of
             ' IsNotEqualsVZ.
-            If RUP.flagUGU AndAlso IsET AndAlso row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not Main.GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
-                For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
-                    dr.Item(vColumnName) = row.Item(vColumnName)
-                    ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
-                Next
+            If Not mInSiblingHoursCopy AndAlso RUP.flagUGU AndAlso IsET AndAlso row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not Main.GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
+                mInSiblingHoursCopy = True
+                Try
+                    For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
+                        dr.Item(vColumnName) = row.Item(vColumnName)
+                        ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
+                    Next
+                Finally
+                    mInSiblingHoursCopy = False
+                End Try
             End If
 
             If row.Item("LevelNum") > 1 And row.Item("VidObject") <> VidObject.Дисциплина Then
