@@ -88,6 +88,8 @@ Partial Public Class CPlanModule
         Next
     End Sub
 
+    Private bInWeeksMultiCopy As Boolean = False
+
     ''' <summary>
     ''' Keeps the interim-work auditory record for this course and term in step with the row's weeks
     ''' and days. It creates, updates or splits that record by department as needed.
@@ -148,16 +150,22 @@ Partial Public Class CPlanModule
                 Not GetValueIsDBNull(fRUP.PlanParamRow.Item("IsNotEqualsOther")) AndAlso _
                 Not IsMultiselect(row) AndAlso _
                 Not IsDVnotEquals(row) AndAlso _
+                Not bInWeeksMultiCopy AndAlso _
                 GetValueIsDBNull(row.Item("PzType")) = SOLBEFEN.Global.PzType.Continious Then
 
                 ' Siblings share the parent, are not empty and are not GIA. Only Weeks is copied.
                 ' Each sibling then runs this method with its own Days and the default
                 ' ChangeDistr.
                 Dim arrRowsMulti() As DataRow = Me(CType(row.Item("LevelNum"), Integer)).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> " & SOLBEFEN.Global.TypeObject.GIA)
-                For Each Rowi As DataRow In arrRowsMulti
-                    Rowi.Item("Weeks" & (C - 1) * CountI + I) = row.Item("Weeks" & (C - 1) * CountI + I)
-                    ChangeWeekDays(Rowi, C, I)
-                Next
+                bInWeeksMultiCopy = True
+                Try
+                    For Each Rowi As DataRow In arrRowsMulti
+                        Rowi.Item("Weeks" & (C - 1) * CountI + I) = row.Item("Weeks" & (C - 1) * CountI + I)
+                        ChangeWeekDays(Rowi, C, I)
+                    Next
+                Finally
+                    bInWeeksMultiCopy = False
+                End Try
             End If
         End If
     End Sub
