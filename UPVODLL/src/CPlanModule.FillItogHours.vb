@@ -84,9 +84,9 @@ Partial Public Class CPlanModule
             End If
         End If
 
-        ' Unlike FillSessionItogHours, this walk up the hierarchy also happens when isNotUpdate is
-        ' set. The flag is only passed along.
-        If vLevelNum > 1 Then
+        ' As in FillSessionItogHours, this walk up the hierarchy is skipped when isNotUpdate is
+        ' set. The flag is also passed along.
+        If vLevelNum > 1 AndAlso Not isNotUpdate Then
             FillSessionItogHoursPj(dr("IDParent"), vLevelNum - 1, C, Im, isNotUpdate)
         End If
     End Sub
