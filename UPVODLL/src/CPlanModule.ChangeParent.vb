@@ -42,7 +42,7 @@ Partial Public Class CPlanModule
         End If
       Next
 
-      If myPRow.ТипОбъекта = TypeObject.PdPr Then
+      If Not myPRow Is Nothing AndAlso myPRow.ТипОбъекта = TypeObject.PdPr Then
         For Each vNewRow As dsSOLBEFEN.ПланыНовыеЧасыRow In RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & myPRow("Код") & " and КодВидаРаботы=" & ViewWorks.Ppp & " and КодТипаЧасов=" & HoursForm.Dnevn)
           Dim vRazbRows() As dsSOLBEFEN.ПланыРазбиенияRow = vNewRow.GetПланыРазбиенияRows
           ' Only a single split with no department is filled, so hours already divided between
@@ -102,8 +102,10 @@ Partial Public Class CPlanModule
       oldrow = RUP.PlanDS.ПланыЦиклы.Rows.Find(vIDParent)
     Else
       oldrow = Me(vLevelNum).Rows.Find(vIDParent)
-      IsMultiselect = GetValueIsDBNull(oldrow("Multiselect")) > 0
-      IsNotEqualsDV = GetValueIsDBNull(oldrow("DVnotEquals"))
+      If Not oldrow Is Nothing Then
+        IsMultiselect = GetValueIsDBNull(oldrow("Multiselect")) > 0
+        IsNotEqualsDV = GetValueIsDBNull(oldrow("DVnotEquals"))
+      End If
     End If
 
     newrow = RUP.PlanDS.ПланыСтроки.Rows.Find(row("ID"))
@@ -306,8 +308,8 @@ Partial Public Class CPlanModule
       Else
         vPRow.NotCalcInSumKont = Not vPRow.NotCalcInSumKont
       End If
+      vRow("NotCalcInSumKont") = vPRow("NotCalcInSumKont")
     End If
-    vRow("NotCalcInSumKont") = vPRow("NotCalcInSumKont")
   End Sub
 
   Public Sub ChangeProfil(ByVal vRow As DataRow)
