@@ -149,7 +149,7 @@ Partial Public Class CPlanModule
             RUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & vRow("КодПланыНовыеЧасы"))
             AddNullKafRow(vRow("КодПланыНовыеЧасы"))
         Else
-            If RUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & vRow("КодПланыНовыеЧасы") & " and IsNull(КодКафедры,0)=0").Length > 0 Then vRow.Delete()
+            If RUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & vRow("КодПланыНовыеЧасы") & " and IsNull(КодКафедры,0)=0 and Код<>" & vRow("Код")).Length > 0 Then vRow.Delete()
         End If
     End Sub
 
