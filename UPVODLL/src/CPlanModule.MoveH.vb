@@ -170,6 +170,9 @@ Partial Public Class CPlanModule
                 If vz.HasPrPreparing Then
                     vRow(HB & vz.AttrH & "PrPreparing" & Imes) = vRow(HB & vz.AttrH & "PrPreparing" & Imestr)
                 End If
+                If RUP.flagUGU Then
+                    vRow(HB & vz.AttrH & "ET" & Imes) = vRow(HB & vz.AttrH & "ET" & Imestr)
+                End If
             Next
             For Each ct As CControlType In ParentPlan.ControlsColl
                 Dim StrVal As String = GetStrValueIsDBNull(vRow(ct.ExtShortName))
@@ -211,6 +214,9 @@ Partial Public Class CPlanModule
             End If
             If vz.HasPrPreparing Then
                 vRow(HB & vz.AttrH & "PrPreparing" & Imestr) = DBNull.Value
+            End If
+            If RUP.flagUGU Then
+                vRow(HB & vz.AttrH & "ET" & Imestr) = DBNull.Value
             End If
         Next
         For Each ct As CControlType In ParentPlan.ControlsColl
