@@ -142,7 +142,7 @@ Partial Public Class CPlanModule
                 vRow(vidzanObj.AttrH & "_S" & CStr(tNum)) = DBNull.Value
             End If
             If vidzanObj.InAudN Then
-                vRow(ostr & vidzanObj.AttrH & "Pj_S" & CStr(tNum)) = DBNull.Value
+                vRow(vidzanObj.AttrH & "Pj_S" & CStr(tNum)) = DBNull.Value
             End If
 
             If vidzanObj.HasInter Then
