@@ -48,7 +48,7 @@ Partial Public Class CPlanModule
         Dim bReplace As Boolean = False
         ' The user is asked only when the target semester total is not null. Otherwise bReplace
         ' stays False and the source values are copied over the target.
-        If Not IsDBNull(vRow("ЧасовИтого" & ((C2 - 1) * Me.CountI + Im2))) Then
+        If Not IsDBNull(vRow("ЧасовИтогоPj" & ((C2 - 1) * Me.CountI + Im2))) Or Not IsDBNull(vRow("ZETPj" & ((C2 - 1) * Me.CountI + Im2))) Then
             ' Yes sets bReplace to True, which adds the values. No copies over the target. Cancel
             ' returns False before the row is changed.
             Select Case MsgBox(If((iStep = 1), "Следующий", "Предыдущий") + _
@@ -136,14 +136,14 @@ Partial Public Class CPlanModule
             End If
         Next
 
-        C = C2
-        Im = Im2
         ' Semester totals are recomputed for the target only when the row uses credit units.
         If Not GetValueIsDBNull(vRow("IsWithoutZET")) Then _
             FillImestrItogHoursPj(vRow.Item("ID"), vRow.Item("Levelnum"), C2, Im2)
 
         UpdateInformAboutDiscIm(vRow, C, Im, True)
         UpdateInformAboutDiscIm(vRow, C2, Im2, True)
+        C = C2
+        Im = Im2
         Return True
     End Function
 
@@ -168,7 +168,7 @@ Partial Public Class CPlanModule
         Dim Im2 As Integer = j - (C2 - 1) * Me.CountS
 
         Dim bReplace As Boolean = False
-        If Not IsDBNull(vRow("ЧасовИтого" & ((C2 - 1) * Me.CountS + Im2))) Then
+        If Not IsDBNull(vRow("ЧасовИтогоPj_S" & ((C2 - 1) * Me.CountS + Im2))) Then
             Select Case MsgBox(If((iStep = 1), "Следующая", "Предыдущая") + _
                 " сессия не пустая. Выберите способ переноса данных " + vbCrLf + _
                 "(Да) суммировать данные, (Нет) заменить данные, (Отмена) отменить действие", _
@@ -195,7 +195,7 @@ Partial Public Class CPlanModule
                 ' Session moves match assessment strings by course number C, not by the flat
                 ' session index.
                 Dim iPos As Integer = InStr(s, C.ToString)
-                If iPos > 0 Then
+                If iPos > 0 And Not (C = C2) Then
                     s = Left(s, iPos) & C2.ToString & Mid(s, iPos + 1)
                 End If
                 vRow(objTL.ExtShortName) = SetStrValueIsDBNull(s)
