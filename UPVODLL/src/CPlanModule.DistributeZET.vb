@@ -275,7 +275,7 @@ Partial Public Class CPlanModule
                         If (CBool(DiscR.Item("IsPhizk"))) Then
                             DiscR.Item("ЧасовИтогоPj_S" + CStr((k - 1) * CountS + m)) = DBNull.Value
                         Else
-                            FillImestrItogHoursPj(DiscR.Item("ID"), coLevel, k, m)
+                            FillSessionItogHoursPj(DiscR.Item("ID"), coLevel, k, m, False)
                         End If
                     Next m
                 Next k
