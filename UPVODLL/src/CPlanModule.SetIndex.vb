@@ -100,9 +100,11 @@ Partial Public Class CPlanModule
     Public Sub SetIndexOfRow(index As Integer, Optional vIndexOfRow As Integer = 0, Optional OnlyVariate As Boolean = False)
         If GetValueIsDBNull(RUP.PlanParamRow!TypeViewIndex) <> TypeViewIndex.Redact Then
             ' Rows with an empty Index, or with IndexOfRow below vIndexOfRow, are left untouched.
+            Dim nextIndexOfRow As Integer = vIndexOfRow
             For Each row As DataRow In Me(index).Select("Index<>'' and IndexOfRow>=" & vIndexOfRow, "Index ASC")
                 If row.RowState <> DataRowState.Deleted Then
-                    row!IndexOfRow = Me(index).Rows.IndexOf(row)
+                    row!IndexOfRow = nextIndexOfRow
+                    nextIndexOfRow += 1
                 End If
             Next
         End If
@@ -181,7 +183,7 @@ Partial Public Class CPlanModule
         For Each RowPlanRow As dsSOLBEFEN.ПланыСтрокиRow In RUP.PlanDS.ПланыСтроки.Rows
             If GetStrValueIsDBNull(RowPlanRow!ДисциплинаКод) <> "" Then
                 Dim dis As String = Microsoft.VisualBasic.Right(RowPlanRow.ДисциплинаКод, RowPlanRow.ДисциплинаКод.Length - InStrRev(RowPlanRow.ДисциплинаКод, "."))
-                If IsNumeric(dis) AndAlso CInt(dis) < 10 Then
+                If dis.Length = 1 AndAlso IsNumeric(dis) AndAlso CInt(dis) < 10 Then
                     RowPlanRow.ДисциплинаКод = Microsoft.VisualBasic.Left(RowPlanRow.ДисциплинаКод, InStrRev(RowPlanRow.ДисциплинаКод, ".")) & "0" & dis
                 End If
                 ' Runs after the padding, on physical-education rows only.
