@@ -150,7 +150,7 @@ Partial Public Class CPlanModule
             If row IsNot Nothing Then
                 row(ColumnsVZColl(108).Name & "_S" & (C - 1) * CountS + S) = Main.SetValueIsDBNull(hours)
                 row.EndEdit()
-                UpdateHours(objectID, 108, CDec(Main.GetValueIsDBNull(row(ColumnsVZColl(108).Name & C * CountI))), C, 1, 1, False, Nothing, False)
+                UpdateHours(objectID, 108, CDec(Main.GetValueIsDBNull(row(ColumnsVZColl(108).Name & C * CountI))), C, CountI, 1, False, Nothing, False)
             End If
             ' Any earlier session also triggers a recalculation of the last session of the course.
             ' That call has S = CountS, so the recursion stops there.
