@@ -274,6 +274,7 @@ Partial Public Class CPlanModule
         Dim vIsEmpty As Boolean = False
         Dim vRow As DataRow
         vRow = Me(vLevelNum).Rows.Find(IDParent)
+        If vLevelNum >= fRUP.CountLevel Then Return True
         If Me(vLevelNum + 1).Columns(sFieldName).DataType.Equals(System.Type.GetType("System.String")) Then
             Me(vLevelNum + 1).Select("IDParent=" & IDParent & " and (IsNull(" & sFieldName & ",'')<>'')")
             If vLevelNum < fRUP.CountLevel Then
