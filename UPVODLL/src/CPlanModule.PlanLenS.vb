@@ -170,7 +170,7 @@ Partial Public Class CPlanModule
             r(0)("Количество") = value
         Else
             If value > 0 Then
-                AddZET(IDObject, nC, nI, codeHType, codeHForm, value, flagPereatt, False, Nothing)
+                AddZET(IDObject, nC, nI, nS, codeHType, codeHForm, value, flagPereatt, Nothing)
             End If
         End If
     End Sub
