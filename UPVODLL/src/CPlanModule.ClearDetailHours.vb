@@ -23,6 +23,7 @@ Partial Public Class CPlanModule
             ' Raising a total that is smaller than the target keeps vHours at zero or above, so
             ' hours are never added back.
             vRow("ЧасовИтого" & (vCourse - 1) * CountI + vSemester) = vHoursN
+            UpdateHours(vRow("ID"), 1000, vRow("ЧасовИтого" & (vCourse - 1) * CountI + vSemester), vCourse, vSemester, 1, False, Nothing, False)
         End If
         vHours = GetValueIsDBNull(vRow("ЧасовИтого" & (vCourse - 1) * CountI + vSemester)) - vHoursN
         If Not (IsDBNull(vRow("ЧасовИтого" & (vCourse - 1) * CountI + vSemester)) Or vHours = 0) Then
@@ -73,7 +74,7 @@ Partial Public Class CPlanModule
                                 ClearVZInfo(vRow, vCourse, vSemester, i, False)
                             Else
                                 vRow("ЧасовИтого_S" & (vCourse - 1) * CountS + i) -= vHoursS2
-                                UpdateHours(vRow("ID"), 1000, 0, vCourse, i, 1, True, Nothing, False)
+                                UpdateHours(vRow("ID"), 1000, GetValueIsDBNull(vRow("ЧасовИтого_S" & (vCourse - 1) * CountS + i)), vCourse, i, 1, True, Nothing, False)
                                 vHoursS2 = 0
                                 ' A negative self-study value means the class hours go over the
                                 ' sub-period total. Its absolute value is taken from the other
