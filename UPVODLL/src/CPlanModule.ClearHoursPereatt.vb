@@ -83,7 +83,7 @@ Partial Public Class CPlanModule
                                             Next
                                         Else
                                             vRow("ЧасовИтого_S" & CStr((ic - 1) * CountS + Ks)) -= sDelta
-                                            UpdateHours(vRow("ID"), cVidZan.cVZType.ALL, 0, ic, Ks, 1, True, Nothing, False)
+                                            UpdateHours(vRow("ID"), cVidZan.cVZType.ALL, vRow("ЧасовИтого_S" & CStr((ic - 1) * CountS + Ks)), ic, Ks, 1, True, Nothing, False)
                                             sDelta = 0
                                             Dim mSumaSR As Decimal
                                             'Пытаемся очистить Приемные часы
