@@ -64,11 +64,20 @@ Partial Public Class CPlanModule
                             End If
                         End If
                         Dim vCheck As Boolean = True
+                        Dim vNumKey As Long = GetValueIsDBNull(vCmpt("Номер"))
+                        If Not vCmpt.IsКодРодителяNull Then
+                            Dim rowKeyParent As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = RUP.PlanDS.ПланыКомпетенции.FindByКод(vCmpt.КодРодителя)
+                            If rowKeyParent Is Nothing Then
+                                vNumKey = 0
+                            Else
+                                vNumKey = GetValueIsDBNull(rowKeyParent("Номер")) * 1000 + vNumKey
+                            End If
+                        End If
                         For i = 0 To MasNumCmpt.Length - 1
                             ' An entry with the same number and the same code, compared
                             ' case-insensitively, is skipped. This way several indicators replaced
                             ' by one parent above appear only once.
-                            If Not MasShifrCmpt(i) Is Nothing AndAlso MasNumCmpt(i) = GetValueIsDBNull(vCmpt("Номер")) AndAlso MasShifrCmpt(i).ToUpper() = If(GetStrValueIsDBNull(vCmpt("Шифр")) = "", GetStrValueIsDBNull(vCmpt("ШифрКомпетенции")).ToString().ToUpper(), GetStrValueIsDBNull(vCmpt("Шифр")).ToString().ToUpper()) Then
+                            If Not MasShifrCmpt(i) Is Nothing AndAlso MasNumCmpt(i) = vNumKey AndAlso MasShifrCmpt(i).ToUpper() = If(GetStrValueIsDBNull(vCmpt("Шифр")) = "", GetStrValueIsDBNull(vCmpt("ШифрКомпетенции")).ToString().ToUpper(), GetStrValueIsDBNull(vCmpt("Шифр")).ToString().ToUpper()) Then
                                 vCheck = False
                                 Exit For
                             End If
@@ -246,6 +255,7 @@ Partial Public Class CPlanModule
         For i = 1 To RUP.CountLevel
             For Each row As DataRow In Me.Item(i).Select
                 row("Cmpt") = System.DBNull.Value
+                row("Cmpt2") = System.DBNull.Value
             Next
         Next
         Dim arrCpmt As DataRow() = RUP.PlanDS.ПланыКомпетенцииДисциплины.Select
