@@ -137,9 +137,10 @@ Partial Public Class CPlanModule
             If _isEduSPO_NPO AndAlso row("TypeObject") = TypeObject.ПМ Then
                 oldind = "ПМ"
             ElseIf RUP.EduSPO AndAlso GetValueIsDBNull(row("TypePr")) <> 0 AndAlso row("TypeObject") <> TypeObject.ГИА Then
-                ' This count covers every matching row in the block, the row itself included, so
-                ' no 1 is added.
-                num = Me(vLevelNum).Compute("Count(ID)", ConditionSelect & " and TypeObject=" & row("TypeObject").ToString & " and TypePr = " & row("TypePr").ToString & " and IsNotEmpty=true")
+                ' This count covers the matching rows in the block numbered before the row, so
+                ' 1 is added.
+                num = Me(vLevelNum).Compute("Count(ID)", ConditionSelect & " and TypeObject=" & row("TypeObject").ToString & " and TypePr = " & row("TypePr").ToString & " and IsNotEmpty=true and IsNull(Number,0) < " & GetValueIsDBNull(row("Number")))
+                num += 1
                 If GetValueIsDBNull(row("TypePr")) = CNs.ПреддипломнаяПгс Then
                     oldind = "ПДП."
                 ElseIf GetValueIsDBNull(row("TypePr")) = CNs.Производственная Then
@@ -244,7 +245,7 @@ Partial Public Class CPlanModule
         ' are renamed: the text from the first marker on is replaced with the marker and the row's
         ' Number.
         If GetValueIsDBNull(row("TypeObject")) = TypeObject.ДисциплинаПоВыбору AndAlso InStr(row("Name"), typeiddv) > 0 AndAlso RUP.PlanDS.ПланыЦиклы.FindByКод(row("IDBlock"))("ТипОбъекта") = TypeObject.ПРАКТИКИ Then
-            row("Name") = Microsoft.VisualBasic.Left(row("Name"), InStr(row("Name"), typeiddv) - 1) & " " & typeiddv & GetValueIsDBNull(row("Number")) & ")"
+            row("Name") = Microsoft.VisualBasic.RTrim(Microsoft.VisualBasic.Left(row("Name"), InStr(row("Name"), typeiddv) - 1)) & " " & typeiddv & GetValueIsDBNull(row("Number")) & ")"
 
         End If
 
