@@ -299,7 +299,7 @@ Partial Public Class CPlanModule
         GetDefExName = "Часы на контроль"
         Dim myColVZEx As CColumn = ColumnsVZColl(108)
         If Not myColVZEx Is Nothing Then
-            If fRUP.EduSPO_NPO AndAlso (myColVZEx.Abbr = "Часы на контроль" OrElse Not Constants.OfflineDB) Then
+            If fRUP.EduSPO_NPO AndAlso (myColVZEx.FullName = "Часы на контроль" OrElse Not Constants.OfflineDB) Then
                 GetDefExName = "Промежуточная аттестация"
             Else
                 GetDefExName = myColVZEx.FullName
