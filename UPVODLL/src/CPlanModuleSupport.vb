@@ -45,7 +45,7 @@ Partial Public Class CPlanModule
                     End If
                     ' Each child level restarts from 1 because vNumber is local to the call.
                     If vDS.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0) and " & fRUP.DefFilterOOPCode("КодООП"), vSort).Length > 0 Then
-                        UpdateNumberChildObject(r)
+                        UpdateNumberChildObject(r, vDS)
                     End If
                 Next
             Next
@@ -65,7 +65,7 @@ Partial Public Class CPlanModule
             End If
 
             If vDS.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0)", "Номер ASC").Length > 0 Then
-                UpdatePNumberChildObject(vNumber, r)
+                UpdatePNumberChildObject(vNumber, r, vDS)
             End If
         Next
     End Sub
@@ -105,15 +105,15 @@ Partial Public Class CPlanModule
         ' Every row at or after that position moves down one, and its children are then
         ' renumbered continuously after it. Select takes a snapshot, so shifted rows are not
         ' visited twice.
-        For Each r As dsSOLBEFEN.ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select(fRUP.DefFilterOOPCode("КодООП") & " and (Дисциплина<>'' or IsNull(Номер,0)<>0) and IsNull(Порядок,0)>=" & GetValueIsDBNull(vRow("Порядок")), "Порядок ASC, Номер ASC")
+        For Each r As dsSOLBEFEN.ПланыСтрокиRow In vDS.ПланыСтроки.Select(fRUP.DefFilterOOPCode("КодООП") & " and (Дисциплина<>'' or IsNull(Номер,0)<>0) and IsNull(Порядок,0)>=" & GetValueIsDBNull(vRow("Порядок")), "Порядок ASC, Номер ASC")
             r.Порядок = GetValueIsDBNull(r("Порядок")) + 1
             drbc = Me.Item(r.УровеньВложения).Rows.Find(r.Код)
             If drbc IsNot Nothing Then
                 drbc("PNumber") = r.Порядок
             End If
-            If fRUP.PlanDS.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0)", "Номер ASC").Length > 0 Then
+            If vDS.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0)", "Номер ASC").Length > 0 Then
                 Dim vNumber_1 As Integer = CInt(r.Порядок)
-                UpdatePNumberChildObject(vNumber_1, r)
+                UpdatePNumberChildObject(vNumber_1, r, vDS)
             End If
         Next
     End Sub
@@ -314,7 +314,7 @@ Partial Public Class CPlanModule
                         If rowsObject.Length > 0 Then
                             rowsRows(i)("КодРодителя") = rowsObject(0)("Код")
                             rowsRows(i)("УровеньВложения") = rowsObject(0)("УровеньВложения") + 1
-                            rowsObject(0)("Номер") = GetValueIsDBNull(fRUP.PlanDS.ПланыСтроки.Compute("Max(Номер)", "КодПлана=" & vIDPlan2 & " and КодБлока=" & rowsCycle2(0)("Код") & " and УровеньВложения=" & rowsObject(0)("УровеньВложения"))) + 1
+                            rowsRows(i)("Номер") = GetValueIsDBNull(fRUP.PlanDS.ПланыСтроки.Compute("Max(Номер)", "КодПлана=" & vIDPlan2 & " and КодБлока=" & rowsCycle2(0)("Код") & " and IsNull(КодРодителя,0)=" & rowsObject(0)("Код") & " and Код<>" & rowsRows(i)("Код"))) + 1
                         Else
                             ' Max(Номер) already counts rows moved earlier in this loop, so
                             ' each moved row gets the next number after them.
