@@ -36,9 +36,9 @@ Partial Public Class CPlanModule
 
             If vRow("IsDiff") And CountS > 0 Then
                 For colNum As Integer = 1 To CountC
-                    ' Semesters run from 1 to CountS - 1, so with CountS = 8 semesters 1 to 7 are
-                    ' updated and the last one is not.
-                    For semNum As Integer = 1 To CountS - 1
+                    ' Semesters run from 1 to CountS, so with CountS = 8 semesters 1 to 8 are
+                    ' updated.
+                    For semNum As Integer = 1 To CountS
                         UpdateControlsSesAll(vRow, colNum, semNum)
                     Next
                 Next
@@ -131,8 +131,8 @@ Partial Public Class CPlanModule
             End If
 
             vRow("Elective") = flagElective
-            ' "(Ф)" is appended whenever the flag is True, even if the code already ends with it.
-            vRow("Index") = If(CBool(vRow("Elective")), vRow("Index") & "(Ф)", Replace(vRow("Index"), "(Ф)", ""))
+            ' "(Ф)" is appended once whenever the flag is True.
+            vRow("Index") = If(CBool(vRow("Elective")), Replace(vRow("Index"), "(Ф)", "") & "(Ф)", Replace(vRow("Index"), "(Ф)", ""))
 
             Dim updRow = RUP.PlanDS.ПланыСтроки.FindByКод(vRow("ID"))
             If Not updRow Is Nothing Then
