@@ -94,7 +94,7 @@ Partial Public Class CRUP
         ' Only type 1 signatories are used: those who approved first, then the rest.
         Dim rowsDL() As dsSOLBEFEN.ДолжЛица_ПланыRow = PlanDS.ДолжЛица_Планы.Select("Тип=1 and Утвердил=True")
         For Each row As dsSOLBEFEN.ДолжЛица_ПланыRow In rowsDL
-            strDL = Main.GetStrValueIsDBNull(PlanDS.ДолжностныеЛица.FindByКод(Main.GetStrValueIsDBNull(row.КодДолжЛица)).ФИО) + " - " + _
+            strDL = strDL + Main.GetStrValueIsDBNull(PlanDS.ДолжностныеЛица.FindByКод(Main.GetStrValueIsDBNull(row.КодДолжЛица)).ФИО) + " - " + _
                                        Main.GetStrValueIsDBNull(PlanDS.ДолжностныеЛица.FindByКод(Main.GetStrValueIsDBNull(row.КодДолжЛица)).Должность) + ";" + vbCrLf
         Next
         Dim rowsDL_not_Utv() As dsSOLBEFEN.ДолжЛица_ПланыRow = PlanDS.ДолжЛица_Планы.Select("Тип=1 and Утвердил=False")
@@ -113,7 +113,7 @@ Partial Public Class CRUP
         ccount = 0
         ' 4. ФИО штамп
         For Each row As dsSOLBEFEN.ДолжЛица_ПланыRow In rowsDL
-            strDL = "_______________          " + Main.GetStrValueIsDBNull(PlanDS.ДолжностныеЛица.FindByКод(Main.GetStrValueIsDBNull(row.КодДолжЛица)).ФИО) + _
+            strDL = strDL + "_______________          " + Main.GetStrValueIsDBNull(PlanDS.ДолжностныеЛица.FindByКод(Main.GetStrValueIsDBNull(row.КодДолжЛица)).ФИО) + _
                                               vbCrLf + vbCrLf
         Next
         For Each row As dsSOLBEFEN.ДолжЛица_ПланыRow In rowsDL_not_Utv
