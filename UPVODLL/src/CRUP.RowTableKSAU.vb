@@ -89,11 +89,11 @@ Partial Public Class CRUP
             If iDosd = False Then
                 ' Disciplines without credits show 0 зет and take hours from КодВидаРабот 1000.
                 ' The others take credits from КодВидаРабот 50, and hours as ЧасовВЗЕТ *
-                ' КоличествоБыло, e.g. 36 * 3 = 108.
+                ' КоличествоИзучено, e.g. 36 * 3 = 108.
                 If dis("ПризнакФизкультуры") Or dis("СчитатьБезЗЕТ") Then
                     c4.Text = "(0зет/" & Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоИзучено)", "КодСтроки=" & dis.Код & " and КодВидаРабот = 1000 and Курс=" & Kurs & " and Семестр=" & Semestr)) & "час)"
                 Else
-                    c4.Text = "(" & Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоИзучено)", "КодСтроки=" & dis.Код & " and КодВидаРабот = 50 and Курс=" & Kurs & " and Семестр=" & Semestr)) & "зет/" & Main.GetValueIsDBNull(dis("ЧасовВЗЕТ")) * Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & dis.Код & " and КодВидаРабот = 50 and Курс=" & Kurs & " and Семестр=" & Semestr)) & "час)"
+                    c4.Text = "(" & Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоИзучено)", "КодСтроки=" & dis.Код & " and КодВидаРабот = 50 and Курс=" & Kurs & " and Семестр=" & Semestr)) & "зет/" & Main.GetValueIsDBNull(dis("ЧасовВЗЕТ")) * Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоИзучено)", "КодСтроки=" & dis.Код & " and КодВидаРабот = 50 and Курс=" & Kurs & " and Семестр=" & Semestr)) & "час)"
                 End If
             Else
                 If dis("ПризнакФизкультуры") Or dis("СчитатьБезЗЕТ") Then
@@ -112,8 +112,8 @@ Partial Public Class CRUP
             If iDosd = False Then
                 ' Grades for work kinds below 50, except 4 and 5, which get their own rows below.
                 ' The check runs only when КоличествоБыло sums above zero.
-                If Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & dis.Код & " and КодВидаРабот<50 and КодВидаРабот <> 4 and КодВидаРабот <> 5 and Курс=" & Kurs & " and Семестр=" & Semestr)) > 0 Then
-                    For Each d5 As dsSOLBEFEN.ПереаттестацияДеталиRow In PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and КодВидаРабот<50 and КодВидаРабот <> 4 and КодВидаРабот <> 5 and Курс=" & Kurs & " and Семестр=" & Semestr)
+                If Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & dis.Код & " and ТипЗачета <> 3 and КодВидаРабот<50 and КодВидаРабот <> 4 and КодВидаРабот <> 5 and Курс=" & Kurs & " and Семестр=" & Semestr)) > 0 Then
+                    For Each d5 As dsSOLBEFEN.ПереаттестацияДеталиRow In PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and ТипЗачета <> 3 and КодВидаРабот<50 and КодВидаРабот <> 4 and КодВидаРабот <> 5 and Курс=" & Kurs & " and Семестр=" & Semestr)
                         ' The first grade of a term goes into the c5 of the main row (uu is reset
                         ' per term). Each later grade adds a row and lengthens the spans of c1 to
                         ' c4.
@@ -155,8 +155,8 @@ Partial Public Class CRUP
                 CellOption(c5, font)
                 ' Each course project (4) or course work (5) gets a row with its own name cell.
                 ' Only c1, c2 and c4 are spanned, so c3 of the main row does not cover these rows.
-                If Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & dis.Код & " and (КодВидаРабот = 4 or КодВидаРабот = 5) and Курс=" & Kurs & " and Семестр=" & Semestr)) > 0 Then
-                    For Each d5 As dsSOLBEFEN.ПереаттестацияДеталиRow In PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and (КодВидаРабот = 4 or КодВидаРабот = 5) and Курс=" & Kurs & " and Семестр=" & Semestr)
+                If Main.GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & dis.Код & " and ТипЗачета <> 3 and (КодВидаРабот = 4 or КодВидаРабот = 5) and Курс=" & Kurs & " and Семестр=" & Semestr)) > 0 Then
+                    For Each d5 As dsSOLBEFEN.ПереаттестацияДеталиRow In PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and ТипЗачета <> 3 and (КодВидаРабот = 4 or КодВидаРабот = 5) and Курс=" & Kurs & " and Семестр=" & Semestr)
                         row = New TableRow
                         dt.Rows.Add(row)
                         row.AutoSize = True
