@@ -404,7 +404,9 @@ Partial Public Class CRUP
             wddoc = Nothing
 
         Catch ex As Exception
-
+            MessageBox.Show("Ошибка при формировании документа: " & mydis.Дисциплина & vbNewLine & ex.Message)
+        Finally
+            m_Report.Dispose()
         End Try
 
     End Sub
