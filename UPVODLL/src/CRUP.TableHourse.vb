@@ -351,14 +351,14 @@ Partial Public Class CRUP
 
             vC.Text = filt
 
-            Dim possemdisc As Integer = LastSemDisc(vdis, Nothing, False) - FirstSemDisc(vdis, Nothing, False) + 1
+            Dim possemdisc As Integer = LastSemDisc(vdis, vDS, False) - FirstSemDisc(vdis, vDS, False) + 1
             For isem As Integer = 1 To possemdisc
 
                 ' определяем курс 
-                lKurs = Int((FirstSemDisc(vdis, Nothing, False) + isem - 2) / CountI) + 1
+                lKurs = Int((FirstSemDisc(vdis, vDS, False) + isem - 2) / CountI) + 1
 
                 ' определяем семестр 
-                lSemestrRP = If(CountS = 0, FirstSemDisc(vdis, Nothing, False) + isem - 1 - (lKurs - 1) * CountI, 1)
+                lSemestrRP = If(CountS = 0, FirstSemDisc(vdis, vDS, False) + isem - 1 - (lKurs - 1) * CountI, 1)
 
                 vC = New FastReport.Table.TableCell
                 vC.Font = New System.Drawing.Font(FontName, FontSize)
@@ -402,14 +402,14 @@ Partial Public Class CRUP
 
             vC.Text = filt
 
-            Dim possemdisc As Integer = LastSemDisc(vdis, Nothing, False) - FirstSemDisc(vdis, Nothing, False) + 1
+            Dim possemdisc As Integer = LastSemDisc(vdis, vDS, False) - FirstSemDisc(vdis, vDS, False) + 1
             For isem As Integer = 1 To possemdisc
 
                 ' определяем курс 
-                lKurs = Int((FirstSemDisc(vdis, Nothing, False) + isem - 2) / CountI) + 1
+                lKurs = Int((FirstSemDisc(vdis, vDS, False) + isem - 2) / CountI) + 1
 
                 ' определяем семестр 
-                lSemestrRP = If(CountS = 0, FirstSemDisc(vdis, Nothing, False) + isem - 1 - (lKurs - 1) * CountI, 1)
+                lSemestrRP = If(CountS = 0, FirstSemDisc(vdis, vDS, False) + isem - 1 - (lKurs - 1) * CountI, 1)
 
                 vC = New FastReport.Table.TableCell
                 vC.Font = New System.Drawing.Font(FontName, FontSize)
