@@ -154,7 +154,7 @@ Partial Public Class CRUP
                 For Each drnc As dsSOLBEFEN.ПланыНовыеЧасыRow In PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & dis.Код & " and КодВидаРаботы<50 and КодВидаРаботы<>6 and Курс=" & Kurs & " and Семестр=" & Semestr)
                     ' Every КодВидаРаботы must exist in dtvr, since the lookup result is indexed
                     ' directly.
-                    dis_vid_name = dis_vid_name & GetStrValueIsDBNull(dtvr.FindByКод(GetValueIsDBNull(drnc("КодВидаРаботы")))("Название"))
+                    dis_vid_name = dis_vid_name & If(dis_vid_name = "", "", ", ") & GetStrValueIsDBNull(dtvr.FindByКод(GetValueIsDBNull(drnc("КодВидаРаботы")))("Название"))
                 Next
                 tcVid.Text = dis_vid_name
 
@@ -174,9 +174,9 @@ Partial Public Class CRUP
 
                 For Each det As dsSOLBEFEN.ПереаттестацияДеталиRow In iDets
 
-                    ' The first shown item fills trow. Each later item gets its own row, with four
+                    ' The first shown item fills trow. Each later shown item gets its own row, with four
                     ' placeholders that extend the code, name, semester and hours cells.
-                    If firstDet Then
+                    If firstDet And If(bDosd, GetValueIsDBNull(det("ТипЗачета")) = 3, GetValueIsDBNull(det("ТипЗачета")) = 1 Or GetValueIsDBNull(det("ТипЗачета")) = 2 Or GetValueIsDBNull(det("ТипЗачета")) = 4 Or GetValueIsDBNull(det("ТипЗачета")) = 5) Then
                         ttr = New TableRow
                         dt.Rows.Add(ttr)
                         ttr.AutoSize = True
