@@ -132,7 +132,7 @@ Partial Public Class CRUP
                 newphr.ItemArray = CurPh.ItemArray
                 newphr("КодОбъекта") = CurPh.КодОбъекта
                 newphr("КодВидаРаботы") = 50    'лек пр лаб в кол-ве: (КПФС - Количество аудиторных часов) / ЧасовВЗЕТ - Numeric = Количество) 
-                If GetValueIsDBNull(rowZF("ЧасовВЗЕТ")) <> 0 Or Not rowZF.СчитатьБезЗЕТ Or Not rowZF.ПризнакФизкультуры Then
+                If GetValueIsDBNull(rowZF("ЧасовВЗЕТ")) <> 0 AndAlso (Not rowZF.СчитатьБезЗЕТ Or Not rowZF.ПризнакФизкультуры) Then
                     ' The new work-type 50 row holds hours divided by ЧасовВЗЕТ and rounded to two
                     ' places. For example, 108 hours at 36 per unit gives 3.
                     newphr("Количество") = Math.Round(CurPh.Количество / rowZF.ЧасовВЗЕТ, 2)
@@ -1286,6 +1286,7 @@ Partial Public Class CRUP
         'Тип Документы - 2007,
         'Содержание компетенций - должно быть в строго нужном размере!
 
+        Dim objApp As Object = Nothing
         Try 'обработка ошибок
             ' Both reports are prepared before export. Any failure, in FastReport or in Word, ends
             ' in the single generic message below.
@@ -1341,7 +1342,7 @@ Partial Public Class CRUP
 
             ' Word is driven late-bound, so Word must be installed. Each document gets its own
             ' hidden instance, which is quit after saving.
-            Dim objApp As Object = CreateObject("Word.Application")
+            objApp = CreateObject("Word.Application")
             objApp.Visible = False
             objApp.Documents.Open(pathFoldet + "\" + Itog1 + ".docx")
 
@@ -1435,6 +1436,13 @@ Partial Public Class CRUP
             objApp = Nothing
             MsgBox("Шаблоны РПД и аннотации созданы в: " & pathFoldet & "\")
         Catch ex As Exception
+            If objApp IsNot Nothing Then
+                Try
+                    objApp.Quit(0) 'wdDoNotSaveChanges
+                Catch
+                End Try
+                objApp = Nothing
+            End If
             MsgBox("Произошла ошибка. Обратитесь к разработчикам программы")
         End Try
     End Sub
