@@ -122,7 +122,7 @@ Partial Public Class CRUP
                     nr.ItemArray = r.ItemArray
                     nr("КодОбъекта") = r.КодОбъекта
                     nr("КодВидаРаботы") = 50
-                    If GetValueIsDBNull(SelLineZF("ЧасовВЗЕТ")) <> 0 Or Not SelLineZF.СчитатьБезЗЕТ Or Not SelLineZF.ПризнакФизкультуры Then
+                    If GetValueIsDBNull(SelLineZF("ЧасовВЗЕТ")) <> 0 AndAlso (Not SelLineZF.СчитатьБезЗЕТ Or Not SelLineZF.ПризнакФизкультуры) Then
                         nr("Количество") = Math.Round(r.Количество / SelLineZF.ЧасовВЗЕТ, 2)
                     Else
                         nr("Количество") = 0
@@ -310,7 +310,7 @@ Partial Public Class CRUP
             strSrokNice = ""
             ' Lists the professional competencies linked to this practice for each selected
             ' activity type, in Номер order. Each type gets its own numbered row in tbTZPK.
-            For Each rc As dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))) & " And IsNull(КодВидаДеятельности, 0) <> 0 And (Тип = 4 Or ШифрКомпетенции Like 'ПК%' )", "Номер ASC")
+            For Each rc As dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))) & " And IsNull(КодВидаДеятельности, 0) = " & r.КодВидаДеятельности & " And (Тип = 4 Or ШифрКомпетенции Like 'ПК%' )", "Номер ASC")
                 If PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & mydis.Код & " and КодКомпетенции=" & rc.Код).Length > 0 Then
                     strSrokNice = strSrokNice & If(strSrokNice = "", "", ", ") & rc.ШифрКомпетенции
                 End If
@@ -670,6 +670,13 @@ Partial Public Class CRUP
             MsgBox("Шаблоны РПД и аннотации созданы в: " & pathFoldet & "\", vbOKOnly)
 
         Catch ex As Exception
+            If checkWordApp IsNot Nothing Then
+                Try
+                    checkWordApp.Quit(False)
+                Catch
+                End Try
+                checkWordApp = Nothing
+            End If
             MsgBox("Произошла ошибка. Обратитесь к разработчикам программы")
 
         End Try
