@@ -374,21 +374,21 @@ Partial Public Class CRUP
                     If formComFin.LookUpEditComisAnswer.EditValue = 0 Then
                         StrInsitute = StrInsitute + "рекомендовать к " + ProtRepCaseValue("Планы", "ОснованиеИУП", 2, 0) + " на " + GetValueIsDBNull(MyPlanRow("КурсНачалаОбуч")).ToString + " курс" + If(CountS = 0, ", " + GetValueIsDBNull(MyPlanRow("СеместрНачалаОбуч")).ToString + " семестр", "") + ", в группу " + formComFin.txtGroupName.Text + ", по " + strvid + " " + strSpecCode + " " + strOP + If(strProf = "", "", ", " + strProf) + ", " + strForm + " форму обучения, " + sredinP + ", c " + formComFin.DateEditFirstO.Text
                     Else
-                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине"
+                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине " + formComFin.txtAdditionAnswer.Text
                         Otkazl = True
                     End If
                 Case 4
                     If formComFin.LookUpEditComisAnswer.EditValue = 0 Then
                         StrInsitute = StrInsitute + Chr(13) + Chr(10) + "- рекомендовать обучение по индивидуальному учебному плану c " + formComFin.DateEditFirstO.Text + " по " + formComFin.DateEditLastO.Text
                     Else
-                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине"
+                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине " + formComFin.txtAdditionAnswer.Text
                         Otkazl = True
                     End If
                 Case 5
                     If formComFin.LookUpEditComisAnswer.EditValue = 0 Then
                         StrInsitute = StrInsitute + Chr(13) + Chr(10) + "- рекомендовать обучение по индивидуальному учебному плану с ускорением сроков обучения (" + SrokNice(Nothing, False, 0) + ") с " + formComFin.DateEditFirstO.Text + " по " + formComFin.DateEditLastO.Text
                     Else
-                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине"
+                        StrInsitute = "отказать в " + ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0) + " по причине " + formComFin.txtAdditionAnswer.Text
                         Otkazl = True
                     End If
             End Select
@@ -403,7 +403,7 @@ Partial Public Class CRUP
             End If
 
             If dt1.Rows.Count > 0 Then
-                StrInsitute = StrInsitute + Chr(13) + Chr(10) + "- рекомендовать ликвидировать приведенную выше разницу в учебных планах в соответствии с индивидуальным учебным планом в срок до " + formComFin.DateEditLikvidRaznF.Text
+                StrInsitute = StrInsitute + Chr(13) + Chr(10) + "- рекомендовать ликвидировать приведенную выше разницу в учебных планах в соответствии с индивидуальным учебным планом в срок до " + formComFin.DateEditLikvidRaznL.Text
             Else
                 StrInsitute = StrInsitute + Chr(13) + Chr(10) + "- академическая разница в учебных планах отсутствует"
             End If
@@ -448,6 +448,7 @@ Partial Public Class CRUP
             ' Late-bound Word automation requires Word to be installed and calls to be resolved at
             ' run time.
             objApp = CreateObject("Word.Application")
+            Try
 
             objApp.Visible = False
             objApp.Documents.Open(strProf + ".docx")
@@ -488,6 +489,7 @@ Partial Public Class CRUP
                 objApp.ActiveDocument.SaveAs(strProf + ".docx")
             Catch exx As Exception
                 MsgBox("Файл занят другим процессом!")
+                objApp.Quit(0)
                 objApp = Nothing
                 Exit Sub
             End Try
@@ -495,6 +497,9 @@ Partial Public Class CRUP
             objApp.ActiveDocument.Close()
             objApp.Quit()
             objApp = Nothing
+            Finally
+                If objApp IsNot Nothing Then objApp.Quit(0)
+            End Try
 
             MsgBox("Протокол успешно создан в папке: " + strProf + ".docx", MsgBoxStyle.Information)
         End If
