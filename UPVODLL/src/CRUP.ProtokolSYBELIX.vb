@@ -433,6 +433,8 @@ Partial Public Class CRUP
                 Catch ex As Exception
                     MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
                     word = Nothing
+                    dldOo.Dispose()
+                    Report1.Dispose()
                     Exit Sub
                 End Try
 
@@ -482,11 +484,14 @@ Partial Public Class CRUP
                     AW.ActiveDocument.SaveAs(sPathNew & ".docx")
                 Catch ex As Exception
                     MsgBox("Файл занят другим процессом!")
+                    AW.Quit(0)
                     AW = Nothing
+                    dldOo.Dispose()
+                    Report1.Dispose()
                     Exit Sub
                 End Try
 
-                ' Word is closed and released only after a successful save.
+                ' After a successful save the document is closed and Word is released.
                 AW.ActiveDocument.Close()
                 AW.Quit()
                 AW = Nothing
@@ -496,6 +501,9 @@ Partial Public Class CRUP
 
 
         End If
+
+        dldOo.Dispose()
+        Report1.Dispose()
 
     End Sub
 
