@@ -881,7 +881,7 @@ Partial Public Class CRUP
             ' This export writes the .docx first. Word then reopens and rewrites the same file.
             _report.Export(depp, pathFoldet & "\" & str_bf & ".docx")
             ' Word is driven by late binding, which Option Strict Off allows. Any failure in
-            ' export or Word is swallowed, and the caller gets no signal.
+            ' export or Word is reported to the user in a message.
             Dim wa = CreateObject("Word.Application")
             wa.Visible = False
             wa.Documents.Open(pathFoldet & "\" & str_bf & ".docx")
@@ -913,6 +913,7 @@ Partial Public Class CRUP
             wa.Quit()
             wa = Nothing
         Catch ex As Exception
+            MessageBox.Show("Ошибка при формировании документа: " & mydis.Дисциплина & vbNewLine & ex.Message)
         End Try
     End Sub
 
