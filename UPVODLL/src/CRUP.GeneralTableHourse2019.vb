@@ -51,13 +51,13 @@ Partial Public Class CRUP
 				' Each marker is honoured only at its own position: "знать:" first, "уметь:"
 				' second, "владеть:" third. Any other child keeps its full name.
 				If InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "знать:") > 0 And kol = 0 Then
-					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "знать:") + 6))
+					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "знать:") + 5))
 					newRow("S" & kol + 1) = GetStrValueIsDBNull(Crow("ШифрКомпетенции")) + ": Знать:"
 				ElseIf InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "уметь:") > 0 And kol = 1 Then
-					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "уметь:") + 6))
+					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "уметь:") + 5))
 					newRow("S" & kol + 1) = GetStrValueIsDBNull(Crow("ШифрКомпетенции")) + ": Уметь:"
 				ElseIf InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "владеть:") > 0 And kol = 2 Then
-					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "владеть:") + 8))
+					newRow(ShList(kol)) = Trim(GetStrValueIsDBNull(Crow("Наименование")).ToString.Substring(InStrRev(VB.LCase(GetStrValueIsDBNull(Crow("Наименование"))), "владеть:") + 7))
 					newRow("S" & kol + 1) = GetStrValueIsDBNull(Crow("ШифрКомпетенции")) + ": Владеть (иметь навыки): "
 				Else
 					newRow(ShList(kol)) = GetStrValueIsDBNull(Crow("Наименование"))
