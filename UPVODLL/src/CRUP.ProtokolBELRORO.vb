@@ -238,7 +238,11 @@ Partial Public Class CRUP
         Report.GetDataSource("Commis").Enabled = True
         TryCast(Report.Report.FindObject("dtCommis"), DataBand).DataSource = Report.Report.GetDataSource("Commis")
 
-        Report.Prepare()
+        If Not Report.Prepare() Then
+            Report.EndInit()
+            Report.Dispose()
+            Exit Sub
+        End If
 
         Report.EndInit()
 
@@ -330,6 +334,8 @@ Partial Public Class CRUP
             'сообщение (документ создан)
             MsgBox("Протокол успешно создан в папке: " + str + ".docx", MsgBoxStyle.Information)
         End If
+
+        Report.Dispose()
 
     End Sub
 
