@@ -234,6 +234,8 @@ Partial Public Class CRUP
             oRep.EndInit()
             SaveProtocol(oRep, frm.txtPathForCopy.Text, frm.txtFileName.Text, "Times New Roman", 14)
         End If
+        frm.Dispose()
+        oRep.Dispose()
     End Sub
 
 #End Region
