@@ -152,6 +152,8 @@ Partial Public Class CRUP
 
         ' Any result other than Cancel builds the report.
         If cr.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
+            cr.Dispose()
+            Report.Dispose()
             Exit Sub
         Else
 
@@ -347,17 +349,17 @@ Partial Public Class CRUP
                         ' CountI = 2, course 3 semester 1 gives 5. strCodeSemestr keeps the
                         ' numbers already summed, comma-separated, so a semester is added to the
                         ' totals once however many detail rows it has.
-                        If InStr(strCodeSemestr, ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString) = 0 Then
+                        If InStr(", " & strCodeSemestr & ",", ", " & ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString & ",") = 0 Then
                             strCodeSemestr = strCodeSemestr + If(strCodeSemestr = "", "", ", ") + ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString
                             ' ЗЕ are the КоличествоБыло values of the КодВидаРабот=50 rows for
                             ' this course and semester.
                             AllZE = AllZE + GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                     "КодСтроки=" & rowP.Код & " and КодВидаРабот=50 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"))
                             ' Hours come from the КодВидаРабот=1000 rows. When their sum is zero,
-                            ' hours fall back to AllZE times ЧасовВЗЕТ, e.g. 3 ЗЕ at 36 hours each
+                            ' hours fall back to this semester's ЗЕ times ЧасовВЗЕТ, e.g. 3 ЗЕ at 36 hours each
                             ' give 108. Rows with a nonzero Сессия are left out of both totals.
                             AllHouers = AllHouers + If(GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
-                                    "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) <> 0, PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"), AllZE * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
+                                    "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) <> 0, PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"), GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=50 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
                         End If
                     Next
                 End If
@@ -462,7 +464,7 @@ Partial Public Class CRUP
                         For Each rowA As SOLBEFEN.dsSOLBEFEN.ПереаттестацияДеталиRow In SelectAttestDetail0
                             ' Same semester numbering and once-per-semester totalling as the
                             ' credited pass, here over the ТипЗачета pair in bas1.
-                            If InStr(strCodeSemestr, ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString) = 0 Then
+                            If InStr(", " & strCodeSemestr & ",", ", " & ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString & ",") = 0 Then
                                 strCodeSemestr = strCodeSemestr + If(strCodeSemestr = "", "", ", ") + ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString
                                 AllZE = AllZE + GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                         "КодСтроки=" & rowP.Код & " And КодВидаРабот=50" &
@@ -470,7 +472,7 @@ Partial Public Class CRUP
                                 AllHouers = AllHouers + If(GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                         "КодСтроки=" & rowP.Код & " And КодВидаРабот=1000 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0")) <> 0,
                                         PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " And КодВидаРабот=1000 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0"),
-                                        AllZE * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
+                                        GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " And КодВидаРабот=50 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0")) * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
                             End If
                         Next
                     End If
@@ -621,6 +623,8 @@ Partial Public Class CRUP
                 ' Times New Roman 12.
                 SaveProtocol(Report, cr.txtPathForCopy.Text, cr.txtFileName.Text, "Times New Roman", 12)
             End If
+            cr.Dispose()
+            Report.Dispose()
         End If
     End Sub
 
