@@ -62,7 +62,8 @@ Public Class ucNote
         Else
             Try
                 PrLink.Print(New System.Drawing.Printing.PrinterSettings().PrinterName)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
