@@ -461,11 +461,11 @@ Public Class CGDPractice
                 link.ShowPreviewDialog()
             Else
                 Try
-                    ' A new PrinterSettings gives the default printer name. Print errors are
-                    ' ignored.
+                    ' A new PrinterSettings gives the default printer name.
                     Dim p As New System.Drawing.Printing.PrinterSettings
                     link.Print(p.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
