@@ -314,10 +314,10 @@ Public Class ucAuds
                 'Печать напрямую
                 Try
                     Dim pp As New System.Drawing.Printing.PrinterSettings
-                    ' A new PrinterSettings names the default printer. Any printing exception is
-                    ' swallowed with no message.
+                    ' A new PrinterSettings names the default printer.
                     Link.Print(pp.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End With
