@@ -294,7 +294,8 @@ Public Class frmInfoHoursPercent
                     ' without a dialog.
                     Dim s As New System.Drawing.Printing.PrinterSettings
                     PrLink.Print(s.PrinterName)
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         End If
