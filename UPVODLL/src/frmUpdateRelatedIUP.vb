@@ -343,10 +343,11 @@ Public Class frmUpdateRelatedIUP
         Else
             Try
                 ' A new PrinterSettings names the default printer, so this prints there without a
-                ' dialog; print errors are swallowed.
+                ' dialog.
                 Dim settingsPrinter As New System.Drawing.Printing.PrinterSettings()
                 printableComponentLink1.Print(settingsPrinter.PrinterName)
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
         flagPrint = False
