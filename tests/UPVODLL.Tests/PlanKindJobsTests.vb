@@ -34,6 +34,21 @@ Public Class PlanKindJobsTests
     End Sub
 
     <Fact>
+    Public Sub SchoolPlanSchedule_PrintsItsTitle()
+        ' A school plan's schedule has no exam sessions (code 3); its print preview still shows the schedule's title.
+        Dim frm As frnMain = PlanWindow("&new", NewPlan("tpOO"))
+        Dim preview As String = ""
+        Answering(Function()
+                      frm.Designer.DGYP.Print(True, 0, "")
+                      Return True
+                  End Function, Sub(f)
+                                    preview &= String.Concat(f.Controls.OfType(Of TextBox)().Select(Function(t) t.Text))
+                                    f.Close()
+                                End Sub)
+        Assert.Contains("Календарный учебный график", preview)
+    End Sub
+
+    <Fact>
     Public Sub OpenFileDialog_TagsAPlanWithItsProgrammeKind()
         ' A СПО plan of programme 1 (базовая) and a bachelor plan of programme 3 (академ.), each chosen in the
         ' title, saved (behind the licence gate) in the program's folder; the open-file dialog's list of each
