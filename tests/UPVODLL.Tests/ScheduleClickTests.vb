@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The schedule (График tab, CGDGyp): a click inside a course's week cell, a merged block of the week's parts,
-''' selects the whole block, so that the symbol inserted on the selection (InsertSymbolInCells) marks the week.
+''' selects the whole block, so that the symbol inserted on the selection (InsertSymbolInCells) marks the week;
+''' a session's start typed into the sessions grid moves past the previous session.
 ''' </summary>
 Public Class ScheduleClickTests
 
@@ -26,6 +27,25 @@ Public Class ScheduleClickTests
 
             schedule.InsertSymbolInCells(3) ' Э, as the key E and the tool button do
             Assert.Equal("Э", g.Cell(first, col).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SessionStartTypedOnThePreviousSessionsLastDay_MovesToTheNextDay()
+        ' An extramural plan: course 1's first session runs 10 days; the second's start is typed as that session's last day.
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        GetType(frnMain).Assembly.GetType("UPVODLL.Main").GetField("file_name").SetValue(Nothing, "&new")
+        Using frm As frnMain = Answering(Function() New frnMain(True), PlanWindows.NewPlan("tpVO", "rbZ_VO"))
+            Dim rup As CRUP = frm.myRUP
+            Dim start As Date = CDate(rup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=1", "НомерНедели")(0)("DateElementGYP")).AddDays(14)
+            rup.ModulPlan.UpdateBeginSession(1, 1, start) : rup.ModulPlan.UpdatePeriodSession(1, 1, 10)
+            Dim schedule As CGDGyp = frm.Designer.DGYP
+            Dim any = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim g = CType(GetType(CGDGyp).GetProperty("fGridSession", any).GetValue(schedule), FlexCell.Grid)
+            ' Course 1, session 2: its start date in row 3 of its first column (3).
+            g.Cell(3, 3).Text = CStr(start.AddDays(9))
+            GetType(CGDGyp).GetMethod("fGridSession_CellChange", any).Invoke(schedule, {g, New FlexCell.Grid.CellChangeEventArgs(3, 3)})
+            Assert.Equal(start.AddDays(10), CDate(rup.PlanDS.Заезды.Select("Курс=1 and Сессия=2").Single()("ДатаНачала")))
         End Using
     End Sub
 End Class
