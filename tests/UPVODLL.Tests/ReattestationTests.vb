@@ -131,4 +131,32 @@ Public Class ReattestationTests
         Assert.True(Answering(Function() rup.SaveToFile(file)))
         Assert.Equal(expected, Shown(EnterTab(PlanWindow("&fopen" & file))))
     End Sub
+
+    <Fact>
+    Public Sub ControlOnlySemester_NumbersItsRowsFromOne()
+        ' История without credit units, with an exam and a test in semester 1: the detailed grid gives it a
+        ' row per control form, numbered 1 and 2 (a control chosen for a row looks its other rows up by it).
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "История", True, 0, 0)
+        For Each kind In {1, 2}
+            Dim c = rup.PlanDS.ПланыНовыеЧасы.NewПланыНовыеЧасыRow()
+            c.КодОбъекта = rup.ModulPlan.ID_Disc : c.КодВидаРаботы = kind : c.КодТипаЧасов = 1
+            c.Курс = 1 : c.Семестр = 1 : c.Сессия = 0 : c.Количество = 1 : c.Переаттестовано = False
+            rup.PlanDS.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(c)
+        Next
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+        Dim individual = CType(frm.Controls.Find("chkIndividPlan", True)(0), CheckBox)
+        Answering(Function()
+                      frm.Show()
+                      individual.Checked = True
+                      frm.chkIndividPlan_Click(individual, EventArgs.Empty)
+                      Return True
+                  End Function, Sub(f) f.DialogResult = DialogResult.Yes)
+        Dim grid As BandedGridView = EnterTab(frm)
+        Dim numbers = Enumerable.Range(0, grid.RowCount).Select(Function(h) grid.GetDataRow(h)).
+            Where(Function(r) Equals(r("Name"), "История")).Select(Function(r) Convert.ToString(r("Number"))).OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"1", "2"}, numbers)
+    End Sub
 End Class
