@@ -193,6 +193,24 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub ComplexControlWithoutProfile_PassesTheProfileCheckOfADeletion()
+        ' An exam over Математика in course 1, semester 1 stored with no profile (КодООП empty, as an older
+        ' plan file holds it); a deleted plan row then checks the profiles of all complex controls.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, "Математика", True, 0, 0)
+        Dim fk = rup.PlanDS.КомплексныеФК.NewКомплексныеФКRow()
+        fk.КодПлана = rup.MyPlanRow.Код : fk.КодВидаРабот = 1 : fk.Курс = 1 : fk.Семестр = 1 : fk.Тип = 0 : fk.Наименование = "Экзамен"
+        rup.PlanDS.КомплексныеФК.AddКомплексныеФКRow(fk)
+        Dim line = rup.PlanDS.Строки_КомплексныеФК.NewСтроки_КомплексныеФКRow()
+        line.КодКомплекснойФК = fk.Код : line.КодСтроки = rup.ModulPlan.ID_Disc
+        rup.PlanDS.Строки_КомплексныеФК.AddСтроки_КомплексныеФКRow(line)
+        frm.Designer.DSpec.CheckProfileFK(New Integer() {}, New Integer() {}) ' as ucPlan's deletion does
+        Assert.Equal(fk.Код, rup.PlanDS.КомплексныеФК.Single().Код)
+    End Sub
+
+    <Fact>
     Public Sub CalendarSchedulePlan_OpensAndTheActualScheduleIsMade()
         ' A new bachelor plan with "Тип планирования графика: календарный" (from 1 September); then a
         ' plan with the usual schedule switched by Сервис → Перейти к фактическому календарному учебному графику.
