@@ -26,8 +26,7 @@ Partial Module Main
     ''' </summary>
     Sub ExportGridToReadablePDF(fGrid As FlexCell.Grid, ByVal fileSheetName As String)
         Dim pdfFileName As String = CorPath(fileSheetName)
-        ' Replace changes every lowercase "pdf" anywhere in the path, not only the extension.
-        Dim xlsFileName As String = pdfFileName.Replace("pdf", "xls")
+        Dim xlsFileName As String = System.IO.Path.ChangeExtension(pdfFileName, "xls")
         fGrid.ExportToExcel(xlsFileName, True, True)
 
         Dim spreadsheet As New frmSHeet
@@ -61,6 +60,7 @@ Partial Module Main
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).Cells.Alignment.ShrinkToFit = True
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).Cells.NumberFormat = "@"
         spreadsheet.SpreadsheetControl1.ExportToPdf(pdfFileName)
+        spreadsheet.Dispose()
 
     End Sub
 
