@@ -596,7 +596,7 @@ namespace SOLBEFEN
             {
                 // A row without a department is discarded if the hours row already has a
                 // department-less row. This keeps at most one such row per КодПланыНовыеЧасы.
-                if (this.plds.ПланыРазбиения.Select("КодПланыНовыеЧасы=" + vRow["КодПланыНовыеЧасы"].ToString() + " and IsNull(КодКафедры,0)=0").Length != 0)
+                if (this.plds.ПланыРазбиения.Select("КодПланыНовыеЧасы=" + vRow["КодПланыНовыеЧасы"].ToString() + " and IsNull(КодКафедры,0)=0 and Код<>" + vRow["Код"].ToString()).Length != 0)
                 {
                     vRow.Delete();
                 }
