@@ -48,6 +48,20 @@ Public Class PlanGridCodesTests
     End Sub
 
     <Fact>
+    Public Sub RedactView_DisciplineSavedWithoutCode_GetsItsCodeWhenOpened()
+        ' Математика in Б1's compulsory part of a plan in the Redact code view, saved without its code (as a plan saved
+        ' elsewhere) and opened: the code is built again.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        Dim row As DataRow = Typed(frm, CompulsoryPart(rup), "Математика")
+        Dim code As String = row("Index")
+        rup.PlanParamRow("TypeViewIndex") = 2
+        rup.PlanDS.ПланыСтроки.FindByКод(row("ID"))("ДисциплинаКод") = DBNull.Value
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Assert.Equal(code, PlanWindow("&fopen" & file).myRUP.ModulPlan(1).Rows.Find(row("ID"))("Index"))
+    End Sub
+
+    <Fact>
     Public Sub PlanGrid_PracticeWeeksListedAndCreditsAndWeeksShownWhenOpened()
         ' Математика 3 з.е. in semester 1 and, in Б2, a practice of 3 з.е. in semester 2 (2 weeks): the Практики tab
         ' lists the practice's weeks. Saved without those weeks (as a plan saved elsewhere) and opened, the grid shows
