@@ -81,9 +81,7 @@ Partial Public Class CRUP
             For Each Row As dsSOLBEFEN.ДолжЛица_ПланыRow In .Cast(Of dsSOLBEFEN.ДолжЛица_ПланыRow)()
                 Dim dolj As dsSOLBEFEN.ДолжностныеЛицаRow = PlanDS.ДолжностныеЛица.FindByКод(GetValueIsDBNull(Row.Item("КодДолжЛица")))
                 If dolj Is Nothing = False Then
-                    ' This assigns rather than appends, so only the last approving official is
-                    ' kept, and that entry comes first in the list.
-                    sGlavBuh = GetStrValueIsDBNull(dolj.Item("ФИО")) + " - " + GetStrValueIsDBNull(dolj.Item("Должность")) + ";" + vbCrLf
+                    sGlavBuh = sGlavBuh + GetStrValueIsDBNull(dolj.Item("ФИО")) + " - " + GetStrValueIsDBNull(dolj.Item("Должность")) + ";" + vbCrLf
                 End If
             Next
         End With
@@ -108,7 +106,7 @@ Partial Public Class CRUP
             For Each Row As dsSOLBEFEN.ДолжЛица_ПланыRow In .Cast(Of dsSOLBEFEN.ДолжЛица_ПланыRow)()
                 Dim dolj As dsSOLBEFEN.ДолжностныеЛицаRow = PlanDS.ДолжностныеЛица.FindByКод(GetValueIsDBNull(Row.Item("КодДолжЛица")))
                 If dolj Is Nothing = False Then
-                    sGlavBuh = "_______________          " + GetStrValueIsDBNull(dolj.Item("ФИО")) + vbCrLf + vbCrLf
+                    sGlavBuh = sGlavBuh + "_______________          " + GetStrValueIsDBNull(dolj.Item("ФИО")) + vbCrLf + vbCrLf
                 End If
             Next
         End With
