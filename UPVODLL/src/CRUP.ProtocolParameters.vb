@@ -255,6 +255,7 @@ Partial Public Class CRUP
                 oWord.ActiveDocument.SaveAs(filePath & ".docx")
             Catch ex As Exception
                 MsgBox("Файл занят другим процессом!")
+                oWord.Quit(0)
                 oWord = Nothing
                 Return
             End Try
