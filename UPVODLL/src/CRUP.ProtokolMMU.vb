@@ -315,7 +315,7 @@ Partial Public Class CRUP
         Next
 
         ' Prepare runs only after all four data sources are registered and bound to their bands.
-        report.Prepare()
+        If Not report.Prepare() Then Exit Sub
 
         report.EndInit()
         Dim NameReport As String = ""
@@ -402,6 +402,7 @@ Partial Public Class CRUP
                 WordApp.ActiveDocument.SaveAs(path & ".docx")
             Catch ex As Exception
                 MsgBox("Файл занят другим процессом!")
+                WordApp.Quit(0)
                 WordApp = Nothing
 
                 Return
