@@ -171,7 +171,7 @@ Partial Public Class CRUP
 
         ' Prepare builds the pages, so every parameter and data source has to be set before this
         ' call.
-        report1.Prepare()
+        If Not report1.Prepare() Then Exit Sub
         report1.EndInit()
 
         str_file = ""
