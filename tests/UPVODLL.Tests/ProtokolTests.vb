@@ -88,6 +88,22 @@ Public Class ProtokolTests
     End Sub
 
     <Fact>
+    Public Sub GeneralProtocol_ListsEveryApprovingSignatory()
+        For Each name In {"Иванов И.И.", "Петров П.П."}
+            Dim o = rup.PlanDS.ДолжностныеЛица.NewДолжностныеЛицаRow()
+            o.ФИО = name : o.Должность = "Проректор"
+            rup.PlanDS.ДолжностныеЛица.AddДолжностныеЛицаRow(o)
+            Dim s = rup.PlanDS.ДолжЛица_Планы.NewДолжЛица_ПланыRow()
+            s.КодПлана = rup.MyPlanRow.Код : s.КодДолжЛица = o.Код : s.Тип = 1 : s.Утвердил = True
+            rup.PlanDS.ДолжЛица_Планы.AddДолжЛица_ПланыRow(s)
+        Next
+        Dim text = Shown(Sub() rup.CreateFReportProtokol())
+        Assert.Contains("Иванов И.И. - Проректор;", text)
+        Assert.Contains("Петров П.П. - Проректор;", text)
+        Assert.Contains("_______________          Иванов И.И.", text)
+    End Sub
+
+    <Fact>
     Public Sub VariantTemplate_IsLoadedAndFilled()
         PutTemplate("ProtokolReport_GALRARO.frx", IO.File.ReadAllText(IO.Path.Combine(dat, "ProtokolReport.frx")).Replace("ПРОТОКОЛ", "ПРОТОКОЛ GALRARO"), written)
         Dim text = Shown(AddressOf rup.CreateProtokol_GALRARO)
