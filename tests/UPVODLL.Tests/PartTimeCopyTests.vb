@@ -70,6 +70,17 @@ Public Class PartTimeCopyTests
     End Sub
 
     <Fact>
+    Public Sub ExtramuralCopy_CreditsTypedInTheLastSession_AreKeptForThatSession()
+        ' 2 з.е. typed for Математика into the last session of the last course of the заочная copy.
+        Dim rup As CRUP = Copy(New frmParamForPlanZ(FullTimePlan())).myRUP
+        Dim row As DataRow = rup.ModulPlan(1).Select("Name='Математика'")(0)
+        Dim last As Integer = rup.CountC * rup.CountS
+        row("ZET_S" & last) = 2D
+        rup.ModulPlan.ChangeZET("ZET_S" & last, row)
+        Assert.Equal(2D, CDec(rup.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & row("ID") & " and КодВидаРаботы=50 and Курс=" & rup.CountC)))
+    End Sub
+
+    <Fact>
     Public Sub EveningCopy_ShowsItsContactHoursPerSemester()
         Dim made As frnMain = Copy(New frmParamForPlanOZ(FullTimePlan()))
         For Each d In Disciplines
