@@ -532,25 +532,18 @@ Partial Public Class CGDPlanCourse
                         ' The last pass uses FirstColToImestr(NXI) as the totals block in both
                         ' layouts.
                         For h As Integer = 1 To NXI
-                            If asZaoch AndAlso h < NXI Then
-                                c = FirstColToSes(h)
-                                Dim cn As Integer = myPlanMod.ControlsCount_FactC(ct.Code, numC, 0, 0, h)
+                            c = If(asZaoch AndAlso h < NXI, FirstColToSes(h), FirstColToImestr(h))
+                            If (h = NXI) Then
+                                Dim cn As Integer = myPlanMod.ControlsCount_FactC(ct.Code, numC, 0, 0)
+                                ' A zero count shows an empty cell rather than 0.
+                                .Cell(RwControlsMINOTIX + nn, c + ClI_nZET).Text = If((cn > 0), cn, "")
+                                .Row(RwControlsMINOTIX + nn).AutoFit()
+                            Else
+                                ' In the part-time layout h is a session, otherwise a semester.
+                                Dim cn As Integer = If(asZaoch, myPlanMod.ControlsCount_FactC(ct.Code, numC, 0, 0, h), myPlanMod.ControlsCount_FactC(ct.Code, numC, h, 0))
                                 .Cell(RwControlsMINOTIX + nn, c + ClI_nZET).Text = If(cn > 0, cn, "")
                                 .Row(RwControlsMINOTIX + nn).AutoFit()
                                 .Row(RwControlsMINOTIX + nn).Visible = .Row(RwControlsMINOTIX + nn).Visible Or cn > 0
-                            Else
-                                c = FirstColToImestr(h)
-                                If (h = NXI) Then
-                                    Dim cn As Integer = myPlanMod.ControlsCount_FactC(ct.Code, numC, 0, 0)
-                                    ' A zero count shows an empty cell rather than 0.
-                                    .Cell(RwControlsMINOTIX + nn, c + ClI_nZET).Text = If((cn > 0), cn, "")
-                                    .Row(RwControlsMINOTIX + nn).AutoFit()
-                                Else
-                                    Dim cn As Integer = myPlanMod.ControlsCount_FactC(ct.Code, numC, h, 0)
-                                    .Cell(RwControlsMINOTIX + nn, c + ClI_nZET).Text = If(cn > 0, cn, "")
-                                    .Row(RwControlsMINOTIX + nn).AutoFit()
-                                    .Row(RwControlsMINOTIX + nn).Visible = .Row(RwControlsMINOTIX + nn).Visible Or cn > 0
-                                End If
                             End If
                         Next
                         nn = nn + 1

@@ -287,9 +287,7 @@ Partial Public Class CGDPlanModule
                     End If
                 End If
                 ' The line is drawn 1 px left of the cell so it lies on the grid line.
-                Using linePen As New Pen(System.Drawing.Color.Black, 1)
-                    e.Graphics.DrawLine(linePen, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
-                End Using
+                e.Graphics.DrawLine(Pens.Black, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
 
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
@@ -320,9 +318,7 @@ Partial Public Class CGDPlanModule
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)
-                Using linePen As New Pen(System.Drawing.Color.Black, 1)
-                    e.Graphics.DrawLine(linePen, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
-                End Using
+                e.Graphics.DrawLine(Pens.Black, e.Bounds.Left - 1, e.Bounds.Top - 1, e.Bounds.Left - 1, e.Bounds.Bottom + 1)
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
             End If
@@ -333,9 +329,7 @@ Partial Public Class CGDPlanModule
                 e.Appearance.FillRectangle(e.Cache, r)
                 ' The line goes on the right edge only for the last visible total-hours column,
                 ' and only when the Sokr setting is on.
-                Using linePen As New Pen(System.Drawing.Color.Black, 1)
-                    e.Graphics.DrawLine(linePen, e.Bounds.Right, e.Bounds.Top - 1, e.Bounds.Right, e.Bounds.Bottom + 1)
-                End Using
+                e.Graphics.DrawLine(Pens.Black, e.Bounds.Right, e.Bounds.Top - 1, e.Bounds.Right, e.Bounds.Bottom + 1)
                 e.Appearance.DrawString(e.Cache, e.DisplayText, e.Bounds)
                 e.Handled = True
             End If

@@ -269,13 +269,7 @@ Public Class CNormsManager
             Dim rNew As dsSOLBEFEN.ЗаездыНормыRow = fRUP.PlanDS.ЗаездыНормы.NewЗаездыНормыRow
             rNew.КодПлана = fRUP.MyPlanRow.Код
             rNew.Курс = ind + 1
-            ' Defaults for a new row: with EduSPO_NPO set, courses 1 and 2 get 30 days and later
-            ' courses 40; otherwise 40 and 50. For example ind = 2 gives course 3 with 50 days.
-            If fRUP.EduSPO_NPO Then
-                rNew.Дней = If(ind < 2, 30, 40)
-            Else
-                rNew.Дней = If(ind < 2, 40, 50)
-            End If
+            rNew.Дней = DefaultDays(ind)
 
             rNew.Дорога = 1
             fRUP.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rNew)
@@ -309,6 +303,14 @@ Public Class CNormsManager
     End Property
 
     ''' <summary>
+    ''' Days of a new ЗаездыНормы row: with EduSPO_NPO set, courses 1 and 2 get 30 days and later
+    ''' courses 40; otherwise 40 and 50. For example ind = 2 gives course 3 with 50 days.
+    ''' </summary>
+    Private Function DefaultDays(ByVal ind As Integer) As Integer
+        If fRUP.EduSPO_NPO Then Return If(ind < 2, 30, 40)
+        Return If(ind < 2, 40, 50)
+    End Function
+    ''' <summary>
     ''' Uses the same ЗаездыНормы row as DayOnCourse, with the same clamping and the same insert on
     ''' read. A row created here gets the same day defaults as DayOnCourse.
     ''' </summary>
@@ -330,11 +332,7 @@ Public Class CNormsManager
             Dim rNew As dsSOLBEFEN.ЗаездыНормыRow = fRUP.PlanDS.ЗаездыНормы.NewЗаездыНормыRow
             rNew.КодПлана = fRUP.MyPlanRow.Код
             rNew.Курс = ind + 1
-            If fRUP.EduSPO_NPO Then
-                rNew.Дней = If(ind < 2, 30, 40)
-            Else
-                rNew.Дней = If(ind < 2, 40, 50)
-            End If
+            rNew.Дней = DefaultDays(ind)
             rNew.Дорога = 1
             fRUP.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rNew)
             Return rNew.Дорога
@@ -359,11 +357,7 @@ Public Class CNormsManager
             Dim rNew As dsSOLBEFEN.ЗаездыНормыRow = fRUP.PlanDS.ЗаездыНормы.NewЗаездыНормыRow
             rNew.КодПлана = fRUP.MyPlanRow.Код
             rNew.Курс = ind + 1
-            If fRUP.EduSPO_NPO Then
-                rNew.Дней = If(ind < 2, 30, 40)
-            Else
-                rNew.Дней = If(ind < 2, 40, 50)
-            End If
+            rNew.Дней = DefaultDays(ind)
             rNew.Дорога = Value
             fRUP.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rNew)
 

@@ -317,29 +317,13 @@ Partial Public Class CPlanModule
             ' Equal electives: the value is copied to every other non-empty sibling under the same
             ' parent, and each copy runs this whole update again.
             If Not mInSiblingHoursCopy AndAlso row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not fRUP.PlanParamRow.IsNotEqualsVZ AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
-                mInSiblingHoursCopy = True
-                Try
-                    For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
-                        dr.Item(vColumnName) = row.Item(vColumnName)
-                        ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
-                    Next
-                Finally
-                    mInSiblingHoursCopy = False
-                End Try
+                CopyHoursToSiblings(vColumnName, row, vID_VZ, vIsPj)
             End If
 
             ' Same copying for ET columns, controlled by the IsNotEqualsOther plan flag instead of
             ' IsNotEqualsVZ.
             If Not mInSiblingHoursCopy AndAlso RUP.flagUGU AndAlso IsET AndAlso row.Item("VidObject") = VidObject.ДисциплинаПоВыбору AndAlso Not Main.GetValueIsDBNull(fRUP.PlanParamRow("IsNotEqualsOther")) AndAlso Not IsMultiselect(row) AndAlso Not IsDVnotEquals(row) AndAlso Main.GetValueIsDBNull(row.Item("PzType")) = 0 Then
-                mInSiblingHoursCopy = True
-                Try
-                    For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
-                        dr.Item(vColumnName) = row.Item(vColumnName)
-                        ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
-                    Next
-                Finally
-                    mInSiblingHoursCopy = False
-                End Try
+                CopyHoursToSiblings(vColumnName, row, vID_VZ, vIsPj)
             End If
 
             If row.Item("LevelNum") > 1 And row.Item("VidObject") <> VidObject.Дисциплина Then
@@ -369,6 +353,22 @@ Partial Public Class CPlanModule
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Copies the edited value to every other non-empty sibling under the same parent and runs
+    ''' ChangeHours on each; the copies themselves copy no further.
+    ''' </summary>
+    Private Sub CopyHoursToSiblings(ByVal vColumnName As String, row As DataRow, vID_VZ As Integer, ByVal vIsPj As Boolean)
+        mInSiblingHoursCopy = True
+        Try
+            For Each dr As DataRow In Me.Item(row.Item("LevelNum")).Select("ID<>" & row.Item("ID") & " and IDParent=" & row.Item("IDParent") & " and IsNotEmpty=true AND TypeObject <> 1")
+                dr.Item(vColumnName) = row.Item(vColumnName)
+                ChangeHours(vColumnName, dr, vID_VZ, vIsPj)
+            Next
+        Finally
+            mInSiblingHoursCopy = False
+        End Try
     End Sub
 
 #End Region

@@ -434,12 +434,10 @@ Partial Public Class CPlanModule
             Dim d As Integer = 0
             If C = 0 AndAlso I = 0 Then
                 d = PlanDaysDiff_Sum(vTypePr, 0)
-            ElseIf I = 0 Then
-                For ID As Integer = 1 To Me.CountI
+            Else
+                For ID As Integer = If(I = 0, 1, I) To If(I = 0, Me.CountI, I)
                     d += If(vTypePr = 0, PlanCWE_Dif(C, ID, 0, False), PlanCWE_Diff(vTypePr, C, ID, 0, 0, False))
                 Next
-            Else
-                d = If(vTypePr = 0, PlanCWE_Dif(C, I, 0, False), PlanCWE_Diff(vTypePr, C, I, 0, 0, False))
             End If
             ' Days are folded into weeks here. For example, 15 days give 2 weeks and 3 days, shown
             ' as "2 1/2".

@@ -353,13 +353,14 @@ Partial Public Class CRUP
                             strCodeSemestr = strCodeSemestr + If(strCodeSemestr = "", "", ", ") + ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString
                             ' ЗЕ are the КоличествоБыло values of the КодВидаРабот=50 rows for
                             ' this course and semester.
-                            AllZE = AllZE + GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
+                            Dim semZE As Single = GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                     "КодСтроки=" & rowP.Код & " and КодВидаРабот=50 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"))
+                            AllZE = AllZE + semZE
                             ' Hours come from the КодВидаРабот=1000 rows. When their sum is zero,
                             ' hours fall back to this semester's ЗЕ times ЧасовВЗЕТ, e.g. 3 ЗЕ at 36 hours each
                             ' give 108. Rows with a nonzero Сессия are left out of both totals.
                             AllHouers = AllHouers + If(GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
-                                    "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) <> 0, PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"), GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=50 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
+                                    "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0")) <> 0, PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " and КодВидаРабот=1000 and Курс=" & rowA.Курс & " and Семестр=" & rowA.Семестр & " and IsNull(Сессия,0)=0"), semZE * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
                         End If
                     Next
                 End If
@@ -466,13 +467,14 @@ Partial Public Class CRUP
                             ' credited pass, here over the ТипЗачета pair in bas1.
                             If InStr(", " & strCodeSemestr & ",", ", " & ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString & ",") = 0 Then
                                 strCodeSemestr = strCodeSemestr + If(strCodeSemestr = "", "", ", ") + ((rowA.Курс - 1) * CountI + rowA.Семестр).ToString
-                                AllZE = AllZE + GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
+                                Dim semZE As Single = GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                         "КодСтроки=" & rowP.Код & " And КодВидаРабот=50" &
                                         " And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0"))
+                                AllZE = AllZE + semZE
                                 AllHouers = AllHouers + If(GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)",
                                         "КодСтроки=" & rowP.Код & " And КодВидаРабот=1000 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0")) <> 0,
                                         PlanDS.ПереаттестацияДетали.Compute("sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " And КодВидаРабот=1000 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0"),
-                                        GetValueIsDBNull(PlanDS.ПереаттестацияДетали.Compute("Sum(КоличествоБыло)", "КодСтроки=" & rowP.Код & " And КодВидаРабот=50 And Курс=" & rowA.Курс & " And Семестр=" & rowA.Семестр & " And IsNull(Сессия,0)=0")) * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
+                                        semZE * GetValueIsDBNull(rowP.Item("ЧасовВЗЕТ")))
                             End If
                         Next
                     End If
