@@ -547,6 +547,10 @@ Partial Public Class CRUP
                 oApp.ActiveDocument.SaveAs(s & ".docx")
             Catch ex As Exception
                 MsgBox("Файл уже открыт. Операция прервана")
+                oApp.ActiveDocument.Close(0)
+                oApp.Quit()
+                oApp = Nothing
+                Exit Sub
             End Try
 
             oApp.ActiveDocument.SaveAs(s & ".docx")
