@@ -85,13 +85,15 @@ Partial Public Class CRUP
     Public Function ZamenaBigOnSmall(ByVal strname As String) As String
         Dim i As Integer
         ZamenaBigOnSmall = ""
-        ' The count comes from the trimmed length, but characters are read from the untrimmed
-        ' string. For a one-character name the loop runs zero times.
+        strname = Trim(strname)
+        If strname = "" Then Exit Function
+        ' The count and the characters both come from the trimmed string. For a one-character
+        ' name the loop runs zero times.
         For i = 1 To Trim(strname).Length - 1
             ZamenaBigOnSmall = ZamenaBigOnSmall & VB.LCase(strname(i))
         Next
         ' The first character is kept as given, not upper-cased, so "SMITH" gives "Smith". An
-        ' empty string or Nothing throws here.
+        ' empty or blank name gives an empty string.
         ZamenaBigOnSmall = strname(0) & ZamenaBigOnSmall
 
     End Function
@@ -108,8 +110,9 @@ Partial Public Class CRUP
         Dim str As String = ""
 
         ' The Case values are strings compared with an Integer, which works only because Option
-        ' Strict is Off. Only 1 to 9 get a year word.
-        Select Case iG
+        ' Strict is Off. The year word is chosen from the last digit, with 10 to 19 and whole tens
+        ' taking the word for 5.
+        Select Case If((iG Mod 100) \ 10 = 1 OrElse iG Mod 10 = 0, 5, iG Mod 10)
             Case "1"
                 str = "год"
             Case "2"
@@ -130,9 +133,10 @@ Partial Public Class CRUP
                 str = "лет"
 
         End Select
-        ' The year number is always written. With 0 or 10 and above there is no word, so 0 gives
-        ' "0 " with a trailing space.
-        strResult = iG & " " & str
+        ' The year part is written only when there is at least one year.
+        If iG > 0 Then
+            strResult = iG & " " & str
+        End If
 
         str = ""
         Select Case iM
@@ -165,7 +169,7 @@ Partial Public Class CRUP
         ' The month part is added only for 1 to 12. With iG = 2 and iM = 5 the result is "2 года 5
         ' месяцев".
         If str <> "" Then
-            strResult = strResult & " " & iM & " " & str
+            strResult = Trim(strResult & " " & iM & " " & str)
         End If
 
         Return strResult
