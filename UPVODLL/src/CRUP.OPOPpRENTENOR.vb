@@ -55,8 +55,6 @@ Partial Public Class CRUP
         FormOPOP.TextBox5.Text = Main.GetValueIsDBNull(PlanParamRow("DVVpersent30Min"))
         FormOPOP.TextBox4.Text = Main.GetValueIsDBNull(PlanParamRow("LectMax"))
 
-        Report.SetParameterValue("txbLang1", LCase(FormOPOP.txbLang.Text))
-
         ' Which dialog sections are enabled depends on the education level flags. Specialty
         ' 27.06.01 additionally shows GroupBox8.
         If Me.EduMag Or Me.EduAsp Then
@@ -81,6 +79,7 @@ Partial Public Class CRUP
         ' goes on to build the report.
         If FormOPOP.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             Report = Nothing
+            FormOPOP.Dispose()
             Exit Sub
         Else
             Dim txOF As FastReport.TextObject = Report.FindObject("txOF")
@@ -146,7 +145,7 @@ Partial Public Class CRUP
                 CType(Report.Report.FindObject("Cell398"), FastReport.Table.TableCell).Text = "5.1. Общесистемные требования к реализации ОПОП ВО"
                 CType(Report.Report.FindObject("Text212"), FastReport.TextObject).Text = "5.1. Общесистемные требования к реализации ОПОП ВО"
                 CType(Report.Report.FindObject("Cell395"), FastReport.Table.TableCell).Text = "5.2. Кадровые условия реализации ОПОП ВО"
-                CType(Report.Report.FindObject("Text245"), FastReport.TextObject).Text = "5.2. Кадровые условия реализации ОПОП ВО"
+                CType(Report.Report.FindObject("Text126"), FastReport.TextObject).Text = "5.2. Кадровые условия реализации ОПОП ВО"
                 CType(Report.Report.FindObject("Cell392"), FastReport.Table.TableCell).Text = "5.3. Материально-техническое и учебно-методическое обеспечение ОПОП ВО"
 
 
@@ -430,6 +429,7 @@ Partial Public Class CRUP
             Report.SetParameterValue("txbProf", FormOPOP.txbProf.Text)
             Report.SetParameterValue("txbSet", FormOPOP.txbSet.Text)
             Report.SetParameterValue("txbLang", FormOPOP.txbLang.Text)
+            Report.SetParameterValue("txbLang1", LCase(FormOPOP.txbLang.Text))
 
             Report.SetParameterValue("sObrazDisc", FormOPOP.TextBox1.Text)
             Report.SetParameterValue("sRabotDisc", FormOPOP.TextBox2.Text)
@@ -817,6 +817,7 @@ Partial Public Class CRUP
             ' builds the pages from the template's state at that moment.
             Report.EndInit()
             Report.Prepare()
+            FormOPOP.Dispose()
 
             Dim FName As String
             ' The suffix is added before ZamenaSymbols runs, so the whole file name is processed,
@@ -839,6 +840,7 @@ Partial Public Class CRUP
                 ' Word is late-bound through COM, so it must be installed. It runs hidden while
                 ' the exported file is reworked.
                 Dim oWD As Object = CreateObject("Word.Application")
+                Try
                 oWD.Visible = False
                 oWD.Documents.Open(spoborT & ".docx")
 
@@ -871,12 +873,15 @@ Partial Public Class CRUP
                     oWD.ActiveDocument.SaveAs(spoborT & ".docx")
                 Catch ex As Exception
                     MsgBox("Файл уже открыт. Операция прервана")
+                    Exit Sub
                 End Try
 
                 oWD.ActiveDocument.SaveAs(spoborT & ".docx")
                 oWD.ActiveDocument.Close
-                oWD.Quit
+                Finally
+                oWD.Quit(0)
                 oWD = Nothing
+                End Try
                 MsgBox("Протокол успешно создан в папке: " & spoborT & ".docx", MsgBoxStyle.Information)
 
             End If
