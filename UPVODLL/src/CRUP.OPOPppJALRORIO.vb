@@ -140,8 +140,10 @@ Partial Public Class CRUP
             End If
 
 
-            MyMakPniFaspaForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
-            MyMakPniFaspaForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+            If Not IsDBNull(MyPlanRow("СрокОбучения")) Then
+                MyMakPniFaspaForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
+                MyMakPniFaspaForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+            End If
         End If
 
         If OZF Then
@@ -154,8 +156,10 @@ Partial Public Class CRUP
                 MyMakPniFaspaForm.ndMOZF.Value = MyPlanRow("СрокОбученияМесяцев")
             End If
 
-            MyMakPniFaspaForm.ndGOF.Value = MyPlanRow("СрокОбучения")
-            MyMakPniFaspaForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+            If Not IsDBNull(MyPlanRow("СрокОбучения")) Then
+                MyMakPniFaspaForm.ndGOF.Value = MyPlanRow("СрокОбучения")
+                MyMakPniFaspaForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+            End If
         End If
 
 
@@ -169,8 +173,10 @@ Partial Public Class CRUP
                 MyMakPniFaspaForm.ndMZF.Value = MyPlanRow("СрокОбученияМесяцев")
             End If
 
-            MyMakPniFaspaForm.ndGOF.Value = MyPlanRow("СрокОбучения")
-            MyMakPniFaspaForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
+            If Not IsDBNull(MyPlanRow("СрокОбучения")) Then
+                MyMakPniFaspaForm.ndGOF.Value = MyPlanRow("СрокОбучения")
+                MyMakPniFaspaForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
+            End If
         End If
 
 
@@ -496,7 +502,7 @@ Partial Public Class CRUP
                 ' with k2 = 10 and i2 = 50, Substring(9, 40) takes characters 10 to 49, counting
                 ' from 1. Sections are appended in the order of tmpVidDeyatRows, not the order
                 ' they appear in the text.
-                s = s & sTmpZad.Substring(k2 - 1, i2 - k2)
+                If k2 > 0 And i2 >= k2 Then s = s & sTmpZad.Substring(k2 - 1, i2 - k2)
             Next
 
             ' Trailing blanks and control characters are removed, and a final ";" is dropped. A
@@ -504,12 +510,12 @@ Partial Public Class CRUP
             s = RTrim(s)
 
 
-            While (Asc(s.Chars(s.Length - 1)) < 33 And Asc(s.Chars(s.Length - 1)) > 0)
+            While s <> "" AndAlso (Asc(s.Chars(s.Length - 1)) < 33 And Asc(s.Chars(s.Length - 1)) > 0)
                 s = s.Substring(0, s.Length - 1)
             End While
 
-            If s(s.Length - 1) = ";" Then s = s.Substring(0, s.Length - 1)
-            If s(s.Length - 1) <> "." Then s = s & IIf(s = "", "", ".")
+            If s <> "" AndAlso s(s.Length - 1) = ";" Then s = s.Substring(0, s.Length - 1)
+            If s <> "" AndAlso s(s.Length - 1) <> "." Then s = s & IIf(s = "", "", ".")
 
             report.SetParameterValue("sZadachi", s & ZadSpec(GetStrValueIsDBNull(PlanDS.ООП.FindByКод(GetValueIsDBNull(MyPlanRow("КодООП")))("Шифр"))))
         End If
@@ -768,6 +774,7 @@ Partial Public Class CRUP
 
             ' Word is driven late-bound through COM, so it must be installed. It runs hidden.
             Dim myWordApp As Object = CreateObject("Word.Application")
+            Try
             myWordApp.Visible = False
             myWordApp.Documents.Open(sPath & ".docx")
 
@@ -797,16 +804,19 @@ Partial Public Class CRUP
                 myWordApp.ActiveDocument.SaveAs(sPath & ".docx")
             Catch ex As Exception
                 MsgBox("Файл уже открыт. Операция прервана")
+                Return
             End Try
 
             myWordApp.ActiveDocument.SaveAs(sPath & ".docx")
 
             myWordApp.ActiveDocument.Close()
 
+            Finally
             ' Word is closed here. Otherwise the hidden instance would stay running after the
             ' method ends.
-            myWordApp.Quit()
+            myWordApp.Quit(0)
             myWordApp = Nothing
+            End Try
 
             MsgBox("Протокол успешно создан в папке: " & sPath & ".docx", MsgBoxStyle.Information)
         End If
