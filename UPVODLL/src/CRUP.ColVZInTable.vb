@@ -19,10 +19,10 @@ Partial Public Class CRUP
             Dim DefList As DataRow() = PlanDS.ПланыЦиклы.Select("КодРодителя is null", "Идентификатор ASC")
             For Each dsBlocks As dsSOLBEFEN.ПланыЦиклыRow In DefList
                 Current_Index += 1000
-                ' Existing numbers are kept only for files from version 40166 on, and only when
+                ' Existing nonzero numbers are kept only for files from version 40166 on, and only when
                 ' not forced. A kept number also becomes the base for the next blocks: a kept 5000
                 ' makes the next top-level block 6000.
-                If dsBlocks.IsНомерNull Or FileAppVersion < 40166 Or force Then
+                If dsBlocks.IsНомерNull OrElse dsBlocks.Номер = 0 OrElse FileAppVersion < 40166 OrElse force Then
                     dsBlocks.Номер = Current_Index
                 Else
                     Current_Index = dsBlocks.Номер
@@ -299,6 +299,8 @@ Partial Public Class CRUP
             End If
             If (GetValueIsDBNull(dsBlock("СтарыйКод")) <> 0) Then
                 Cikl = MyWS.BlockByDefault(GetValueIsDBNull(dsBlock("СтарыйКод")), MyPlanRow, Settings.MagM3)
+            Else
+                Cikl = ""
             End If
             ' A block is renamed only when a default cycle name was found for it.
             If (Cikl <> "") Then
