@@ -196,9 +196,9 @@ Partial Public Class CRUP
 			' For a Monday cell only earlier weeks are searched. For other days the same week is
 			' searched too, up to the previous part.
 			Dim LastWeeK As Integer = GetValueIsDBNull(PlanDS.ПланыГрафикиЯчейки.Compute("Max(НомерНедели)", "Курс=" & row.Курс & " and Семестр=" & row.Семестр &
-															 " and НомерНедели" & If(row.НомерЧастиНедели = 1, "<", "<=") & row.НомерНедели & " and КодВидаДеятельности<>" & 15))
+															 " and (НомерНедели<" & row.НомерНедели & " or (НомерНедели=" & row.НомерНедели & " and НомерЧастиНедели<" & row.НомерЧастиНедели & ")) and КодВидаДеятельности<>" & 15))
 			Dim LastPos As Integer = GetValueIsDBNull(PlanDS.ПланыГрафикиЯчейки.Compute("Max(НомерЧастиНедели)", "Курс=" & row.Курс & " and Семестр=" & row.Семестр &
-															" and НомерНедели=" & LastWeeK & If(row.НомерЧастиНедели = 1, "", " and НомерЧастиНедели<" & row.НомерЧастиНедели) & " and КодВидаДеятельности<>" & 15))
+															" and НомерНедели=" & LastWeeK & If(LastWeeK <> row.НомерНедели, "", " and НомерЧастиНедели<" & row.НомерЧастиНедели) & " and КодВидаДеятельности<>" & 15))
 
 			Dim RowsLastPoz As dsSOLBEFEN.ПланыГрафикиЯчейкиRow() = CType(PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & row.Курс & " and Семестр=" & row.Семестр &
 															" and НомерНедели=" & LastWeeK & " and НомерЧастиНедели=" & LastPos, "Курс ASC, Семестр ASC, НомерНедели ASC, НомерЧастиНедели ASC"), dsSOLBEFEN.ПланыГрафикиЯчейкиRow())
@@ -263,7 +263,7 @@ Partial Public Class CRUP
 		ElseIf Flag AndAlso NewTable.Rows.Count = 0 Then
 			MsgBox("Обновление нерабочих праздничных дней не требуется! Даты в графике указаны верно", vbInformation, "Сообщение")
 		End If
-		If Flag AndAlso NewTable.Rows.Count > 0 Then
+		If NewTable.Rows.Count > 0 Then
 			Dim _frmLogChanges As New frmLogChanges(NewTable)
 			_frmLogChanges.Show()
 		End If
