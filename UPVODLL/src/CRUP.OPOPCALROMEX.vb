@@ -56,8 +56,8 @@ Partial Public Class CRUP
                 OtchCALROMEXForm.chOF.Checked = True
                 If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOF.Value = MyPlanRow("СрокОбучения")
                 If IsDBNull(MyPlanRow("СрокОбученияМесяцев")) = False Then OtchCALROMEXForm.ndMOF.Value = MyPlanRow("СрокОбученияМесяцев")
-                OtchCALROMEXForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
-                OtchCALROMEXForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGZF.Value = MyPlanRow("СрокОбучения")
             End If
             If OZF = True Then
                 OtchCALROMEXForm.chOZF.Checked = True
@@ -222,12 +222,12 @@ Partial Public Class CRUP
             End If
 
             If OtchCALROMEXForm.chOZF.Checked = True Then 'очозаоч
-                txOZF.Text = "─ в очно-заочной форме обучения, включая каникулы, предоставляемые после прохождения государственной итоговой аттестации, составляет, составляет " & SrokNiceKSU(CInt(OtchCALROMEXForm.ndGOZF.Value), CInt(OtchCALROMEXForm.ndMOZF.Value)) & ";"
+                txOZF.Text = "─ в очно-заочной форме обучения, включая каникулы, предоставляемые после прохождения государственной итоговой аттестации, составляет " & SrokNiceKSU(CInt(OtchCALROMEXForm.ndGOZF.Value), CInt(OtchCALROMEXForm.ndMOZF.Value)) & ";"
             Else : CType(Report.FindObject("dbOZF"), DataBand).Visible = False
             End If
 
             If OtchCALROMEXForm.chZF.Checked = True Then 'заоч
-                txZF.Text = "─ в заочной форме обучения, включая каникулы, предоставляемые после прохождения государственной итоговой аттестации, составляет, составляет " & SrokNiceKSU(CInt(OtchCALROMEXForm.ndGZF.Value), CInt(OtchCALROMEXForm.ndMZF.Value)) & ";"
+                txZF.Text = "─ в заочной форме обучения, включая каникулы, предоставляемые после прохождения государственной итоговой аттестации, составляет " & SrokNiceKSU(CInt(OtchCALROMEXForm.ndGZF.Value), CInt(OtchCALROMEXForm.ndMZF.Value)) & ";"
             Else : CType(Report.FindObject("dbZF"), DataBand).Visible = False
             End If
 
@@ -259,7 +259,7 @@ Partial Public Class CRUP
                 ' heading already fills TempStr, so every group starts on a new line.
                 If CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("КодПлана=" & MyPlanRow.Код & "and КодГруппыПС=" & GRow.Код).Length <> 0 Then
                     TempStr = TempStr + If(TempStr = "", "", vbCrLf) + GetStrValueIsDBNull(GRow("КодГруппы")) + " " + ZamenaBigOnSmall(CStr(GetStrValueIsDBNull(GRow("Группа"))))
-                    For Each PSRow As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("IsNull(КодПС, 0)>0 and КодГруппыПС=" & GetStrValueIsDBNull(GRow("КодГруппы")))
+                    For Each PSRow As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код & " and КодГруппыПС=" & GRow.Код)
                         TempStr = TempStr + If(TempStr = "", "", vbCrLf) + "─ " + (PlanDS.псСтандарты.FindByКод(PSRow.КодПС))("НомерВГруппе") + " " + ZamenaBigOnSmall(CStr(GetStrValueIsDBNull((PlanDS.псСтандарты.FindByКод(PSRow.КодПС))("НаименованиеСтандарта"))))
                     Next
                 End If
@@ -416,7 +416,7 @@ Partial Public Class CRUP
                         ' Despite its name, this list holds standard codes, so each professional
                         ' standard is named only once per competence even when several functions
                         ' point to it.
-                        If TempListTF.Contains(PS) = False Then
+                        If PS > 0 AndAlso TempListTF.Contains(PS) = False Then
                             TempStr = TempStr + If(TempStr = "", "Определена на основании профессионального стандарта ", ", ") + ((PlanDS.псСтандарты.FindByКод(PS))("НомерВГруппе")) + " " + ZamenaBigOnSmall(CStr(GetStrValueIsDBNull((PlanDS.псСтандарты.FindByКод(PS))("НаименованиеСтандарта"))))
                             TempListTF.Add(PS)
                         End If
@@ -585,6 +585,7 @@ Partial Public Class CRUP
 
                 ' Word is started late-bound and hidden. It has to be quit at the end, or the
                 ' hidden process keeps running.
+                Try
                 Debug_Invisible = CreateObject("Word.Application", "")
                 Debug_Invisible.Visible = False
                 Debug_Invisible.Documents.Open(PathWord & ".docx")
@@ -616,6 +617,7 @@ Partial Public Class CRUP
                     Debug_Invisible.ActiveDocument.SaveAs(PathWord & ".docx")
                 Catch ex As Exception
                     MsgBox("Файл уже открыт. Операция прервана")
+                    Exit Sub
                 End Try
 
                 Debug_Invisible.ActiveDocument.SaveAs(PathWord & ".docx")
@@ -625,6 +627,9 @@ Partial Public Class CRUP
                 Debug_Invisible.Quit
                 Debug_Invisible = Nothing
                 MsgBox("Протокол успешно создан в папке: " & CStr(PathWord) & ".docx", MsgBoxStyle.Information)
+                Finally
+                    If Debug_Invisible IsNot Nothing Then Debug_Invisible.Quit(0)
+                End Try
             End If
 
         End If
