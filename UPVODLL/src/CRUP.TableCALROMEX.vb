@@ -67,11 +67,11 @@ Partial Public Class CRUP
                 ' When s is empty the IN query is skipped, because an empty IN list is not a valid
                 ' filter. Every standard then takes the Else branch and is listed on its own.
                 If s <> "" AndAlso PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(КодПС=" & rowPS.КодПС & " OR КодГруппыПС=" & rowPS.КодГруппыПС & ") AND КодКомпетенции IN (" & s & ")").Length > 0 Then
-                    For Each row3 As ПланыКомпетенцииПрофСтандартыRow In PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодПС=" & rowPS.КодПС & " AND КодКомпетенции IN (" & s & ")", "НомерВГруппе ASC, ШифрОТФ ASC, ШифрТФ ASC, ТипХФ ASC")
+                    For Each row3 As ПланыКомпетенцииПрофСтандартыRow In PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(КодПС=" & rowPS.КодПС & " OR КодГруппыПС=" & rowPS.КодГруппыПС & ") AND КодКомпетенции IN (" & s & ")", "НомерВГруппе ASC, ШифрОТФ ASC, ШифрТФ ASC, ТипХФ ASC")
                         ' AndAlso matters here. Once any row for this standard exists, FindOTFInd
                         ' is not called again for later row3 rows. The bare standard row is added
                         ' only if no function row was found beneath it.
-                        If dtElemPS.Select("IdPS=" & rowPS.КодПС).Length = 0 AndAlso Not FindOTFInd(dtElemPS, row3.КодПС, s) Then
+                        If dtElemPS.Select("IdPS=" & rowPS.КодПС).Length = 0 AndAlso Not FindOTFInd(dtElemPS, rowPS.КодПС, s) Then
                             newrow = dtElemPS.NewRow
                             newrow.Item("IdPS") = rowPS.КодПС
                             newrow.Item("PS") = rowPS.псСтандартыRow.НомерВГруппе & " " & rowPS.псСтандартыRow.НаименованиеСтандарта
@@ -96,10 +96,11 @@ Partial Public Class CRUP
             ' This check counts links from any competency, not just those in sIN. An OTF that is
             ' linked only to other competencies is still searched, but it adds no row of its own.
             If PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодОТФ = " & rowOTF.Код).Length <> 0 Then
-                FindOTFInd = FindTFInd(dt, rowOTF.Код, sIN)
+                Dim bTF As Boolean = FindTFInd(dt, rowOTF.Код, sIN)
+                If bTF Then FindOTFInd = True
                 ' The OTF row is added only when FindTFInd added nothing beneath it, so a standard
                 ' never shows both an OTF row and its deeper rows for the same function.
-                If dt.Select("IdOTF=" & rowOTF.Код).Length = 0 AndAlso PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодОТФ = " & rowOTF.Код & " AND КодКомпетенции IN (" & sIN & ")").Length > 0 AndAlso Not FindOTFInd Then
+                If dt.Select("IdOTF=" & rowOTF.Код).Length = 0 AndAlso PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодОТФ = " & rowOTF.Код & " AND КодКомпетенции IN (" & sIN & ")").Length > 0 AndAlso Not bTF Then
                     Dim newRow As DataRow = dt.NewRow
                     newRow.Item("IdPS") = vIdPS
                     newRow.Item("IdOTF") = rowOTF.Код
