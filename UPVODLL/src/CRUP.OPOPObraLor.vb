@@ -264,7 +264,7 @@ Partial Public Class CRUP
 
         ' The profile name is printed only when the active programme differs from the plan's own
         ' programme. Otherwise it is left empty.
-        If MyPlanRow("КодООП") <> MyPlanRow("КодАктивногоООП") Then
+        If GetValueIsDBNull(MyPlanRow("КодООП")) <> GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) Then
             s = GetStrValueIsDBNull(PlanDS.ООП.FindByКод(GetValueIsDBNull(MyPlanRow("КодАктивногоООП")))("Название"))
 
             oRep.SetParameterValue("sNameProf", s)
@@ -328,7 +328,7 @@ Partial Public Class CRUP
         ' All three strings come from the same selected activity types. s is separated by ";" and
         ' line breaks, s2 has one dashed item per line, and s5 has plain names. s5 is reused for
         ' every dtObl row below, so it must be built before that loop.
-        For Each TypeDesc As ПланыВидыДеятельностиRow In PlanDS.ПланыВидыДеятельности.Select("КодООП=" & MyPlanRow("КодАктивногоООП") & " and IsSelect=true")
+        For Each TypeDesc As ПланыВидыДеятельностиRow In PlanDS.ПланыВидыДеятельности.Select("КодООП=" & GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) & " and IsSelect=true")
             s = s & If(s = "", "", ";" & vbCrLf) & "– " & PlanDS.ВидыДеятельности.FindByКод(TypeDesc.КодВидаДеятельности).Наименование
             s2 = s2 & If(s2 = "", "", vbCrLf) & "– " & PlanDS.ВидыДеятельности.FindByКод(TypeDesc.КодВидаДеятельности).Наименование
 
@@ -583,7 +583,7 @@ Partial Public Class CRUP
                     PrOtf = GetValueIsDBNull(Compet("КодОТФ"))
                     NiuProf = GetValueIsDBNull(Compet("КодПС"))
 
-                    If Not ItemTFList.Contains(NiuProf) Then
+                    If NiuProf > 0 AndAlso Not ItemTFList.Contains(NiuProf) Then
                         s2 = s2 & If(s2 = "", "", vbCrLf) & PlanDS.псСтандарты.FindByКод(NiuProf)("НомерВГруппе") & " " & ZamenaBigOnSmall(GetStrValueIsDBNull(PlanDS.псСтандарты.FindByКод(NiuProf)("НаименованиеСтандарта")))
 
                         ItemTFList.Add(NiuProf)
@@ -607,7 +607,7 @@ Partial Public Class CRUP
                     End If
                 Next
 
-                ' s2 is empty only when no link row matched. In that case the standard is "-" and
+                ' s2 is empty when no link row names a standard. In that case the standard is "-" and
                 ' the function column gets the fixed explanatory text.
                 If s2 = "" Then
                     tmpRow("PS") = "-"
@@ -616,9 +616,9 @@ Partial Public Class CRUP
 
                     tmpRow("PS") = s2
                 End If
-                ' PrOtf holds the value from the last link row only. The function list replaces
-                ' the column only when that last row has a generalized function.
-                If PrOtf > 0 Then
+                ' The function list replaces the column whenever any link row added a function
+                ' to it.
+                If s <> "" Then
                     tmpRow("OTF") = s
                 End If
                 OfficialsTable.Rows.Add(tmpRow)
@@ -782,12 +782,12 @@ Partial Public Class CRUP
             Dim EXController As New FastReport.Export.OoXML.Word2007Export
             EXController.Wysiwyg = False
             EXController.MatrixBased = True
-            ' Any export failure is reported as the file being open, and the method leaves without
+            ' Any export failure is reported with its own message, and the method leaves without
             ' starting Word.
             Try
                 EXController.Export(oRep, s & ".docx")
             Catch Ex As Exception
-                MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                MsgBox(Ex.Message, 16)
                 EXController = Nothing
                 Exit Sub
             End Try
