@@ -159,7 +159,9 @@ Partial Public Class CRUP
                 MainCourses = NedTemp
                 ' 11 to 19 always take "недель"; otherwise the last digit decides: 21 is "21
                 ' неделя", 3 is "3 недели".
-                If NedTemp > 10 And NedTemp < 20 Then
+                If NedTemp = 0 And DnTemp > 0 Then
+                    MainCourses = ""
+                ElseIf NedTemp > 10 And NedTemp < 20 Then
                     MainCourses = MainCourses & " недель"
                 Else
                     Select Case NedTemp Mod 10
