@@ -126,7 +126,9 @@ Partial Public Class CRUP
     Private Sub ReadKafList(ByVal sws_to As clsWorkSpace, ByVal sws_from As clsWorkSpace, ByVal dtkaf As DS.КафедрыDataTable)
         Dim kaf_from As DS.КафедрыRow
         For Each kaf_from In sws_from.plds.Кафедры.Rows
-            dtkaf.ImportRow(kaf_from)
+            If kaf_from.RowState <> DataRowState.Deleted Then
+                dtkaf.ImportRow(kaf_from)
+            End If
         Next
 
         For Each row As DS.КафедрыRow In dtkaf
@@ -359,6 +361,7 @@ Partial Public Class CRUP
 
         Dim fmfo As New FormTORLATIA(Me, dtTORLATIA)
         Dim result As DialogResult = fmfo.ShowDialog()
+        fmfo.Dispose()
 
         ' Any result other than Cancel writes the edited texts back to all standards rows of each
         ' group.
