@@ -161,10 +161,10 @@ Partial Public Class CRUP
         End If
 
         If EduSpec Then
-            rep.SetParameterValue("sUrovVO", "Специалитет")
-            rep.SetParameterValue("ssmallUrovVO", "специалитет")
-            rep.SetParameterValue("sUrovVORod", "специалитета")
-            rep.SetParameterValue("sUrovVORodBig", "СПЕЦИАЛИТЕТА")
+            rep.SetParameterValue("sUrovVO.ImBig", "Специалитет")
+            rep.SetParameterValue("sUrovVO.ImSmall", "специалитет")
+            rep.SetParameterValue("sUrovVO.RodSmall", "специалитета")
+            rep.SetParameterValue("sUrovVO.RodBig", "СПЕЦИАЛИТЕТА")
             rep.SetParameterValue("sUrovVO.SmallDiplomRod", "специалиста")
         End If
 
@@ -252,8 +252,8 @@ Partial Public Class CRUP
         sCodeSpec = ""
         Dim spRows As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow() = DirectCast(PlanDS.ПланыПрофСтандарты.Select("КодПлана=" & CStr(MyPlanRow.Код), "КодГруппыПС ASC"), SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow())
         For Each oObj As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In spRows
-            If Not tObjIds.Contains(oObj.КодГруппыПС) Then
-                tObjIds.Add(oObj.КодГруппыПС)
+            If Not tObjIds.Contains(If(oObj.IsКодГруппыПСNull, 0, oObj.КодГруппыПС)) Then
+                tObjIds.Add(If(oObj.IsКодГруппыПСNull, 0, oObj.КодГруппыПС))
                 drObjProfD = dtObjProfD.NewRow()
                 drObjProfD.Item("Object") = GetStrValueIsDBNull(oObj("Objects"))
                 dtObjProfD.Rows.Add(drObjProfD)
@@ -290,10 +290,10 @@ Partial Public Class CRUP
         Dim tObl As List(Of Integer) = New List(Of Integer)()
         Dim planSps As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow() = DirectCast(PlanDS.ПланыПрофСтандарты.Select("КодПлана=" & CStr(MyPlanRow.Код), "КодГруппыПС ASC"), SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow())
         For Each oSp As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In planSps
-            If Not tObl.Contains(oSp.КодГруппыПС) Then
-                tObl.Add(oSp.КодГруппыПС)
+            If Not tObl.Contains(If(oSp.IsКодГруппыПСNull, 0, oSp.КодГруппыПС)) Then
+                tObl.Add(If(oSp.IsКодГруппыПСNull, 0, oSp.КодГруппыПС))
                 drObl = dtObl.NewRow()
-                drObl.Item("Obl") = oSp.псГруппыRow.КодГруппы & " " & ZamenaBigOnSmall(oSp.псГруппыRow.Группа)
+                drObl.Item("Obl") = If(oSp.псГруппыRow IsNot Nothing, oSp.псГруппыRow.КодГруппы & " " & ZamenaBigOnSmall(oSp.псГруппыRow.Группа), "")
                 drObl.Item("TypeZad") = If(oSp.псСтандартыRow IsNot Nothing, oSp.псСтандартыRow.НомерВГруппе & " " & ZamenaBigOnSmall(oSp.псСтандартыRow.НаименованиеСтандарта), "")
                 drObl.Item("Zad") = GetStrValueIsDBNull(oSp("Tasks"))
                 dtObl.Rows.Add(drObl)
@@ -332,6 +332,7 @@ Partial Public Class CRUP
                 ' A generalized function that no plan competence references is skipped, and ki
                 ' does not advance for it.
                 If PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодОТФ=" & CStr(otfRow.Код)).Length = 0 Then Continue For
+                otfAll.Add(otfRow.Код)
                 zi = 0
                 For Each tfRow As SOLBEFEN.dsSOLBEFEN.псФункцииRow In DirectCast(PlanDS.псФункции.Select("КодОбщФункции=" & otfRow.Код.ToString, "Код ASC"), SOLBEFEN.dsSOLBEFEN.псФункцииRow())
                     If psAll.Contains(tfRow.Код) Then Continue For
@@ -351,6 +352,7 @@ Partial Public Class CRUP
                     drObl.Item("KvalifTF") = otfRow.УровеньКвалификации
 
                     zi = zi + 1
+                    psAll.Add(tfRow.Код)
                     dtOTF.Rows.Add(drObl)
                 Next
                 ki = ki + 1
@@ -455,6 +457,7 @@ Partial Public Class CRUP
             ' Late-bound Word automation needs Word installed, and CreateObject throws if it is
             ' not registered. The instance stays hidden.
             Dim maStr As Object = CreateObject("Word.Application")
+            Try
             maStr.Visible = False
             maStr.Documents.Open(strPath & ".docx")
             ' Style -1 is Word's Normal style and 1049 is the Russian language ID. Changing the
@@ -486,15 +489,17 @@ Partial Public Class CRUP
             Catch ex As Exception
 
                 MsgBox("Файл уже открыт. Операция прервана")
-
+                Exit Sub
             End Try
 
             maStr.ActiveDocument.SaveAs(strPath & ".docx")
 
+            Finally
             ' Closing the document and quitting ends the hidden Word instance started above.
-            maStr.ActiveDocument.Close()
+            If maStr.Documents.Count > 0 Then maStr.ActiveDocument.Close(0)
             maStr.Quit()
             maStr = Nothing
+            End Try
 
             MsgBox("Протокол успешно создан в папке: " & strPath & ".docx", MsgBoxStyle.Information)
         End If
