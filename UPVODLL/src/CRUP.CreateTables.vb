@@ -303,7 +303,7 @@ Partial Public Class CRUP
                     tblComisAnswer.Rows.Add(New Object() {1, "отказывает в восстановлении в число обучающихся Университета"})
                 Case 4
                     tblComisAnswer.Rows.Add(New Object() {0, "рекомендует " & ProtRepCaseValue("Планы", "ОснованиеИУП", 3, 0)})
-                    tblComisAnswer.Rows.Add(New Object() {1, "отказывает в" & ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0)})
+                    tblComisAnswer.Rows.Add(New Object() {1, "отказывает в " & ProtRepCaseValue("Планы", "ОснованиеИУП", 5, 0)})
             End Select
         ElseIf File.Exists(CorPath("Dat\ProtokolReport_SOLMEVIO.frx")) Then
             Select Case MyPlanRow.ОснованиеИУП
@@ -373,7 +373,7 @@ Partial Public Class CRUP
         End If
         Dim rpt1 As New FastReport.Report
         rpt1.Load(fn)
-        ' When the template has no TbMarks object, no rows are added at all, not even the Без row.
+        ' When the template has no TbMarks object, the built-in scale is used.
         If rpt1.FindObject("TbMarks") IsNot Nothing Then
             Dim tbl As FastReport.Table.TableObject = CType(rpt1.FindObject("TbMarks"), FastReport.Table.TableObject)
             If tbl Is Nothing Then
@@ -390,6 +390,8 @@ Partial Public Class CRUP
                     dtPzOcenka.Rows.Add(New Object() {row(0).Text, row(1).Text, row(3).Text, row(2).Text})
                 End If
             Next
+        Else
+            InitPzOcenka()
         End If
     End Sub
 
@@ -458,8 +460,8 @@ Partial Public Class CRUP
             .СеместровНаКурсе = vCountI
             .ЧислоСессий = CountS
         End With
-        ' The row is added to Планы before it becomes MyPlanRow.
-        PlanDS.Планы.Rows.Add(PRow)
+        ' A new row is added to Планы before it becomes MyPlanRow.
+        If PRow.RowState = DataRowState.Detached Then PlanDS.Планы.Rows.Add(PRow)
         ' With isNotUpdatePlanRow the row is still added, but MyPlanRow and its file name are left
         ' untouched.
         If Not isNotUpdatePlanRow Then
