@@ -256,48 +256,53 @@ Partial Public Class CRUP
                 ' Late-bound Word automation, so Microsoft Word must be installed. The exported
                 ' docx is reopened here only to adjust its formatting.
                 AppWord = CreateObject("Word.Application")
-                AppWord.Visible = False
-                AppWord.Documents.Open(NumberNote & ".docx")
-                ' Style -1 is Word's Normal style. LanguageID 1049 is Russian. The font size is 10
-                ' when IsCALVOVIO, otherwise 12.
-                AppWord.ActiveDocument.Styles(-1).Font.Name = "Times New Roman"
-                AppWord.ActiveDocument.Styles(-1).Font.Size = If(IsCALVOVIO, 10, 12)
-                AppWord.ActiveDocument.Styles(-1).LanguageID = 1049
-
-                Dim j = 0
-                For Each TableFromWord In AppWord.ActiveDocument.Tables
-                    ' Only the first table is skipped, and only when numTitleCount is at least 1.
-                    ' For example, with numTitleCount = 3, tables two and three are still
-                    ' reformatted.
-                    If InputForm.numTitleCount.Value > j Then
-                        j = j + 1
-                        If j = 1 Then
-                            Continue For
-                        End If
-                    End If
-                    With TableFromWord.Range.ParagraphFormat
-                        .SpaceBefore = 0
-                        .SpaceBeforeAuto = False
-                        .SpaceAfter = 0
-                        .SpaceAfterAuto = False
-                        ' 0 is single line spacing.
-                        .LineSpacingRule = 0
-                    End With
-                    ' 0 lets row heights size automatically.
-                    TableFromWord.Rows.HeightRule = 0
-                Next TableFromWord
-
                 Try
-                    AppWord.ActiveDocument.SaveAs(NumberNote & ".docx")
-                Catch ex As Exception
-                    MsgBox("Файл уже открыт. Операция прервана")
+                    AppWord.Visible = False
+                    AppWord.Documents.Open(NumberNote & ".docx")
+                    ' Style -1 is Word's Normal style. LanguageID 1049 is Russian. The font size is 10
+                    ' when IsCALVOVIO, otherwise 12.
+                    AppWord.ActiveDocument.Styles(-1).Font.Name = "Times New Roman"
+                    AppWord.ActiveDocument.Styles(-1).Font.Size = If(IsCALVOVIO, 10, 12)
+                    AppWord.ActiveDocument.Styles(-1).LanguageID = 1049
+
+                    Dim j = 0
+                    For Each TableFromWord In AppWord.ActiveDocument.Tables
+                        ' Only the first table is skipped, and only when numTitleCount is at least 1.
+                        ' For example, with numTitleCount = 3, tables two and three are still
+                        ' reformatted.
+                        If InputForm.numTitleCount.Value > j Then
+                            j = j + 1
+                            If j = 1 Then
+                                Continue For
+                            End If
+                        End If
+                        With TableFromWord.Range.ParagraphFormat
+                            .SpaceBefore = 0
+                            .SpaceBeforeAuto = False
+                            .SpaceAfter = 0
+                            .SpaceAfterAuto = False
+                            ' 0 is single line spacing.
+                            .LineSpacingRule = 0
+                        End With
+                        ' 0 lets row heights size automatically.
+                        TableFromWord.Rows.HeightRule = 0
+                    Next TableFromWord
+
+                    Try
+                        AppWord.ActiveDocument.SaveAs(NumberNote & ".docx")
+                    Catch ex As Exception
+                        MsgBox("Файл уже открыт. Операция прервана")
+                        Exit Sub
+                    End Try
+                    AppWord.ActiveDocument.Close()
+                    ' Quit ends the hidden Word instance started above.
+                    AppWord.Quit()
+                    AppWord = Nothing
+                    MsgBox("Дополнительный шаблон успешно создан в папке: " & NumberNote & ".docx", MsgBoxStyle.Information)
+                Finally
+                    ' 0 closes Word without saving pending changes.
+                    If AppWord IsNot Nothing Then AppWord.Quit(0)
                 End Try
-                AppWord.ActiveDocument.SaveAs(NumberNote & ".docx")
-                AppWord.ActiveDocument.Close()
-                ' Quit ends the hidden Word instance started above.
-                AppWord.Quit()
-                AppWord = Nothing
-                MsgBox("Дополнительный шаблон успешно создан в папке: " & NumberNote & ".docx", MsgBoxStyle.Information)
             End If
         End If
     End Sub
