@@ -231,7 +231,7 @@ Public Sub WriteKafListFromFile()
         bw.Write(b)
       Catch ex As Exception
         bw.Close()
-        Exit Sub
+        Throw
       End Try
     Next
     bw.Close()
