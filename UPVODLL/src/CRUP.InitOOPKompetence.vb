@@ -17,8 +17,6 @@ Partial Public Class CRUP
             ' Constraints stay off while rows are cleared, re-linked and added, so
             ' intermediate states do not throw. They are restored after the loops.
             Dim bEnforceConstraints As Boolean = PlanDS.EnforceConstraints
-            PlanDS.EnforceConstraints = False
-            PlanDS.Компетенции.Clear()
             Dim isCopyBackCmpt As Boolean = False
             ' Taken before any import, so the later choice of whether to spread discipline
             ' links depends on the plan as it was loaded.
@@ -34,6 +32,8 @@ Partial Public Class CRUP
                     Exit Sub
                 End If
             End If
+            PlanDS.EnforceConstraints = False
+            PlanDS.Компетенции.Clear()
             ' Top-level rows are imported first. Their children are imported only when a mode
             ' other than 0 is set.
             For Each cmpt_row As dsSOLBEFEN.КомпетенцииRow In dt.Select("КодРодителя is null") ' изначально импорт только за-компетенций
@@ -49,7 +49,7 @@ Partial Public Class CRUP
             ' spaces. If nothing matches, a new plan row is added.
             For Each cmpt_row As dsSOLBEFEN.КомпетенцииRow In dt.Select("КодРодителя is null") ' изначально импорт только за-компетенций
                 Dim plancmpts As DataRow() = PlanDS.ПланыКомпетенции.Select("КодКомпетенции=" & cmpt_row.Код)
-                If PlanDS.ПланыКомпетенции.FindByКод(cmpt_row.Код) IsNot Nothing Or plancmpts.Length > 0 Then
+                If plancmpts.Length > 0 Then
                     For Each plancmptrow As dsSOLBEFEN.ПланыКомпетенцииRow In plancmpts
                         ImportCmptData(plancmptrow, cmpt_row)
                         For Each child_plancmptrow As dsSOLBEFEN.ПланыКомпетенцииRow In plancmptrow.GetПланыКомпетенцииRows
@@ -128,7 +128,7 @@ Partial Public Class CRUP
                     isCopyBackCmpt = True
                     For Each cmpt_child_row As dsSOLBEFEN.КомпетенцииRow In dt.Select("КодРодителя=" & cmpt_row.Код)
                         Dim plancmpts_child As DataRow() = PlanDS.ПланыКомпетенции.Select("КодКомпетенции=" & cmpt_child_row.Код)
-                        If PlanDS.ПланыКомпетенции.FindByКод(cmpt_child_row.Код) IsNot Nothing Or plancmpts_child.Length > 0 Then
+                        If plancmpts_child.Length > 0 Then
                             For Each plancmptrow As dsSOLBEFEN.ПланыКомпетенцииRow In plancmpts_child
                                 ImportCmptData(plancmptrow, cmpt_child_row)
                             Next
@@ -210,9 +210,11 @@ Partial Public Class CRUP
                             Next
                         End If
                     Next
-                    For Each cmptdiscrow In plancmptrow.GetПланыКомпетенцииДисциплиныRows
-                        cmptdiscrow.КодКомпетенции = parent_pcmptcode
-                    Next
+                    If parent_count > 0 Then
+                        For Each cmptdiscrow In plancmptrow.GetПланыКомпетенцииДисциплиныRows
+                            cmptdiscrow.КодКомпетенции = parent_pcmptcode
+                        Next
+                    End If
                 Next
             End If
             PlanDS.EnforceConstraints = bEnforceConstraints
@@ -336,7 +338,7 @@ Partial Public Class CRUP
             End If
             If MessageBox.Show(ex.Message & ControlChars.CrLf &
                   ControlChars.CrLf & "Сохранить повторно?", "Ошибка", MessageBoxButtons.YesNo, MessageBoxIcon.Error) = Windows.Forms.DialogResult.Yes Then
-                SaveToFile(file_name, appi, view_progr)
+                Return SaveToFile(file_name, appi, view_progr)
             End If
         End Try
         Return False
