@@ -516,11 +516,11 @@ Partial Public Class CRUP
             dtUK.Columns.Add("Name", Type.GetType("System.String"))
             dtUK.Columns.Add("Code", Type.GetType("System.String"))
             dtUK.Columns.Add("Indic", Type.GetType("System.String"))
-            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and Тип = " & eTypeCompetention.universal & " or ШифрКомпетенции Like 'УК%'").Length > 0 Then
+            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and (Тип = " & eTypeCompetention.universal & " or ШифрКомпетенции Like 'УК%')").Length > 0 Then
                 ' Top-level competences only (no КодРодителя), ordered by Номер. Indicators are
                 ' their children, one per line as "code ─ name". The ОПК and ПК blocks below
                 ' follow the same rule.
-                Dim rowsuk() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = CType(PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = " & eTypeCompetention.universal & " or ШифрКомпетенции Like 'УК%')", "Номер ASC"), _
+                Dim rowsuk() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = CType(PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and КодРодителя Is null and (Тип = " & eTypeCompetention.universal & " or ШифрКомпетенции Like 'УК%')", "Номер ASC"), _
                                                                     SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow())
                 For i5 = 0 To rowsuk.Length - 1
 
@@ -633,14 +633,13 @@ Partial Public Class CRUP
                     Dim id1 As Integer = 0, ps1 As Integer = 0, otf1 As Integer = 0
                     Dim pstr As String = "", sOTFN As String = ""
 
-                    ' Every matched link must carry a КодПС that resolves in псСтандарты, since
-                    ' the found row is indexed directly. A link with only КодОТФ or КодТФ still
-                    ' goes through that lookup.
+                    ' A matched link with a КодПС must resolve it in псСтандарты, since the found
+                    ' row is indexed directly. A link with only КодОТФ or КодТФ adds no standard.
                     For Each rw As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow In PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(isNull(КодПС,0)>0 or isNull(КодОТФ,0)>0 or isNull(КодТФ,0)>0) and КодКомпетенции=" & dtKp(i9).Код)
                         id1 = GetValueIsDBNull(rw("КодТФ"))
                         otf1 = GetValueIsDBNull(rw("КодОТФ"))
                         ps1 = GetValueIsDBNull(rw("КодПС"))
-                        If Not id.Contains(ps1) Then
+                        If ps1 > 0 AndAlso Not id.Contains(ps1) Then
 
                             pstr = pstr + If(pstr = "", "", vbCrLf) + PlanDS.псСтандарты.FindByКод(ps1)("НомерВГруппе") + " " + ZamenaBigOnSmall(GetStrValueIsDBNull(PlanDS.псСтандарты.FindByКод(ps1)("НаименованиеСтандарта")))
                             id.Add(ps1)
@@ -671,10 +670,9 @@ Partial Public Class CRUP
 
                     End If
 
-                    ' otf1 keeps the value from the last link processed in the loop above. OTF is
-                    ' overwritten with sOTFN only when that last link had a КодОТФ. Otherwise the
-                    ' cell keeps what was set above, or stays unset.
-                    If otf1 > 0 Then
+                    ' OTF is overwritten with sOTFN whenever any function text was collected
+                    ' above. Otherwise the cell keeps what was set above, or stays unset.
+                    If sOTFN <> "" Then
                         drPK("OTF") = sOTFN
                     End If
                     dtPK.Rows.Add(drPK)
@@ -738,7 +736,7 @@ Partial Public Class CRUP
             Dim dpUpr As clPractica = Nothing
             For Each row As DataRow In dtUpr.Rows
                 dpUpr = New clPractica(eTypePractica.Uni, row("Index"), row("Type"), row("H"), row("Z"), row("Ned"), row("Sem"), _
-                                       row("Place"), row("Place"), row("Comp"), row("Kaf"), row("Tag"), row("Rass"))
+                                       row("Place"), row("Form"), row("Comp"), row("Kaf"), row("Tag"), row("Rass"))
                 dr.Practica.Add(dpUpr)
             Next
             For Each row As DataRow In dtPpr.Rows
@@ -820,12 +818,12 @@ Partial Public Class CRUP
             report1.SetParameterValue("sGIA.VKRComp", sGIAStrWKRComp)
             report1.SetParameterValue("sGIA.GEComp", sGIAStrGEComp)
 
-            ' At most one of the two bands is hidden. DbGE is hidden when there is no state exam.
-            ' DbVKR is hidden only when an exam exists and no other GIA row does. If both strings
-            ' are empty, only DbGE is hidden.
+            ' DbGE is hidden when there is no state exam. DbVKR is hidden when no other GIA row
+            ' exists. If both strings are empty, both bands are hidden.
             If sGIAStrGE = "" Then
                 If Not report1.FindObject("DbGE") Is Nothing Then CType(report1.FindObject("DbGE"), FastReport.DataBand).Visible = False
-            ElseIf sGIAStrWKR = "" Then
+            End If
+            If sGIAStrWKR = "" Then
                 If Not report1.FindObject("DbVKR") Is Nothing Then CType(report1.FindObject("DbVKR"), FastReport.DataBand).Visible = False
             End If
 
@@ -896,11 +894,15 @@ Partial Public Class CRUP
                     tbl.Rows.HeightRule = 0
                 Next
 
-                ' A failed save is only reported; the lines below still run.
+                ' A failed save is reported, Word is closed without saving and the method ends.
                 Try
                     dddd.ActiveDocument.SaveAs(filePath + ".docx")
                 Catch ex As Exception
                     MsgBox("Файл уже открыт. Операция прервана")
+                    dddd.ActiveDocument.Close(0)
+                    dddd.Quit()
+                    dddd = Nothing
+                    Exit Sub
                 End Try
 
                 dddd.ActiveDocument.SaveAs(filePath + ".docx")
