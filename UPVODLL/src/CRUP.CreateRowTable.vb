@@ -107,12 +107,12 @@ Partial Public Class CRUP
             Else
                 ' In this mode the terms come from the Тетрадь rows, i.e. the work still to be
                 ' done, not from plan hours.
-                Dim Razd As dsSOLBEFEN.ПереаттестацияДеталиRow() = PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and (КодВидаРабот>0 or КодВидаРабот <50) and ТипЗачета=" & PzType.Тетрадь, "КодСтроки ASC")
+                Dim Razd As dsSOLBEFEN.ПереаттестацияДеталиRow() = PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & dis.Код & " and (КодВидаРабот>0 and КодВидаРабот <50) and ТипЗачета=" & PzType.Тетрадь, "КодСтроки ASC")
                 For Each l As dsSOLBEFEN.ПереаттестацияДеталиRow In Razd
                     If CountS = 0 Then
                         ' Several work kinds can fall in one semester. A number already present in
                         ' the text is not appended again.
-                        If InStr(Sem, CStr(l.Семестр + CountI * (l.Курс - 1))) = 0 Then
+                        If InStr(", " & Sem & ", ", ", " & CStr(l.Семестр + CountI * (l.Курс - 1)) & ", ") = 0 Then
                             Sem += IIf(Sem = "", "", ", ") & CStr(l.Семестр + CountI * (l.Курс - 1))
                         End If
                     Else
