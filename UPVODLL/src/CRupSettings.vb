@@ -296,6 +296,7 @@ Public Class CRupSettings
                     End If
                 End If
             Catch
+                Throw
             End Try
         End Set
     End Property
@@ -318,6 +319,7 @@ Public Class CRupSettings
                     End If
                 End If
             Catch
+                Throw
             End Try
         End Set
     End Property
