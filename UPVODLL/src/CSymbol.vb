@@ -47,9 +47,8 @@ Public Class CSymbol
             fFontName = value
         End Set
         Get
-            ' Always returns Tahoma; whatever the constructor or setter stored in fFontName is
-            ' kept but never read back here.
-            Return "Tahoma"
+            ' Returns whatever the constructor or setter stored in fFontName.
+            Return fFontName
         End Get
     End Property
 End Class
