@@ -542,7 +542,7 @@ Public Class CTitle
             Next
         Else
             For Each subRow As SOLBEFEN.dsSOLBEFEN.ДолжЛица_ПланыRow In RUP.PlanDS.ДолжЛица_Планы.Rows
-                subRow("КодООП") = RUP.MyPlanRow("КодАктивногоООП")
+                If subRow.RowState <> DataRowState.Deleted Then subRow("КодООП") = RUP.MyPlanRow("КодАктивногоООП")
             Next
         End If
     End Sub
@@ -561,7 +561,7 @@ Public Class CTitle
             Next
         Else
             For Each subRow As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In RUP.PlanDS.ПланыПрофСтандарты.Rows
-                subRow("КодООП") = RUP.MyPlanRow("КодАктивногоООП")
+                If subRow.RowState <> DataRowState.Deleted Then subRow("КодООП") = RUP.MyPlanRow("КодАктивногоООП")
             Next
         End If
     End Sub
