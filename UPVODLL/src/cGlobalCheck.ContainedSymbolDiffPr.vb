@@ -20,7 +20,7 @@ Partial Public Class cGlobalCheck
             If Rup.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & rt.Код & " And КодТипаЧасов=" & CStr(1) & " And IsNull(Курс,0)=" & vCourse & If(Not Rup.PlanParamRow.IsDifPrInSesNull AndAlso Rup.PlanParamRow.DifPrInSes, " And IsNull(Сессия,0)=" & vSession, "") & " And КодВидаРаботы=" & CStr(1000) & " And IsNull(Количество,0)>0").Length > 0 Then
                 'для каждой строки плана, попадающей в условие выборки
                 'выбираем ячейки графиков, которые могут быть скрыты
-                Dim rte() As DataRow = Rup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & vCourse & " And DateElementGYP>=#" & vStartDate.ToString("MM/dd/yyyy") & "# And DateElementGYP<=#" & vEndDate.ToString("MM/dd/yyyy") & "# And КодВидаДеятельности=" & CStr(1), "НомерНедели ASC, НомерЧастиНедели ASC")
+                Dim rte() As DataRow = Rup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & vCourse & " And DateElementGYP>=#" & vStartDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# And DateElementGYP<=#" & vEndDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# And КодВидаДеятельности=" & CStr(1), "НомерНедели ASC, НомерЧастиНедели ASC")
 
 
                 ' A cell counts only if no HideElementGYP row hides it for this practice type, and
