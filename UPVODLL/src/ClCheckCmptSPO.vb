@@ -11,7 +11,7 @@ Public Class ClCheckCmptSPO
     Dim dtObjectCmpt As DataTable
 
     ''' <summary>
-    ''' dtObjectCmpt is keyed by ID. IDBlock is empty for practice cycles and set for disciplines
+    ''' dtObjectCmpt is keyed by ID and Type. IDBlock is empty for practice cycles and set for disciplines
     ''' and modules, which decides which check a row gets.
     ''' </summary>
     Public Sub New(ByRef vForm As frmParamGlobalCheck, vDesigner As CGD_RUP, vRup As CRUP, vGlChech As cGlobalCheck)
@@ -27,7 +27,7 @@ Public Class ClCheckCmptSPO
         fRup.AddColumn(dtObjectCmpt, "Name", Type.GetType("System.String"))
         fRup.AddColumn(dtObjectCmpt, "Cmpt", Type.GetType("System.String"))
         fRup.AddColumn(dtObjectCmpt, "Type", Type.GetType("System.String"))
-        dtObjectCmpt.PrimaryKey = {dtObjectCmpt.Columns("ID")}
+        dtObjectCmpt.PrimaryKey = {dtObjectCmpt.Columns("ID"), dtObjectCmpt.Columns("Type")}
         dtObjectCmpt.EndInit()
 
     End Sub
@@ -49,6 +49,7 @@ Public Class ClCheckCmptSPO
         Dim TipStandart As Integer = 0
         Dim strOsh As Integer = 0
         Dim Cmpt As DataTable = Nothing
+        dtObjectCmpt.Clear()
         Try
             ' A missing programme row or an empty Шифр throws here and is treated as an empty
             ' code.
@@ -169,13 +170,13 @@ Public Class ClCheckCmptSPO
                                     ' From OST 3.5 on, the title omits SpecCode2.
                                     headerProfil = rowOOP.Шифр + If(fRup.OST >= 3.5, "", fRup.Title.SpecCode2) + " " + rowOOP.Название
                                     Dim sNextStudy As Single = GetValueIsDBNull(rowOOP("СрокЛет")) + GetValueIsDBNull(rowOOP("СрокМес")) / 12
+                                    KodSpec = idp
+                                    fRup.MyPlanRow.КодООП = rowOOP.Код
+                                    fRup.MyPlanRow.КодАктивногоООП = rowOOP.Код
+                                    fRup.MyPlanRow.Титул = headerProfil
+                                    DesRup.Form.SpecCodeEdit.EditValue = fRup.MyPlanRow("КодООП")
+                                    DesRup.Form.mSpecNameEdit.Text = headerProfil
                                 End If
-                                KodSpec = idp
-                                fRup.MyPlanRow.КодООП = rowOOP.Код
-                                fRup.MyPlanRow.КодАктивногоООП = rowOOP.Код
-                                fRup.MyPlanRow.Титул = headerProfil
-                                DesRup.Form.SpecCodeEdit.EditValue = fRup.MyPlanRow("КодООП")
-                                DesRup.Form.mSpecNameEdit.Text = headerProfil
                             End If
                             SpecListForm.Dispose()
                         Else
@@ -273,6 +274,7 @@ Public Class ClCheckCmptSPO
                                         rowObjCMPT("ID") = rowCicle("КодЦикла")
                                         rowObjCMPT("Index") = rowCicle("Шифр")
                                         rowObjCMPT("Name") = rowCicle("Название")
+                                        rowObjCMPT("Type") = "Цикл"
                                         ' A ПП cycle takes the competencies of the last УП cycle
                                         ' read before it, not its own, so CmptText must be read
                                         ' here before the next line updates it. The query has no
@@ -280,9 +282,8 @@ Public Class ClCheckCmptSPO
                                         ' returns, and a ПП cycle read before any УП gets "".
                                         rowObjCMPT("Cmpt") = If(Trim(rowCicle("Шифр").ToString) Like "УП.*", Trim(rowCicle("Компетенции")), CmptText)
                                         If Trim(rowCicle("Шифр").ToString) Like "УП.*" Then CmptText = Trim(rowCicle("Компетенции"))
-                                        ' dtObjectCmpt is never cleared, so a second call on the
-                                        ' same instance re-adds the same cycle IDs and Rows.Add
-                                        ' throws into the outer Catch.
+                                        ' dtObjectCmpt is cleared at the start of each call, and
+                                        ' cycle IDs are unique within госЦиклы.
                                         dtObjectCmpt.Rows.Add(rowObjCMPT)
                                     End If
 
@@ -317,11 +318,11 @@ Public Class ClCheckCmptSPO
                                                     Exit For
                                                 Next
                                             End If
-                                            ' Cycle, discipline and module IDs share one primary
-                                            ' key. A module linked from several disciplines is
-                                            ' added once, and any row whose ID is already present
-                                            ' is dropped.
-                                            If dtObjectCmpt.Rows.Find(rowObjCMPT("ID")) Is Nothing Then dtObjectCmpt.Rows.Add(rowObjCMPT)
+                                            ' The key combines ID and Type, since cycle,
+                                            ' discipline and module IDs come from separate
+                                            ' tables. A module linked from several disciplines is
+                                            ' added once.
+                                            If dtObjectCmpt.Rows.Find(New Object() {rowObjCMPT("ID"), rowObjCMPT("Type")}) Is Nothing Then dtObjectCmpt.Rows.Add(rowObjCMPT)
                                         End If
                                     Next
                                 Next
@@ -438,8 +439,7 @@ Public Class ClCheckCmptSPO
         strCmpt = Trim(vRowObjCmpt("Cmpt"))
         arCmpt = Split(strCmpt, ";")
         ' Text without ";" splits into one element; appending ";" makes two, the second empty: "ОК
-        ' 1" gives {"ОК 1", ""}. An unmatched empty entry sets FlCmptError but adds nothing to
-        ' StrCmptError, so the function can return False without writing a Дисц element.
+        ' 1" gives {"ОК 1", ""}. Empty entries are skipped in the comparison below.
         If UBound(arCmpt) = 0 Then
             strCmpt = strCmpt & ";"
             arCmpt = Split(strCmpt, ";")
@@ -465,6 +465,7 @@ Public Class ClCheckCmptSPO
         ' When no plan row matches the name, nothing is reported and the function returns True.
         If vProg <> 0 Then
             For Each s In arCmpt
+                If Trim(s) = "" Then Continue For
                 Dim myCmptZ = False
                 For Each pr As ПланыКомпетенцииДисциплиныRow In fRup.PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & vProg)
                     If pr.ПланыКомпетенцииRow.ШифрКомпетенции = Trim(s) Then
@@ -533,6 +534,7 @@ Public Class ClCheckCmptSPO
         FlCmptError = False
         StrCmptError = ""
         For Each s In arCmpt
+            If Trim(s) = "" Then Continue For
             Dim myCmptZ = False
             For Each pr2 In lstCompetence
                 If pr2 = Trim(s) Then
