@@ -15,22 +15,22 @@ Module Constants
     ByVal cyWidth As Integer, ByVal istepIfAniCur As Integer, ByVal hbrFlickerFreeDraw As Integer, _
     ByVal diFlags As Integer) As Integer
 
-    Public Declare Function LoadCursorFromFile Lib "user32" Alias _
+    Public Declare Unicode Function LoadCursorFromFile Lib "user32" Alias _
     "LoadCursorFromFileW"(ByVal lpFileName As String) As Long
 
     Public Declare Function SetClassLong Lib "user32" Alias _
-    "SetClassLongA"(ByVal hwnd As Long, ByVal nIndex As Long, _
-    ByVal dwNewLong As Long) As Long
+    "SetClassLongA"(ByVal hwnd As IntPtr, ByVal nIndex As Integer, _
+    ByVal dwNewLong As Integer) As Integer
 
     Public Declare Function SetSystemCursor Lib "user32" (ByVal hcur _
-    As Long, ByVal id As Long) As Long
+    As IntPtr, ByVal id As Integer) As Integer
 
     Public Declare Function GetCursor Lib "user32" () As Long
 
     Public Declare Function CopyIcon Lib "user32" (ByVal hcur As _
     Long) As Long
 
-    Public Declare Function GetTickCount Lib "kernel32" () As Long
+    Public Declare Function GetTickCount Lib "kernel32" () As Integer
 
     ''' <summary>
     ''' Win32 DrawIconEx flag DI_NORMAL draws both the icon mask and its image.
