@@ -158,7 +158,7 @@ Partial Public Class CRUP
         If dNumDiscAll = 0 Then
             TryCast(Report.Report.FindObject("Data9"), FW.DataBand).Visible = False
         Else
-            CreateRowItog_BridaVel(tbDiscAll, dZETall, dZETall, dHousrAll)
+            CreateRowItog_BridaVel(tbDiscAll, dZETall, dZET1Season, dHousrAll)
         End If
         If dNumDiscPart = 0 Then
             TryCast(Report.Report.FindObject("Data1"), FW.DataBand).Visible = False
