@@ -37,6 +37,7 @@ Partial Module Main
                                        Optional ByVal bBeginEndUpdate As Boolean = True, _
                                        Optional ByVal isDefault As Boolean = True) As Boolean
 
+        Dim bUpdateBegun As Boolean = False
         Try
             Dim fntNew As System.Drawing.Font
             Dim newFontSise As Single = 0
@@ -52,7 +53,7 @@ Partial Module Main
             ' This returns before BeginUpdate, so no update is left open.
             If GW.VisibleColumns.Count = 0 Then Return False
 
-            If bBeginEndUpdate Then GW.BeginUpdate()
+            If bBeginEndUpdate Then GW.BeginUpdate() : bUpdateBegun = True
             For i As Integer = 0 To GW.Columns.Count - 1
                 ' Fixed widths are cleared in every band shared by more than one column, so each
                 ' of those columns can take its scaled width.
@@ -107,10 +108,11 @@ Partial Module Main
                 GW.FooterPanelHeight = newHeadHeigt * 2
             End If
 
-            If bBeginEndUpdate Then GW.EndUpdate()
+            If bBeginEndUpdate Then bUpdateBegun = False : GW.EndUpdate()
 
             Return True
         Catch ex As Exception
+            If bUpdateBegun Then GW.EndUpdate()
             MsgBox(ex.Message)
             Return False
         End Try
