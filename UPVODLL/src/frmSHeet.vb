@@ -5,13 +5,14 @@ Public Class frmSHeet
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        Dim sfd As New SaveFileDialog()
-        ' Added when the typed file name has no extension.
-        sfd.DefaultExt = ".pdf"
-        ' Export runs only when the dialog returns OK, so cancelling writes no file.
-        If (sfd.ShowDialog() = DialogResult.OK) Then
-            Me.SpreadsheetControl1.ExportToPdf(sfd.FileName)
-        End If
+        Using sfd As New SaveFileDialog()
+            ' Added when the typed file name has no extension.
+            sfd.DefaultExt = ".pdf"
+            ' Export runs only when the dialog returns OK, so cancelling writes no file.
+            If (sfd.ShowDialog() = DialogResult.OK) Then
+                Me.SpreadsheetControl1.ExportToPdf(sfd.FileName)
+            End If
+        End Using
     End Sub
 
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
