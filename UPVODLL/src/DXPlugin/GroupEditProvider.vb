@@ -112,6 +112,8 @@ Public Class GroupEditProvider
                     ' Other columns are inset 2 px from their left edge.
                     HotTrackRectangle = New Rectangle(columnInfo.Bounds.X + 2, groupInfo.Bounds.Y, columnInfo.Bounds.Width - 2, groupInfo.Bounds.Height)
                 End If
+            Else
+                HotTrackRectangle = Rectangle.Empty
             End If
         Else
             HotTrackRectangle = Rectangle.Empty
