@@ -140,9 +140,9 @@ Public Class DialogAddControlMod
         'Находим strImestr, исходя из выбора в chkCmbImestr
         For Each chk As CheckedListBoxItem In Me.chkCmbImestr.Properties.Items
             If chk.CheckState = CheckState.Checked Then
-                ' Checked period values are joined in list order with no separator; the edit and
+                ' Checked period codes are joined in list order with no separator; the edit and
                 ' selection handlers read Abbr back one character at a time.
-                strImestr &= chk.Value.ToString()
+                strImestr &= GetStrImestrNum(CInt(chk.Value))
             End If
         Next
 
@@ -254,6 +254,8 @@ Public Class DialogAddControlMod
         Next
     End Sub
 
+    Private ctrlItemCheckHandler As DevExpress.XtraEditors.Controls.ItemCheckEventHandler = AddressOf ctrl_SelectedIndexChanged
+
     Private Sub chkCmbControl_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCmbControl.Popup
         Dim pop As DevExpress.Utils.Win.IPopupControl
         Dim peg As DevExpress.XtraEditors.PopupContainerControl
@@ -265,7 +267,8 @@ Public Class DialogAddControlMod
 
         ' The dropdown's inner list is reached by child position, and its ItemCheck gets a handler
         ' that keeps only one control form checked.
-        AddHandler ctrl.ItemCheck, AddressOf ctrl_SelectedIndexChanged
+        RemoveHandler ctrl.ItemCheck, ctrlItemCheckHandler
+        AddHandler ctrl.ItemCheck, ctrlItemCheckHandler
     End Sub
 
     ''' <summary>
