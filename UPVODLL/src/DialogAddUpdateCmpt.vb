@@ -46,7 +46,7 @@ Public Class DialogAddUpdateCmpt
             ' Строка добавления компетенции в режиме редактирования запрещена
             GridListCmpt.OptionsView.NewItemRowPosition = NewItemRowPosition.None
         Else
-            Text = "Добавить " & If(isIndicator, "индикаторы для компетенции " & cmptr?.ПланыКомпетенцииRowParent?.ШифрКомпетенции, "компетенции")
+            Text = "Добавить " & If(isIndicator, "индикаторы для компетенции " & If(cmptr IsNot Nothing AndAlso cmptr.IsКодРодителяNull, cmptr?.ШифрКомпетенции, cmptr?.ПланыКомпетенцииRowParent?.ШифрКомпетенции), "компетенции")
             GridListCmpt.OptionsView.NewItemRowPosition = NewItemRowPosition.Bottom
         End If
 
@@ -284,7 +284,7 @@ Public Class DialogAddUpdateCmpt
                     ' cmptr still holds the old activity type, because grid and lookup edits went
                     ' only to the copy in dt. The row is renumbered only when the type actually
                     ' changed.
-                    If (GetValueIsDBNull(LookUpEditVD.EditValue) <> GetValueIsDBNull(cmptr("КодВидаДеятельности"))) Then
+                    If (GetSelectVDCode() <> GetValueIsDBNull(cmptr("КодВидаДеятельности"))) Then
                         query = "КодРодителя is null and КодВидаДеятельности = " & GetSelectVDCode()
                         max = GetNum(query)
                         dt.Rows(0)("Номер") = max + 1
@@ -312,6 +312,11 @@ Public Class DialogAddUpdateCmpt
                 ' keep their identity. Cancel leaves the row untouched.
                 For Each column As DataColumn In dt.Columns
                     cmptr(column.ColumnName) = dt.Rows(0)(column.ColumnName)
+                Next
+
+                ' Распространяем изменения на компетенции нижнего уровня подчинения
+                For Each child As ПланыКомпетенцииRow In fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & cmptr.Код)
+                    child("КодВидаДеятельности") = cmptr("КодВидаДеятельности")
                 Next
 
                 ReDim Preserve IDNewCmpt(CountNew)
@@ -394,8 +399,8 @@ Public Class DialogAddUpdateCmpt
         End If
 
         dv = New DataView(fRUP.PlanDS.ПланыВидыДеятельности)
-        ' With no activity type and no profiles in the plan, the plan's own profile is used.
-        If IsDBNull(LookUpEditVD.EditValue) And fRUP.PlanDS.ПланыПрофили.Rows.Count = 0 Then
+        ' With no profile chosen, or with no activity type and no profiles in the plan, the plan's own profile is used.
+        If (IsDBNull(LookUpEditVD.EditValue) And fRUP.PlanDS.ПланыПрофили.Rows.Count = 0) OrElse LookUpEditProfil.EditValue Is Nothing OrElse IsDBNull(LookUpEditProfil.EditValue) Then
             dv.RowFilter = "КодООП=" & GetValueIsDBNull(fRUP.MyPlanRow("КодООП")) & " and IsSelect=true"
         Else
             dv.RowFilter = "КодООП=" & GetValueIsDBNull(LookUpEditProfil.EditValue) & " and IsSelect=true"
@@ -484,7 +489,7 @@ Public Class DialogAddUpdateCmpt
                 cr.КодВидаДеятельности = fRUP.PlanDS.ПланыВидыДеятельности.FindByКод(GetValueIsDBNull(LookUpEditVD.EditValue)).КодВидаДеятельности
 
                 ' Распространяем изменения на компетенции нижнего уровня подчинения
-                Dim rows() As Data.DataRow = fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & cr.Код)
+                Dim rows() As Data.DataRow = dt.Select("КодРодителя=" & cr.Код)
                 For Each dr As ПланыКомпетенцииRow In rows
                     dr("КодВидаДеятельности") = cr("КодВидаДеятельности")
                 Next
@@ -495,7 +500,7 @@ Public Class DialogAddUpdateCmpt
             cr("КодВидаДеятельности") = DBNull.Value
 
             ' Распространяем изменения на компетенции нижнего уровня подчинения
-            Dim rows() As Data.DataRow = fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & cr.Код)
+            Dim rows() As Data.DataRow = dt.Select("КодРодителя=" & cr.Код)
             For Each dr As ПланыКомпетенцииRow In rows
                 dr("КодВидаДеятельности") = DBNull.Value
             Next
@@ -508,7 +513,7 @@ Public Class DialogAddUpdateCmpt
         If e.Column.FieldName = "ШифрКомпетенции" Then
             ' An empty index is rejected only for rows already in the table. The new-item row is
             ' still Detached and is skipped.
-            If dr("ШифрКомпетенции") = "" Then
+            If IsDBNull(dr("ШифрКомпетенции")) OrElse dr("ШифрКомпетенции") = "" Then
                 If dr.RowState <> DataRowState.Detached Then
                     MsgBox("Индекс компетенции не может быть пустой строкой.", MsgBoxStyle.Exclamation, "Предупреждение")
                     GridListCmpt.FocusedRowHandle = e.RowHandle
