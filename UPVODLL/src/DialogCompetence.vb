@@ -560,7 +560,7 @@ Public Class DialogCompetence
     Private Sub GridListCmpt_CustomRowCellEdit(sender As Object, e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs) Handles GridListCmpt.CustomRowCellEdit
 
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim dr As DataRow = view.GetFocusedDataRow()
+        Dim dr As DataRow = view.GetDataRow(e.RowHandle)
 
         If dr IsNot Nothing Then
 
@@ -568,7 +568,7 @@ Public Class DialogCompetence
             RepositoryCheckEdit.Enabled = False
             RepositoryCheckEdit.ReadOnly = True
 
-            ' When the focused row is locked, the Select cell gets a disabled, read-only check box
+            ' When the cell's row is locked, the Select cell gets a disabled, read-only check box
             ' instead of the shared editor.
             If e.Column.FieldName = "Select" And _
               PlanMod.RUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & dr("Код") & " and КодЗапрета=" & LockType.Компетенции).Length > 0 Then
