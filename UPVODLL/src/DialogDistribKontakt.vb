@@ -147,6 +147,7 @@ Public Class DialogDistribKontakt
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        OK_Button.Enabled = False
         ' Footer and grids are held from refreshing while many cells change and are released in
         ' reverse order afterwards.
         With DesRUP.DPlanModule.MainGridFooter
@@ -182,7 +183,7 @@ Public Class DialogDistribKontakt
         If mView.FocusedColumn.FieldName = "Hours" Then
             If Val <> "" Then
                 Val = Replace(Val, ",", ".")
-                If Not IsNumeric(Val) Then
+                If Not Single.TryParse(Val, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
                     Val = "0"
                 End If
             Else
@@ -190,7 +191,7 @@ Public Class DialogDistribKontakt
             End If
 
             Dim tmpVal As Single = 0
-            Single.TryParse(Val, tmpVal)
+            Single.TryParse(Val, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, tmpVal)
 
             Val = Math.Round(tmpVal, 2).ToString
 
