@@ -90,7 +90,8 @@ Public Class DialogFacultyList
         Next
 
         rowc = New DataView(RUP.PlanDS.Факультеты)
-        rowc.RowFilter = "[Код_филиала]=" & RUP.MyPlanRow("КодОрганизации") & "" & If(UnId = "", "", " and " & UnId)
+        Dim orgFilter As String = If(IsDBNull(RUP.MyPlanRow("КодОрганизации")), "", "[Код_филиала]=" & RUP.MyPlanRow("КодОрганизации"))
+        rowc.RowFilter = orgFilter & If(UnId = "", "", If(orgFilter = "", "", " and ") & UnId)
         GridFacultyControl.DataSource = rowc
 
     End Sub
