@@ -60,8 +60,8 @@ Public Class DialogInstituteList
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
 
         Dim Rows() As DataRow
-        ' Every logged change (1 add, 2 edit, 3 delete) is undone, oldest first.
-        Rows = TableChanges.Select(Nothing, "Date ASC")
+        ' Every logged change (1 add, 2 edit, 3 delete) is undone, newest first.
+        Rows = TableChanges.Select(Nothing, "Date DESC")
         For Each Row As DataRow In Rows
             RUP.SetOldValue(TableChanges, CInt(Row("ID")))
         Next
@@ -85,7 +85,7 @@ Public Class DialogInstituteList
         If e.Column.FieldName = "Полное_название" Then
             ' An empty or duplicate name returns before Rows.Add, so the row stays detached and
             ' nothing is logged.
-            If _row("Полное_название") <> "" Then
+            If GetStrValueIsDBNull(_row("Полное_название")) <> "" Then
                 ' The row's own code is excluded, quotes are doubled for the filter literal, and
                 ' the check is limited to one parent when КодПодразделения is set.
                 Dim row() = RUP.PlanDS.Филиалы.Select("Код_филиала<>" & GetValueIsDBNull(_row("Код_филиала")) & " and Полное_название='" & Replace(CStr(_row("Полное_название")), "'", "''") & "'" & If(IsDBNull(RUP.MyPlanRow("КодПодразделения")), "", " and КодРодителя=" & RUP.MyPlanRow("КодПодразделения")))
