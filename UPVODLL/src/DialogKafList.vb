@@ -53,8 +53,8 @@ Public Class DialogKafList
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         'Откатываем изменения обратно, так как произошла отмена
-        Dim rows() As DataRow = TableChanges.Select(Nothing, "Date ASC")
-        ' Changes are replayed oldest first by Date, restoring each recorded old value. This
+        Dim rows() As DataRow = TableChanges.Select(Nothing, "Date DESC")
+        ' Changes are replayed newest first by Date, restoring each recorded old value. This
         ' undoes edits, toggles and additions made while the dialog was open.
         For Each row As DataRow In rows
             RUP.SetOldValue(TableChanges, CInt(row("ID")))
@@ -192,6 +192,20 @@ Public Class DialogKafList
         RUP.PlanDS.Кафедры.AcceptChanges()
 
         Dim arrKafs() As dsSOLBEFEN.КафедрыRow = RUP.PlanDS.Кафедры.Select("", "Номер ASC")
+        For i As Integer = 1 To arrKafs.Length - 1
+            If arrKafs(i).Номер = arrKafs(i - 1).Номер Then
+                MessageBox.Show("Выполнение данной операции невозможно", "Отмена", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Next
+        Dim tmpCod As Integer = 0
+        For Each kafrow In arrKafs
+            tmpCod = Math.Max(tmpCod, Math.Max(CInt(kafrow.Код), CInt(kafrow.Номер)))
+        Next
+        For Each kafrow In arrKafs
+            tmpCod += 1
+            kafrow.Код = tmpCod
+        Next
 
 
         For Each kafrow In arrKafs
