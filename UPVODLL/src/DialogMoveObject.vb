@@ -54,9 +54,9 @@ Public Class DialogMoveObject
                     If SelectRow("TypeObject") = SOLBEFEN.Global.TypeObject.ПрактикаИГИА And _
                        Not Main.GetValueIsDBNull(PlanMod.RUP.PlanParamRow("ElectDiscInBasePart")) Then
                         If PlanMod.RUP.PlanDS.ПланыЦиклы.Select("КодРодителя=" & RowPlanCycle.Код & _
-                                                                " and ТипБлока=" & SOLBEFEN.Global.ТипБлока.Вариативная_часть_цикла & _
+                                                                " and (ТипБлока=" & SOLBEFEN.Global.ТипБлока.Вариативная_часть_цикла & _
                                                                 " and ТипОбъекта=" & TypeObject & _
-                                                                " or ТипБлока=" & SOLBEFEN.Global.ТипБлока.Блок_уровня_специализации).Length > 0 Then
+                                                                " or ТипБлока=" & SOLBEFEN.Global.ТипБлока.Блок_уровня_специализации & ")").Length > 0 Then
                             AddNewNode(Nothing, RowPlanCycle, PlanMod.RUP.PlanDS.ПланыЦиклы.TableName, , True)
                         End If
                     Else
