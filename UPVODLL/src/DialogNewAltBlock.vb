@@ -47,7 +47,8 @@ Public Class DialogNewAltBlock
                         myRUP.ModulPlan.AddNewModInTable(LookUpEditBlock.EditValue, 1, CodeParent, LookUpEditBlock.EditValue, 5, 2, TypeObject, GetValueIsDBNull(myRUP.MyPlanRow.Item("КодАктивногоООП")), "", iMultiSelect, 0)
                     Next
                 Catch exp As Exception
-
+                    MsgBox(exp.Message, MsgBoxStyle.Exclamation, "Предупреждение")
+                    Exit Sub
                 End Try
             End If
         ElseIf rbAltBlockInBaseBlock.Checked Then
@@ -170,12 +171,15 @@ Public Class DialogNewAltBlock
                 largestOldIdBlock = oldRowM(0).Item("Код")
                 oldIdBlock = oldRowM(0).Item("Код")
             Else
-                largestOldIdBlock = LookUpEditBlock.EditValue
-                oldIdBlock = LookUpEditBlock.EditValue
+                largestOldIdBlock = CInt(oldRowM(0).Item("Код"))
+                For Each aRowM In oldRowM
+                    If CInt(aRowM.Item("Код")) > largestOldIdBlock Then largestOldIdBlock = CInt(aRowM.Item("Код"))
+                Next
+                oldIdBlock = largestOldIdBlock
             End If
 
             For i = 1 To countBlocksToCreate
-                myRUP.ModulPlan.AddNewModInTable(LookUpEditBlock.EditValue, 1, oldIdBlock, largestOldIdBlock, 5, 2, 1, CInt(GetValueIsDBNull(myRUP.MyPlanRow.Item("КодАктивногоООП"))), "", iMultiSelect, 0)
+                myRUP.ModulPlan.AddNewModInTable(largestOldIdBlock, 1, oldIdBlock, largestOldIdBlock, 5, 2, 1, CInt(GetValueIsDBNull(myRUP.MyPlanRow.Item("КодАктивногоООП"))), "", iMultiSelect, 0)
             Next
 
 
