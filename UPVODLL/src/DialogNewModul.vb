@@ -120,6 +120,7 @@ Public Class DialogNewModul
         If (IsDBNull(LookUpEditBlock.EditValue) Or LookUpEditBlock.EditValue Is Nothing) And CType(LookUpEditBlock.Properties.DataSource, DataView).Count > 0 Then
             FlagErr = True
             lResult = MsgBox("Не выбран блок, в котором будет создан новый модуль.", MsgBoxStyle.Exclamation, "Предупреждение")
+            DesignRUP.DPlanModule.MainGrid.EndDataUpdate()
             Return
         End If
         Dim iKodBlock As Integer = 0, iKodModule As Integer = 0, iModuleSelect As Integer = 0, vid_podch As Integer = 2, vid_blok As Integer = 2
@@ -174,6 +175,7 @@ Public Class DialogNewModul
             If IsDBNull(LookUpEditElectBlock.EditValue) Or LookUpEditElectBlock.EditValue Is Nothing Then
                 FlagErr = True
                 lResult = MsgBox("Не указан элективный блок, в котором будет создан " & If(bComplex, "комплексный ", "") & "модуль по выбору.", MsgBoxStyle.Exclamation, "Предупреждение")
+                DesignRUP.DPlanModule.MainGrid.EndDataUpdate()
                 Return
             End If
             ' Код and УровеньВложения come from the row at ItemIndex in the lookup's current data
