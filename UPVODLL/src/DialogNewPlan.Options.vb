@@ -617,8 +617,10 @@ Partial Public Class DialogNewPlan
 
     Private Sub rbLessOneYear_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rbLessOneYear.CheckedChanged
         nmdCountImestr.Enabled = Not sender.checked
-        EndDateEdit_DPO.Visible = True
-        Label14.Visible = True
+        If cmbTypeGYP_DPO.SelectedIndex = 1 Then
+            EndDateEdit_DPO.Visible = True
+            Label14.Visible = True
+        End If
     End Sub
 
     Public Function GetLessOneYear() As Boolean
@@ -654,7 +656,7 @@ Partial Public Class DialogNewPlan
         If cmbTypeGYP.SelectedIndex = 1 Then
             Label10.Visible = True
             StartDateEdit.Visible = True
-            StartDateEdit.EditValue = DateTime.Parse("01/09/" & Now.Year.ToString)
+            StartDateEdit.EditValue = New Date(Now.Year, 9, 1)
         Else
             Label10.Visible = False
             StartDateEdit.Visible = False
@@ -665,7 +667,7 @@ Partial Public Class DialogNewPlan
         If cmbTypeGYP_SPO.SelectedIndex = 1 Then
             Label1.Visible = True
             StartDateEdit_SPO.Visible = True
-            StartDateEdit_SPO.EditValue = DateTime.Parse("01/09/" & Now.Year.ToString)
+            StartDateEdit_SPO.EditValue = New Date(Now.Year, 9, 1)
         Else
             Label1.Visible = False
             StartDateEdit_SPO.Visible = False
@@ -676,13 +678,13 @@ Partial Public Class DialogNewPlan
         If cmbTypeGYP_DPO.SelectedIndex = 1 Then
             Label12.Visible = True
             StartDateEdit_DPO.Visible = True
-            StartDateEdit_DPO.EditValue = DateTime.Parse("01/09/" & Now.Year.ToString)
+            StartDateEdit_DPO.EditValue = New Date(Now.Year, 9, 1)
 
             Label14.Visible = True
             EndDateEdit_DPO.Visible = True
             ' The default end is 31 August of the current year plus nmdCountYears. The group is
             ' widened and the groups below are moved down to make room for the two date fields.
-            EndDateEdit_DPO.EditValue = DateTime.Parse("31/08/" & (Now.Year + nmdCountYears.Value).ToString)
+            EndDateEdit_DPO.EditValue = New Date(CInt(Now.Year + nmdCountYears.Value), 8, 31)
             GroupBox5.Height = 162
             GroupBox6.Location = New Point(GroupBox6.Location.X, 280)
             GroupBox7.Location = New Point(GroupBox7.Location.X, 348)
@@ -692,6 +694,9 @@ Partial Public Class DialogNewPlan
 
             Label14.Visible = False
             EndDateEdit_DPO.Visible = False
+            GroupBox5.Height = 113
+            GroupBox6.Location = New Point(GroupBox6.Location.X, 230)
+            GroupBox7.Location = New Point(GroupBox7.Location.X, 297)
         End If
     End Sub
 
