@@ -113,7 +113,6 @@ Public Class DialogNewProfil
                 ' adding another.
                 If rowsChange.Length > 0 Then
                     'строка в Changes уже была. Обновляем поля, изменяем значение поля NewValue
-                    rowsChange(0)("OldValue") = drGrid(e.Column.FieldName, DataRowVersion.Current)
                     rowsChange(0)("NewValue") = drGrid(e.Column.FieldName)
                 Else
                     'строки в Changes не было, т.е. первый раз меняем значение
@@ -127,6 +126,7 @@ Public Class DialogNewProfil
     Private Sub btnDeleteProfil_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteProfil.Click
 
         Dim drOOP As DataRow = CType(GridControl1.FocusedView, DevExpress.XtraGrid.Views.Grid.GridView).GetFocusedDataRow
+        If drOOP Is Nothing OrElse drOOP.IsNull("Код") Then Exit Sub
         ' The warning about contents appears only when ModulPlan(1) has non-empty rows for this
         ' profile.
         If MsgBox(String.Concat(IIf(RUP.ModulPlan(1).Select("IDProfil=" & drOOP("Код") & " and IsNotEmpty=true").Length > 0, "Данный профиль содержит дисциплины/практики.  " & vbCrLf, ""), "Вы действительно хотите удалить профиль ", """" & drOOP("Название").ToString & """" & "?"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
