@@ -23,6 +23,7 @@ Public Class DialogObjectCorrect
         Dim RowQuery() As DataRow
 
         Dim CurrentRow As ПланыСтрокиRow = Me.GridViewObject.GetFocusedDataRow
+        If CurrentRow Is Nothing Then Exit Sub
 
         Try
             RowQuery = RUP.ModulPlan(CurrentRow.УровеньВложения).Select("ID =" & CurrentRow.Код)
@@ -54,8 +55,9 @@ Public Class DialogObjectCorrect
         Dim RowQuery() As DataRow
 
         ' Children live in the ModulPlan table one level deeper and are matched by IDParent. For
-        ' example, a row with LevelNum 2 and ID 15 is matched against IDParent=15 in table 3.
-        RowQuery = RUP.ModulPlan.Item(vRow("LevelNum") + 1).Select("IDParent=" & vRow("ID"))
+        ' example, a row with LevelNum 2 and ID 15 is matched against IDParent=15 in table 3. The
+        ' deepest level has no table below it, so its rows have no children.
+        RowQuery = If(RUP.ModulPlan.Item(vRow("LevelNum") + 1)?.Select("IDParent=" & vRow("ID")), New DataRow() {})
         If RowQuery.Length > 0 Then
             Dim tRow As DataRow
             For Each tRow In RowQuery
