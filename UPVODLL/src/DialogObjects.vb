@@ -94,7 +94,7 @@ Public Class DialogObjects
             DirectCast(mchkTypeObjects.Edit, RepositoryItemCheckedComboBoxEdit).Items.Add([Global].TypeObject.Elective, If(RUP.Settings.TypeNameVB = 0, "Блоки по выбору", "Элективные блоки"), CheckState.Unchecked, True)
             DirectCast(mchkTypeObjects.Edit, RepositoryItemCheckedComboBoxEdit).Items.Add([Global].TypeObject.GIA, "ГИА", CheckState.Checked, True)
             For Each it As DevExpress.XtraEditors.Controls.CheckedListBoxItem In DirectCast(.Edit, DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit).Items
-                it.CheckState = If(RUP.Settings.VisibleTypeObject(it.Value), CheckState.Checked, CheckState.Unchecked)
+                If RUP.Settings.VisibleTypeObject.ContainsKey(it.Value) Then it.CheckState = If(RUP.Settings.VisibleTypeObject(it.Value), CheckState.Checked, CheckState.Unchecked)
                 If it.CheckState Then svType.Add(CType(it.Description, String))
             Next
         End With
