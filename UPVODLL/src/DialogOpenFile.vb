@@ -107,6 +107,8 @@ Public Class DialogOpenFile
             registry_key = Registry.CurrentUser.OpenSubKey("Software\\DORVONOR Laboratory\\Service")
             If registry_key IsNot Nothing Then
                 Dim tmp As RegistryKey = registry_key.OpenSubKey("Common")
+                If tmp IsNot Nothing Then tmp.Close()
+                registry_key.Close()
             End If
         End If
     End Sub
@@ -416,11 +418,10 @@ Public Class DialogOpenFile
 
                 End Try
 
-                ' Any failure here is swallowed, so labels filled earlier in the block keep their
-                ' new values and the rest keep what the previous preview left.
+                ' Any failure here hides the file information and reports the error.
                 Try ' ВРЕМЕННО ДЛЯ ОПРЕДЕЛЕНИЯ ЗАВИСАНИЯ ОТКРЫТИЯ ФАЙЛА
-                    lblEduForm.Text = C_DocDS.plds.ФормаОбучения.FindByКод(RInfo.FormType).ФормаОбучения
-                    lblSpec.Text = C_DocDS.plds.ООП.FindByКод(CInt(GetValueIsDBNull(C_DocDS.plds.Планы.Rows(0)("КодООП")))).Шифр
+                    lblEduForm.Text = C_DocDS.plds.ФормаОбучения.FindByКод(RInfo.FormType)?.ФормаОбучения
+                    lblSpec.Text = C_DocDS.plds.ООП.FindByКод(CInt(GetValueIsDBNull(C_DocDS.plds.Планы.Rows(0)("КодООП"))))?.Шифр
                     lblYearBegin.Text = CStr(GetValueIsDBNull(C_DocDS.plds.Планы.Rows(0)("ГодНачалаПодготовки")))
 
                     mPrimechEdit.Text = SOLBEFEN.[Global].RtfToText(CStr(GetStrValueIsDBNull(C_DocDS.plds.Планы.Rows(0)("Примечание"))))
@@ -460,6 +461,9 @@ Public Class DialogOpenFile
                     Next
 
                 Catch exUp As Exception
+                    GroupBoxFileInfo.Visible = False
+                    MsgBox(exUp.Message, MsgBoxStyle.Exclamation, "Ошибка")
+                    Exit Sub
                 End Try
             Else
                 Dim root As System.Xml.XmlElement = RInfo.Document.DocumentElement
@@ -585,6 +589,7 @@ Public Class DialogOpenFile
             Dim rich As Windows.Forms.RichTextBox = New System.Windows.Forms.RichTextBox
             rich.Rtf = rtf
             RtfToText = rich.Text
+            rich.Dispose()
         End If
     End Function
 #End Region
@@ -775,7 +780,7 @@ Public Class DialogOpenFile
             ' The current extension is matched back to its ID so the choice survives rebinding. If
             ' no row matches, the ID falls back to 0 (".pl*"). On the first call EditValue is
             ' Nothing, so ".pl*" is used.
-            DRows = DTableExt.Select("Ext = '" & MyExt & "'")
+            DRows = DTableExt.Select("Ext = '" & MyExt & "' AND [Visible]=true")
             If DRows.Length > 0 Then
                 cur_ext = Convert.ToInt32(DRows(0).Item("ID"))
             End If
@@ -790,12 +795,15 @@ Public Class DialogOpenFile
 
     'Обновление списка соответствующих файлов
     Private Sub RefreshFileList()
+        RefreshGeneration += 1
+        Dim myGeneration As Integer = RefreshGeneration
         ListViewFiles.Items.Clear()
 
         PictureEdit1.Visible = True
         ' DoEvents lets the loading picture paint before the scan. The per-file DoEvents keeps the
         ' window responsive, so other handlers can run mid-scan.
         Application.DoEvents()
+        If myGeneration <> RefreshGeneration Then Exit Sub
 
         'Запретить обновление(перерисовку) списка файлов
         ListViewFiles.BeginUpdate()
@@ -832,6 +840,10 @@ Public Class DialogOpenFile
             Catch ex As Exception
             End Try
             Application.DoEvents()
+            If myGeneration <> RefreshGeneration Then
+                ListViewFiles.EndUpdate()
+                Exit Sub
+            End If
         Next
 
         PictureEdit1.Visible = False
@@ -847,6 +859,7 @@ Public Class DialogOpenFile
 #Region "Обработка событий для анимации"
 
     Private SearchLastIndex As Integer  'Индекс последней найденной строки
+    Private RefreshGeneration As Integer  'Номер текущего обновления списка файлов
     Private animatedImage As Image
 
     Private Sub OnFrameChanged(ByVal o As Object, ByVal e As EventArgs)
