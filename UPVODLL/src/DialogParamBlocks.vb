@@ -83,9 +83,9 @@ Public Class DialogParamBlocks
                 chtn.Visible = True
             Next
         Next
-        ' Each journaled change is handed to SetOldValue in the order it was recorded, oldest
-        ' first.
-        For Each r As DataRow In TableChanges.Select(Nothing, "Date ASC")
+        ' Each journaled change is handed to SetOldValue in the reverse of the order it was
+        ' recorded, newest first.
+        For Each r As DataRow In TableChanges.Select(Nothing, "Date DESC")
             fModPlan.RUP.SetOldValue(TableChanges, r("ID"))
         Next
         TableChanges.Clear()
@@ -597,12 +597,13 @@ Public Class DialogParamBlocks
             oldValue = CType(currRow, DataRow)("Факультативы")
         End If
         currRow.Факультативы = Not oldValue
-        fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(CType(currRow, DataRow)("Код")), UPVRecordStatus.Modified, "Факультативы", CType(currRow, DataRow)("Факультативы", DataRowVersion.Current), CType(currRow, DataRow)("Факультативы"))
+        fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(CType(currRow, DataRow)("Код")), UPVRecordStatus.Modified, "Факультативы", oldValue, CType(currRow, DataRow)("Факультативы"))
         ' Direct children take the block's new value. UpdateFaculBlock passes every such journal
         ' entry on when OK is pressed.
         For Each r As DataRow In fModPlan.RUP.PlanDS.ПланыЦиклы.Select("КодРодителя = " & currRow("Код"))
+            Dim childOldValue As Object = r("Факультативы")
             r!Факультативы = currRow("Факультативы")
-            fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(r("Код")), UPVRecordStatus.Modified, "Факультативы", r("Факультативы", DataRowVersion.Current), r("Факультативы"))
+            fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(r("Код")), UPVRecordStatus.Modified, "Факультативы", childOldValue, r("Факультативы"))
         Next
     End Sub
 
