@@ -188,7 +188,7 @@ Public Class DialogPlanSettings
             chkNotAutoSortIndex.Checked = GetValueIsDBNull(fRup.PlanParamRow("FlagNotAutoSortIndex"))
             chkIsDifferentHinZET.Checked = GetValueIsDBNull(fRup.PlanParamRow("IsDifferentHinZET"))
             txtPeriodName.Text = If(.IsPeriodNameNull, "Семестр", .PeriodName)
-            txtPeriodAbbr.Text = If(.IsPeriodNameNull, "Сем.", .PeriodAbbr)
+            txtPeriodAbbr.Text = If(.IsPeriodAbbrNull, "Сем.", .PeriodAbbr)
             chkShowHideProgramm.Checked = GetValueIsDBNull(fRup.PlanParamRow("FlagShowProgrammInTitle"))
             chkHinW54OldSPO.Checked = fRup.asOldSPO
             If fRup.EduDPO Then
