@@ -7,9 +7,15 @@ Partial Public Class DialogPrint
         InitializeComponent()
         ' Добавьте все инициализирующие действия после вызова InitializeComponent().
         DesRUP = designer_rup
-        If DesRUP Is Nothing Then ErrorExit()
+        If DesRUP Is Nothing Then
+            ErrorExit()
+            Return
+        End If
         RUP = designer_rup.RUP
-        If RUP Is Nothing Then ErrorExit()
+        If RUP Is Nothing Then
+            ErrorExit()
+            Return
+        End If
         If RUP.OST = 3.75 Then chkTitleS_HideVD.Text = "Скрыть невыбранные типы задач"
         Tab = sTab
         'Выведем количество курсов
