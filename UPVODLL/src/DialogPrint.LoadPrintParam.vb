@@ -6,16 +6,16 @@ Partial Public Class DialogPrint
 
 #Region "Электр. подпись"
     Private Sub ElectSignSettings()
-        Dim dlg = New DialogElectSign(RUP)
-        ' The tooltip is refreshed only when DialogElectSign closes with OK.
-        If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            AddToolTip()
-        End If
+        Using dlg = New DialogElectSign(RUP)
+            ' The tooltip is refreshed only when DialogElectSign closes with OK.
+            If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                AddToolTip()
+            End If
+        End Using
     End Sub
 
     Private Sub AddToolTip()
-        Dim toolTip1 As New ToolTip()
-        toolTip1.SetToolTip(Me.btnElectSignSettings, RUP.Settings.GetESignInfo())
+        ToolTip1.SetToolTip(Me.btnElectSignSettings, RUP.Settings.GetESignInfo())
     End Sub
 
     Private Sub btnGYPSign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGYPSign.Click
@@ -37,8 +37,9 @@ Partial Public Class DialogPrint
     Private Sub SignSettings(ByVal type As Integer)
         SetUtvInfo(type)
         SetSoglInfo(type)
-        Dim dlg = New dlgAttComis(RUP, type)
-        dlg.ShowDialog()
+        Using dlg = New dlgAttComis(RUP, type)
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     ' Проверяем наличие раздельной подписи для текущего вида документа,
