@@ -171,6 +171,7 @@ Public Class DialogReplaceKaf
     ''' </summary>
     Private Sub rbtWithoutLinkKaf_CheckedChanged(sender As Object, e As EventArgs) Handles rbtWithoutLinkKaf.CheckedChanged
         chkReplaceKaf.Enabled = Not (chkReplaceListKaf.Checked AndAlso rbtWithoutLinkKaf.Checked)
+        If Not chkReplaceKaf.Enabled Then chkReplaceKaf.Checked = False
         grbCompareKaf.Visible = chkReplaceListKaf.Checked AndAlso Not rbtWithoutLinkKaf.Checked
     End Sub
 
