@@ -91,7 +91,7 @@ Public Class DialogSaveFile
         GroupBoxFolder.Enabled = (rbPathMain.Checked Or rbNetPathServer.Checked Or rbNetPathUO.Checked)
         sender.BackColor = If(sender.Checked, Color.LightGreen, Color.Transparent)
         ' The degree level cannot be changed when saving to the database.
-        If gbUroven.Visible Then gbUroven.Enabled = Not rbDB.Checked
+        If RUP.EduVPO Then gbUroven.Enabled = Not rbDB.Checked
     End Sub
 
     Private Sub ComboBoxYears_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxYears.SelectedValueChanged
