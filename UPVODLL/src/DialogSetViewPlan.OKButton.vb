@@ -192,11 +192,11 @@ Partial Public Class DialogSetViewPlan
                                 visible = True
                             End If
                             For Each col As CColumn In .ColumnsVZColl
-                                fDesPlanMod.ColumnsColl(col.Name & "_C" & ((i - 1) * .CountI + 1).ToString).IsVisible = col.IsVisible And rbtHours.Checked And visible
+                                fDesPlanMod.ColumnsColl(col.Name & "_C" & i.ToString).IsVisible = col.IsVisible And rbtHours.Checked And visible
                             Next
                         End If
                     Else
-                        For j As Integer = 1 To .CountS - 1
+                        For j As Integer = 1 To .CountS
                             If Not .RUP.Settings.HideCourse(i) Then
                                 If chkCmbSession.Properties.Items.Item((i - 1) * .CountS + j - 1).CheckState = CheckState.Checked Then
                                     visible = True
