@@ -243,6 +243,8 @@ Partial Public Class DialogSetViewPlan
             Next
             chkItogo.Enabled = True
             chkAud.Enabled = True
+            chkHoursDist.Enabled = rbtFilterImestr.Checked Or rbtFilterSession.Checked
+            chkHoursPrPreparing.Enabled = True
         End If
     End Sub
 
