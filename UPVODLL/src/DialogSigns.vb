@@ -52,7 +52,7 @@ Public Class DialogSigns
                 drDLP.Delete()
             Next
             Dim drDL As dsSOLBEFEN.ДолжностныеЛицаRow
-            drDL = RUP.PlanDS.ДолжностныеЛица.FindByКод(dr("ID"))
+            drDL = RUP.PlanDS.ДолжностныеЛица.FindByКод(dr("IDRow"))
             If Not drDL Is Nothing Then
                 RUP.ParamMng.DeleteItem(drDL("sParamName"))
                 ' Also removes the paired name parameter, e.g. "sDopDolgn3" gives "sDopName3".
@@ -67,8 +67,8 @@ Public Class DialogSigns
     End Sub
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Dim drarr() As DataRow
-        ' Every logged change is undone in date order, whatever its status.
-        drarr = TableChanges.Select(Nothing, "Date ASC")
+        ' Every logged change is undone in reverse date order, whatever its status.
+        drarr = TableChanges.Select(Nothing, "Date DESC")
         For Each dr As DataRow In drarr
             RUP.SetOldValue(TableChanges, dr("ID"))
         Next
@@ -85,8 +85,11 @@ Public Class DialogSigns
             ' edit, and later edits are logged as status 2.
             If dr.RowState = DataRowState.Detached Then
                 ' The new row is numbered after the count of existing sDopDolgn rows, e.g. 2 such
-                ' rows give "sDopDolgn3".
+                ' rows give "sDopDolgn3", skipping any number already used by a row.
                 Dim iCnt As Integer = GetValueIsDBNull(RUP.PlanDS.ДолжностныеЛица.Compute("Count(Код)", "sParamName LIKE 'sDopDolgn*'"))
+                Do While RUP.PlanDS.ДолжностныеЛица.Select("sParamName='sDopDolgn" & (iCnt + 1) & "'").Length > 0
+                    iCnt += 1
+                Loop
                 dr("sParamName") = "sDopDolgn" & (iCnt + 1)
                 If RUP.ParamMng.Item(dr("sParamName")) Is Nothing Then
                     RUP.ParamMng.AddNewDopDolgn(iCnt + 1, GetStrValueIsDBNull(dr("Должность")), "", "", False, False)
@@ -115,7 +118,7 @@ Public Class DialogSigns
         If (dr Is Nothing) And (gv.FocusedColumn.FieldName = "Должность") Then
         ElseIf ((dr Is Nothing)) And ((gv.FocusedColumn.FieldName = "ФИО") Or (gv.FocusedColumn.FieldName = "Звание") Or (gv.FocusedColumn.FieldName = "КодОрганизации")) Then
             e.Cancel = True
-        ElseIf ((gv.FocusedColumn.FieldName = "ФИО") Or (gv.FocusedColumn.FieldName = "Звание")) And (GetStrValueIsDBNull(dr.Item("Должность"))="") Then
+        ElseIf ((gv.FocusedColumn.FieldName = "ФИО") Or (gv.FocusedColumn.FieldName = "Звание")) AndAlso (GetStrValueIsDBNull(dr.Item("Должность"))="") Then
             e.Cancel = True
         End If
     End Sub
