@@ -45,7 +45,7 @@ Public Class DialogSpecList
 
         ' With no focused row, SpecCode keeps its previous value.
         If Not row Is Nothing Then
-            SpecCode = row.Item("Код")
+            SpecCode = GetValueIsDBNull(row.Item("Код"))
         End If
 
         ' Clearing the log keeps the dialog's edits. Only Cancel rolls them back.
@@ -56,9 +56,9 @@ Public Class DialogSpecList
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        ' Changes are rolled back in the order they were recorded by Date, and the log is then
+        ' Changes are rolled back in the reverse of the order they were recorded by Date, and the log is then
         ' emptied.
-        For Each Row As DataRow In TableChanges.Select(Nothing, "Date ASC")
+        For Each Row As DataRow In TableChanges.Select(Nothing, "Date DESC")
             MyRUP.SetOldValue(TableChanges, Row("ID"))
         Next
         TableChanges.Clear()
