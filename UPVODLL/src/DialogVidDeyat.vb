@@ -51,9 +51,9 @@ Public Class DialogVidDeyat
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        ' Every recorded change is rolled back oldest first, so a row edited twice ends with its
+        ' Every recorded change is rolled back newest first, so a row edited twice ends with its
         ' value from before the dialog opened.
-        Dim drs() As DataRow = TableChanges.Select(Nothing, "Date ASC")
+        Dim drs() As DataRow = TableChanges.Select(Nothing, "Date DESC")
         For Each dr As DataRow In drs
             MyRUP.SetOldValue(TableChanges, dr("ID"))
         Next
@@ -141,7 +141,7 @@ Public Class DialogVidDeyat
                 drRow("КодВидаДеятельности") = rowView("Код")
                 drRow("IsSelect") = False
                 MyRUP.PlanDS.ПланыВидыДеятельности.Rows.Add(drRow)
-                MyRUP.AddRowChanges(TableChanges, MyRUP.PlanDS.DataSetName, MyRUP.PlanDS.ПланыВидыДеятельности.TableName, rowView("Код"), RowState.Added, "", Nothing, Nothing)
+                MyRUP.AddRowChanges(TableChanges, MyRUP.PlanDS.DataSetName, MyRUP.PlanDS.ПланыВидыДеятельности.TableName, drRow("Код"), RowState.Added, "", Nothing, Nothing)
 
             Next
         End If
