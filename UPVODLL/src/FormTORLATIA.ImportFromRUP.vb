@@ -179,9 +179,10 @@ Partial Public Class FormTORLATIA
                 str &= ")"
             End If
             Dim drsPractTarget As dsSOLBEFEN.ПланыСтрокиRow() = CType(w.plds.ПланыСтроки.Select("ТипОбъекта=" & 3 & " And СчитатьВПлане=True And Дисциплина<>''" & str), dsSOLBEFEN.ПланыСтрокиRow())
-            ' This walks the whole underlying table, not just the filtered view. Names are
+            ' This walks the current rows of the filtered view. Names are
             ' compared lowercased after TrueStringShort.
-            For Each drPract As dsSOLBEFEN.ПланыСтрокиRow In TryCast(gcPractTarget.DataSource, DataView).Table.Rows
+            For Each drvPract As DataRowView In TryCast(gcPractTarget.DataSource, DataView)
+                Dim drPract As dsSOLBEFEN.ПланыСтрокиRow = CType(drvPract.Row, dsSOLBEFEN.ПланыСтрокиRow)
                 For Each r As dsSOLBEFEN.ПланыСтрокиRow In drsPractTarget
                     If TrueStringShort(LCase(r("Дисциплина"))) = TrueStringShort(LCase(drPract("Дисциплина"))) Then
                         drPract("ЦелиОсвоения") = r("ЦелиОсвоения")
@@ -204,7 +205,7 @@ Partial Public Class FormTORLATIA
             MsgBox(System.Convert.ToString("Не найден шаблон протокола! Путь: ") & TemplateFileName, MsgBoxStyle.Critical)
             Exit Sub
         End If
-        Dim report As New FastReport.Report
+        Using report As New FastReport.Report
         report.Load(sFN)
         If report Is Nothing Then
             MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.Critical)
@@ -213,5 +214,6 @@ Partial Public Class FormTORLATIA
         ' The designer works on the file at sFN. When that path is under NetPath, it is the shared
         ' template.
         report.Design()
+        End Using
     End Sub
 End Class
