@@ -47,7 +47,7 @@ Partial Module Main
         ' True. For "1,1,3" that gives "13" or "113".
         For j As Integer = 0 To iKol.Length - 1
             For i As Integer = 1 To iKol(j)
-                res &= IIf(j < 10, j, "A")
+                res &= IIf(j < 10, j, Chr(Asc("A") + j - 10))
                 If Not dublicate Then Exit For
             Next
         Next
@@ -86,6 +86,7 @@ Partial Module Main
                 If str(i - 1) = "1" And str(i) = "0" And maxI >= 10 Then
                     imesters(1) -= 1
                     imesters(10) += 1
+                    iter = 10
                 End If
             End If
 
