@@ -262,7 +262,7 @@ Partial Module Main
                 Return True
             End If
         Next
-        c.Tag = c.Tag.Replace("{O}", "")
+        If c.Tag IsNot Nothing Then c.Tag = c.Tag.Replace("{O}", "")
         Return False
     End Function
     Public Function HasOrphoError(ByVal s As String, Optional ByVal CHK As Boolean = False) As Boolean
