@@ -18,6 +18,7 @@ Partial Module Main
 
             If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 CollVZ_ = dialog.CollVZ
+                dialog.Dispose()
 
 
                 'если в плане отключена детализация часов промежуточной аттестации, то добавление работ с типом "часы на аттестацию" невозможно
@@ -103,6 +104,8 @@ Partial Module Main
                 'Получение коллекция колонок контролей
                 plan.RUP.ModulPlan.ColumnsCntrColl = GetColumnCntrColl(plan)
                 Return True
+            Else
+                dialog.Dispose()
             End If
 
         End If
