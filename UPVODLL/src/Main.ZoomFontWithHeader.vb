@@ -40,6 +40,7 @@ Partial Module Main
                                                 Optional ByRef sngGlobalKoeffMax As Single = 1.0F, Optional ByRef memo As RepositoryItemMemoEdit = nothing, _
                                                 Optional ByRef memo2 As RepositoryItemMemoEdit = Nothing, Optional ByVal isDefault As Boolean = True) As Boolean
 
+      Dim intLocked As Integer = 0  'Число таблиц в режиме BeginUpdate (GW, GW1, GW2, GW3 по порядку)
       Try
          '-------------------------
          Dim newFont     As Font
@@ -70,7 +71,7 @@ Partial Module Main
             End If
          End If
 
-         If bBeginEndUpdate Then GW.BeginUpdate()
+         If bBeginEndUpdate Then GW.BeginUpdate() : intLocked = 1
          GW.OptionsView.EnableAppearanceEvenRow = True
 
          '-----------------------------
@@ -148,12 +149,12 @@ Partial Module Main
             If GW1.VisibleColumns.Count < 2 Then
                If bBeginEndUpdate Then
                   GW.EndUpdate()
-                  Return False
                End If
+               Return False
             End If
 
             sngOffsetHead = If(rowCount < 3, 28, 37)
-            If bBeginEndUpdate Then GW1.BeginUpdate()
+            If bBeginEndUpdate Then GW1.BeginUpdate() : intLocked = 2
 
             '-----------------------------
 
@@ -229,7 +230,7 @@ Partial Module Main
                End If
 
                sngOffsetHead = If(rowCount < 3, 38, 47)
-               If bBeginEndUpdate Then GW2.BeginUpdate()
+               If bBeginEndUpdate Then GW2.BeginUpdate() : intLocked = 3
 
                sngKoeffMax = 0.0F
                For i = 0 To GW2.Columns.Count - 1
@@ -239,7 +240,7 @@ Partial Module Main
                                    newDelta * _
                                    If(newFontSize > 0.0F AndAlso newFontSize < 1.0F, sngZoomKoeff, 1.0F)
 
-                  newFont = New Font(GW2.Columns(GW2.Columns(i).FieldName).AppearanceCell.Font.Name, sngNewFontSize, GW2.Columns(1).AppearanceCell.Font.Style)
+                  newFont = New Font(GW2.Columns(GW2.Columns(i).FieldName).AppearanceCell.Font.Name, sngNewFontSize, GW2.Columns(GW2.Columns(i).FieldName).AppearanceCell.Font.Style)
                   GW2.Columns(GW2.Columns(i).FieldName).AppearanceCell.Font = newFont
                   GW2.Columns(GW2.Columns(i).FieldName).AppearanceHeader.Font = newFont
                   SetGridAppearances(GW2, newFont, Nothing, Nothing, CInt(Delta))
@@ -278,7 +279,7 @@ Partial Module Main
                   End If
 
                   sngOffsetHead = If(rowCount < 3, 48, 57)
-                  If bBeginEndUpdate Then GW3.BeginUpdate()
+                  If bBeginEndUpdate Then GW3.BeginUpdate() : intLocked = 4
 
                   sngKoeffMax = 0.0F
                   For i = 0 To GW3.Columns.Count - 1
@@ -288,7 +289,7 @@ Partial Module Main
                                       newDelta * _
                                       If(newFontSize > 0.0F AndAlso newFontSize < 1.0F, sngZoomKoeff, 1.0F)
 
-                     newFont = New Font(GW3.Columns(GW3.Columns(i).FieldName).AppearanceCell.Font.Name, sngNewFontSize, GW3.Columns(1).AppearanceCell.Font.Style)
+                     newFont = New Font(GW3.Columns(GW3.Columns(i).FieldName).AppearanceCell.Font.Name, sngNewFontSize, GW3.Columns(GW3.Columns(i).FieldName).AppearanceCell.Font.Style)
                      GW3.Columns(GW3.Columns(i).FieldName).AppearanceCell.Font = newFont
                      GW3.Columns(GW3.Columns(i).FieldName).AppearanceHeader.Font = newFont
                      SetGridAppearances(GW3, newFont, Nothing, Nothing, CInt(Delta))
@@ -313,19 +314,23 @@ Partial Module Main
 
                   ' EndUpdate calls run in the reverse order of BeginUpdate, so each grid repaints
                   ' once after all of its widths and fonts are set.
-                  If bBeginEndUpdate Then GW3.EndUpdate()
+                  If bBeginEndUpdate Then GW3.EndUpdate() : intLocked = 3
                End If
 
-               If bBeginEndUpdate Then GW2.EndUpdate()
+               If bBeginEndUpdate Then GW2.EndUpdate() : intLocked = 2
             End If
 
-            If bBeginEndUpdate Then GW1.EndUpdate()
+            If bBeginEndUpdate Then GW1.EndUpdate() : intLocked = 1
          End If
 
          ' True is returned only when every supplied grid was processed.
-         If bBeginEndUpdate Then GW.EndUpdate()
+         If bBeginEndUpdate Then GW.EndUpdate() : intLocked = 0
          Return True
       Catch ex As Exception
+         If intLocked >= 4 Then GW3.EndUpdate()
+         If intLocked >= 3 Then GW2.EndUpdate()
+         If intLocked >= 2 Then GW1.EndUpdate()
+         If intLocked >= 1 Then GW.EndUpdate()
          ' Any exception is shown to the user and reported as False rather than passed up to the
          ' caller.
          MsgBox(ex.Message)
