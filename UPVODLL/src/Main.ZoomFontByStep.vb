@@ -33,6 +33,7 @@ Partial Module Main
                                 Optional ByRef GW2 As GridView = Nothing, Optional ByRef GW3 As GridView = Nothing, _
                                 Optional ByVal bZoomHead As Boolean = True, Optional ByVal bZoomFont As Boolean = True, _
                                 Optional ByVal bBeginEndUpdate As Boolean = True) As Boolean
+        Dim locked As New List(Of GridView)
         Try
             Dim fnt As Font
             Dim fh As Single = 0
@@ -46,12 +47,13 @@ Partial Module Main
                 Return False
             End If
             If bPlus Then
-                ' The third visible column's cell font is the reference size. Enlarging stops once
+                ' The third visible column's cell font (or the last one's, if there are fewer) is
+                ' the reference size. Enlarging stops once
                 ' it is above 20 pt and shrinking stops at 8 pt or less, so sizes stay between
                 ' about 8 and 21 pt.
-                If GW.GetVisibleColumn(2).AppearanceCell.Font.Size > 20 Then Return False
+                If GW.GetVisibleColumn(Math.Min(2, GW.VisibleColumns.Count - 1)).AppearanceCell.Font.Size > 20 Then Return False
             Else
-                If GW.GetVisibleColumn(2).AppearanceCell.Font.Size <= 8 Then Return False
+                If GW.GetVisibleColumn(Math.Min(2, GW.VisibleColumns.Count - 1)).AppearanceCell.Font.Size <= 8 Then Return False
             End If
 
             Dim name = GW.GetVisibleColumn(0).FieldName
@@ -73,6 +75,7 @@ Partial Module Main
             End If
             If bBeginEndUpdate Then
                 GW.BeginUpdate()
+                locked.Add(GW)
             End If
             For j = 0 To GW.VisibleColumns.Count - 1
                 If TypeOf GW.VisibleColumns(j) Is BandedGridColumn Then
@@ -102,6 +105,7 @@ Partial Module Main
                     SetGridAppearances(GW, fnt)
                 Else
                     fnt = GW.VisibleColumns(j).AppearanceCell.Font
+                    If fh < fnt.Size Then fh = fnt.Size
                 End If
                 ' The first visible column keeps its width, and the others scale with the font.
                 GW.VisibleColumns(j).Width = IIf(j = 0, GW.VisibleColumns(j).Width, GW.VisibleColumns(j).Width * koef)
@@ -125,6 +129,7 @@ Partial Module Main
                 End If
                 If bBeginEndUpdate Then
                     GW1.BeginUpdate()
+                    locked.Add(GW1)
                 End If
                 For j = 0 To GW1.VisibleColumns.Count - 1
                     ' Linked grids read each column through its FieldName, so the font and width
@@ -171,13 +176,14 @@ Partial Module Main
                     End If
                     If bBeginEndUpdate Then
                         GW2.BeginUpdate()
+                        locked.Add(GW2)
                     End If
                     For j = 0 To GW2.VisibleColumns.Count - 1
                         koef = IIf(bPlus, GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Size + 1, GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Size - 1) / GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Size
                         If bZoomFont Then
                             fnt = New Font(GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Name, _
                                             IIf(bPlus, GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Size + 1, GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Size - 1), _
-                                                GW2.Columns(1).AppearanceCell.Font.Style)
+                                                GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font.Style)
                         Else
                             fnt = GW2.Columns(GW2.VisibleColumns(j).FieldName).AppearanceCell.Font
                         End If
@@ -212,13 +218,14 @@ Partial Module Main
                         End If
                         If bBeginEndUpdate Then
                             GW3.BeginUpdate()
+                            locked.Add(GW3)
                         End If
                         For j = 0 To GW3.VisibleColumns.Count - 1
                             koef = IIf(bPlus, GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Size + 1, GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Size - 1) / GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Size
                             If bZoomFont Then
                                 fnt = New Font(GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Name, _
                                                 IIf(bPlus, GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Size + 1, GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Size - 1), _
-                                                    GW3.Columns(1).AppearanceCell.Font.Style)
+                                                    GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font.Style)
                             Else
                                 fnt = GW3.Columns(GW3.VisibleColumns(j).FieldName).AppearanceCell.Font
                             End If
@@ -255,6 +262,9 @@ Partial Module Main
             End If
             ZoomFontInGridView0 = True
         Catch ex As Exception
+            For i = locked.Count - 1 To 0 Step -1
+                locked(i).EndUpdate()
+            Next
             ' Any error is shown to the user, and the function reports False instead of throwing.
             MsgBox(ex.Message)
             ZoomFontInGridView0 = False
