@@ -326,10 +326,10 @@ Partial Module Main
     Function EqualStr(ByVal string_one As String, ByVal string_two As String) As Boolean
         ' All characters except Latin and Cyrillic letters, digits, comma and dot are removed
         ' before comparing. Case still matters: "Итого:" equals "Итого" but not "итого".
+        string_one = string_one.Replace("Ё", "Е").Replace("ё", "е")
+        string_two = string_two.Replace("Ё", "Е").Replace("ё", "е")
         string_one = Regex.Replace(string_one, "[^A-Za-zА-Яа-я0-9,.]", "")
         string_two = Regex.Replace(string_two, "[^A-Za-zА-Яа-я0-9,.]", "")
-        string_one = string_one.Replace("Ё", "Е")
-        string_two = string_two.Replace("Ё", "Е")
         If string_one = string_two Then
             Return True
         Else
