@@ -363,10 +363,11 @@ Module PrintHeaderFooter
 					Dim sFio As String = sg.ФИО
 					Dim tFont As Font = New System.Drawing.Font("Tahoma", 10)
 
-					' Post and name are measured at width 200 and the taller one is used, so all
+					' Post and name are measured at their cell width and the taller one is used, so all
 					' three cells of a row share one height.
-					Dim nFontHeightTmp As Integer = Math.Max(GetHeightRectangle(sDolg, gr, tFont, 200), _
-						 GetHeightRectangle(sFio, gr, tFont, 200))
+					Dim nFontHeightTmp As Integer = Math.Max(GetHeightRectangle(sDolg, gr, tFont, SignsSize), _
+						 GetHeightRectangle(sFio, gr, tFont, SignsSize))
+					tFont.Dispose()
 
 					endT = GetTextBrick(sDolg, gr, New System.Drawing.Font("Tahoma", 10), System.Drawing.Color.Black, System.Drawing.Color.Transparent, strtMaxWidth, endT.Y + endT.Height, SignsSize, nFontHeightTmp, , , StringAlignment.Near)
 					' An empty cell with only a bottom border draws the line for the signature.
