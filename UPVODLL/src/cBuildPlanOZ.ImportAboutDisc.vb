@@ -48,12 +48,14 @@ Partial Public Class cBuildPlanOZ
             Dim IsPartDiss As Boolean = False
 
             'Проверка, или строка находится в структуре диссертации
+            Dim parRow As dsSOLBEFEN.ПланыСтрокиRow = pr
             For k As Integer = pr.УровеньВложения - 1 To 1 Step -1
                 ' A row whose ancestor is a dissertation is part of the dissertation structure and
                 ' gets no part-time row.
-                If Not pr.IsКодРодителяNull Then
+                If Not parRow.IsКодРодителяNull Then
+                    parRow = RUP.PlanDS.ПланыСтроки.FindByКод(parRow.КодРодителя)
                     'Родитель= Диссертация
-                    If RUP.PlanDS.ПланыСтроки.FindByКод(pr.КодРодителя).ВидОбъекта = CInt(VidObject.Диссертация) Then
+                    If parRow.ВидОбъекта = CInt(VidObject.Диссертация) Then
                         IsPartDiss = True
                         Exit For
                     End If
@@ -324,8 +326,8 @@ Partial Public Class cBuildPlanOZ
         ' sides.
         Dim ObjCh() As System.Data.DataRow = DTableOZ.Select("IsWithoutZET=false and IsPhizk=false and VidObject=" + CInt(VidObject.Цикл).ToString, "Index ASC")
         For Each СтЦикл As System.Data.DataRow In ObjCh
-            ' Disciplines are matched to a cycle by sharing the cycle's IDParent.
-            Dim DiscCh() As System.Data.DataRow = DTableOZ.Select("IDParent=" + СтЦикл("IDParent").ToString + " and IsWithoutZET=false and isPhizk=false and VidObject=" + CInt(VidObject.Дисциплина).ToString, "Index ASC")
+            ' Disciplines are matched to a cycle by having the cycle's ID as IDParent.
+            Dim DiscCh() As System.Data.DataRow = DTableOZ.Select("IDParent=" + СтЦикл("ID").ToString + " and IsWithoutZET=false and isPhizk=false and VidObject=" + CInt(VidObject.Дисциплина).ToString, "Index ASC")
             For Each Disc As System.Data.DataRow In DiscCh
                 ' Reset to True for each cycle, so a discipline under several matching cycles
                 ' keeps the result of the last one in Index order.
