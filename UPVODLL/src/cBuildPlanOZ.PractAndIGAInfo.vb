@@ -100,7 +100,7 @@ Partial Public Class cBuildPlanOZ
                             rStr("ЗЕТфакт") = PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & rStr.Код & " and КодВидаРаботы=" & SOLBEFEN.Modul2.ЭДиалог.ПРО & " and КодТипаЧасов=0")
                             arrRowsChas = PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & rStr.Код & " and КодВидаРаботы=" & SOLBEFEN.Modul2.ЭДиалог.ПРО & " and КодТипаЧасов=0" & " and Курс=" & c & " and Семестр=" & i)
                             If arrRowsChas.Length = 0 Then
-                                If ZetTemp > 0 Then 'Если не было часов
+                                If ZetTemp > 0 AndAlso Main.GetValueIsDBNull(rStr("ЗЕТфакт")) < Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) Then 'Если не было часов
                                     ' Adds no more than the row's remaining credit capacity
                                     ' (ТрудоемкостьКредитов minus ЗЕТфакт), and no more than the
                                     ' deficit.
@@ -112,7 +112,7 @@ Partial Public Class cBuildPlanOZ
                                 Dim row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow
                                 For Each row In arrRowsChas
                                     If Main.GetValueIsDBNull(rStr("ЗЕТфакт")) < Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) AndAlso Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) - Main.GetValueIsDBNull(rStr("ЗЕТфакт")) < DZet Then
-                                        row("Количество") = (Main.GetValueIsDBNull(row("Количество")) + Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) - Main.GetValueIsDBNull(rStr("ЗЕТфакт"))) - DZet
+                                        row("Количество") = Main.GetValueIsDBNull(row("Количество")) + Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) - Main.GetValueIsDBNull(rStr("ЗЕТфакт"))
                                         DZet -= Main.GetValueIsDBNull(rStr("ТрудоемкостьКредитов")) - Main.GetValueIsDBNull(rStr("ЗЕТфакт"))
                                     Else
                                         ' The whole remaining deficit goes to this entry, and the
@@ -154,7 +154,7 @@ Partial Public Class cBuildPlanOZ
                         nWeekTemp += nDaysTemp \ SOLBEFEN.Modul2.LDays
                         nDaysTemp = nDaysTemp - (nDaysTemp \ SOLBEFEN.Modul2.LDays * SOLBEFEN.Modul2.LDays)
                     End If
-                    If nWeekTemp < nWeek Or nDaysTemp < nDays Then
+                    If nWeekTemp * SOLBEFEN.Modul2.LDays + nDaysTemp < nWeek * SOLBEFEN.Modul2.LDays + nDays Then
                         Dim day As Single = (nWeek * SOLBEFEN.Modul2.LDays) + nDays
                         'Проверяем неделиГИА
                         Dim rStr As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow
