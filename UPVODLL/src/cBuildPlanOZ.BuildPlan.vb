@@ -200,14 +200,16 @@ Partial Public Class cBuildPlanOZ
                 If RUPNew.CountS = 0 Then
                     CalculateHoursSRSandEx(vIDProfil, isWithoutB)
                     For discip = 1 To CountI
-                        ' The course total is compared with the limits as it stands, for each term
-                        ' in turn.
+                        ' The course total is compared with the limits for each term in turn, and
+                        ' is updated after each correction.
                         If HoursAud > MaxHoursAudNagr And MaxHoursAudNagr > 0 Then
                             HoursCorrect = HoursAud - MaxHoursAudNagr
                             Me.CorractionHours(HoursCorrect, -2, cour, discip, vIDProfil, isWithoutB)
+                            HoursAud -= HoursCorrect
                         ElseIf HoursAud < MinHoursAudNagr Then
                             HoursCorrect = MinHoursAudNagr - HoursAud
                             Me.CorractionHours(HoursCorrect, +2, cour, discip, vIDProfil, isWithoutB)
+                            HoursAud += HoursCorrect
                         End If
                     Next
                 Else
@@ -256,14 +258,15 @@ Partial Public Class cBuildPlanOZ
                         ' Types 10 and 11 are never adjusted. iPr ends as the last matching type
                         ' in the collection.
                         If vz.IsAud And vz.InAudN And vz.TypeID <> 10 And vz.TypeID <> 11 Then
-                            ' hMax is not reset between rows. It holds the largest hours seen in
-                            ' any row so far.
+                            ' hMax tracks the largest hours seen here. The check below uses the
+                            ' chosen column instead.
                             If Main.GetValueIsDBNull(row(vz.AttrH + CStr((C - 1) * CountI + I))) > hMax Then
                                 hMax = CInt(Main.GetValueIsDBNull(row(vz.AttrH + CStr((C - 1) * CountI + I))))
                             End If
                             iPr = vz.ID
                         End If
                     Next
+                    hMax = CInt(Main.GetValueIsDBNull(row(RUPNew.Plan.GetVZ(iPr).AttrH + CStr((C - 1) * CountI + I))))
                     IsCorrect = True
                     ' A reduction is skipped while hMax is no more than the step, so hours are
                     ' never cut to zero or below that way.
@@ -294,7 +297,7 @@ Partial Public Class cBuildPlanOZ
         Dim IsCorrect As Boolean
         Dim N As Integer = 0
         Do
-            For Each row As DataRow In DiscRows(vIDProfil, False, False)
+            For Each row As DataRow In DiscRows(vIDProfil, IsWithoutB, False)
                 ' Eligibility is checked on the ZET column of the course's first term, whatever
                 ' the session.
                 If Main.GetValueIsDBNull(row("ZET" + CStr((C - 1) * CountI + 1))) > 0 Then
