@@ -116,6 +116,7 @@ Partial Public Class cBuildPlanOZ
                 ItogZet = 0
                 For Each drof As DataRow In Me(vIDProfil)
                     PlanItogo = GetValueIsDBNull(drof("HPlanItogo"))
+                    ItogZet = 0
 
                     For j = 1 To CountI
                         If drof("IsWithoutZET") Then
@@ -648,7 +649,7 @@ Partial Public Class cBuildPlanOZ
 
                 ' Third pass: load is pulled forward from semester j + 1 of multi-semester
                 ' subjects that already have ZET in j.
-                If j Mod CountI > 0 And NewZET < ArrZETI(j) - 1 Or j Mod CountI = 0 And NewZET_C <> ArrZETC((j - 1) \ CountI + 1) And j < CountC Then
+                If j Mod CountI > 0 And NewZET < ArrZETI(j) - 1 Or j Mod CountI = 0 And NewZET_C <> ArrZETC((j - 1) \ CountI + 1) And j < CountC * CountI Then
 
                     ZET = ArrZETI(j) - NewZET
                     If j Mod CountI = 0 Then
@@ -928,7 +929,7 @@ Partial Public Class cBuildPlanOZ
                         ' ZetDV = 4 / 10 = 0.4.
                         ZetDV = ArrDiscs(i, j) / (GetValueIsDBNull(NewArrZETC(i - 1)("ZET" & j)) + GetValueIsDBNull(NewArrZETC(i - 1)("ZET" & ((LastCourse - 1) * CountI + LastImestr))))
                     End If
-                    Course = FirstCourse + k - 1
+                    Course = LastCourse
                     Imestr = (j - 1) \ CountI + 1
                     FirstImestr = j - (j - 1) \ CountI * CountI
                     If ArrDiscs(i, j) > 0 And Not (j = (LastCourse - 1) * CountI + LastImestr) Then
@@ -941,7 +942,7 @@ Partial Public Class cBuildPlanOZ
             ' Anything still left in the columns checked here means the plan could not be
             ' completed. The user decides through IsGood, and Return skips the session,
             ' ReduceStudyLoad and ДВ corrections below.
-            For i = 1 To NewArrZETC.Length - 1
+            For i = 1 To NewArrZETC.Length
                 For j = 1 To CountC
                     If ArrDiscs(i, j) > 0 Then
                         IsGood = MsgBoxResult.Yes = MsgBox("Получить допустимый план не удалось. Построить план, который получен на данном этапе?", MsgBoxStyle.YesNo, "Студия «Вектор»")
@@ -950,13 +951,13 @@ Partial Public Class cBuildPlanOZ
                 Next
             Next
 
-            ' Within each semester, the last non-empty session column is set to ЧасовИтого at
+            ' Within each course, the last non-empty session column is set to ЧасовИтого at
             ' column j * CountI minus the earlier sessions, so the sessions add up. Example: a
             ' total of 100 with sessions 30, 40 and 25 makes the last one 30. SumH is an Integer,
             ' so each partial sum is rounded.
             If RUPNew.CountS > 0 Then
                 For i = 1 To NewArrZETC.Length
-                    For j = (FirstCourse - 1) * CountI + 1 To CountC * CountI
+                    For j = FirstCourse To CountC
                         ' Dim inside a loop does not reinitialise in VB, so both are reset
                         ' explicitly on every pass.
                         Dim SumH, LastS As Integer
@@ -977,7 +978,7 @@ Partial Public Class cBuildPlanOZ
                     Next
                     If NewArrZETC(i - 1)("VidObject") = VidObject.Дис Then
                         For Each dr3 As DataRow In DTableOZ.Select("IDParent=" & NewArrZETC(i - 1)("IDParent") & " and isPhizk=false and VidObject=" & VidObject.ДВ, "Index ASC")
-                            For j = (FirstCourse - 1) * CountI + 1 To CountC * CountI
+                            For j = FirstCourse To CountC
                                 Dim SumH, LastS As Integer
                                 SumH = 0
                                 LastS = 0
