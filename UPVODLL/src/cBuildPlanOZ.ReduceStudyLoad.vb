@@ -149,7 +149,7 @@ Partial Public Class cBuildPlanOZ
                         Next
 
                         'Если в ОЗ не нашли - ищем среди Бюджета
-                        If IDRowStudy = 0 Then
+                        If IDRowStudy = 0 AndAlso ZET_Im > 0 Then
                             For Each rowOZ As DataRow In rowsOZ
                                 ' Second pass takes rows inside the IDBlock block whose first
                                 ' control type is not held this term. It moves min(units, ZET_Im)
@@ -207,7 +207,7 @@ Partial Public Class cBuildPlanOZ
 
 
                         'Здесь события - если не нашли найдем идем по остальным дисциплинам
-                        If IDRowStudy = 0 Then
+                        If IDRowStudy = 0 AndAlso ZET_Im > 0 Then
                             For Each rowOZ As DataRow In rowsOZ
                                 ' Third pass takes rows outside IDBlock that are not marked
                                 ' Elective, with the same control-type condition as the second
