@@ -96,12 +96,12 @@ Partial Public Class cBuildPlanOZ
                         End If
                         If Main.GetValueIsDBNull(rowOZ("ЧасовСР" & ((i - 1) * CountI + II))) < 0 Then
                             ' ЧасовСР is read again after every step, so it must change with the
-                            ' exam column or this loop never ends. Each pass takes 9 exam hours
-                            ' away until self-study is no longer negative, and the exam value
-                            ' itself is not held at zero or above.
-                            Do
-                                rowOZ.Item(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II)) = Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) - 9
-                            Loop Until Main.GetValueIsDBNull(rowOZ("ЧасовСР" & ((i - 1) * CountI + II))) >= 0
+                            ' exam column or this loop never ends. Each pass takes up to 9 exam
+                            ' hours away until self-study is no longer negative or exam hours
+                            ' reach zero, and the exam value itself is not taken below zero.
+                            Do While Main.GetValueIsDBNull(rowOZ("ЧасовСР" & ((i - 1) * CountI + II))) < 0 AndAlso Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) > 0
+                                rowOZ.Item(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II)) = IIf(Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) > 9, Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) - 9, 0)
+                            Loop
                         End If
                     End If
                     II += 1
