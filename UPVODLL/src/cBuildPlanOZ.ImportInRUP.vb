@@ -36,7 +36,10 @@ Partial Public Class cBuildPlanOZ
                 FormOZ.chkImportSpec.Checked = True
                 FormOZ.chkPract.Checked = True
             End If
-            If Mb2 = MsgBoxResult.Cancel Then GoTo Endd
+            If Mb2 = MsgBoxResult.Cancel Then
+                RUPNew.PlanDS.EnforceConstraints = OldEnforceConstraints
+                GoTo Endd
+            End If
         End If
 
 
@@ -155,6 +158,8 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportObjectRowInDB(3, FormOZ.chkPract.Checked, FlagImportInter, FlagImportDist, False, False, FlagImportKontactH, FormOZ.chkIGA.Checked, FlagImportPrPreparing, False)
             Catch ex As Exception
+                MessageBox.Show("Произошла ошибка при переносе информации в лист Практики! " & ControlChars.NewLine & ControlChars.NewLine & _
+                    "Дополнительные сведения об ошибке: " & ControlChars.NewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
@@ -169,6 +174,8 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportIGA(FormOZ.chkIGA.Checked)
             Catch ex As Exception
+                MessageBox.Show("Произошла ошибка при переносе информации в лист Спец! " & ControlChars.NewLine & ControlChars.NewLine & _
+                    "Дополнительные сведения об ошибке: " & ControlChars.NewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
@@ -224,6 +231,8 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportNormy(False, 0, 0, 0)
             Catch ex As Exception
+                MessageBox.Show("Произошла ошибка при переносе информации в лист Нормы! " & ControlChars.NewLine & ControlChars.NewLine & _
+                    "Дополнительные сведения об ошибке: " & ControlChars.NewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
@@ -235,6 +244,8 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportSvod()
             Catch ex As Exception
+                MessageBox.Show("Произошла ошибка при переносе информации в лист Свод! " & ControlChars.NewLine & ControlChars.NewLine & _
+                    "Дополнительные сведения об ошибке: " & ControlChars.NewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
