@@ -129,7 +129,7 @@ Partial Public Class cBuildPlanOZ
                 ImportObjectRowInDB(EnumTypeObjects.Discipline, FormZ.chkPlan.Checked, FlagImportInter, FlagImportDist, FormZ.chkFacultativy.Checked, False, FlagImportKontactH, FormZ.chkIGA.Checked, False, False)
                 ImportObjectRowInDB(EnumTypeObjects.EduIGA, FormZ.chkPlan.Checked, FlagImportInter, FlagImportDist, FormZ.chkFacultativy.Checked, False, FlagImportKontactH, FormZ.chkIGA.Checked, False, False)
             Catch ex As Exception
-
+                MessageBox.Show("Произошла ошибка при чтении информации о дисциплинах! " & vbNewLine & vbNewLine & "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         ' This also runs for chkPlan alone. The practice flag passed in is still chkPract.
@@ -139,7 +139,7 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportObjectRowInDB(EnumTypeObjects.Praktika, FormZ.chkPract.Checked, FlagImportInter, FlagImportDist, False, FormZ.chkDiffNIR.Checked, FlagImportKontactH, FormZ.chkIGA.Checked, False, False)
             Catch ex As Exception
-
+                MessageBox.Show("Произошла ошибка при импорте практик! " & vbNewLine & vbNewLine & "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
@@ -152,7 +152,7 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportIGA(FormZ.chkIGA.Checked)
             Catch ex As Exception
-
+                MessageBox.Show("Произошла ошибка при импорте итоговой аттестации! " & vbNewLine & vbNewLine & "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         FormZ.ProgressBar1.EditValue = 50
@@ -208,7 +208,7 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportNormy(True, FormZ.UpDownHoursEx.Value, FormZ.UpDownHoursZach.Value, FormZ.UpDownHoursZachO.Value)
             Catch ex As Exception
-
+                MessageBox.Show("Произошла ошибка при импорте норм! " & vbNewLine & vbNewLine & "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         If FormZ.chkSvod.Checked And Not FormZ.chkPlan.Checked Then
