@@ -129,10 +129,12 @@ Partial Public Class cBuildPlanOZ
         Next
         ' Groups and standards are imported before these link rows, which refer to them.
         For Each ROLLP As dsSOLBEFEN.ПланыПрофСтандартыRow In RUP.PlanDS.ПланыПрофСтандарты
-            Dim Сss As dsSOLBEFEN.ПланыПрофСтандартыRow = RUPNew.PlanDS.ПланыПрофСтандарты.NewПланыПрофСтандартыRow
-            [Global].ImportDataRow(ROLLP, Сss, New String() {"КодПлана"}, False, False)
-            Сss.КодПлана = RUPNew.MyPlanRow.Код
-            RUPNew.PlanDS.ПланыПрофСтандарты.AddПланыПрофСтандартыRow(Сss)
+            If ROLLP.RowState <> DataRowState.Deleted Then
+                Dim Сss As dsSOLBEFEN.ПланыПрофСтандартыRow = RUPNew.PlanDS.ПланыПрофСтандарты.NewПланыПрофСтандартыRow
+                [Global].ImportDataRow(ROLLP, Сss, New String() {"КодПлана"}, False, False)
+                Сss.КодПлана = RUPNew.MyPlanRow.Код
+                RUPNew.PlanDS.ПланыПрофСтандарты.AddПланыПрофСтандартыRow(Сss)
+            End If
         Next
         ' The imported standards and groups are marked unchanged so they do not count as added
         ' rows before the difference import.
