@@ -87,6 +87,9 @@ Partial Public Class cBuildPlanOZ
                         drNewRowHours.Курс += StepShiftCourse
                     End If
                     RUPNew.PlanDS.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(drNewRowHours)
+                    If isSetFilterRassredPr AndAlso drNewRowHours.КодВидаРаботы = 51 Then
+                        RUPNew.ModulPlan.CalculateWD(drNewRowHours, True)
+                    End If
                     If isImportDistr Then
                         Dim drsDistr() As dsSOLBEFEN.ПланыРазбиенияRow = RUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & drRowHours.Код)
                         For Each drDistr As dsSOLBEFEN.ПланыРазбиенияRow In drsDistr
@@ -187,7 +190,7 @@ Partial Public Class cBuildPlanOZ
                             If RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & drRow.Код _
                                                                                     & " and " & "КодВидаРаботы=" & drRowHours.КодВидаРаботы _
                                                                                     & " and " & "КодТипаЧасов=" & drRowHours.КодТипаЧасов _
-                                                                                    & " and " & "IsNull(Курс,0)=" & If(vTypeObject = 3 Or vTypeObject = 6, iCourse + StepShiftCourse, iCourse) _
+                                                                                    & " and " & "IsNull(Курс,0)=" & If(vTypeObject = 3 And Not GetValueIsDBNull(drNewRow("РассредПрактика")) And Not RUP.EduAsp Or vTypeObject = 6, iCourse + StepShiftCourse, iCourse) _
                                                                                     & " and " & "IsNull(Сессия,0)=" & iSessia).Length <= 0 Then
                                 Dim drNewRowHours As dsSOLBEFEN.ПланыНовыеЧасыRow = RUPNew.PlanDS.ПланыНовыеЧасы.NewПланыНовыеЧасыRow
                                 ' These are the other source rows of the same kind, hours type and
