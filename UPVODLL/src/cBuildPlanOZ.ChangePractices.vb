@@ -71,7 +71,7 @@ Partial Public Class cBuildPlanOZ
                 If GetValueIsDBNull(pr(j)("ЗЕТфакт")) = 0 Then pr(j)("ЗЕТфакт") = RUPNew.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & pr(j).Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=1")
                 Dim pZET() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(j).Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=1 and Курс=" & C & " and Семестр=" & I), dsSOLBEFEN.ПланыНовыеЧасыRow())
                 Dim pW() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(j).Код & " and КодВидаРаботы=" & 51 & " and КодТипаЧасов=1 and Курс=" & C & " and Семестр=" & I), dsSOLBEFEN.ПланыНовыеЧасыRow())
-                If pZET.Length = 0 And pW.Length = 0 Then Continue For
+                If pZET.Length = 0 Or pW.Length = 0 Then Continue For
                 ' One step is one day, which carries 0.25 credit. For example, a gap of 3 days
                 ' takes 0.75 credit off the row.
                 While diff > 0 And pZET(0).Количество > 0 And GetValueIsDBNull(pW(0)("Недель")) * 6 + GetValueIsDBNull(pW(0)("Дней")) > 0
@@ -142,7 +142,7 @@ Partial Public Class cBuildPlanOZ
         For k As Integer = 0 To pr.Length - 1
             Dim pZETPrev() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(k).Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=1 and Курс=" & (C - 1) & " and Семестр=" & RUPNew.CountI), dsSOLBEFEN.ПланыНовыеЧасыRow())
             Dim pWPrev() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(k).Код & " and КодВидаРаботы=" & 51 & " and КодТипаЧасов=1 and Курс=" & (C - 1) & " and Семестр=" & RUPNew.CountI), dsSOLBEFEN.ПланыНовыеЧасыRow())
-            If pZETPrev.Length = 0 And pWPrev.Length = 0 Then Continue For
+            If pZETPrev.Length = 0 Then Continue For
             Dim pZET() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(k).Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=1 and Курс=" & C & " and Семестр=1"), dsSOLBEFEN.ПланыНовыеЧасыRow())
             Dim pW() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & pr(k).Код & " and КодВидаРаботы=" & 51 & " and КодТипаЧасов=1 and Курс=" & C & " and Семестр=1"), dsSOLBEFEN.ПланыНовыеЧасыRow())
             If pZET.Length = 0 Then RUPNew.ModulPlan.AddZET(pr(k).Код, C, 1, 0, 50, 1, 0D, False, Nothing)
