@@ -84,7 +84,7 @@ Partial Public Class cBuildPlanOZ
         With RUPNew.GYP
             .CountC = RUP.GYP.CountC
             .CountI = RUPNew.CountI
-            .SymType = .SymType
+            .SymType = RUP.GYP.SymType
 
 
             Dim k As Integer = 0
@@ -95,6 +95,8 @@ Partial Public Class cBuildPlanOZ
                 ' the whole part of the difference instead.
                 k = IIf(SrokObuch = Int(SrokObuch), countnd - countndOnBazJustYear, Int(NewSrokObuch - SrokObuch))
                 For nuSet As Integer = FirstCourse To FirstCourse + k - 1
+                    k0 = 0
+                    PlusWeek = 0
                     For nuSem As Integer = 1 To RUP.GYP.CountI
                         ' Every inserted course repeats the calendar of FirstCourse, not of nuSet.
                         rowsGraf = DirectCast(RUP.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & FirstCourse & " and Семестр=" & nuSem), ПланыГрафикиЯчейкиRow())
@@ -129,12 +131,12 @@ Partial Public Class cBuildPlanOZ
                             ' Each row with НомерЧастиНедели=1 starts a week, so their count is
                             ' the weeks this semester used. One more is added when week 1 opens
                             ' with a later part, meaning a split week.
-                            PlusWeek += RUP.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & nuSet & " and Семестр=" & nuSem & " and НомерЧастиНедели=1").Length + _
-                                   If(RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & nuSet & " and Семестр=" & nuSem & " and НомерНедели=1") > 1, 1, 0) 'кол-во добавл.недель (из-за доб.семестров Б1.О объем которых в ОЗ приходится на добавл.эак.ед) в графике БАЗ. учебного плана
+                            PlusWeek += RUP.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & FirstCourse & " and Семестр=" & nuSem & " and НомерЧастиНедели=1").Length + _
+                                   If(RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & FirstCourse & " and Семестр=" & nuSem & " and НомерНедели=1") > 1, 1, 0) 'кол-во добавл.недель (из-за доб.семестров Б1.О объем которых в ОЗ приходится на добавл.эак.ед) в графике БАЗ. учебного плана
                             If nuSem < RUP.CountI Then
                                 ' If the next semester's week 1 is split, that week is shared with
                                 ' this semester, so it is taken back out of the shift.
-                                PlusWeek -= If(RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & nuSet & " and Семестр=" & nuSem + 1 & " and НомерНедели=1") > 1, 1, 0)
+                                PlusWeek -= If(RUP.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерЧастиНедели)", "Курс=" & FirstCourse & " and Семестр=" & nuSem + 1 & " and НомерНедели=1") > 1, 1, 0)
                             End If
                         End If
                     Next
@@ -245,7 +247,7 @@ Partial Public Class cBuildPlanOZ
             End If
             'добавление страниц
 
-            If SrokObuch <> Int(SrokObuch) And IsNewMonth > 0 Then
+            If SrokObuch <> Int(SrokObuch) And IsNewMonth Then
                 isIIIMonth = True
                 SdvigGraphikInCourse()
             End If
