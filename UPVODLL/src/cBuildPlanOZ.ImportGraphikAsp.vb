@@ -30,7 +30,7 @@ Partial Public Class cBuildPlanOZ
         With RUPNew.GYP
             .CountC = RUP.GYP.CountC
             .CountI = RUPNew.CountI 'количество семестров в НУПе
-            .SymType = .SymType
+            .SymType = RUP.GYP.SymType
         End With
 
         Dim course As Integer = 0
