@@ -4,7 +4,7 @@ Partial Public Class cBuildPlanOZ
 
     Private Sub SdvigGraphik(ByVal vZetInMonght As Single)
         Dim LastIndexWeek, FirstIndexPast, TekIndexWeek, MaxNPNdst, TekZetNot1 As Integer
-        Dim TekZet As Single
+        Dim TekZet, TekZetAll As Single
 
         ' Months to weeks at 52 / 12 weeks a month. Example: 3 months gives 13 weeks.
         LastIndexWeek = CInt(Me.NewSrokMongth * 4.333333333333333)
@@ -71,8 +71,8 @@ Partial Public Class cBuildPlanOZ
                         " and (КодВидаДеятельности=" & 7 & " or КодВидаДеятельности=" & 11 _
                         & If(Me.RUPNew.EduAsp, "", " or КодВидаДеятельности=" & 45 & " or КодВидаДеятельности=" & 5 & " or КодВидаДеятельности=" & 4 & " or КодВидаДеятельности=" & 18) & ")",
                         "НомерНедели DESC, НомерЧастиНедели ASC"), ПланыГрафикиЯчейкиRow())
-            ' Both counters restart for each semester, so after the loop TekZet holds the value
-            ' from semester 1's pass.
+            ' Both counters restart for each semester; the passes are summed into TekZet after
+            ' the loop.
             TekZet = 0
             TekZetNot1 = 0
 
@@ -104,6 +104,7 @@ Partial Public Class cBuildPlanOZ
                         Dim FirstWeek As Integer
                         Dim NewNPN As Integer
                         Dim ArrayRowsRest() As ПланыГрафикиЯчейкиRow
+                        Dim RestCounted As Boolean = False
                         If ArrayRowsDown.Length = 0 Or TekCountNedel <> RowUp.КоличествоЧастейВНеделе Then
                             FirstWeek = GetValueIsDBNull(RUPNew.PlanDS.ПланыГрафикиЯчейки.Compute("Min(НомерПервойНедели)", _
                                                     "Курс=" & FirstIndexPast & " and Семестр=" & TekIndexWeek & _
@@ -165,10 +166,11 @@ Partial Public Class cBuildPlanOZ
                                                 vParentKeys(RowUp.Код) = CInt(vParentKeys(RowUp.Код) - (6 / RowUp.КоличествоЧастейВНеделе))
                                             End If
                                         End If
-                                    Else
+                                    ElseIf Not RestCounted Then
                                         ' Existing parts at or above the source's part count take
                                         ' the source activity, and each one is counted at its own
                                         ' part size.
+                                        RestCounted = True
                                         ArrayRowsRest = CType(RUPNew.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & FirstIndexPast & _
                                                      " and Семестр=" & TekIndexWeek & _
                                                      " and НомерНедели=" & MaxIndexInsertLastSemestr(TekIndexWeek) - TekZetNot1 & _
@@ -220,8 +222,10 @@ Partial Public Class cBuildPlanOZ
 
             End If
 
+            TekZetAll += TekZet
             TekIndexWeek -= 1
         Loop Until TekIndexWeek = 0
+        TekZet = TekZetAll
 
         ' The shortfall is checked again before each code in the order 6, 7, 8, 72.
         If TekZet < vZetInMonght Then
@@ -290,11 +294,12 @@ Partial Public Class cBuildPlanOZ
             If NewRow.Length = 0 Then
                 Dim TekNewrow As ПланыГрафикиЯчейкиRow = RUPNew.PlanDS.ПланыГрафикиЯчейки.NewПланыГрафикиЯчейкиRow
                 SOLBEFEN.Global.ImportDataRow(RowFirstOld, TekNewrow, New String() {"Код", "КодГрафика"}, False, False)
+                RetRow = TekNewrow.Код
                 With TekNewrow
                     .КодГрафика = RUPNew.MyPlanRow.КодГрафика
                     .Курс = CShort(TekCourse)
-                    .Семестр = CByte(1)
-                    .НомерНедели = CShort(LastIndex - FirstIndexOld)
+                    .Семестр = CByte(RUPOld.CountI)
+                    .НомерНедели = CShort(CountNedelNew - ParamSdvigS - LastIndex + FirstIndexOld)
                     .Код = RetRow
                 End With
                 RUPNew.PlanDS.ПланыГрафикиЯчейки.AddПланыГрафикиЯчейкиRow(TekNewrow)
