@@ -23,10 +23,12 @@ Public Class cDiscCourse
     Private FNumber As Integer
 
 	''' <summary>
-	''' vDisc must already expose CollVZ, because every semester built here reads it.
+	''' vDisc must already expose CollVZ, because every semester built here reads it. vNumber is
+	''' the position of the course inside its discipline, starting at 1.
 	''' </summary>
-	Public Sub New(ByVal vDisc As cDisciplina, ByVal vIMestrCount As Integer)
+	Public Sub New(ByVal vDisc As cDisciplina, ByVal vIMestrCount As Integer, ByVal vNumber As Integer)
         FIMestrCount = vIMestrCount
+        FNumber = vNumber
         FDisc = vDisc
         ' These counter fields are overwritten by their getters on every read, so the zeros set
         ' here are never returned as such.
@@ -687,7 +689,7 @@ Public Class cDisciplina
         ' With vCourseCount = 0 the collection stays empty, so HoursSRS returns 0 and any
         ' Course(index) call throws.
         For i As Integer = 1 To vCourseCount
-            Dim A As New cDiscCourse(Me, vIMestrCount)
+            Dim A As New cDiscCourse(Me, vIMestrCount, i)
             FCourse.Add(A)
         Next
     End Sub
