@@ -522,7 +522,7 @@ Public Class cDistributeZET
 
             For s As Integer = 1 To CountS
                 For Each VZ As cVidZan In RUP.Plan.CollVZ
-                    If VZ.ID <> ControlsType.СРС Then vDisc(VZ.AttrH & "_S" & CStr((i - 1) * CountI + s)) = DBNull.Value
+                    If VZ.ID <> ControlsType.СРС Then vDisc(VZ.AttrH & "_S" & CStr((i - 1) * CountS + s)) = DBNull.Value
                 Next
             Next
 
@@ -673,7 +673,7 @@ Public Class cDistributeZET
                 Next
 
                 For s As Integer = 1 To CountS
-                    If Not (GetValueIsDBNull(r("ЧасовИтого_S" & CStr((c - 1) * CountI + s))) > 0 Or GetValueIsDBNull(r(RUP.ModulPlan.ColumnsVZColl(ControlsType.СРС).Name & "_S" & CStr((c - 1) * CountS + s))) <> 0) Then Continue For
+                    If Not (GetValueIsDBNull(r("ЧасовИтого_S" & CStr((c - 1) * CountS + s))) > 0 Or GetValueIsDBNull(r(RUP.ModulPlan.ColumnsVZColl(ControlsType.СРС).Name & "_S" & CStr((c - 1) * CountS + s))) <> 0) Then Continue For
                     For Each VZ As cVidZan In RUP.Plan.CollVZ
 
                         Dim RowsEx() As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow = RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & rO.Код & " and КодТипаЧасов=" & TimeHoursType.ПланируемыеЧасы & " and КодВидаРаботы=" & VZ.ID & " and Курс=" & c & " and Сессия=" & s)
@@ -1082,9 +1082,9 @@ Public Class cDistributeZET
                             Res = False
                         End If
                     Next
-                    HinWTO = RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Экзамен & " and Курс=" & i & " and Сессия=" & s)
-                    HinWEx = RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Зачет & " and Курс=" & i & " and Сессия=" & s)
-                    HinRow = RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Зачет_с_оценкой & " and Курс=" & i & " and Сессия=" & s)
+                    HinWTO = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Экзамен & " and Курс=" & i & " and Сессия=" & s))
+                    HinWEx = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Зачет & " and Курс=" & i & " and Сессия=" & s))
+                    HinRow = GetValueIsDBNull(RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & R("ID") & " and КодВидаРаботы=" & ControlsType.Зачет_с_оценкой & " and Курс=" & i & " and Сессия=" & s))
 
                     If GetValueIsDBNull(R(RUP.Plan.GetVZ(ControlsType.Контроль).AttrH & "_S" & CStr((i - 1) * CountS + s))) <> (HinWTO * MinHoursToEx + HinWEx * RUP.Norms.NormHoursInZach + HinRow * RUP.Norms.NormHoursInZachO) Then
 
@@ -1099,7 +1099,7 @@ Public Class cDistributeZET
                     End If
                 Next
 
-                If FisNotHinWeek Then Return Res
+                If FisNotHinWeek Then Continue For
                 If Not RUP.ZaochF Or (RUP.ZaochF And CountS = 0) Then
                     For s As Integer = 1 To CountI
                         ' Form exists here, under the same condition as in the constructor.
