@@ -210,9 +210,9 @@ Partial Public Class cGlobalCheck
                 ' Term papers are totalled over all years and compared once against the plan-wide
                 ' limit, so this element gets no per-year children.
                 CountF = CountF + Me.Rup.ModulPlan.ControlsCount_FactC(CTypeContr.KR, KursF, 0, idProf)
-
+                If GlZETFullItog(KursF, 0, False, idProf) > 0 Then Otkl = True
             Next
-            If CountF > Form.numKRAllCount.Value And GlZETFullItog(KursF, 0, False, idProf) > 0 Then
+            If CountF > Form.numKRAllCount.Value And Otkl Then
                 ResultXml.WriteAttributeString("Отклонение", "1")
                 bBench = False
                 ResultXml.WriteAttributeString("Факт", CStr(CountF))
@@ -666,6 +666,7 @@ Partial Public Class cGlobalCheck
                         If Form.chkCntrlExHours.Checked Then
                             For Each SemRR As dsSOLBEFEN.ПланыНовыеЧасыRow In SemR 'Курс
                                 '< Расчитываем нормы количества часов в неделе
+                                minmax = 0
                                 minH = CInt(Form.numCntrlExHoursMin.Value)
                                 maxH = CInt(Form.numCntrlExHoursMax.Value)
 
@@ -856,7 +857,7 @@ Partial Public Class cGlobalCheck
 
                                     Dim SemR3() As dsSOLBEFEN.ПланыНовыеЧасыRow =
                                         CType(Me.Rup.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & ModStR2.Код & " and КодТипаЧасов=" & TypeHours.План &
-                                                                                  " and Курс=" & i & (If(Me.Rup.CountS > 0, " and IsNull(Сессия,0)>0", " and IsNull(Семестр,0)>0 and IsNull(Сессия,0)=0"))),
+                                                                                  " and Курс=" & i & " and Семестр=" & j & " and IsNull(Сессия,0)=0"),
                                             dsSOLBEFEN.ПланыНовыеЧасыRow())
                                     For Each SemRR3 As dsSOLBEFEN.ПланыНовыеЧасыRow In SemR3
                                         If Main.GetValueIsDBNull(Me.Rup.PlanDS.СправочникВидыРабот.FindByКод(CInt(SemRR3("КодВидаРаботы")))("КодТипРабот")) = TypeWorks.Повышение_квалификации Then
