@@ -32,6 +32,9 @@ Partial Public Class cGlobalCheck
                     ' With no direct disciplines, the search goes through child modules (type
                     ' 5) to their kind-2 disciplines.
                     Find_Obj = Rup.PlanDS.ПланыСтроки.Select("КодРодителя=" & vObject.Код & " and ТипОбъекта=" & 5, "ДисциплинаКод ASC")
+                    If Find_Obj.Length = 0 Then
+                        Return 0
+                    End If
                     For Each row_Modular In Find_Obj
                         FilterStr = FilterStr & If(FilterStr = "", "(", " or ") & "КодРодителя=" & row_Modular.Код
                     Next
