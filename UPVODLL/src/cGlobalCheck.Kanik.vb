@@ -1012,9 +1012,9 @@ Viz:
                 Dim date_end As Date = DateAdd(DateInterval.Day, GetValueIsDBNull(rowZaezd("Продолжительность")) - 1, rowZaezd.ДатаНачала)
 
                 '2046593
-                rowData = FRup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & rowZaezd.Курс _
+                rowData = If(listStr = "", New SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow() {}, FRup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & rowZaezd.Курс _
                                                                 & " and DateElementGYP>=#" & rowZaezd.ДатаНачала.ToString("MM/dd/yyyy") & "# and DateElementGYP<=#" & date_end.ToString("MM/dd/yyyy") & "#" _
-                                                                & " and КодВидаДеятельности IN (" & listStr & ")", "НомерНедели ASC, НомерЧастиНедели ASC")
+                                                                & " and КодВидаДеятельности IN (" & listStr & ")", "НомерНедели ASC, НомерЧастиНедели ASC"))
 
                 'НОВОЕ в рамках 2073299
                 Dim contiansDiffPr As Boolean = False
@@ -1049,9 +1049,9 @@ Viz:
 
                     Dim date_end As Date = DateAdd(DateInterval.Day, GetValueIsDBNull(rowZaezd("Продолжительность")) - 1, rowZaezd.ДатаНачала)
 
-                    rowData = FRup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & rowZaezd.Курс _
+                    rowData = If(listStr = "", New SOLBEFEN.dsSOLBEFEN.ПланыГрафикиЯчейкиRow() {}, FRup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & rowZaezd.Курс _
                                                                     & " and DateElementGYP>=#" & rowZaezd.ДатаНачала.ToString("MM/dd/yyyy") & "# and DateElementGYP<=#" & date_end.ToString("MM/dd/yyyy") & "#" _
-                                                                    & " and КодВидаДеятельности IN (" & listStr & ")", "НомерНедели ASC, НомерЧастиНедели ASC")
+                                                                    & " and КодВидаДеятельности IN (" & listStr & ")", "НомерНедели ASC, НомерЧастиНедели ASC"))
 
                     'НОВОЕ в рамках 2073299
                     Dim lis As New List(Of Integer)
@@ -1131,7 +1131,7 @@ Viz:
                     Dim minSes As Integer = CInt(GetValueIsDBNull(Rup.PlanDS.Заезды.Where(Function(r) r.Курс = kurs).Select(Function(r) r.Сессия).Min))
                     Dim maxSes As Integer = CInt(GetValueIsDBNull(Rup.PlanDS.Заезды.Where(Function(r) r.Курс = kurs).Select(Function(r) r.Сессия).Max))
 
-                    Dim minNomNed As Integer = GetValueIsDBNull(Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.Курс = kurs).Select(Function(r) r.НомерПервойНедели).Min)
+                    Dim minNomNed As Integer = GetValueIsDBNull(Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.Курс = kurs).Select(Function(r) r.НомерПервойНедели).Min)
 
                     ' Builds one date window per session so the windows tile the course. The first
                     ' starts at the semester start (new graph) or the academic-year start (old
@@ -1140,7 +1140,7 @@ Viz:
                     For Each rowZaezd As SOLBEFEN.dsSOLBEFEN.ЗаездыRow In Rup.PlanDS.Заезды.Select("Курс=" & kurs & " and Продолжительность > 0 and not ДатаНачала is null and ДатаНачала<>#" & Date.MinValue.ToString("MM/dd/yyyy") & "#", "Сессия ASC")
                         Dim date_start As Date = rowZaezd.ДатаНачала
                         Dim date_end As Date = DateAdd(DateInterval.Day, GetValueIsDBNull(rowZaezd("Продолжительность")) - 1, rowZaezd.ДатаНачала)
-                        If rowZaezd.Сессия = minSes Then
+                        If rowZaezd.Сессия = minSes OrElse dictStart(kurs).Count = 0 Then
                             If Rup.IsNewGYP Then
                                 date_start = Rup.PlanDS.ПланыГрафикиСеместры.Where(Function(r) r.Курс = kurs).Select(Function(r) r.ДатаНачала).FirstOrDefault
                             Else
@@ -1150,12 +1150,11 @@ Viz:
                                 date_start = Date.Parse("01/09/" & If(date_start.Month > 8, date_start.Year, date_start.Year - 1))
                             End If
                         End If
-                        If rowZaezd.Сессия > minSes Then
+                        If rowZaezd.Сессия > minSes AndAlso dictFinish(kurs).Count > 0 Then
                             Dim prevSes As Integer = rowZaezd.Сессия - 1
                             ' Goes back to the nearest earlier session that got a window. It stops
-                            ' at minSes without checking it, so the first session needs a start
-                            ' date and a positive duration, or the lookup below throws
-                            ' KeyNotFoundException.
+                            ' at minSes without checking it; a window exists by then, because the
+                            ' first session given a window is handled above as the first one.
                             While prevSes > minSes AndAlso Not dictFinish(kurs).ContainsKey(prevSes)
                                 prevSes = prevSes - 1
                             End While
@@ -1163,14 +1162,14 @@ Viz:
                         End If
                         If rowZaezd.Сессия = maxSes Then
                             If Rup.IsNewGYP Then
-                                date_end = Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.Курс = kurs).Select(Function(r) r.DateElementGYP).Max
+                                date_end = Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.Курс = kurs).Select(Function(r) r.DateElementGYP).Max
                             Else
-                                Dim maxYacheikNed As Integer = Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.Курс = kurs).Select(Function(r) r.НомерНедели).Max
+                                Dim maxYacheikNed As Integer = Rup.PlanDS.ПланыГрафикиЯчейки.Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.Курс = kurs).Select(Function(r) r.НомерНедели).Max
                                 ' Old graph: the course's span of weeks, counted in 7-day days
                                 ' from the first window start. Weeks 1 to 52 end 52 * 7 - 1 = 363
-                                ' days later. Sessions arrive in ascending order, so
-                                ' dictStart(kurs)(minSes) already exists here.
-                                date_end = DateAdd(DateInterval.Day, ((maxYacheikNed - minNomNed + 1) * 7) - 1, dictStart(kurs)(minSes))
+                                ' days later. The first window start is the earliest one stored,
+                                ' or date_start when this session is the first to get a window.
+                                date_end = DateAdd(DateInterval.Day, ((maxYacheikNed - minNomNed + 1) * 7) - 1, If(dictStart(kurs).Count > 0, dictStart(kurs).Values.Min, date_start))
                             End If
                         End If
                         ' Dictionary.Add throws on a repeated session number within a course.
@@ -1334,8 +1333,9 @@ Viz:
             For kurs = 1 To maxKurs
 
                 Dim listDataRowZ As New List(Of String)
-                ' Sessions of the course in number order; only neighbours are compared.
-                Dim rowsZ() As SOLBEFEN.dsSOLBEFEN.ЗаездыRow = Rup.PlanDS.Заезды.Where(Function(r) r.Курс = kurs).Select(Function(r) r).ToArray
+                ' Sessions of the course that have a start date (neither null nor Date.MinValue), in
+                ' number order; only neighbours are compared.
+                Dim rowsZ() As SOLBEFEN.dsSOLBEFEN.ЗаездыRow = Rup.PlanDS.Заезды.Where(Function(r) r.Курс = kurs AndAlso Not r.IsNull("ДатаНачала") AndAlso r.ДатаНачала <> Date.MinValue).Select(Function(r) r).ToArray
                 Dim listZ As List(Of SOLBEFEN.dsSOLBEFEN.ЗаездыRow) = rowsZ.OrderBy(Function(z) z.Сессия).ToList
                 If listZ.Count > 1 Then
                     For i = 0 To listZ.Count - 2
