@@ -128,9 +128,9 @@ Partial Public Class cGlobalCheck
                     ' maxH 0 and tmp 30 is a deviation, while tmp 500 is not.
                     If minH > 0 AndAlso tmp < minH OrElse maxH > 0 AndAlso tmp > maxH Then
                         ' Equal limits are shown as a single value. Otherwise the text shows "не
-                        ' менее" when minH is set and "не более" only when minH is zero, so with
-                        ' both limits set only the minimum appears.
-                        rs.Add(prefix & find_row.ДисциплинаКод & " '" & find_row.Дисциплина.ToUpper & "' / " & "Общий объём обязательной учебной нагрузки не соответствует требованию: РУП - " & tmp & "; ФГОС - " & If(minH = maxH, minH, If(minH > 0, "не менее " & minH, If(minH > 0, ", но ", "") & "не более " & maxH)))
+                        ' менее" when minH is set and "не более" when maxH is set, joined by
+                        ' ", но " when both limits are set.
+                        rs.Add(prefix & find_row.ДисциплинаКод & " '" & find_row.Дисциплина.ToUpper & "' / " & "Общий объём обязательной учебной нагрузки не соответствует требованию: РУП - " & tmp & "; ФГОС - " & If(minH = maxH, minH, If(minH > 0, "не менее " & minH, "") & If(maxH > 0, If(minH > 0, ", но ", "") & "не более " & maxH, "")))
                     End If
                 End If
             Next
