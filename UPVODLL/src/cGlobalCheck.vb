@@ -42,6 +42,7 @@ Partial Public Class cGlobalCheck
                 (GetValueIsDBNull(Rup.MyPlanRow("КодПрофКафедры")) = 0 AndAlso Not Rup.EduSPO_NPO) OrElse
                 GetValueIsDBNull(Rup.MyPlanRow("КодООП")) = 0 OrElse
                 GetValueIsDBNull(Rup.MyPlanRow("ГодНачалаПодготовки")) = 0 OrElse
+                GetStrValueIsDBNull(Rup.MyPlanRow("УчебныйГод")) = "" OrElse
                 IsPlanSrokNull = True OrElse
                 (Not Rup.asAspFGT2022 AndAlso GetStrValueIsDBNull(Rup.MyPlanRow("Квалификация")) = "") OrElse
                 GetStrValueIsDBNull(Rup.MyPlanRow("НомерФГОС")) = "" OrElse
@@ -110,8 +111,8 @@ Partial Public Class cGlobalCheck
             ' months). Otherwise months are turned into weeks at 4.354 weeks per month, rounded
             ' up, and the weeks are added. For example, 3 years 10 months 2 weeks gives ceil(46 *
             ' 4.354) + 2 = 201 + 2 = 203.
-            If If(Form.numSrokOWeeks.Value = 0, CInt(Form.numSrokOYear.Value) * 12 + CInt(Form.numSrokOMonth.Value) <> GetValueIsDBNull(Rup.MyPlanRow.СрокОбучения) * 12 + GetValueIsDBNull(Rup.MyPlanRow.СрокОбученияМесяцев),
-                    Ceiling((CInt(Form.numSrokOYear.Value) * 12 + CInt(Form.numSrokOMonth.Value)) * 4.354) + CInt(Form.numSrokOWeeks.Value) <> Ceiling((GetValueIsDBNull(Rup.MyPlanRow.СрокОбучения) * 12 + GetValueIsDBNull(Rup.MyPlanRow.СрокОбученияМесяцев)) * 4.354) + GetValueIsDBNull(Rup.MyPlanRow.СрокОбученияНедель)) Then
+            If If(Form.numSrokOWeeks.Value = 0, CInt(Form.numSrokOYear.Value) * 12 + CInt(Form.numSrokOMonth.Value) <> GetValueIsDBNull(Rup.MyPlanRow("СрокОбучения")) * 12 + GetValueIsDBNull(Rup.MyPlanRow("СрокОбученияМесяцев")),
+                    Ceiling((CInt(Form.numSrokOYear.Value) * 12 + CInt(Form.numSrokOMonth.Value)) * 4.354) + CInt(Form.numSrokOWeeks.Value) <> Ceiling((GetValueIsDBNull(Rup.MyPlanRow("СрокОбучения")) * 12 + GetValueIsDBNull(Rup.MyPlanRow("СрокОбученияМесяцев"))) * 4.354) + GetValueIsDBNull(Rup.MyPlanRow("СрокОбученияНедель"))) Then
                 ResultXml.WriteStartElement("Срок_Обучения_Титул")
                 ResultXml.WriteAttributeString("Отклонение", "1")
 
@@ -243,6 +244,7 @@ Partial Public Class cGlobalCheck
                 If Vih = False Then
                     ResultXml.WriteAttributeString("Отклонение", "0")
                 End If
+                If Vih Then bBench = False
             End If
 
 
