@@ -176,8 +176,8 @@ Public Class cInspection
                     '------------------
                 End If
 
-                ' IsMatch with "[0-9]" passes when the part contains at least one digit anywhere.
-                If chastvo(1).Length <> 2 Or Not System.Text.RegularExpressions.Regex.IsMatch(chastvo(1), "[0-9]") Then
+                ' IsMatch with "^[0-9]{2}$" passes only when the part is exactly two digits.
+                If chastvo(1).Length <> 2 Or Not System.Text.RegularExpressions.Regex.IsMatch(chastvo(1), "^[0-9]{2}$") Then
                     If Not isError Then
                         ResultXml.WriteAttributeString("Отклонение", "2")
                     End If
@@ -272,6 +272,7 @@ Public Class cInspection
                 ResultXml.WriteAttributeString("Отклонение", "0")
             End If
         Else
+            isError1 = True
             ResultXml.WriteAttributeString("Отклонение", "2")
         End If
 
@@ -287,7 +288,7 @@ Public Class cInspection
         isError = False
 
 
-        If Not isError1 Then
+        If isError1 Then
             isError = True
             ResultXml.WriteAttributeString("Специальность", "1")
         End If
@@ -362,7 +363,6 @@ Public Class cInspection
         d = 0
         ResultXml.WriteStartElement("Срок_Обучения")
         For i = 1 To Rup.CountC
-            k = 0
             For Each s As CSymbol In Rup.GYP.SymbolsColl
                 ' Symbols with code 13 are left out of the length total.
                 If s.Code <> 13 Then
