@@ -140,11 +140,14 @@ Public Class cRebuildPlanZ
         Form.lblComment.Text = "Перенос информации в лист Спец"
         Application.DoEvents()
         Try
-            ' A failure here is swallowed and the rebuild continues, as with ImportNormy and
-            ' ImportSvod.
+            ' A failure here is reported and the rebuild continues.
             ImportIGA()
         Catch ex As Exception
-
+            MessageBox.Show("Произошла ошибка при переносе информации в лист Спец! " & vbNewLine & vbNewLine & _
+                            "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, _
+                            "Ошибка", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error)
         End Try
 
         Form.ProgressBar1.EditValue = 50
@@ -180,7 +183,11 @@ Public Class cRebuildPlanZ
             ' Blocks are matched by Код, which ImportBlocks kept from the source.
             ImportSvod()
         Catch ex As Exception
-
+            MessageBox.Show("Произошла ошибка при переносе информации в лист Свод! " & vbNewLine & vbNewLine & _
+                            "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, _
+                            "Ошибка", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error)
         End Try
 
 
@@ -308,9 +315,9 @@ Public Class cRebuildPlanZ
                             For Each RowNewHours As ПланыНовыеЧасыRow In RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & RowPlanRows.Код & " and КодТипаЧасов=" & 1 & " and IsNull(Курс,0)=" & Kurs & strSessSel)
                                 ' Several source rows fall into one target semester. The first one
                                 ' creates the row and the Sum at 276 already covers the rest, so
-                                ' later rows are skipped here. Practices (ТипОбъекта 3) are
-                                ' checked against the last semester, where 274 places them.
-                                If RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & RowPlanRows.Код & " and КодВидаРаботы=" & RowNewHours.КодВидаРаботы & " and КодТипаЧасов=" & RowNewHours.КодТипаЧасов & " and IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & If(RowPlanRows.ТипОбъекта = 3, RUPNew.CountI, CurSem)).Length <= 0 Then
+                                ' later rows are skipped here. Practices (ТипОбъекта 3) and type 6
+                                ' rows are checked against the last semester, where 274 places them.
+                                If RUPNew.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & RowPlanRows.Код & " and КодВидаРаботы=" & RowNewHours.КодВидаРаботы & " and КодТипаЧасов=" & RowNewHours.КодТипаЧасов & " and IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & If(RowPlanRows.ТипОбъекта = 3 Or RowPlanRows.ТипОбъекта = 6, RUPNew.CountI, CurSem)).Length <= 0 Then
                                     Dim NewRowNewHours As ПланыНовыеЧасыRow = RUPNew.PlanDS.ПланыНовыеЧасы.NewПланыНовыеЧасыRow()
                                     ImportDataRow(RowNewHours, NewRowNewHours, New String() {"КодОбъекта"})
                                     NewRowNewHours.КодОбъекта = NewRowPlanRows.Код
@@ -561,7 +568,7 @@ Public Class cRebuildPlanZ
             .CountC = RUP.GYP.CountC
             ' Course count comes from the source graph and semester count from the new plan.
             .CountI = RUPNew.CountI
-            .SymType = .SymType
+            .SymType = RUP.GYP.SymType
             For KursSrc As Integer = 1 To .CountC
                 For Each DelRow As dsSOLBEFEN.ПланыКонтингентRow In RUP.PlanDS.ПланыКонтингент.Select("Курс=" & KursSrc)
                     Dim NewDelRows As dsSOLBEFEN.ПланыКонтингентRow = RUPNew.PlanDS.ПланыКонтингент.NewПланыКонтингентRow()
