@@ -151,7 +151,7 @@ Public Class clAlteDex
                 If GetStrValueIsDBNull(myNormyRow("Правило")) = "" Then
                     Dim rowNorm() As DataRow = dtNormyTORVIDOR.Select("IsNull(IdVZ,0)=" & GetValueIsDBNull(myNormyRow("КодВидаРаботыКуда")) & _
                                                                  " and IsNull(TypeObject,0)=" & GetValueIsDBNull(myNormyRow("ТипОбъекта")) & _
-                                                                 " and IsNull(VidPr,0)=" & GetValueIsDBNull(myNormyRow("ВидПрактики")) & " and " & myNormyRow.КодРаботы & " IN (ViewWork)")
+                                                                 " and IsNull(VidPr,0)=" & GetValueIsDBNull(myNormyRow("ВидПрактики")) & " and (',' + ViewWork + ',') LIKE '%," & myNormyRow.КодРаботы & ",%'")
                     For Each row As DataRow In rowNorm
                         row("Hours") = myNormyRow("Количество")
                     Next
