@@ -120,7 +120,7 @@ Public Class clBeltaRen
         vDObjsInfo = ds.ПланыСтроки.Select("ТипОбъекта=" & 3 & " and (ВидПрактики=" & 72 & " or Дисциплина Like '%реддиплом%')")
         For Each vDObj As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In vDObjsInfo
             Dim vCmptsInfo() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow
-            vCmptsInfo = ds.ПланыКомпетенции.Select(fRUP.DefFilterOOPCode("КодООП", GetValueIsDBNull(vDObj("КодООП"))) + " and ШифрКомпетенции Like 'ПК-%' or ШифрКомпетенции like 'ПК %'")
+            vCmptsInfo = ds.ПланыКомпетенции.Select(fRUP.DefFilterOOPCode("КодООП", GetValueIsDBNull(vDObj("КодООП"))) + " and (ШифрКомпетенции Like 'ПК-%' or ШифрКомпетенции like 'ПК %')")
             For Each vCmpt As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In vCmptsInfo
                 ' The selection flag is required only when working on the plan's own dataset.
                 Dim vSelVid As Object = If(Me.ds.Equals(fRUP.PlanDS), " and IsSelect=true", "")
