@@ -86,10 +86,10 @@ Public Class clCALTANIX
         End If
         Dim vCountCmpt As Integer
         If fRUP.TypeWorkIndicator = 2 Then
-            ' The column count is one label column plus one per child competency in mode 2,
-            ' otherwise one per top-level competency. For example, four children give 5 columns,
-            ' which is the width of every merged title row.
-            vCountCmpt = fRUP.PlanDS.ПланыКомпетенции.Select("(" & planfilter & ") and not КодРодителя is null").Length + 1
+            ' The column count is one label column plus one per child competency in mode 2, or one
+            ' for a parent without children, otherwise one per top-level competency. For example,
+            ' four children give 5 columns, which is the width of every merged title row.
+            vCountCmpt = CountMode2Columns(CType(fRUP.PlanDS.ПланыКомпетенции.Select("(" & planfilter & ") and КодРодителя is null"), dsSOLBEFEN.ПланыКомпетенцииRow()))
         Else
             vCountCmpt = fRUP.PlanDS.ПланыКомпетенции.Select("(" & planfilter & ") and КодРодителя is null").Length + 1
         End If
@@ -252,12 +252,14 @@ Public Class clCALTANIX
             ' the same child query sorted by Номер, and cc3 starts at label column 1.
             For Each rowh As dsSOLBEFEN.ПланыКомпетенцииRow In vCmptRows
                 If fRUP.TypeWorkIndicator = 2 Then
+                    Dim cc3Start As Integer = cc3
                     For Each rowhch As dsSOLBEFEN.ПланыКомпетенцииRow In fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & rowh.Код, "Номер ASC")
                         cc3 += 1
                         vSheet.Cells(vHeaderRow + vCountRows, cc3).VerticalAlignment = -4108
                         vSheet.Cells(vHeaderRow + vCountRows, cc3).HorizontalAlignment = -4108
                         If fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & rowc.Код & " and КодКомпетенции=" & rowhch.Код & " and " & fRUP.DefFilterOOPCode("КодПрофиля", 0)).Length > 0 Then vSheet.Cells(vHeaderRow + vCountRows, cc3).Value = "+"
                     Next
+                    If cc3 = cc3Start Then cc3 += 1
                 Else
                     cc3 += 1
                     vSheet.Cells(vHeaderRow + vCountRows, cc3).VerticalAlignment = -4108
@@ -273,4 +275,11 @@ Public Class clCALTANIX
             End If
         Next
     End Sub
+    Private Function CountMode2Columns(ByVal vParents As dsSOLBEFEN.ПланыКомпетенцииRow()) As Integer
+        Dim vCount As Integer = 1
+        For Each rowp As dsSOLBEFEN.ПланыКомпетенцииRow In vParents
+            vCount += Math.Max(1, fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & rowp.Код).Length)
+        Next
+        Return vCount
+    End Function
 End Class
