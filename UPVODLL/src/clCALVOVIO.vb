@@ -104,6 +104,7 @@ Public Class clCALVOVIO
         ' The same file name is used on every run, so an earlier result in that folder is
         ' replaced.
         Dim ErrXml As New XmlTextWriter(IO.Path.Combine(PathForGlCheckResults(), "ErrResult.xml"), System.Text.Encoding.UTF8)
+        Try
         ErrXml.Formatting = Formatting.Indented
         ErrXml.WriteStartDocument(False)
         ErrXml.WriteStartElement("Error_xml")
@@ -146,7 +147,9 @@ Public Class clCALVOVIO
         End If
 
         ErrXml.Flush()
-        ErrXml.Close()
+        Finally
+            ErrXml.Close()
+        End Try
     End Sub
 
     Private Sub WriteErrorFromTable(ByRef ErrXml As XmlTextWriter)
