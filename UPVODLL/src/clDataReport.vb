@@ -426,9 +426,10 @@ Public Class clDataReport
                         End If
                     Next
                     'На всякий случает
-                    If lstDiscOOP.Count = 0 And fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & row.Код).Length = 0 Then
+                    If lstDiscOOP.Count = 0 And fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & row.Код).Length <> 0 Then
                         For Each rowIndCompDiscOOP As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("Дисциплина<>'' and ТипОбъекта <> 5 and ТипОбъекта <> 1", "Порядок ASC")
                             If fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & row.Код & " and КодСтроки=" & rowIndCompDiscOOP.Код).Length <> 0 Then
+                                oDisc = New clDiscOOP()
                                 RowDiscOOP(oDisc, rowIndCompDiscOOP)
                                 lstDiscOOP.Add(oDisc)
                             End If
@@ -528,7 +529,8 @@ Public Class clDataReport
                     oTrack.МаксимумСлушателей = GetStrValueIsDBNull(rowDisc.Item("МаксСтудентов"))
                     Dim intFacCode As Integer = 0
                     intFacCode = If(rowDisc.КафедрыRow IsNot Nothing, GetValueIsDBNull(rowDisc.КафедрыRow.Item("Код_Факультета")), 0)
-                    oTrack.Институт = GetStrValueIsDBNull(fRUP.PlanDS.Факультеты.FindByКод(intFacCode).Item("Сокращение"))
+                    Dim rowFac As ФакультетыRow = fRUP.PlanDS.Факультеты.FindByКод(intFacCode)
+                    oTrack.Институт = If(rowFac IsNot Nothing, GetStrValueIsDBNull(rowFac.Item("Сокращение")), "")
                     ' Track disciplines are taken from all plan rows except types 5 and 1, without
                     ' an ООП filter.
                     For Each rowDiscEdu As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("Дисциплина<>'' and ТипОбъекта <> 5 and ТипОбъекта <> 1", "Порядок ASC")
