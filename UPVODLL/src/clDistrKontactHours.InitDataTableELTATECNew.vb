@@ -233,12 +233,14 @@ Partial Public Class clDistrKontactHours
             Dim row As ПланыНормативыRow = findedActPHRows(i)
             Try
                 ' FindByКод returns Nothing for an unknown target code, so reading Аббревиатура
-                ' throws and the Catch skips this plan norm. A DBNull in one of the typed columns
-                ' read here is skipped the same way. The loop goes on with the next row, and ids
-                ' stay consecutive because each id is taken from the current row count.
+                ' throws and the Catch reports that this plan norm is skipped. A DBNull in one of
+                ' the typed columns read here is reported the same way. The loop goes on with the
+                ' next row, and ids stay consecutive because each id is taken from the current row
+                ' count.
                 VRName = fRUP.PlanDS.СправочникВидыРабот.FindByКод(row.КодВидаРаботыКуда).Аббревиатура
                 dtOptionsTable.Rows.Add(dtOptionsTable.Rows.Count + 1, row.КодРаботы, row.ТипОбъекта, VRName, GetValueIsDBNull(row.Количество), row.КодВидаРаботыОткуда, 0, 0, False, GetValueIsDBNull(row("ВидПрактики")), row.КодВидаРаботыКуда)
             Catch ex As Exception
+                MsgBox("Норматив плана не учтён: " & ex.Message, MsgBoxStyle.Exclamation, "Внимание!")
             End Try
         Next
 
@@ -267,6 +269,7 @@ Partial Public Class clDistrKontactHours
 
 
             Catch ex As Exception
+                MsgBox("Норматив плана не учтён: " & ex.Message, MsgBoxStyle.Exclamation, "Внимание!")
             End Try
         Next
 
