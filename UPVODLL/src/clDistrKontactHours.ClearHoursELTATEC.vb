@@ -30,11 +30,11 @@ Partial Public Class clDistrKontactHours
 
             For Each rDiscRow In rDiscPlanRows
                 Dim rModulRows() As DataRow = fRUP.ModulPlan(rDiscRow.УровеньВложения).Select("ID =" & rDiscRow.Код)
-                ' Without DetailGiA, a thesis option skips certification rows named as a state
-                ' exam. An exam option always skips certification rows whose name has neither
+                ' Without DetailGiA, an exam option skips certification rows not named as a state
+                ' exam. A thesis option always skips certification rows whose name has neither
                 ' "квалиф" nor "работ".
-                If (fRUP.DetailGiA Or Not (Main.GetValueIsDBNull(rRow("TypePr")) = SOLBEFEN.Global.CNs.ГИАРабота And rDiscRow.ТипОбъекта = SOLBEFEN.Global.TypeObject.ГИА And Not (InStr(rDiscRow.Дисциплина, "госуд", CompareMethod.Text) > 0 And InStr(rDiscRow.Дисциплина, "экзам", CompareMethod.Text) > 0))) _
-                    And Not ((Main.GetValueIsDBNull(rRow("TypePr")) = SOLBEFEN.Global.CNs.ГИАЭкз And rDiscRow.ТипОбъекта = SOLBEFEN.Global.TypeObject.ГИА) And InStr(rDiscRow.Дисциплина, "квалиф", CompareMethod.Text) = 0 And InStr(rDiscRow.Дисциплина, "работ", CompareMethod.Text) = 0) Then
+                If (fRUP.DetailGiA Or Not (Main.GetValueIsDBNull(rRow("TypePr")) = SOLBEFEN.Global.CNs.ГИАЭкз And rDiscRow.ТипОбъекта = SOLBEFEN.Global.TypeObject.ГИА And Not (InStr(rDiscRow.Дисциплина, "госуд", CompareMethod.Text) > 0 And InStr(rDiscRow.Дисциплина, "экзам", CompareMethod.Text) > 0))) _
+                    And Not ((Main.GetValueIsDBNull(rRow("TypePr")) = SOLBEFEN.Global.CNs.ГИАРабота And rDiscRow.ТипОбъекта = SOLBEFEN.Global.TypeObject.ГИА) And InStr(rDiscRow.Дисциплина, "квалиф", CompareMethod.Text) = 0 And InStr(rDiscRow.Дисциплина, "работ", CompareMethod.Text) = 0) Then
                     ' Part-time plans with sessions take only rows with no semester, since those
                     ' hours are kept per session.
                     Dim rHourRows() As dsSOLBEFEN.ПланыНовыеЧасыRow = ds.ПланыНовыеЧасы.Select("КодОбъекта=" & rDiscRow.Код & " and КодВидаРаботы=" & GetValueIsDBNull(rRow("IDCtrl")) & " and IsNull(Количество,0)>0" & IIf(fRUP.ZaochF And fRUP.CountS > 0, " and IsNull(Семестр,0)=0", "") & " and КодТипаЧасов=" & SOLBEFEN.Global.HoursForm.Контактные)
