@@ -46,6 +46,7 @@ Public Class clELNENO
         With fRUP.ModulPlan
             .DeleteColumnForAbbr(ds, "ИК")
             .DeleteColumnForAbbr(ds, "КАтт")
+            .DeleteColumnForAbbr(ds, "СРкр")
             .DeleteColumnForAbbr(ds, "КЭ")
             .DeleteColumnForAbbr(ds, "Каттэк")
             .DeleteColumnForAbbr(ds, "ВыпКР") 'для бакалавров
