@@ -40,7 +40,7 @@ Public Class clFENNOTO
         End If
     End Sub
     Sub DeleteColumnFENNOTO()
-        fRUP.ModulPlan.DeleteColumnForAbbr(ds, ("ЧТА"))
+        fRUP.ModulPlan.DeleteColumnForAbbr(ds, ("ЧТК"))
     End Sub
     ''' <summary>
     ''' The running n becomes Number, which is matched against Правило, so row order matters.
