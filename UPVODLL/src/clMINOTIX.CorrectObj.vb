@@ -311,7 +311,7 @@ Partial Public Class clMINOTIX
             ' Everything from the "(ДВ." or "(ДЭ." marker on is replaced with the current
             ' Номер, keeping the name in step with the renumbered group.
             If InStr(vRow.Дисциплина, parOV) > 0 AndAlso RowCycleOP("ТипОбъекта") = CType(3, TypeObject) Then
-                vRow.Дисциплина = Left(vRow.Дисциплина, InStr(vRow.Дисциплина, parOV) - 1) & " " & parOV & GetValueIsDBNull(vRow("Номер")) & ")"
+                vRow.Дисциплина = RTrim(Left(vRow.Дисциплина, InStr(vRow.Дисциплина, parOV) - 1)) & " " & parOV & GetValueIsDBNull(vRow("Номер")) & ")"
             End If
         End If
         Return newCode
