@@ -148,10 +148,16 @@ Partial Public Class clMINOTIX
                     vSWS.plds.ПланыПрофСтандарты.AddПланыПрофСтандартыRow(rowPSAdd)
 
                     ' Competency links of the standard are copied from the master by standard
-                    ' code.
+                    ' code, each moved to this plan's competence; one whose competence this plan
+                    ' lacks is left out.
                     Dim rowsPD() As dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow = fRUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодПС=" & rows(0).КодПС)
                     For Each Row As dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow In rowsPD
-                        vSWS.plds.ПланыКомпетенцииПрофСтандарты.ImportRow(Row)
+                        If lstCmptIUPs(vIndex).ContainsKey(Row("КодКомпетенции")) Then
+                            Dim rwNewPD As dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow = vSWS.plds.ПланыКомпетенцииПрофСтандарты.NewПланыКомпетенцииПрофСтандартыRow
+                            SOLBEFEN.Global.ImportDataRow(Row, rwNewPD, {"КодКомпетенции"}, False, False)
+                            rwNewPD("КодКомпетенции") = lstCmptIUPs(vIndex)(Row("КодКомпетенции"))
+                            vSWS.plds.ПланыКомпетенцииПрофСтандарты.AddПланыКомпетенцииПрофСтандартыRow(rwNewPD)
+                        End If
                     Next
                 End If
             Case MINOTIX_Enum.TypeCheck.Delete
@@ -202,7 +208,10 @@ Partial Public Class clMINOTIX
                             ' retargeted to the new course and semester. This keeps later week
                             ' syncs aligned with the moved hours.
                             Dim rows() As DataRow = tblCheck.Select("IdCheck=" & MINOTIX_Enum.TypeCheck.Weeks & " and IdTypeCheck<>" & MINOTIX_Enum.TypeCheck.ImestrChild & _
-                                                                    " and IsSelect" & vIndex, "IdCheck ASC, IdTypeCheck ASC")
+                                                                    " and IsSelect" & vIndex & _
+                                                                    " and IdObjChild" & vIndex & "=" & Main.GetValueIsDBNull(vRow("IdObjChild" & vIndex)) & _
+                                                                    " and CourseChild" & vIndex & "=" & courseChild & _
+                                                                    " and ImestrChild" & vIndex & "=" & imsChild, "IdCheck ASC, IdTypeCheck ASC")
                             For Each Row As DataRow In rows
                                 If Not IsDBNull(Row("CourseChild" & vIndex)) AndAlso Not IsDBNull(Row("ImestrChild" & vIndex)) Then
                                     Row("CourseChild" & vIndex) = course
@@ -237,7 +246,7 @@ Partial Public Class clMINOTIX
                         If Not rowPHoursParent Is Nothing AndAlso Not rowPHoursChild Is Nothing Then
                             rowPHoursChild("Количество") = rowPHoursParent("Количество")
                         ElseIf rowPHoursParent Is Nothing Then
-                            rowPHoursChild.Delete()
+                            If Not rowPHoursChild Is Nothing Then rowPHoursChild.Delete()
                         Else
                             If lstObjIUPs(vIndex).ContainsKey(rowPHoursParent.КодОбъекта) Then
                                 rowPHoursChild = vSWS.plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow
@@ -268,7 +277,7 @@ Partial Public Class clMINOTIX
                 rowPSChild("КодКафедры") = rowPSParent("КодКафедры")
             Else
                 Dim rows() As dsSOLBEFEN.КафедрыRow = vSWS.plds.Кафедры.Select("Номер=" & Main.GetValueIsDBNull(rowPSParent.КафедрыRow("Номер")))
-                If rows.Length > 0 Then rowPSChild("КодКафедры") = rows(0)("КодКафедры")
+                If rows.Length > 0 Then rowPSChild("КодКафедры") = rows(0).Код
             End If
         End If
     End Sub
