@@ -420,7 +420,7 @@ Partial Public Class clMINOTIX
                         j += 1
                     Next
                     AddNewCheckRow(fRUP.PlanDS.ПланыСтроки.TableName, 1, NameCheck(1), 2,
-                                               Me(row.ТипОбъекта, 1) & " " & row.ДисциплинаКод & " удален" & aend, 0, "отсутствует", lstPlanNamesIUP, lstIdRows, lstChildValue, 0, lstIdRowChild_ObjNotRUP)
+                                               Me(row.ТипОбъекта, 1) & " " & row.ДисциплинаКод & " удален" & If(row.ТипОбъекта = 1, "", "а"), 0, "отсутствует", lstPlanNamesIUP, lstIdRows, lstChildValue, 0, lstIdRowChild_ObjNotRUP)
                 End If
             Next
             iWS += 1
