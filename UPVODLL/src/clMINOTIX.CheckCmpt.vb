@@ -42,7 +42,7 @@ Partial Public Class clMINOTIX
                             isReplace = True
                         End If
                         lstID_PS(idxWS) = rowCurDisI.Код
-                        lstDis(idxWS) = GetStrValueIsDBNull(rowCurDisI.ПланыЦиклыRow.Item("Идентификатор"))
+                        lstDis(idxWS) = If(rowCurDisI.ПланыЦиклыRow Is Nothing, "", GetStrValueIsDBNull(rowCurDisI.ПланыЦиклыRow.Item("Идентификатор")))
                         lstIndex(idxWS) = rowCurDisI.Код
                         Exit For
                     End If
