@@ -135,8 +135,8 @@ Partial Public Class clMINOTIX
                                 ' was found reports its own row directly, while the others are
                                 ' looked up through their maps.
                                 If ws_iup1.PRow.ИмяФайла <> ws_iup.PRow.ИмяФайла Then
-                                    Dim cmptRPDKey1 As Integer = FindKeyByValue(rowObjCmpt.КодКомпетенции, lstCmptIUPs(cc1))
-                                    If lstObjIUPs(cc1).ContainsKey(objRow.Код) Then
+                                    If lstObjIUPs(cc1).ContainsKey(objRow.Код) AndAlso lstCmptIUPs(cc1).ContainsKey(cmptRPDKey) Then
+                                        Dim cmptRPDKey1 As Integer = lstCmptIUPs(cc1)(cmptRPDKey)
                                         Dim rowsObjCmpt1() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow
                                         rowsObjCmpt1 = ws_iup1.plds.ПланыКомпетенцииДисциплины.Select("КодКомпетенции=" & cmptRPDKey1 & " and КодСтроки=" & lstObjIUPs(cc1)(objRow.Код))
                                         If rowsObjCmpt1.Length > 0 Then
