@@ -72,6 +72,7 @@ Partial Public Class clMINOTIX
                     ' A plan with no matching row, or whose row has a positive ЧасовИзучено, is
                     ' left out of the comparison.
                     If objRowUP Is Nothing OrElse GetValueIsDBNull(objRowUP("ЧасовИзучено")) > 0 Then
+                        lstValue4UP.Add("")
                         indUP += 1
                     Else
                         lstCodeObj.Item(indUP) = objRowUP.Код
@@ -283,8 +284,8 @@ Partial Public Class clMINOTIX
                                     If vImestr.Contains(vImestrsIUP(indUP).Item(vIndexIm)) Then isSemNoEquals = True
                                 End If
                             ElseIf vIndexIm < vImestr.Count Then
-                                If vImestrsIUP(indUP).Contains(vImestr.Item(vIndexIm)) Then vCodeObjIUP = vImestr.Item(vIndexIm)
-                            Else
+                                If vImestrsIUP(indUP).Contains(vImestr.Item(vIndexIm)) Then vCodeObjIUP = vImestr.Item(vIndexIm) Else isSemNoEquals = True
+                            ElseIf vIndexIm < vImestrsIUP(indUP).Count Then
                                 ' Only the plan reaches this index, so the plan's semester is
                                 ' reported. If the curriculum also has it, the curriculum value is
                                 ' reloaded for that semester and kept for the plans that follow.
@@ -301,9 +302,11 @@ Partial Public Class clMINOTIX
                                         NewValue = If(vHoursType <> CInt(ViewWorks.num_weeks), GetValueIsDBNull(CodeObjs(0)("Количество")), GetValueIsDBNull(CodeObjs(0)("Недель")) * 6 + GetValueIsDBNull(CodeObjs(0)("Дней")))
                                     End If
                                 End If
+                            Else
+                                isSemNoEquals = True
                             End If
                         Else
-                            vCodeObjIUP = vImestrsIUP(indUP).Item(vIndexIm)
+                            If vIndexIm < vImestrsIUP(indUP).Count Then vCodeObjIUP = vImestrsIUP(indUP).Item(vIndexIm) Else isSemNoEquals = True
                         End If
                         If Not isSemNoEquals Then
                             Kurs = (vCodeObjIUP - 1) \ fRUP.CountI + 1
