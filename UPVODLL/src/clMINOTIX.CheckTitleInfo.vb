@@ -111,7 +111,7 @@ Partial Public Class clMINOTIX
                 Dim InPRows() As SOLBEFEN.dsSOLBEFEN.ПланыПрофилиRow = cPlan.plds.ПланыПрофили.Select("КодООП=" & GetValueIsDBNull(fRUP.MyPlanRow("КодАктивногоООП")))
                 lstS.Add(cPlan.PRow.ИмяФайла)
                 lstI.Add(If(InPRows.Length > 0, InPRows(0).Код, 0))
-                lstN.Add(If(InPRows.Length > 0 AndAlso cPlan.plds.Факультеты.FindByКод(InPRows(0).КодФакультета) IsNot Nothing, GetValueIsDBNull(cPlan.plds.Факультеты.FindByКод(InPRows(0).КодФакультета)("Факультет")), ""))
+                lstN.Add(If(InPRows.Length > 0 AndAlso Not InPRows(0).IsКодФакультетаNull AndAlso cPlan.plds.Факультеты.FindByКод(InPRows(0).КодФакультета) IsNot Nothing, GetValueIsDBNull(cPlan.plds.Факультеты.FindByКод(InPRows(0).КодФакультета)("Факультет")), ""))
                 ' A plan with no such profile row is listed with code 0 and an empty name but
                 ' never counts as a mismatch. A profile row with a null faculty code does count.
                 If InPRows.Length > 0 Then
@@ -157,7 +157,7 @@ Partial Public Class clMINOTIX
                 Dim InPRows() As SOLBEFEN.dsSOLBEFEN.ПланыПрофилиRow = cPlan.plds.ПланыПрофили.Select("КодООП=" & GetValueIsDBNull(fRUP.MyPlanRow("КодАктивногоООП")))
                 lstS.Add(cPlan.PRow.ИмяФайла)
                 lstI.Add(If(InPRows.Length > 0, InPRows(0).Код, 0))
-                lstN.Add(If(InPRows.Length > 0 AndAlso cPlan.plds.Кафедры.FindByКод(InPRows(0).КодПодразделения) IsNot Nothing, GetValueIsDBNull(cPlan.plds.Кафедры.FindByКод(InPRows(0).КодПодразделения)("Название")), ""))
+                lstN.Add(If(InPRows.Length > 0 AndAlso Not InPRows(0).IsКодПодразделенияNull AndAlso cPlan.plds.Кафедры.FindByКод(InPRows(0).КодПодразделения) IsNot Nothing, GetValueIsDBNull(cPlan.plds.Кафедры.FindByКод(InPRows(0).КодПодразделения)("Название")), ""))
                 If InPRows.Length > 0 Then
                     If InPRows(0).IsКодПодразделенияNull OrElse InPRows(0).КодПодразделения <> PlanRows(0).КодПодразделения Then
                         isCheck = False
