@@ -146,7 +146,8 @@ Partial Public Class clMINOTIX
                             Dim iCountIUP As Integer = 0
                             For Each wsFor In lstWS_IUP
                                 If wsFor.PRow.ИмяФайла <> ws.PRow.ИмяФайла Then
-                                    Dim lstIupAltBlock = wsFor.plds.ПланыСтроки.FindByКод(lstBlockIUPs(iCountIUP).Item(psRow.Код))
+                                    Dim lstIupAltBlock As ПланыСтрокиRow = Nothing
+                                    If lstBlockIUPs(iCountIUP).ContainsKey(psRow.Код) Then lstIupAltBlock = wsFor.plds.ПланыСтроки.FindByКод(lstBlockIUPs(iCountIUP).Item(psRow.Код))
                                     If lstIupAltBlock Is Nothing Then
                                         lstFileNameCheck.Add(wsFor.PRow.ИмяФайла)
                                         lstIdPSRowCheck.Add(0)
