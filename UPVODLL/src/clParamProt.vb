@@ -63,7 +63,7 @@ Public Class clParamProt
 
     Public ReadOnly Property SpecName() As String
         Get
-            If PlanDS.ООП.FindByКод(Main.GetStrValueIsDBNull(MyPlanRow("КодООП"))).Название Is Nothing Then
+            If PlanDS.ООП.FindByКод(Main.GetValueIsDBNull(MyPlanRow("КодООП"))) Is Nothing OrElse PlanDS.ООП.FindByКод(Main.GetValueIsDBNull(MyPlanRow("КодООП"))).Название Is Nothing Then
                 Return ""
             Else
                 Return PlanDS.ООП.FindByКод(Main.GetStrValueIsDBNull(MyPlanRow("КодООП"))).Название
@@ -75,7 +75,7 @@ Public Class clParamProt
         Get
             ' The name comes from the active ООП row, and only when the plan has profile rows.
             ' Otherwise it is empty, even if КодАктивногоООП is set.
-            If PlanDS.ПланыПрофили.Rows.Count > 0 Then
+            If PlanDS.ПланыПрофили.Rows.Count > 0 AndAlso PlanDS.ООП.FindByКод(Main.GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))) IsNot Nothing Then
                 Return PlanDS.ООП.FindByКод(Main.GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))).Название
             Else
                 Return ""
@@ -231,35 +231,35 @@ Public Class clParamProt
             Select Case i
                 'он, она
                 Case 0
-                    If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+                    If IsMan Then
                         Return "он"
                     Else
                         Return "она"
                     End If
                     'его, ее
                 Case 1, 3
-                    If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+                    If IsMan Then
                         Return "его"
                     Else
                         Return "ее"
                     End If
                     'ему, ей
                 Case 2
-                    If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+                    If IsMan Then
                         Return "ему"
                     Else
                         Return "ей"
                     End If
                     'им, ей
                 Case 4
-                    If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+                    If IsMan Then
                         Return "им"
                     Else
                         Return "ей"
                     End If
                     'нем, ней
                 Case 5
-                    If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+                    If IsMan Then
                         Return "нем"
                     Else
                         Return "ней"
@@ -491,7 +491,7 @@ Public Class clParamProt
         Get
             Dim iLastRowPred As Integer = GetValueIsDBNull(fRup.PlanDS.ПредОбразование.Select("", "Код ASC").Length) - 1
 
-            If iLastRowPred >= 0 Then
+            If iLastRowPred >= 0 AndAlso Not IsDBNull(fRup.PlanDS.ПредОбразование.Select("", "Код ASC")(iLastRowPred)("КодФормыОбучения")) AndAlso fRup.PlanDS.ФормаОбучения.FindByКод(CInt(fRup.PlanDS.ПредОбразование.Select("", "Код ASC")(iLastRowPred)("КодФормыОбучения"))) IsNot Nothing Then
                 ' The stored form code is resolved to its name through ФормаОбучения. CInt
                 ' requires the code column to hold a numeric value.
                 Return GetStrValueIsDBNull(fRup.PlanDS.ФормаОбучения.FindByКод(CInt(fRup.PlanDS.ПредОбразование.Select("", "Код ASC")(iLastRowPred)("КодФормыОбучения")))("ФормаОбучения"))
