@@ -52,7 +52,7 @@ Public Class dlgAddPeriod
                     ' A term is disabled when it is hidden for this plan (type 1, number u) or,
                     ' while editing, when it is not the edited period's own term, so an edit can
                     ' never move the period to another term.
-                    Dim flag As Boolean = (Data.СкрытьПериод.Select("КодПлана=" & Rup.MyWS.PRow.Код & " and Номер=" & u & " and Тип=" & 1).Length > 0) OrElse (Not Period Is Nothing AndAlso (Period.Курс <> i OrElse Period.Семестр <> j))
+                    Dim flag As Boolean = (Data.СкрытьПериод.Select("КодПлана=" & Rup.MyWS.PRow.Код & " and Номер=" & u & " and Тип=" & 1).Length > 0) OrElse (Not Period Is Nothing AndAlso (If(Period.IsКурсNull, 1, Period.Курс) <> i OrElse If(Period.IsСеместрNull, 1, Period.Семестр) <> j))
 
                     chkCmbImestr.Properties.Items.Add("Курс " & i & ", семестр " & j, CheckState.Unchecked, Not flag)
 
