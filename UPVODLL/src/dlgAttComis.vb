@@ -208,7 +208,7 @@ Public Class dlgAttComis
                         Dim postRow As dsSOLBEFEN.ДолжностныеЛицаRow = myRUP.PlanDS.ДолжностныеЛица.FindByКод(da.КодДолжЛица)
                         If postRow IsNot Nothing Then
                             Dim query = From it As dsSOLBEFEN.ДолжностныеЛицаRow In myRUP.PlanDS.ДолжностныеЛица
-                                        Where it.Код <> da.Код AndAlso (it.IsКодОрганизацииNull OrElse postRow.IsКодОрганизацииNull OrElse it.КодОрганизации = postRow.КодОрганизации)
+                                        Where it.Код <> da.КодДолжЛица AndAlso (it.IsКодОрганизацииNull OrElse postRow.IsКодОрганизацииNull OrElse it.КодОрганизации = postRow.КодОрганизации)
                                         Select it.Код
                             Dim ids As List(Of Integer) = query.ToList
                             If ids.Count > 0 Then
@@ -253,9 +253,8 @@ Public Class dlgAttComis
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim dsW As New clsWorkSpace(ofd.FileName, True, "", "", "", OfflineDB, Nothing)
             Dim rowsC As dsSOLBEFEN.ДолжЛица_ПланыRow()
-            ' This removes every row of this type in the table before importing, whatever its plan
-            ' or OOP code.
-            rowsC = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type)
+            ' This removes the rows of this type for the current plan and OOP before importing.
+            rowsC = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0))
             For Each r As dsSOLBEFEN.ДолжЛица_ПланыRow In rowsC
                 r.Delete()
             Next
@@ -280,10 +279,9 @@ Public Class dlgAttComis
     End Sub
 
     Private Sub bOK_Click(sender As System.Object, e As System.EventArgs) Handles bOK.Click
-        ' The check looks at type 1 rows, but the fallback marks the first row of the current
-        ' type. Neither is limited to this plan.
-        If Main.isFileExistsDorreVan AndAlso myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=1 And Утвердил=True").Length = 0 Then
-            Dim rows() As dsSOLBEFEN.ДолжЛица_ПланыRow = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type) 'выбираем все должностные лица данного плана
+        ' The check and the fallback both look at rows of the current type, plan and OOP.
+        If Main.isFileExistsDorreVan AndAlso myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0) + " And Утвердил=True").Length = 0 Then
+            Dim rows() As dsSOLBEFEN.ДолжЛица_ПланыRow = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0)) 'выбираем все должностные лица данного плана
             If rows.Length > 0 Then
                 rows(0).Утвердил = True 'выбираем первого председателем (утверждающий)
             End If
