@@ -25,7 +25,7 @@ Public Class dlgBeltaRen
         Application.DoEvents()
         Dim i As Integer = 0
 
-        For Each flPlan As String In lstListFiles.Items
+        For Each flPlan As String In lstListFiles.Items.Cast(Of String)().ToList()
             i += 1
             ProgressBar1.EditValue = i
             lblComment.Text = System.IO.Path.GetFileName(flPlan)
