@@ -283,6 +283,7 @@ Public Class dlgCreateProtokol
         End If
 
         rep.Design()
+        rep.Dispose()
     End Sub 'Редактировать шаблон
 
 
