@@ -120,7 +120,7 @@ Public Class dlgExportDolgSign
                                     Dim mnext1 As Boolean = False
                                     If s.ДолжностныеЛицаRow IsNot Nothing AndAlso Main.GetStrValueIsDBNull(s.ДолжностныеЛицаRow("Должность")) = Main.GetStrValueIsDBNull(rr("Должность")) Then
                                         'find codOOP
-                                        If s.IsКодООПNull OrElse s.КодООП = Main.GetValueIsDBNull(r("КодООП")) OrElse s.КодООП = t.PRow.КодООП Then
+                                        If s.IsКодООПNull OrElse s.КодООП = Main.GetValueIsDBNull(r("КодООП")) OrElse (Not t.PRow.IsКодООПNull AndAlso s.КодООП = t.PRow.КодООП) Then
                                             'мы нашли такого же
                                             s.ДолжностныеЛицаRow("ФИО") = rr("ФИО")
                                             mnext1 = True
