@@ -64,7 +64,7 @@ Partial Public Class dlgGeneralOPOP
 #Region "Работа с шаблоном Отчета"
 
     Private Sub bSrcFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSrc.Click
-        Dim file As New OpenFileDialog
+        Using file As New OpenFileDialog
         file.Filter = "Файл шаблона (*.frx)|*.frx;"
         file.Multiselect = False
         If file.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -72,6 +72,7 @@ Partial Public Class dlgGeneralOPOP
             txtSource.Text = file.FileName
             txtSource.Tag = file.FileName
         End If
+        End Using
     End Sub
 
     Private Sub bEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bEdit.Click
@@ -80,13 +81,14 @@ Partial Public Class dlgGeneralOPOP
         ' template was picked.
         If IO.File.Exists(fileName) = False Then MsgBox(Convert.ToString("Не найден шаблон протокола! Путь: ") & fileName, MsgBoxStyle.Critical) : Return
 
-        Dim report As New FastReport.Report
+        Using report As New FastReport.Report
         report.Load(sFN)
 
         If report Is Nothing Then MsgBox("Произошла непредвиденная ошибка при загрузке шаблона отчета! Сообщите разработчику.", MsgBoxStyle.Critical) : Exit Sub
         ' The data is registered before Design so the designer can show the report's data sources.
         fDataRep.RegisterData(report)
         report.Design()
+        End Using
     End Sub
 
 #End Region
