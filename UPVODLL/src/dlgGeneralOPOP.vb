@@ -223,7 +223,7 @@ Partial Public Class dlgGeneralOPOP
                 For Each row In vOPOP
                     ' An imported row is kept only when its activity kind is selected in this
                     ' plan.
-                    If fRUP.PlanDS.ПланыВидыДеятельности.Select("КодВидаДеятельности=" & row.IdVD & " and IsSelect").Length > 0 Then
+                    If fRUP.PlanDS.ПланыВидыДеятельности.Select("КодВидаДеятельности=" & GetValueIsDBNull(row.Item("IdVD")) & " and IsSelect").Length > 0 Then
                         Dim vRow = fRUP.PlanDS.plTasksAndObjForVDObl.NewplTasksAndObjForVDOblRow
                         ' Every field is copied except IdPlan and IdOOP, which are reassigned to
                         ' this plan and its active OOP.
@@ -368,7 +368,7 @@ Partial Public Class dlgGeneralOPOP
                 End If
             Case "Task", "Object"
                 If GetStrValueIsDBNull(dRow.Item("Task")) = "" AndAlso GetStrValueIsDBNull(dRow.Item("Object")) = "" Then
-                    Dim vDR = fRUP.PlanDS.plTasksAndObjForVDObl.Select("IdGroupPS=" & dRow.Item("IdGroupPS") & " and IsNull(IdVD,0)=0" & " and IsNull(Task,'')='' and IsNull(Object,'')=''")
+                    Dim vDR = fRUP.PlanDS.plTasksAndObjForVDObl.Select("IdGroupPS=" & dRow.Item("IdGroupPS") & " and IsNull(IdVD,0)=0" & " and IsNull(Task,'')='' and IsNull(Object,'')='' and Id<>" & dRow.Item("Id"))
                     If vDR.Length > 0 Then
                         dRow.Delete()
                     End If
