@@ -110,7 +110,7 @@ Public Class dlgSpecTemplate
             MsgBox(Convert.ToString("Не найден дополнительный шаблон! Путь: ") + myFileName, MsgBoxStyle.Critical)
             Return
         End If
-        Dim rep As FastReport.Report = New FastReport.Report()
+        Using rep As FastReport.Report = New FastReport.Report()
         rep.Load(sFN)
 
         If rep Is Nothing Then
@@ -121,5 +121,6 @@ Public Class dlgSpecTemplate
         fDataRep.RegisterData(rep)
 
         rep.Design()
+        End Using
     End Sub
 End Class
