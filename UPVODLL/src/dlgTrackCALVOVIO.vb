@@ -23,6 +23,7 @@ Public Class dlgTrackCALVOVIO
 	Private ObjRow As dsSOLBEFEN.ПланыСтрокиRow
 	Private flagCheckTrack As Boolean = False
 	Private flagShowDisc As Boolean = False
+	Private Shared ReadOnly discFont As New Font("Tahoma", 8)
 	''' <summary>
 	''' 0 when closed through OK or Cancel, 1 when a track check was requested, 2 when a plan should
 	''' be built for selIdTrack.
@@ -85,10 +86,10 @@ Public Class dlgTrackCALVOVIO
 			Else
 				For Each rowTrackFilter As dsSOLBEFEN.plTrackFilterRow In RUP.PlanDS.plTrackFilter.Select("TrackId=" & rowTrack.Код)
 					Dim isFilterTrack As Boolean
-					' Years and months are added as plain numbers on both sides, e.g. a plan of 4
-					' years and 0 months gives 4. A MinYear or MaxYear of 0 leaves that bound
+					' Years are compared with years and months with months. A MinYear or MaxYear
+					' of 0 leaves that bound
 					' open.
-					If GetValueIsDBNull(rowTrackFilter("SrokYears")) + GetValueIsDBNull(rowTrackFilter("SrokMonth")) = GetValueIsDBNull(RUP.MyPlanRow.Item("СрокОбучения")) + GetValueIsDBNull(RUP.MyPlanRow.Item("СрокОбученияМесяцев")) AndAlso
+					If GetValueIsDBNull(rowTrackFilter("SrokYears")) = GetValueIsDBNull(RUP.MyPlanRow.Item("СрокОбучения")) AndAlso GetValueIsDBNull(rowTrackFilter("SrokMonth")) = GetValueIsDBNull(RUP.MyPlanRow.Item("СрокОбученияМесяцев")) AndAlso
 							If(GetValueIsDBNull(rowTrackFilter("MinYear")) > 0, GetValueIsDBNull(RUP.MyPlanRow.Item("ГодНачалаПодготовки")) >= GetValueIsDBNull(rowTrackFilter("MinYear")), True) AndAlso
 							If(GetValueIsDBNull(rowTrackFilter("MaxYear")) > 0, GetValueIsDBNull(RUP.MyPlanRow.Item("ГодНачалаПодготовки")) <= GetValueIsDBNull(rowTrackFilter("MaxYear")), True) Then
 						' A filter with no form set fits every study form.
@@ -127,7 +128,9 @@ Public Class dlgTrackCALVOVIO
 			Dim strCodeProf As String = ""
 			If RUP.asAspFGT2022 Then
 				For Each profRow As dsSOLBEFEN.ПланыПрофилиRow In RUP.PlanDS.ПланыПрофили
-					strCodeProf &= If(strCodeProf = "", "", ", ") & profRow.КодООП
+					If profRow.RowState <> DataRowState.Deleted And profRow.RowState <> DataRowState.Detached Then
+						strCodeProf &= If(strCodeProf = "", "", ", ") & profRow.КодООП
+					End If
 				Next
 			Else
 				strCodeProf = GetValueIsDBNull(RUP.MyPlanRow.Item("КодООП"))
@@ -174,12 +177,12 @@ Public Class dlgTrackCALVOVIO
 
 	Private Sub GridTraks_CellValueChanging(sender As System.Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridTraks.CellValueChanging
 		Dim rowReg As DataRow = TryCast(sender, GridView).GetDataRow(e.RowHandle)
-		' In check mode only one track may be ticked: ticking one clears the rest of the plan's
-		' tracks, while unticking passes through.
+		' In check mode only one track may be ticked: ticking one clears every other ticked
+		' track, while unticking passes through.
 		If Not rowReg Is Nothing AndAlso flagCheckTrack Then
 			If e.Column.FieldName = "IsSelect" AndAlso Not rowReg("IsSelect") Then
 				rowReg("IsSelect") = True
-				For Each rowTrack As dsSOLBEFEN.ТрекиRow In RUP.PlanDS.Треки.Select("КодООП=" & GetValueIsDBNull(RUP.MyPlanRow.Item("КодООП")))
+				For Each rowTrack As dsSOLBEFEN.ТрекиRow In RUP.PlanDS.Треки.Select("IsSelect = true")
 					If rowTrack("Код") <> rowReg("Код") Then
 						rowTrack("IsSelect") = False
 					End If
@@ -276,14 +279,17 @@ Public Class dlgTrackCALVOVIO
 			e.Appearance.BackColor = Color.Honeydew
 		Else
 			e.Appearance.BackColor = Color.White
-			e.Appearance.Font = New Font("Tahoma", 8)
+			e.Appearance.Font = discFont
 		End If
 	End Sub
 
 	Private Sub bbiExportToExcel_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiExportToExcel.ItemClick
 		Dim fName As String = Main.ShowSaveFileDialog("Microsoft Excel Document", "Microsoft Excel|*.xlsx", RUP.FileName)
 		If fName <> String.Empty Then
-			Dim strVersion As String = CreateObject("Excel.application").version
+			Dim xlApp As Object = CreateObject("Excel.application")
+			Dim strVersion As String = xlApp.version
+			xlApp.Quit()
+			System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
 			' The major part of Excel's version picks the format, e.g. "16.0" gives 16 and xlsx,
 			' "11.0" gives xls.
 			If CDbl(strVersion.Substring(0, strVersion.IndexOf("."))) > 11 Then
@@ -309,6 +315,7 @@ Public Class dlgTrackCALVOVIO
 	Private Sub bbiInfoTrack_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiInfoTrack.ItemClick
 		Dim focusedNode As TreeListNode = tlTracksList.FocusedNode
 		If Not focusedNode Is Nothing Then
+			If focusedNode.Tag = "{Disc}" Then focusedNode = focusedNode.ParentNode
 			Dim track As dsSOLBEFEN.ТрекиRow = RUP.PlanDS.Треки.FindByКод(focusedNode("Код"))
 			Dim child As New dlgTrackEditor(Nothing, track, True)
 			child.Show()
