@@ -210,12 +210,12 @@ Public Class frmAddNewVZ
                             If row.RowState = DataRowState.Detached Then Exit Sub
                             If CBool(row.Item("IsSelect")) Then
                                 row.Item("IsSelect") = False
-                                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.СправочникВидыРабот.TableName, row("Код"), Status_Update, "IsSelect", row.Item(e.Column.FieldName, DataRowVersion.Current), row.Item(e.Column.FieldName))
+                                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.СправочникВидыРабот.TableName, row("Код"), Status_Update, "IsSelect", True, False)
                             End If
                             RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.СправочникВидыРабот.TableName, row("Код"), Status_Update, "Название", cv, row.Item(e.Column.FieldName))
                             RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.СправочникВидыРабот.TableName, row("Код"), Status_Del)
                             Dim DVZ = New DataView(RUP.PlanDS.СправочникВидыРабот)
-                            Dim curr_filter As String = "[Контактный]=true or [Аудиторный]=true"
+                            Dim curr_filter As String = "([Контактный]=true or [Аудиторный]=true)"
                             Dim rows() As DataRow = TableChanges.Select("TableName='" & RUP.PlanDS.СправочникВидыРабот.TableName & "' and Status=" & Status_Del)
                             For Each del_row In rows
                                 curr_filter &= " and [Код]<>" & del_row("IDRow")
@@ -324,7 +324,11 @@ Public Class frmAddNewVZ
                     If InStr(TryCast(GridVZControl.DataSource, DataView).RowFilter, "КодТипРабот") = 0 Then
                         tsbtShowCtrl_Click(Nothing, Nothing)
                     End If
-                    Dim i = TryCast(GridVZControl.DataSource, DataView).Table.Rows.IndexOf(row)
+                    Dim DVi = TryCast(GridVZControl.DataSource, DataView)
+                    Dim i As Integer = -1
+                    For j As Integer = 0 To DVi.Count - 1
+                        If DVi(j).Row Is row Then i = j
+                    Next
                     GV.FocusedRowHandle = GV.GetRowHandle(i)
                     GV.LayoutChanged()
 
