@@ -179,9 +179,8 @@ Public Class frmCaseForm
             Exit Sub
         ElseIf TableChanges.Select("Status = " & AddStatus.Add & " AND IdRow = " & dr("Код")).Length = 0 Then
             Dim TableChangesDRs As DataRow() = TableChanges.Select("Status = " & AddStatus.Change & " AND IdRow = " & dr("Код") & " AND TableName = 'ПадежныеЗначения' AND FieldName = '" & e.Column.FieldName & "'")
-            ' There is one change entry per row and field; a repeated edit updates it in place.
+            ' There is one change entry per row and field; a repeated edit updates its new value in place.
             If TableChangesDRs.Length > 0 Then
-                TableChangesDRs(0)("OldValue") = dr(e.Column.FieldName, DataRowVersion.Current)
                 TableChangesDRs(0)("NewValue") = dr(e.Column.FieldName)
             Else
                 fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПадежныеЗначения.TableName, CInt(dr("Код")), AddStatus.Change, e.Column.FieldName, dr(e.Column.FieldName, DataRowVersion.Current), dr(e.Column.FieldName))
@@ -189,13 +188,14 @@ Public Class frmCaseForm
         End If
 
         ' Editing a nominative row (Падеж 0) copies its value into every other case of the same
-        ' table and column whose Значение is empty or null, whatever its КодПредОбразования.
+        ' table, column and КодПредОбразования whose Значение is empty or null.
         ' Filled cases are left alone. For example, nominative "Иванов" with an empty dative makes
         ' the dative "Иванов". Each copy is logged with an old value of "".
-        If (dr("Падеж") = 0) AndAlso (fRUP.PlanDS.ПадежныеЗначения.Select("ИмяТаблицы='" & dr("ИмяТаблицы") & "' AND ИмяСтолбца='" & dr("ИмяСтолбца") & "' AND Падеж>0 AND (Значение='' OR Значение is null)").Length > 0) Then
+        Dim predFilter As String = If(IsDBNull(dr("КодПредОбразования")), " AND КодПредОбразования is null", " AND КодПредОбразования=" & CStr(dr("КодПредОбразования")))
+        If (dr("Падеж") = 0) AndAlso (fRUP.PlanDS.ПадежныеЗначения.Select("ИмяТаблицы='" & dr("ИмяТаблицы") & "' AND ИмяСтолбца='" & dr("ИмяСтолбца") & "' AND Падеж>0 AND (Значение='' OR Значение is null)" & predFilter).Length > 0) Then
             ' The copies are made inside one data update, so the grid redraws once.
             GridViewCaseForm.BeginDataUpdate()
-            Dim drs As DataRow() = fRUP.PlanDS.ПадежныеЗначения.Select("ИмяТаблицы='" & dr("ИмяТаблицы") & "' AND ИмяСтолбца='" & dr("ИмяСтолбца") & "' AND Падеж>0 AND (Значение='' OR Значение is null)")
+            Dim drs As DataRow() = fRUP.PlanDS.ПадежныеЗначения.Select("ИмяТаблицы='" & dr("ИмяТаблицы") & "' AND ИмяСтолбца='" & dr("ИмяСтолбца") & "' AND Падеж>0 AND (Значение='' OR Значение is null)" & predFilter)
             For Each row As ПадежныеЗначенияRow In drs
                 row!Значение = dr("Значение")
                 fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПадежныеЗначения.TableName, CInt(row!Код), AddStatus.Change, e.Column.FieldName, "", row(e.Column.FieldName))
@@ -247,8 +247,8 @@ Public Class frmCaseForm
         ' student name columns.
         Dim dr As dsSOLBEFEN.ПадежныеЗначенияRow() = fRUP.PlanDS.ПадежныеЗначения.Select("ИмяТаблицы='Планы' AND ИмяСтолбца='" & vColName & "' AND Падеж=" & nPadeg)
 
-        ' A missing case row is created. Otherwise the first match is overwritten. Neither is
-        ' written to TableChanges, so Cancel's replay does not include them.
+        ' A missing case row is created. Otherwise the first match is overwritten. Both are
+        ' written to TableChanges, so Cancel's replay includes them.
         If dr.Length = 0 Then
             Dim newCaseRow As dsSOLBEFEN.ПадежныеЗначенияRow = fRUP.PlanDS.ПадежныеЗначения.NewПадежныеЗначенияRow()
             newCaseRow.КодПлана = fRUP.MyPlanRow.Код
@@ -257,7 +257,11 @@ Public Class frmCaseForm
             newCaseRow.Падеж = nPadeg
             newCaseRow!Значение = value
             fRUP.PlanDS.ПадежныеЗначения.AddПадежныеЗначенияRow(newCaseRow)
+            fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПадежныеЗначения.TableName, CInt(newCaseRow("Код")), AddStatus.Add, "", Nothing, Nothing)
         Else
+            If TableChanges.Select("Status = " & AddStatus.Add & " AND IdRow = " & dr(0)("Код")).Length = 0 AndAlso TableChanges.Select("Status = " & AddStatus.Change & " AND IdRow = " & dr(0)("Код") & " AND TableName = 'ПадежныеЗначения' AND FieldName = 'Значение'").Length = 0 Then
+                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПадежныеЗначения.TableName, CInt(dr(0)("Код")), AddStatus.Change, "Значение", dr(0)("Значение"), value)
+            End If
             dr(0)!Значение = value
         End If
     End Sub
