@@ -25,7 +25,7 @@ Partial Public Class CRUP
         End If
 
 
-        Dim report As New FastReport.Report
+        Using report As New FastReport.Report
 
         report.Load(strTempl)
 
@@ -345,14 +345,14 @@ Partial Public Class CRUP
 
             Word2007Export1.Wysiwyg = True
             Word2007Export1.MatrixBased = True
-            ' Any export exception is shown as the file-already-open message and ends the method
-            ' before Word is started.
+            ' An export exception shows its error text, with the file-already-open hint for I/O
+            ' errors, and ends the method before Word is started.
             Try
                 Word2007Export1.Export(report, outputFileName)
 
             Catch vpc As Exception
 
-                MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                MsgBox(If(TypeOf vpc Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & vpc.Message)
                 Word2007Export1 = Nothing
                 Return
             End Try
@@ -415,6 +415,7 @@ Partial Public Class CRUP
 
             MsgBox("Протокол успешно создан в папке: " & path & ".docx", MsgBoxStyle.Information)
         End If
+        End Using
     End Sub
 #End Region
 
