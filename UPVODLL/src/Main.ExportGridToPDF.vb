@@ -53,14 +53,16 @@ Partial Module Main
         hfOptions.FirstFooter.Center = fGrid.PageSetup.CenterFooter
         hfOptions.FirstFooter.Right = fGrid.PageSetup.RightFooter
 
-        ' FitToPage together with FitToWidth 1 scales the sheet so that all columns fit one page
-        ' width.
+        ' FitToPage together with FitToWidth 1 and FitToHeight 0 scales the sheet so that all columns
+        ' fit one page width, on as many pages as its rows take.
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).PrintOptions.FitToPage = True
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).PrintOptions.FitToWidth = 1
+        spreadsheet.SpreadsheetControl1.Document.Worksheets(0).PrintOptions.FitToHeight = 0
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).Cells.Alignment.ShrinkToFit = True
         spreadsheet.SpreadsheetControl1.Document.Worksheets(0).Cells.NumberFormat = "@"
         spreadsheet.SpreadsheetControl1.ExportToPdf(pdfFileName)
         spreadsheet.Dispose()
+        System.IO.File.Delete(xlsFileName)
 
     End Sub
 

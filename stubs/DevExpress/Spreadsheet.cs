@@ -265,6 +265,7 @@ namespace DevExpress.Spreadsheet
         public bool CenterVertically { get; set; }
         public bool FitToPage { get; set; }
         public int FitToWidth { get; set; } = 1;
+        public int FitToHeight { get; set; } = 1;
         public bool PrintGridlines { get; set; }
         public int Scale { get; set; } = 100;
     }
