@@ -90,4 +90,20 @@ Public Class GlobalCheckJobsTests
         Assert.Contains(">Практика</td><td>Название: Б2.О.01(П) Производственная практика<br />Курс: 1<br />", page)
         Assert.Matches("СессияПлан: проводится в [^<]*2-й  сессиях?<br />СессияГрафик: отсутствует<br />", page)
     End Sub
+
+    <Fact>
+    Public Sub PracticeInSessions_ChecksWhileTheFirstSessionIsNotYetDated()
+        ' As above, but session 1 of course 1 has its length and no start date yet; session 2 is dated.
+        ' "Наличие пересечений сессий" ticked too: the undated session is no overlap.
+        Dim frm As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbZ_VO"))
+        AddPractice(frm, "Производственная практика", 7, "ЧасовИтого_S2", 108)
+        Dim rup As CRUP = frm.myRUP
+        Dim start As Date = CDate(rup.PlanDS.ПланыГрафикиЯчейки.Select("Курс=1", "НомерНедели")(0)("DateElementGYP"))
+        rup.ModulPlan.UpdatePeriodSession(1, 1, 10)
+        rup.ModulPlan.UpdateBeginSession(1, 2, start.AddDays(140)) : rup.ModulPlan.UpdatePeriodSession(1, 2, 10)
+        Dim page As String = Check(frm, "chkPrInSessionCorrect", "chkIsSessionIntersect")
+        Assert.Contains(">ПрактикаВСессию</td><td>Отклонение: 1<br />", page)
+        Assert.Matches("СессияПлан: проводится в [^<]*2-й  сессиях?<br />СессияГрафик: отсутствует<br />", page)
+        Assert.Matches(">ПересечениеСессий</td><td>[^<]*<br />Отклонение: 0<br />", page)
+    End Sub
 End Class
