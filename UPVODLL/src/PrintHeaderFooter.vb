@@ -295,7 +295,6 @@ Module PrintHeaderFooter
 			' Empty bricks with a fixed height act as vertical spacers: 5 here, 10 after the text.
 			endT = GetTextBrick("", gr, New System.Drawing.Font("Tahoma", 10), _
 										 System.Drawing.Color.Black, System.Drawing.Color.Transparent, strtMaxWidth, endT.Y + endT.Height, approvetopOffset, 5)
-			Dim tFont As Font = New System.Drawing.Font("Tahoma", 10)
 
 			endT = GetTextBrick(row.GetFullText(False), gr, New System.Drawing.Font("Tahoma", 10), _
 										 System.Drawing.Color.Black, System.Drawing.Color.Transparent, strtMaxWidth, endT.Y + endT.Height, approvetopOffset)
