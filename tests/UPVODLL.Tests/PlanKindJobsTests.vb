@@ -122,6 +122,26 @@ Public Class PlanKindJobsTests
     End Sub
 
     <Fact>
+    Public Sub SignatoriesOfAProfile_OneRemoved_MoveToTheActiveProfile()
+        ' A bachelor plan with two signatories kept with it, one then removed (not yet saved); the profile
+        ' settings' signatories made per profile (CTitle.ChangeSingsProfil): the other one moves to profile -2.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
+        Dim signs As New List(Of SOLBEFEN.dsSOLBEFEN.ДолжЛица_ПланыRow)
+        For i = 1 To 2
+            Dim s = rup.PlanDS.ДолжЛица_Планы.NewДолжЛица_ПланыRow()
+            s.КодПлана = rup.MyPlanRow.Код : s.Утвердил = True
+            rup.PlanDS.ДолжЛица_Планы.AddДолжЛица_ПланыRow(s)
+            signs.Add(s)
+        Next
+        rup.PlanDS.ДолжЛица_Планы.AcceptChanges()
+        signs(0).Delete()
+        rup.MyPlanRow("КодАктивногоООП") = -2
+        rup.PlanParamRow.IsEqualsPersons = False
+        rup.Title.ChangeSingsProfil()
+        Assert.Equal(-2, signs(1).КодООП)
+    End Sub
+
+    <Fact>
     Public Sub NewElectiveBlockDialog_OffersTheModulesOfItsKindOfPart()
         ' A bachelor plan with a module in the variative part of Б1 and one in that of Б2; План → new block of
         ' disciplines/practices by choice: "в модуле" offers the discipline module for disciplines, the practice
