@@ -562,9 +562,9 @@ Partial Public Class CRUP
             dtOPK.Columns.Add("Groop", Type.GetType("System.String"))
             dtOPK.Columns.Add("Indic", Type.GetType("System.String"))
 
-            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and Тип = " & eTypeCompetention.General & " or ШифрКомпетенции Like 'ОПК%'").Length > 0 Then
+            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and (Тип = " & eTypeCompetention.General & " or ШифрКомпетенции Like 'ОПК%')").Length > 0 Then
                 Dim rowsOPK() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow
-                rowsOPK = CType(PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = " & eTypeCompetention.General & " or ШифрКомпетенции Like 'ОПК%')", "Номер ASC"), _
+                rowsOPK = CType(PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and КодРодителя Is null and (Тип = " & eTypeCompetention.General & " or ШифрКомпетенции Like 'ОПК%')", "Номер ASC"), _
                                                                     SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow())
                 For i7 = 0 To rowsOPK.Length - 1
                     drOPK = dtOPK.NewRow
@@ -605,8 +605,8 @@ Partial Public Class CRUP
             dtPK.Columns.Add("Indic", Type.GetType("System.String"))
             dtPK.Columns.Add("PS", Type.GetType("System.String"))
             dtPK.Columns.Add("OTF", Type.GetType("System.String"))
-            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and Тип = " & eTypeCompetention.Professional & " or ШифрКомпетенции Like 'ПК%'").Length > 0 Then
-                dtKp = CType(PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = " & eTypeCompetention.Professional & " or ШифрКомпетенции Like 'ПК%')", "Номер ASC"), _
+            If PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and (Тип = " & eTypeCompetention.Professional & " or ШифрКомпетенции Like 'ПК%')").Length > 0 Then
+                dtKp = CType(PlanDS.ПланыКомпетенции.Select(DefFilterOOPCode("КодООП", 0) & " and КодРодителя Is null and (Тип = " & eTypeCompetention.Professional & " or ШифрКомпетенции Like 'ПК%')", "Номер ASC"), _
                                                                     SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow())
                 For i9 = 0 To dtKp.Length - 1
 
