@@ -118,8 +118,9 @@ Partial Public Class CRUP
         FindTFInd = False
         For Each rowTF As псФункцииRow In PlanDS.псФункции.Select("КодОбщФункции=" & vIdOTF, "Шифр ASC")
             If PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & rowTF.Код).Length <> 0 Then
-                FindTFInd = FindXFInd(dt, rowTF.Код, sIN)
-                If dt.Select("IdTF=" & rowTF.Код).Length = 0 AndAlso PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & rowTF.Код & " AND КодКомпетенции IN (" & sIN & ")").Length > 0 AndAlso Not FindTFInd Then
+                Dim bXF As Boolean = FindXFInd(dt, rowTF.Код, sIN)
+                If bXF Then FindTFInd = True
+                If dt.Select("IdTF=" & rowTF.Код).Length = 0 AndAlso PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & rowTF.Код & " AND КодКомпетенции IN (" & sIN & ")").Length > 0 AndAlso Not bXF Then
                     Dim newRow As DataRow = dt.NewRow
                     newRow.Item("IdPS") = rowTF.псОбобщенныеФункцииRow.КодСтандарта
                     newRow.Item("IdOTF") = vIdOTF
