@@ -16,7 +16,7 @@ Module Constants
     ByVal diFlags As Integer) As Integer
 
     Public Declare Unicode Function LoadCursorFromFile Lib "user32" Alias _
-    "LoadCursorFromFileW"(ByVal lpFileName As String) As Long
+    "LoadCursorFromFileW"(ByVal lpFileName As String) As IntPtr
 
     Public Declare Function SetClassLong Lib "user32" Alias _
     "SetClassLongA"(ByVal hwnd As IntPtr, ByVal nIndex As Integer, _
@@ -25,10 +25,10 @@ Module Constants
     Public Declare Function SetSystemCursor Lib "user32" (ByVal hcur _
     As IntPtr, ByVal id As Integer) As Integer
 
-    Public Declare Function GetCursor Lib "user32" () As Long
+    Public Declare Function GetCursor Lib "user32" () As IntPtr
 
     Public Declare Function CopyIcon Lib "user32" (ByVal hcur As _
-    Long) As Long
+    IntPtr) As IntPtr
 
     Public Declare Function GetTickCount Lib "kernel32" () As Integer
 
