@@ -122,6 +122,29 @@ Public Class TemplateJobsTests
     End Sub
 
     <Fact>
+    Public Sub OPOP_ProfessionalCompetenceLinkedToAGeneralizedFunctionOnly_IsListed()
+        ' A ПК whose link names a generalized function of a standard but no standard code, as the
+        ' competence's link filter admits.
+        FillTitle()
+        Dim ds = frm.myRUP.PlanDS
+        Dim pk = ds.ПланыКомпетенции.NewПланыКомпетенцииRow()
+        pk.КодПлана = frm.myRUP.MyPlanRow.Код : pk.ШифрКомпетенции = "ПК-1" : pk.Наименование = "Способен разрабатывать программы"
+        ds.ПланыКомпетенции.AddПланыКомпетенцииRow(pk)
+        Dim std = ds.псСтандарты.NewпсСтандартыRow()
+        std.Код = 1 : std.НомерВГруппе = "06.001" : std.НаименованиеСтандарта = "Программист"
+        ds.псСтандарты.AddпсСтандартыRow(std)
+        Dim otf = ds.псОбобщенныеФункции.NewпсОбобщенныеФункцииRow()
+        otf.Код = 1 : otf.КодСтандарта = 1 : otf.Шифр = "A" : otf.ОбобщеннаяФункция = "Разработка программного обеспечения"
+        ds.псОбобщенныеФункции.AddпсОбобщенныеФункцииRow(otf)
+        Dim link = ds.ПланыКомпетенцииПрофСтандарты.NewПланыКомпетенцииПрофСтандартыRow()
+        link.Код = 1 : link.КодКомпетенции = pk.Код : link.КодОТФ = 1
+        ds.ПланыКомпетенцииПрофСтандарты.AddПланыКомпетенцииПрофСтандартыRow(link)
+        Dim shown = Answered(AddressOf frm.myRUP.CreateOPOP_General)
+        Assert.Contains("Шаблон ОПОП успешно создан", shown.Last())
+        Assert.Contains("ПК-1", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single()))
+    End Sub
+
+    <Fact>
     Public Sub AdditionalTemplate_IsWrittenWithThePlansDisciplines()
         FillTitle()
         Dim shown = Answered(AddressOf frm.myRUP.CreateSpecTemplate)
