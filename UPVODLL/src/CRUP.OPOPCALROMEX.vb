@@ -468,7 +468,9 @@ Partial Public Class CRUP
 
                     ' Russian plural of the week count: 11 to 19 always take "недель". Otherwise
                     ' the last digit decides, so 21 gives "неделя", 23 "недели" and 25 "недель".
-                    If KolNedTemp > 10 And KolNedTemp < 20 Then
+                    If KolNedTemp = 0 And KolDni > 0 Then
+                        KolKurs = ""
+                    ElseIf KolNedTemp > 10 And KolNedTemp < 20 Then
                         KolKurs = KolKurs & " недель"
                     Else
                         Select Case KolNedTemp Mod 10
