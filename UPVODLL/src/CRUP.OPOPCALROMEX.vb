@@ -63,15 +63,15 @@ Partial Public Class CRUP
                 OtchCALROMEXForm.chOZF.Checked = True
                 If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
                 If IsDBNull(MyPlanRow("СрокОбученияМесяцев")) = False Then OtchCALROMEXForm.ndMOZF.Value = MyPlanRow("СрокОбученияМесяцев")
-                OtchCALROMEXForm.ndGOF.Value = MyPlanRow("СрокОбучения")
-                OtchCALROMEXForm.ndGZF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGZF.Value = MyPlanRow("СрокОбучения")
             End If
             If ZaochF = True Then
                 OtchCALROMEXForm.chZF.Checked = True
                 If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGZF.Value = MyPlanRow("СрокОбучения")
                 If IsDBNull(MyPlanRow("СрокОбученияМесяцев")) = False Then OtchCALROMEXForm.ndMZF.Value = MyPlanRow("СрокОбученияМесяцев")
-                OtchCALROMEXForm.ndGOF.Value = MyPlanRow("СрокОбучения")
-                OtchCALROMEXForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOF.Value = MyPlanRow("СрокОбучения")
+                If IsDBNull(MyPlanRow("СрокОбучения")) = False Then OtchCALROMEXForm.ndGOZF.Value = MyPlanRow("СрокОбучения")
             End If
 
             ' The faculty name is only a default. The text the user leaves in the box is what
@@ -199,7 +199,7 @@ Partial Public Class CRUP
             Report.SetParameterValue("strKvalif", GetStrValueIsDBNull(MyPlanRow("Квалификация"))) 'квалификация
 
             'название ОПОП
-            If MyPlanRow("КодООП") <> MyPlanRow("КодАктивногоООП") Then
+            If GetValueIsDBNull(MyPlanRow("КодООП")) <> GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) Then
                 kval = CStr(GetStrValueIsDBNull(PlanDS.ООП.FindByКод(CInt(GetValueIsDBNull(MyPlanRow("КодАктивногоООП"))))("Название")))
                 Report.SetParameterValue("sNameProf", kval)
             Else
@@ -580,7 +580,7 @@ Partial Public Class CRUP
                 Try
                     Word2007.Export(Report, PathWord & ".docx")
                 Catch ex As Exception
-                    MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                    MsgBox(ex.Message, 16)
                     Word2007 = Nothing
                     Exit Sub
                 End Try
