@@ -444,12 +444,12 @@ Partial Public Class CRUP
             Dim export As Word2007Export = New Word2007Export()
             export.Wysiwyg = False
             export.MatrixBased = True
-            ' Any export failure is reported as the file being open, and the method ends before
+            ' Any export failure is reported with its own message, and the method ends before
             ' Word is started.
             Try
                 export.Export(rep, strPath & ".docx")
             Catch ex As Exception
-                MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                MsgBox(ex.Message, 16)
                 export = Nothing
                 Exit Sub
             End Try
