@@ -765,9 +765,9 @@ Partial Public Class CRUP
                 export1.Export(report, sPath & ".docx")
 
             Catch ex As Exception
-                ' A failed export is reported as the file being open. The method then returns
+                ' A failed export is reported with its own message. The method then returns
                 ' before Word is started.
-                MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                MsgBox(ex.Message, 16)
                 export1 = Nothing
                 Return
             End Try
