@@ -796,6 +796,7 @@ Partial Public Class CRUP
             ' resolved only at run time. Style -1 is Word's built-in Normal style, which is set to
             ' Times New Roman 12.
             Dim word = VB.CreateObject("Word.Application")
+            Try
             word.Visible = False
             word.Documents.Open(s & ".docx")
             ''Здесь работаем с вордом
@@ -818,19 +819,21 @@ Partial Public Class CRUP
                     tbl.Rows.HeightRule = 0
                 End If
             Next
-            ' A failed save inside the Try only shows a message. Execution then continues to the
-            ' next save.
+            ' A failed save shows a message and ends the operation; Word is quit in Finally.
             Try
                 word.ActiveDocument.SaveAs(s & ".docx")
             Catch ex1 As Exception
                 MsgBox("Файл уже открыт. Операция прервана")
+                Exit Sub
             End Try
 
             'Здесь сохраняем документ
             word.ActiveDocument.SaveAs(s & ".docx")
             word.ActiveDocument.Close()
-            word.Quit
+            Finally
+            word.Quit(0)
             word = Nothing
+            End Try
             MsgBox("Протокол успешно создан в папке: " & s & ".docx", vbInformation)
         End If
 
