@@ -145,6 +145,39 @@ Public Class TemplateJobsTests
     End Sub
 
     <Fact>
+    Public Sub OPOP_CALROMEX_OfAPlanWithoutTerm_IsWritten()
+        ' The programme description of order KSU, from a template laid in Dat\ with the objects the job fills,
+        ' for a full-time plan whose study term is empty (a plan file saved without it).
+        Dim frx As String = IO.Path.Combine(dat, "КИУOPOP.frx")
+        Dim bands = "dbOF dbOZF dbZF DBKadMag dbTrebMag dbTrebBak DBKadBak dbPS DbUK DbOPK DbPK dbRazr dbElemPS".Split(" "c)
+        Call <Report><ReportPage Name="Page1">
+                 <ReportTitleBand Name="Title"><TextObject Name="txtIndSrok"/><TextObject Name="Text3"/>
+                     <TableObject Name="Table1"><TableColumn Name="Column1"/><TableRow Name="Row1">
+                         <TableCell Name="CellB1"/><TableCell Name="CellB2"/><TableCell Name="CellB3"/><TableCell Name="CellB4"/>
+                     </TableRow></TableObject></ReportTitleBand>
+                 <%= bands.Select(Function(b) <DataBand Name=<%= b %>><TextObject Name=<%= "tx" & b.Substring(2) %>/></DataBand>) %>
+             </ReportPage></Report>.Save(frx)
+        written.Add(frx)
+        FillTitle()
+        frm.myRUP.MyPlanRow("СрокОбучения") = DBNull.Value
+        Dim shown As New List(Of String)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Answering(Function()
+                      frm.myRUP.CreateOPOP_CALROMEX()
+                      Return True
+                  End Function, Sub(f)
+                                    Dim message = f.GetType().GetField("msgbox_text", flags)
+                                    If message IsNot Nothing Then shown.Add(CStr(message.GetValue(f)))
+                                    Dim owner = f.GetType().GetField("owner", flags)
+                                    If owner IsNot Nothing AndAlso TypeOf owner.GetValue(f) Is FolderBrowserDialog Then CType(owner.GetValue(f), FolderBrowserDialog).SelectedPath = folder
+                                    Dim ok = f.Controls.Find("OK_Button", True)
+                                    If ok.Length > 0 Then CType(ok(0), Button).PerformClick() Else If f.AcceptButton IsNot Nothing Then CType(f.AcceptButton, Button).PerformClick() Else f.Close()
+                                End Sub)
+        Assert.StartsWith("Протокол успешно создан в папке: ", shown.Last())
+        Assert.Contains("в очной форме обучения", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single()))
+    End Sub
+
+    <Fact>
     Public Sub AdditionalTemplate_IsWrittenWithThePlansDisciplines()
         FillTitle()
         Dim shown = Answered(AddressOf frm.myRUP.CreateSpecTemplate)
