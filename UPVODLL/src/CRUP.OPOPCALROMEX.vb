@@ -83,6 +83,7 @@ Partial Public Class CRUP
             ' Cancel returns before any parameter is set or any file is written.
             If OtchCALROMEXForm.ShowDialog = DialogResult.Cancel Then
                 Report = Nothing
+                OtchCALROMEXForm.Dispose()
                 Exit Sub
             End If
 
@@ -560,6 +561,7 @@ Partial Public Class CRUP
             ' All data sources and parameters must be in place before Prepare builds the pages.
             Report.EndInit()
             Report.Prepare()
+            OtchCALROMEXForm.Dispose()
 
             Dim FileWord As String = GetStrValueIsDBNull(MyPlanRow("ИмяФайла")) + "_Описание_ОПОП"
 
