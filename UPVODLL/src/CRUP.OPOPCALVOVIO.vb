@@ -80,6 +80,7 @@ Partial Public Class CRUP
         ' Only Cancel stops here. Any other dialog result goes on to fill the report.
         If oForm.ShowDialog() = DialogResult.Cancel Then
             rep = Nothing
+            oForm.Dispose()
             Exit Sub
         End If
 
@@ -431,6 +432,7 @@ Partial Public Class CRUP
         ' All parameters and data sources must be set before Prepare builds the pages.
         rep.EndInit()
         rep.Prepare()
+        oForm.Dispose()
 
         Dim NameFileReport As String = GetStrValueIsDBNull(MyPlanRow("ИмяФайла")) + "_Описание_ОПОП"
         Dim strPath As String = ""
