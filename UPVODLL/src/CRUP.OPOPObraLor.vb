@@ -85,6 +85,7 @@ Partial Public Class CRUP
         ' Cancelling the dialog leaves before any parameter is set, so no file is written.
         If frmOnePBP.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             oRep = Nothing
+            frmOnePBP.Dispose()
             Exit Sub
         Else
             ' This writes the dialog's tasks and objects back into the plan's professional
@@ -766,6 +767,7 @@ Partial Public Class CRUP
         ' after Prepare do not reach the exported document.
         oRep.EndInit()
         oRep.Prepare()
+        frmOnePBP.Dispose()
 
 
         Dim s91 As String = GetStrValueIsDBNull(MyPlanRow("ИмяФайла")) + "_Описание_ОПОП"
