@@ -197,6 +197,7 @@ Partial Public Class CRUP
         ' Cancel leaves before any parameter is set or any file is written.
         If MyMakPniFaspaForm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
             report = Nothing
+            MyMakPniFaspaForm.Dispose()
             Return
         End If
 
@@ -746,6 +747,7 @@ Partial Public Class CRUP
         ' Every parameter, text and band visibility must be set before Prepare builds the pages.
         report.EndInit()
         report.Prepare()
+        MyMakPniFaspaForm.Dispose()
 
         ' The file name comes from the plan's ИмяФайла plus a fixed suffix and goes through
         ' ZamenaSymbols before it is joined to the folder. ".docx" is appended at each use.
