@@ -61,6 +61,7 @@ Partial Public Class CRUP
         ' Cancel stops before any report data is filled. Any other dialog result continues.
         If fm.ShowDialog = Windows.Forms.DialogResult.Cancel Then
             objRep = Nothing
+            fm.Dispose()
             Exit Sub
         End If
 
@@ -501,6 +502,7 @@ Partial Public Class CRUP
         ' before Prepare, because the prepared pages are what gets exported.
         objRep.EndInit()
         objRep.Prepare()
+        fm.Dispose()
 
         Dim fName As String = GetStrValueIsDBNull(MyPlanRow!ИмяФайла) + "_Описание_ОПОП"
 
