@@ -701,7 +701,7 @@ Partial Public Class CRUP
                             Dim KodOtf As Integer = GetValueIsDBNull(tmpCompPSRow("КодОТФ"))
                             Dim kodPst As Integer = GetValueIsDBNull(tmpCompPSRow("КодПС"))
 
-                            If Not psCodes.Contains(kodPst) Then
+                            If kodPst > 0 AndAlso Not psCodes.Contains(kodPst) Then
                                 Osnovanie = Osnovanie + IIf(Osnovanie = "", " (Определена на основании профессионального стандарта ", ", ") + Me.PlanDS.псСтандарты.FindByКод(kodPst)("НомерВГруппе") + " «" + ZamenaBigOnSmall(GetStrValueIsDBNull(Me.PlanDS.псСтандарты.FindByКод(kodPst)("НаименованиеСтандарта"))) + "»"
                                 psCodes.Add(kodPst)
                             End If
