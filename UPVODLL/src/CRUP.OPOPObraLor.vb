@@ -356,11 +356,13 @@ Partial Public Class CRUP
         ' Rows are sorted by group, and only the first plan row of each group is used. Its Note,
         ' Tasks and Objects supply that group's row.
         For Each vDirectory As ПланыПрофСтандартыRow In PlanDS.ПланыПрофСтандарты.Select("КодПлана=" & MyPlanRow.Код, "КодГруппыПС ASC")
-            If ItemPk.Contains(vDirectory.КодГруппыПС) Then Continue For
-            ItemPk.Add(vDirectory.КодГруппыПС)
+            If ItemPk.Contains(If(vDirectory.IsКодГруппыПСNull, 0, vDirectory.КодГруппыПС)) Then Continue For
+            ItemPk.Add(If(vDirectory.IsКодГруппыПСNull, 0, vDirectory.КодГруппыПС))
             TRow = TTable.NewRow
-            s = s & If(s = "", "", vbCrLf) & "─ " & CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("КодГруппы").ToString) & " " & ZamenaBigOnSmall(CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("Группа"))).ToString & " " & GetStrValueIsDBNull(vDirectory("Note"))
-            TRow("Obl") = CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("КодГруппы").ToString) & " " & ZamenaBigOnSmall(CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("Группа"))).ToString & GetStrValueIsDBNull(vDirectory("Note"))
+            If vDirectory.псГруппыRow IsNot Nothing Then
+                s = s & If(s = "", "", vbCrLf) & "─ " & CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("КодГруппы").ToString) & " " & ZamenaBigOnSmall(CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("Группа"))).ToString & " " & GetStrValueIsDBNull(vDirectory("Note"))
+                TRow("Obl") = CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("КодГруппы").ToString) & " " & ZamenaBigOnSmall(CStr(PlanDS.псГруппы.FindByКод(vDirectory.КодГруппыПС)("Группа"))).ToString & GetStrValueIsDBNull(vDirectory("Note"))
+            End If
 
 
             TRow("TypeZad") = s5
