@@ -272,7 +272,7 @@ Partial Public Class CRUP
             ' Activity types selected for the active programme are joined with a semicolon and
             ' line break. A period closes the list, so with none selected the parameter is just
             ' ".".
-            For Each RowPlVidProf As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In CType(PlanDS.ПланыВидыДеятельности, DataTable).Select("КодООП=" & MyPlanRow("КодАктивногоООП") & " and IsSelect=true")
+            For Each RowPlVidProf As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In CType(PlanDS.ПланыВидыДеятельности, DataTable).Select("КодООП=" & GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) & " and IsSelect=true")
                 TempStr = TempStr & If(TempStr = "", "", ";" & vbCrLf) & CType(PlanDS.ВидыДеятельности.FindByКод(RowPlVidProf.КодВидаДеятельности), SOLBEFEN.dsSOLBEFEN.ВидыДеятельностиRow).Наименование
             Next
             Report.SetParameterValue("sTypeZad", TempStr & ".")
