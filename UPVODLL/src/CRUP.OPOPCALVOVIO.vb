@@ -270,7 +270,7 @@ Partial Public Class CRUP
         Dim drTD As DataRow = Nothing
         dtVD.Columns.Add("Name", Type.GetType("System.String"))
         ' Lists only the activity types marked IsSelect for the plan's active OOP.
-        Dim tPlanVds As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow() = DirectCast(PlanDS.ПланыВидыДеятельности.Select("КодООП=" & MyPlanRow.Item("КодАктивногоООП") & " and IsSelect=true"), SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow())
+        Dim tPlanVds As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow() = DirectCast(PlanDS.ПланыВидыДеятельности.Select("КодООП=" & GetValueIsDBNull(MyPlanRow.Item("КодАктивногоООП")) & " and IsSelect=true"), SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow())
         For Each tV As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In tPlanVds
             drTD = dtVD.NewRow()
             drTD.Item("Name") = tV.ВидыДеятельностиRow.Наименование
