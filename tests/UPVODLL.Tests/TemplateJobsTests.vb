@@ -2,7 +2,8 @@
 ''' The templates the plan editor's jobs load, on a new bachelor plan made as the start makes one, whose
 ''' title is given a direction and a term: the ОПОП description and the additional template written to a
 ''' folder, the reports on the programme under orders 667, 360 and 913 (called behind the licence gate),
-''' the workspace's message for a plan without a direction code, and the global check's result window.
+''' the workspace's message for a plan without a direction code, the global check's result window, and
+''' universities' own descriptions from templates laid in Dat\ (a plan with an empty term, or without a direction).
 ''' </summary>
 Public Class TemplateJobsTests
     Inherits PlanWindows
@@ -144,26 +145,21 @@ Public Class TemplateJobsTests
         Assert.Contains("ПК-1", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single()))
     End Sub
 
-    <Fact>
-    Public Sub OPOP_CALROMEX_OfAPlanWithoutTerm_IsWritten()
-        ' The programme description of order KSU, from a template laid in Dat\ with the objects the job fills,
-        ' for a full-time plan whose study term is empty (a plan file saved without it).
-        Dim frx As String = IO.Path.Combine(dat, "КИУOPOP.frx")
-        Dim bands = "dbOF dbOZF dbZF DBKadMag dbTrebMag dbTrebBak DBKadBak dbPS DbUK DbOPK DbPK dbRazr dbElemPS".Split(" "c)
-        Call <Report><ReportPage Name="Page1">
-                 <ReportTitleBand Name="Title"><TextObject Name="txtIndSrok"/><TextObject Name="Text3"/>
-                     <TableObject Name="Table1"><TableColumn Name="Column1"/><TableRow Name="Row1">
-                         <TableCell Name="CellB1"/><TableCell Name="CellB2"/><TableCell Name="CellB3"/><TableCell Name="CellB4"/>
-                     </TableRow></TableObject></ReportTitleBand>
-                 <%= bands.Select(Function(b) <DataBand Name=<%= b %>><TextObject Name=<%= "tx" & b.Substring(2) %>/></DataBand>) %>
+    ''' <summary>
+    ''' Runs a programme description job of a university's own template, laid in Dat\ with the given data
+    ''' bands (each holding a text "tx" and the band's name from its third letter on) after the title band:
+    ''' its options dialog answered with OK, the folder dialog with the test's folder. The messages shown.
+    ''' </summary>
+    Private Function Described(template As String, bands As String, job As Action, Optional title As XElement = Nothing) As List(Of String)
+        Dim frx As String = IO.Path.Combine(dat, template)
+        Call <Report><ReportPage Name="Page1"><%= title %>
+                 <%= bands.Split(" "c).Select(Function(b) <DataBand Name=<%= b %>><TextObject Name=<%= "tx" & b.Substring(2) %>/></DataBand>) %>
              </ReportPage></Report>.Save(frx)
         written.Add(frx)
-        FillTitle()
-        frm.myRUP.MyPlanRow("СрокОбучения") = DBNull.Value
         Dim shown As New List(Of String)
         Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Answering(Function()
-                      frm.myRUP.CreateOPOP_CALROMEX()
+                      job()
                       Return True
                   End Function, Sub(f)
                                     Dim message = f.GetType().GetField("msgbox_text", flags)
@@ -173,8 +169,30 @@ Public Class TemplateJobsTests
                                     Dim ok = f.Controls.Find("OK_Button", True)
                                     If ok.Length > 0 Then CType(ok(0), Button).PerformClick() Else If f.AcceptButton IsNot Nothing Then CType(f.AcceptButton, Button).PerformClick() Else f.Close()
                                 End Sub)
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub OPOP_CALROMEX_OfAPlanWithoutTerm_IsWritten()
+        ' A full-time plan whose study term is empty (a plan file saved without it).
+        FillTitle()
+        frm.myRUP.MyPlanRow("СрокОбучения") = DBNull.Value
+        Dim shown = Described("КИУOPOP.frx", "dbOF dbOZF dbZF DBKadMag dbTrebMag dbTrebBak DBKadBak dbPS DbUK DbOPK DbPK dbRazr dbElemPS",
+                              AddressOf frm.myRUP.CreateOPOP_CALROMEX,
+                              <ReportTitleBand Name="Title"><TextObject Name="txtIndSrok"/><TextObject Name="Text3"/>
+                                  <TableObject Name="Table1"><TableColumn Name="Column1"/><TableRow Name="Row1">
+                                      <TableCell Name="CellB1"/><TableCell Name="CellB2"/><TableCell Name="CellB3"/><TableCell Name="CellB4"/>
+                                  </TableRow></TableObject></ReportTitleBand>)
         Assert.StartsWith("Протокол успешно создан в папке: ", shown.Last())
         Assert.Contains("в очной форме обучения", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single()))
+    End Sub
+
+    <Fact>
+    Public Sub OPOP_ObraLor_OfAPlanWithoutDirection_IsWritten()
+        ' The new plan has no direction: its programme codes are empty.
+        Dim shown = Described("МГУТиУOPOP.frx", "dbOF DbGE DbMagRuk DbOPK DbOPKG DbOPKH DbOPKHG DbPK DbPK1 DbPP DbPpr DbUK DbUpr DbVKR dbDiscNotMag dbPS dbPS1 dbRab dbRab1 dbRabot1 dbZadOb",
+                              AddressOf frm.myRUP.CreateOPOP_MGUTiU)
+        Assert.StartsWith("Протокол успешно создан в папке: ", shown.Last())
     End Sub
 
     <Fact>
