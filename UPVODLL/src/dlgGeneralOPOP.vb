@@ -252,10 +252,11 @@ Partial Public Class dlgGeneralOPOP
             End If
             Dim aPlanRows_import = DirectCast(wrkRUP.plds.ПланыСтроки.Select("ТипОбъекта=3 And СчитатьВПлане=True And Дисциплина<>''" & vfilter), SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow())
 
-            ' This walks every row of the underlying table, not just the filtered view. Names are
+            ' This walks the current rows of the filtered view. Names are
             ' compared lower-cased through TrueStringShort, and when several imported rows match,
             ' the last one wins.
-            For Each rowPT As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In TryCast(gcPractTarget.DataSource, DataView).Table.Rows
+            For Each drvPT As DataRowView In TryCast(gcPractTarget.DataSource, DataView)
+                Dim rowPT As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow = CType(drvPT.Row, SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow)
                 For Each row In aPlanRows_import
                     If TrueStringShort(LCase(row.Item("Дисциплина"))) = TrueStringShort(LCase(rowPT.Item("Дисциплина"))) Then
                         rowPT.Item("ЦелиОсвоения") = row.Item("ЦелиОсвоения")
