@@ -581,9 +581,10 @@ Public Class clDataReport
                         End If
                     Next
                     'На всякий случает
-                    If lstDiscOOP.Count = 0 And fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select(fRUP.DefFilterOOPCode("КодПрофиля", 0) & " and КодКомпетенции=" & rowПланыКомпетенции.Код).Length = 0 Then
+                    If lstDiscOOP.Count = 0 And fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select(fRUP.DefFilterOOPCode("КодПрофиля", 0) & " and КодКомпетенции=" & rowПланыКомпетенции.Код).Length <> 0 Then
                         For Each rowIndCompDiscOOP As ПланыСтрокиRow In fRUP.PlanDS.ПланыСтроки.Select("Дисциплина<>'' and ТипОбъекта <> 5 and ТипОбъекта <> 1", "Порядок ASC")
                             If fRUP.PlanDS.ПланыКомпетенцииДисциплины.Select(fRUP.DefFilterOOPCode("КодПрофиля", 0) & " and КодКомпетенции=" & rowПланыКомпетенции.Код & " and КодСтроки=" & rowIndCompDiscOOP.Код).Length <> 0 Then
+                                oDisc = New clDiscOOP()
                                 RowDiscOOP(oDisc, rowIndCompDiscOOP)
                                 lstDiscOOP.Add(oDisc)
                             End If
