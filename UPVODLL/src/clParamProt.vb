@@ -272,11 +272,11 @@ Public Class clParamProt
 
     ''' <summary>
     ''' This is a suffix for feminine past-tense verb forms, e.g. "поступил" &amp; SymA gives
-    ''' "поступила". It is empty when the read value is non-zero.
+    ''' "поступила". It is empty for a male student (IsMan).
     ''' </summary>
     Public ReadOnly Property SymA() As String
         Get
-            If Not GetValueIsDBNull(MyPlanRow("ПолСтудента")) = 0 Then
+            If IsMan Then
                 Return ""
             Else
                 Return "а"
