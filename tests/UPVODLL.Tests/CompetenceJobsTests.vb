@@ -107,4 +107,28 @@ Public Class CompetenceJobsTests
         nodes = Function(level) level.SelectMany(Function(n) {n}.Concat(nodes(n.Nodes)))
         Assert.Equal("УК-1", nodes(frm.Designer.DCmpt.TlDisc.Nodes).Single(Function(n) Equals(n("Name"), "Математика"))("Cmpt"))
     End Sub
+
+    <Fact>
+    Public Sub DisciplineTickedForACompetenceWithAnIndicator_IsListedForIt_InTheOPOPData()
+        ' УК-1 ticked in Математика's "Формируемые компетенции", then УК-1.1 added to УК-1 as its indicator, with
+        ' no discipline of its own: the ОПОП report data (as CreateOPOP_General fills it) lists Математика for УК-1.
+        Dim frm As frnMain = CompetenceTab()
+        Dim competence = TypeCompetence(frm, "УК-1", "Способен осуществлять поиск информации")
+        Dim math = frm.Designer.DPlanModule.MainGrid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
+        Answering(Function()
+                      frm.myRUP.ModulPlan.CheckedCmpt(math)
+                      Return True
+                  End Function, Sub(f)
+                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
+                                    TypeInto(view, RowShowing(view, "ШифрКомпетенции", "УК-1"), "Select", True)
+                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                End Sub)
+        Dim indicator = frm.myRUP.PlanDS.ПланыКомпетенции.NewПланыКомпетенцииRow()
+        indicator.ШифрКомпетенции = "УК-1.1" : indicator.Наименование = "Находит информацию" : indicator.КодРодителя = competence.Код
+        frm.myRUP.PlanDS.ПланыКомпетенции.AddПланыКомпетенцииRow(indicator)
+
+        Dim data As New clDataReport(frm.myRUP, New clParamProt(frm.myRUP))
+        data.FillDataRep()
+        Assert.Equal({"Математика"}, data.Cmpt.Single(Function(c) c.Индекс = "УК-1").ДисциплиныКомпет.Select(Function(d) d.Наименование))
+    End Sub
 End Class
