@@ -11,7 +11,7 @@ Partial Public Class cBuildPlanOZ
     ''' Runs the enabled transfer steps in a fixed order: plan parameters and work types, title,
     ''' disciplines, practices, final attestation, schedule, norms, summary, plan build,
     ''' competencies, classrooms, then summaries. Progress is shown from 5% to 100%. A failed step
-    ''' is reported or silently skipped, and the rest continues.
+    ''' is reported, and the rest continues.
     ''' </summary>
     Public Sub ImportInformationInRUP()
 
@@ -141,10 +141,12 @@ Partial Public Class cBuildPlanOZ
             System.Windows.Forms.Application.DoEvents()
             'Перенос ТАБЛИЦЫ Дисциплины
             Try
-                ' Failures in these steps are swallowed without a message, and the build goes on.
+                ' Failures in these steps are reported, and the build goes on.
                 ImportObjectRowInDB(2, FormOZ.chkPlan.Checked, FlagImportInter, FlagImportDist, FormOZ.chkFacultativy.Checked, False, FlagImportKontactH, FormOZ.chkIGA.Checked, FlagImportPrPreparing, False)
                 ImportObjectRowInDB(4, FormOZ.chkPlan.Checked, FlagImportInter, FlagImportDist, FormOZ.chkFacultativy.Checked, False, FlagImportKontactH, FormOZ.chkIGA.Checked, FlagImportPrPreparing, False)
             Catch ex As Exception
+                MessageBox.Show("Произошла ошибка при чтении информации о дисциплинах! " & ControlChars.NewLine & ControlChars.NewLine & _
+                    "Дополнительные сведения об ошибке: " & ControlChars.NewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
