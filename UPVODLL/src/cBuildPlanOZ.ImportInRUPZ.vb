@@ -5,7 +5,7 @@ Partial Public Class cBuildPlanOZ
 
     ''' <summary>
     ''' Copies the full-time plan (RUP) into the new plan (RUPNew) step by step, following the
-    ''' options form. Progress moves 5, 10, 20, 40, 50, 60, 80, 90, 95, 100%. Most steps swallow
+    ''' options form. Progress moves 5, 10, 20, 40, 50, 60, 80, 90, 95, 100%. Most steps report
     ''' their own exceptions, so a failed step leaves its tables partly filled and the build goes
     ''' on.
     ''' </summary>
@@ -217,7 +217,7 @@ Partial Public Class cBuildPlanOZ
             Try
                 ImportSvod()
             Catch ex As Exception
-
+                MessageBox.Show("Произошла ошибка при переносе информации в лист Свод! " & vbNewLine & vbNewLine & "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
         FormZ.ProgressBar1.EditValue = 60
