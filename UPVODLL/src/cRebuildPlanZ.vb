@@ -174,7 +174,11 @@ Public Class cRebuildPlanZ
             ' unchanged.
             ImportNormy()
         Catch ex As Exception
-
+            MessageBox.Show("Произошла ошибка при переносе информации в лист Нормы! " & vbNewLine & vbNewLine & _
+                            "Дополнительные сведения об ошибке: " & vbNewLine & ex.Message, _
+                            "Ошибка", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error)
         End Try
 
         Form.lblComment.Text = "Перенос информации в лист Свод"
