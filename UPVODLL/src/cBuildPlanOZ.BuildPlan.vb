@@ -218,9 +218,11 @@ Partial Public Class cBuildPlanOZ
                         If HoursAud > MaxHoursAudNagr And MaxHoursAudNagr > 0 Then
                             HoursCorrect = HoursAud - MaxHoursAudNagr
                             Me.CorractionHoursZ(HoursCorrect, -2, cour, srok, vIDProfil, isWithoutB)
+                            HoursAud -= HoursCorrect
                         ElseIf HoursAud < MinHoursAudNagr Then
                             HoursCorrect = MinHoursAudNagr - HoursAud
                             Me.CorractionHoursZ(HoursCorrect, +2, cour, srok, vIDProfil, isWithoutB)
+                            HoursAud += HoursCorrect
                         End If
                     Next
                 End If
