@@ -88,4 +88,23 @@ Public Class PartTimeCopyTests
         Next
         Assert.Equal({"126", "54"}, {SummaryContactHours(made, 1), SummaryContactHours(made, 2)})
     End Sub
+
+    <Fact>
+    Public Sub EveningCopy_WithoutTheScheduleCancelled_KeepsTheNewPlansConstraints()
+        ' "Импорт графика" unticked, OK; the question about the missing schedule answered "Отмена".
+        Dim dlg As New frmParamForPlanOZ(FullTimePlan())
+        CType(dlg.Controls.Find("chkImportSpec", True)(0), CheckBox).Checked = False
+        Dim clicked As Boolean = False
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o IsNot dlg)
+                                                   If box IsNot Nothing Then
+                                                       box.DialogResult = DialogResult.Cancel
+                                                   ElseIf Not clicked Then
+                                                       clicked = True
+                                                       dlg.BeginInvoke(Sub() CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick())
+                                                   End If
+                                               End Sub)
+        windows.Add(dlg.FFormMainNew)
+        Assert.True(dlg.FFormMainNew.myRUP.PlanDS.EnforceConstraints)
+    End Sub
 End Class
