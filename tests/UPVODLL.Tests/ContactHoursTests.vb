@@ -83,4 +83,23 @@ Public Class ContactHoursTests
         Assert.Equal({"1.1=107.8"}, Hours(rup, discipline, 107))
         Assert.Equal({1, 107, 1000, kind}.OrderBy(Function(k) k), rup.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & discipline).Select(Function(r) CInt(r("КодВидаРаботы"))).OrderBy(Function(k) k).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Dialog_HoursTypedWithADecimalComma_AreKeptUnderARussianCulture()
+        ' DialogDistribKontakt's Hours column: "0,5" typed while the program runs under ru-RU.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim dlg As New DialogDistribKontakt(frm.Designer, frm.myRUP)
+        Dim view As Object = dlg.GetType().GetProperty("GridKontAtt", Any).GetValue(dlg)
+        view.FocusedColumn = view.Columns("Hours")
+        Dim typed As New DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs("0,5")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Try
+            dlg.GetType().GetMethod("GridKontAtt_ValidatingEditor", Any).Invoke(dlg, {view, typed})
+            Assert.Equal(0.5!, CSng(typed.Value))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            dlg.Dispose()
+        End Try
+    End Sub
 End Class
