@@ -37,8 +37,8 @@ Public Class DialogFacultyList
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Dim rows() As DataRow
 
-        ' Cancel hands every queued entry, not only deletions, to SetOldValue in recorded order.
-        rows = TableChanges.Select(Nothing, "Date ASC")
+        ' Cancel hands every queued entry, not only deletions, to SetOldValue, newest first.
+        rows = TableChanges.Select(Nothing, "Date DESC")
         For Each row As DataRow In rows
             RUP.SetOldValue(TableChanges, CInt(row("ID")))
         Next
