@@ -71,7 +71,8 @@ Public Class DialogNewAltBlock
                         myRUP.ModulPlan.AddNewModInTable(LookUpEditBlockB.EditValue, 1, CodeParent, LookUpEditBlockB.EditValue, 5, 2, TypeObject, GetValueIsDBNull(myRUP.MyPlanRow.Item("КодАктивногоООП")), "", iMultiSelect, 0)
                     Next
                 Catch exp As Exception
-
+                    MsgBox(exp.Message, MsgBoxStyle.Exclamation, "Предупреждение")
+                    Exit Sub
                 End Try
             End If
         ElseIf rbBlockAltDiscInMod.Checked Then
