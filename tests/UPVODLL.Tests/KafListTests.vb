@@ -50,6 +50,32 @@ Public Class KafListTests
         End Using
     End Sub
 
+    ''' <summary>A department list editor on a new plan, with the given departments (code, number, name).</summary>
+    Private Shared Function KafList(win As frnMain, ParamArray kafs As Object()) As DialogKafList
+        SetKafs(win.myRUP, kafs)
+        win.myRUP.PlanDS.Кафедры.AcceptChanges()
+        Return New DialogKafList(win.myRUP)
+    End Function
+
+    Private Shared Sub ClickItem(dlg As DialogKafList, name As String)
+        Dim item As Object = GetType(DialogKafList).GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
+        GetType(DevExpress.XtraBars.BarItem).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item, {Nothing})
+    End Sub
+
+    ''' <summary>Two departments whose numbers are each other's codes; "replace the codes by the numbers", confirmed.</summary>
+    <Fact>
+    Public Sub ResetCodesToNumbers_SwapsCrossedCodes()
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        MainModule.GetField("file_name").SetValue(Nothing, "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
+        Using win As frnMain = Answering(Function() New frnMain(True)), dlg As DialogKafList = KafList(win, 2, 3, "Высшей математики", 3, 2, "Общей физики")
+            Answering(Function()
+                          ClickItem(dlg, "tsbResetCodKaf")
+                          Return True
+                      End Function, Sub(f) f.DialogResult = DialogResult.OK)
+            Assert.Equal({3, 2}, {"Высшей математики", "Общей физики"}.Select(Function(n) CInt(win.myRUP.PlanDS.Кафедры.Select("Название='" & n & "'")(0)("Код"))).ToArray())
+        End Using
+    End Sub
+
     Private Shared Function Walk(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Walk(x)))
     End Function
