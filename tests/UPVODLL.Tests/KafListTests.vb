@@ -76,6 +76,22 @@ Public Class KafListTests
         End Using
     End Sub
 
+    ''' <summary>A department marked reorganised and unmarked again, then Cancel.</summary>
+    <Fact>
+    Public Sub DepartmentToggledTwice_IsKeptAfterCancel()
+        GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB").SetValue(Nothing, True)
+        MainModule.GetField("file_name").SetValue(Nothing, "&newplan1|" & CStr(3.5F) & "|4|2|0|6|2|0|0|0")
+        Using win As frnMain = Answering(Function() New frnMain(True)), dlg As DialogKafList = KafList(win, 2, 1, "Высшей математики")
+            dlg.Show()
+            Dim grid As Object = GetType(DialogKafList).GetProperty("GridKaf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
+            grid.FocusedRowHandle = 0
+            ClickItem(dlg, "bbiDeleteKaf")
+            ClickItem(dlg, "bbiDeleteKaf")
+            CType(dlg.Controls.Find("Cancel_Button", True)(0), Button).PerformClick()
+            Assert.False(CBool(win.myRUP.PlanDS.Кафедры.FindByКод(2).Удалена))
+        End Using
+    End Sub
+
     Private Shared Function Walk(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Walk(x)))
     End Function
