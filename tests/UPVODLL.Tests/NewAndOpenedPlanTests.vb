@@ -264,4 +264,22 @@ Public Class NewAndOpenedPlanTests
         Assert.NotEmpty(bases)
         Assert.Equal(3, chosen)
     End Sub
+
+    <Fact>
+    Public Sub ModuleControlInTheTenthSemester_IsTickedAgainFromItsEntry()
+        ' A new specialist plan (5 courses of 2 semesters), a discipline typed in: "Добавить контроль по модулю", the first
+        ' form in semester 10, Добавить; then its entry in the list unticked and ticked again, which ticks its semesters again.
+        Dim frm As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbSpec"))
+        Dim row As DataRow = frm.Designer.DPlanModule.MainGrid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
+        Using dlg As New DialogAddControlMod(row, frm.myRUP.ModulPlan, False)
+            Dim periods As Object = Part(dlg, "chkCmbImestr").Properties.Items
+            periods(9).CheckState = CheckState.Checked
+            Part(dlg, "chkCmbControl").Properties.Items(0).CheckState = CheckState.Checked
+            GetType(DialogAddControlMod).GetMethod("btnAdd_Click", Any).Invoke(dlg, {Nothing, EventArgs.Empty})
+            Dim entries As CheckedListBox = Part(dlg, "chkListContrIm")
+            entries.SetItemChecked(0, False)
+            entries.SetItemChecked(0, True)
+            Assert.Equal({10}, Enumerable.Range(0, periods.Count).Where(Function(i) periods(i).CheckState = CheckState.Checked).Select(Function(i) CInt(periods(i).Value)).ToArray())
+        End Using
+    End Sub
 End Class
