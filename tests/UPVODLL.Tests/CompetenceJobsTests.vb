@@ -50,6 +50,18 @@ Public Class CompetenceJobsTests
         Return frm.myRUP.PlanDS.ПланыКомпетенции.Single(Function(c) c.ШифрКомпетенции = index)
     End Function
 
+    ''' <summary>A competence ticked in a discipline's "Формируемые компетенции" dialog, then OK.</summary>
+    Private Shared Sub TickFor(frm As frnMain, discipline As DataRow, index As String)
+        Answering(Function()
+                      frm.myRUP.ModulPlan.CheckedCmpt(discipline)
+                      Return True
+                  End Function, Sub(f)
+                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
+                                    TypeInto(view, RowShowing(view, "ШифрКомпетенции", index), "Select", True)
+                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                                End Sub)
+    End Sub
+
     <Fact>
     Public Sub EmptiedIndex_IsRefusedWithItsMessage_AndTheCompetenceKeepsIt()
         Dim frm As frnMain = CompetenceTab()
@@ -87,14 +99,7 @@ Public Class CompetenceJobsTests
         Dim competence = TypeCompetence(frm, "УК-1", "Способен осуществлять поиск информации")
         Dim grid = frm.Designer.DPlanModule.MainGrid
         Dim math = grid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
-        Answering(Function()
-                      frm.myRUP.ModulPlan.CheckedCmpt(math)
-                      Return True
-                  End Function, Sub(f)
-                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
-                                    TypeInto(view, RowShowing(view, "ШифрКомпетенции", "УК-1"), "Select", True)
-                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                End Sub)
+        TickFor(frm, math, "УК-1")
 
         Dim link = frm.myRUP.PlanDS.ПланыКомпетенцииДисциплины.Single()
         Assert.Equal({competence.Код, CInt(math("ID"))}, {link.КодКомпетенции, link.КодСтроки})
@@ -115,14 +120,7 @@ Public Class CompetenceJobsTests
         Dim frm As frnMain = CompetenceTab()
         Dim competence = TypeCompetence(frm, "УК-1", "Способен осуществлять поиск информации")
         Dim math = frm.Designer.DPlanModule.MainGrid.GetDataRow(AddDiscipline(frm, CompulsoryPart(frm.myRUP), "Математика"))
-        Answering(Function()
-                      frm.myRUP.ModulPlan.CheckedCmpt(math)
-                      Return True
-                  End Function, Sub(f)
-                                    Dim view = CType(CType(f.Controls.Find("GridControl1", True)(0), DevExpress.XtraGrid.GridControl).MainView, GridView)
-                                    TypeInto(view, RowShowing(view, "ШифрКомпетенции", "УК-1"), "Select", True)
-                                    CType(f.Controls.Find("OK_Button", True)(0), Button).PerformClick()
-                                End Sub)
+        TickFor(frm, math, "УК-1")
         Dim indicator = frm.myRUP.PlanDS.ПланыКомпетенции.NewПланыКомпетенцииRow()
         indicator.ШифрКомпетенции = "УК-1.1" : indicator.Наименование = "Находит информацию" : indicator.КодРодителя = competence.Код
         frm.myRUP.PlanDS.ПланыКомпетенции.AddПланыКомпетенцииRow(indicator)

@@ -87,7 +87,8 @@ Public Class TemplateJobsTests
                                     shown.Add(f.Text & vbLf & If(message IsNot Nothing, CStr(message.GetValue(f)), String.Join(vbLf, AllControls(f).Select(Function(c) c.Text))))
                                     Dim owner = f.GetType().GetField("owner", flags)
                                     If owner IsNot Nothing AndAlso TypeOf owner.GetValue(f) Is FolderBrowserDialog Then CType(owner.GetValue(f), FolderBrowserDialog).SelectedPath = folder
-                                    If f.AcceptButton IsNot Nothing Then CType(f.AcceptButton, Button).PerformClick() Else f.Close()
+                                    Dim ok = f.Controls.Find("OK_Button", True)
+                                    If ok.Length > 0 Then CType(ok(0), Button).PerformClick() Else If f.AcceptButton IsNot Nothing Then CType(f.AcceptButton, Button).PerformClick() Else f.Close()
                                 End Sub)
         Return shown
     End Function
@@ -147,8 +148,8 @@ Public Class TemplateJobsTests
 
     ''' <summary>
     ''' Runs a programme description job of a university's own template, laid in Dat\ with the given data
-    ''' bands (each holding a text "tx" and the band's name from its third letter on) after the title band:
-    ''' its options dialog answered with OK, the folder dialog with the test's folder. The messages shown.
+    ''' bands (each holding a text "tx" and the band's name from its third letter on) after the title band,
+    ''' then run and answered as Answered does.
     ''' </summary>
     Private Function Described(template As String, bands As String, job As Action, Optional title As XElement = Nothing) As List(Of String)
         Dim frx As String = IO.Path.Combine(dat, template)
@@ -156,20 +157,7 @@ Public Class TemplateJobsTests
                  <%= bands.Split(" "c).Select(Function(b) <DataBand Name=<%= b %>><TextObject Name=<%= "tx" & b.Substring(2) %>/></DataBand>) %>
              </ReportPage></Report>.Save(frx)
         written.Add(frx)
-        Dim shown As New List(Of String)
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Answering(Function()
-                      job()
-                      Return True
-                  End Function, Sub(f)
-                                    Dim message = f.GetType().GetField("msgbox_text", flags)
-                                    If message IsNot Nothing Then shown.Add(CStr(message.GetValue(f)))
-                                    Dim owner = f.GetType().GetField("owner", flags)
-                                    If owner IsNot Nothing AndAlso TypeOf owner.GetValue(f) Is FolderBrowserDialog Then CType(owner.GetValue(f), FolderBrowserDialog).SelectedPath = folder
-                                    Dim ok = f.Controls.Find("OK_Button", True)
-                                    If ok.Length > 0 Then CType(ok(0), Button).PerformClick() Else If f.AcceptButton IsNot Nothing Then CType(f.AcceptButton, Button).PerformClick() Else f.Close()
-                                End Sub)
-        Return shown
+        Return Answered(job)
     End Function
 
     <Fact>
@@ -183,7 +171,7 @@ Public Class TemplateJobsTests
                                   <TableObject Name="Table1"><TableColumn Name="Column1"/><TableRow Name="Row1">
                                       <TableCell Name="CellB1"/><TableCell Name="CellB2"/><TableCell Name="CellB3"/><TableCell Name="CellB4"/>
                                   </TableRow></TableObject></ReportTitleBand>)
-        Assert.StartsWith("Протокол успешно создан в папке: ", shown.Last())
+        Assert.Contains("Протокол успешно создан в папке: ", shown.Last())
         Assert.Contains("в очной форме обучения", IO.File.ReadAllText(IO.Directory.GetFiles(folder, "*_Описание_ОПОП.docx").Single()))
     End Sub
 
@@ -192,7 +180,7 @@ Public Class TemplateJobsTests
         ' The new plan has no direction: its programme codes are empty.
         Dim shown = Described("МГУТиУOPOP.frx", "dbOF DbGE DbMagRuk DbOPK DbOPKG DbOPKH DbOPKHG DbPK DbPK1 DbPP DbPpr DbUK DbUpr DbVKR dbDiscNotMag dbPS dbPS1 dbRab dbRab1 dbRabot1 dbZadOb",
                               AddressOf frm.myRUP.CreateOPOP_MGUTiU)
-        Assert.StartsWith("Протокол успешно создан в папке: ", shown.Last())
+        Assert.Contains("Протокол успешно создан в папке: ", shown.Last())
     End Sub
 
     <Fact>
