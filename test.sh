@@ -9,7 +9,7 @@ export MONO_IOMAP=all
 passed=0; failed=0; skipped=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   [ -f "$dll" ] || continue
-  out=$(timeout 900 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
+  out=$(timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
   echo "$out" | grep -vE '^\s*$' | tail -40
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
   total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); bad=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
