@@ -849,12 +849,12 @@ Partial Public Class CRUP
                 ' whether the first table is reformatted.
                 pps.Wysiwyg = IsCALVOVIO
                 pps.MatrixBased = True
-                ' Any export exception is reported as an open file and ends the method before Word
-                ' is started.
+                ' An export exception shows its error text, with the open-file hint for I/O errors,
+                ' and ends the method before Word is started.
                 Try
                     pps.Export(report1, filePath + ".docx")
                 Catch ex As Exception
-                    MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                    MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
                     pps = Nothing
                     Exit Sub
                 End Try
