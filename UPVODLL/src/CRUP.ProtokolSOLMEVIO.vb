@@ -434,12 +434,12 @@ Partial Public Class CRUP
             export.MatrixBased = True
 
             Try
-                ' Any export exception is reported as the file being open, and the method leaves
-                ' without starting Word.
+                ' An export exception shows its error text, with the open-file hint for I/O
+                ' errors, and the method leaves without starting Word.
                 export.Export(rep, strProf + ".docx")
             Catch ex As Exception
 
-                MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
                 export = Nothing
                 Exit Sub
 
