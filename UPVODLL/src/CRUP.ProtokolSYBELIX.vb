@@ -426,12 +426,12 @@ Partial Public Class CRUP
                 Dim word As New FastReport.Export.OoXML.Word2007Export()
                 word.Wysiwyg = True
                 word.MatrixBased = True
-                ' Any export exception is reported as the file being open, and the method stops
-                ' before Word is started.
+                ' An export exception shows its error text, with the open-file hint for I/O
+                ' errors, and the method stops before Word is started.
                 Try
                     word.Export(Report1, sPathNew & ".docx")
                 Catch ex As Exception
-                    MsgBox("Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона")
+                    MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
                     word = Nothing
                     dldOo.Dispose()
                     Report1.Dispose()
