@@ -854,7 +854,7 @@ Partial Public Class CRUP
                 Try
                     pps.Export(report1, filePath + ".docx")
                 Catch ex As Exception
-                    MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
+                    MsgBox(ExportErrorText(ex))
                     pps = Nothing
                     Exit Sub
                 End Try

@@ -199,7 +199,7 @@ Partial Public Class CRUP
             Try
                 docExp.Export(vReport, filePath & ".docx")
             Catch ex As Exception
-                MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
+                MsgBox(ExportErrorText(ex))
                 docExp = Nothing
                 Return
             End Try

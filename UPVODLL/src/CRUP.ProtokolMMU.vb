@@ -352,7 +352,7 @@ Partial Public Class CRUP
 
             Catch vpc As Exception
 
-                MsgBox(If(TypeOf vpc Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & vpc.Message)
+                MsgBox(ExportErrorText(vpc))
                 Word2007Export1 = Nothing
                 Return
             End Try

@@ -439,7 +439,7 @@ Partial Public Class CRUP
                 export.Export(rep, strProf + ".docx")
             Catch ex As Exception
 
-                MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
+                MsgBox(ExportErrorText(ex))
                 export = Nothing
                 Exit Sub
 

@@ -431,7 +431,7 @@ Partial Public Class CRUP
                 Try
                     word.Export(Report1, sPathNew & ".docx")
                 Catch ex As Exception
-                    MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
+                    MsgBox(ExportErrorText(ex))
                     word = Nothing
                     dldOo.Dispose()
                     Report1.Dispose()

@@ -249,7 +249,7 @@ Partial Public Class CRUP
                 Try
                     exp.Export(report, NumberNote & ".docx")
                 Catch ex As Exception
-                    MsgBox(If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message)
+                    MsgBox(ExportErrorText(ex))
                     exp = Nothing
                     Exit Sub
                 End Try

@@ -5,6 +5,12 @@ Partial Module Main
 
 #Region "Ut"
 
+    ''' <summary>The message for a failed export of a report to Word: its error text, after the
+    ''' open-file hint when it is an I/O error.</summary>
+    Public Function ExportErrorText(ByVal ex As Exception) As String
+        Return If(TypeOf ex Is System.IO.IOException, "Файл уже открыт! Закройте его и повторите попытку выгрузки шаблона" & vbNewLine, "") & ex.Message
+    End Function
+
     Public Function GetTextFromDate(ByVal vDate As Date) As String
         Dim vStr As String = ""
         Try
