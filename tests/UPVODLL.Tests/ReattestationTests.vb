@@ -35,6 +35,24 @@ Public Class ReattestationTests
             OrderBy(Function(s) s).ToArray()
     End Function
 
+    ''' <summary>
+    ''' The plan saved (behind the licence gate) and opened in a plan window; Титул: "Индивидуальный план", and Yes
+    ''' to detailing the transfers by semesters and control forms; its Переаттестация tab entered. The window.
+    ''' </summary>
+    Private Function OpenedAsIndividualPlan(rup As CRUP) As frnMain
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim frm As frnMain = PlanWindow("&fopen" & file)
+        Dim individual = CType(frm.Controls.Find("chkIndividPlan", True)(0), CheckBox)
+        Answering(Function()
+                      frm.Show()
+                      individual.Checked = True
+                      frm.chkIndividPlan_Click(individual, EventArgs.Empty)
+                      Return True
+                  End Function, Sub(f) f.DialogResult = DialogResult.Yes)
+        EnterTab(frm)
+        Return frm
+    End Function
+
     <Fact>
     Public Sub TransfersEnteredInTheGrid_AreExportedListedInTheProtocolAndReopened()
         ' Four disciplines in semester 1 of a new bachelor plan: their credit units (work kind 50) or, for
@@ -50,19 +68,9 @@ Public Class ReattestationTests
             c.Курс = 1 : c.Семестр = 1 : c.Сессия = 0 : c.Количество = 1 : c.Переаттестовано = False
             rup.PlanDS.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(c)
         Next
-        Assert.True(Answering(Function() rup.SaveToFile(file)))
-        Dim frm As frnMain = PlanWindow("&fopen" & file)
+        Dim frm As frnMain = OpenedAsIndividualPlan(rup)
         rup = frm.myRUP
-
-        ' Титул: "Индивидуальный план", and Yes to detailing the transfers by semesters and control forms.
-        Dim individual = CType(frm.Controls.Find("chkIndividPlan", True)(0), CheckBox)
-        Answering(Function()
-                      frm.Show()
-                      individual.Checked = True
-                      frm.chkIndividPlan_Click(individual, EventArgs.Empty)
-                      Return True
-                  End Function, Sub(f) f.DialogResult = DialogResult.Yes)
-        Dim grid As BandedGridView = EnterTab(frm)
+        Dim grid As BandedGridView = frm.Designer.DReduceNew.Grid
         Assert.True({"Imestr", "ControlType", "PzTypeControl"}.All(Function(c) grid.Columns(c).Visible))
         Assert.False(grid.Columns("IsSelect").Visible)
 
@@ -145,16 +153,7 @@ Public Class ReattestationTests
             c.Курс = 1 : c.Семестр = 1 : c.Сессия = 0 : c.Количество = 1 : c.Переаттестовано = False
             rup.PlanDS.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(c)
         Next
-        Assert.True(Answering(Function() rup.SaveToFile(file)))
-        Dim frm As frnMain = PlanWindow("&fopen" & file)
-        Dim individual = CType(frm.Controls.Find("chkIndividPlan", True)(0), CheckBox)
-        Answering(Function()
-                      frm.Show()
-                      individual.Checked = True
-                      frm.chkIndividPlan_Click(individual, EventArgs.Empty)
-                      Return True
-                  End Function, Sub(f) f.DialogResult = DialogResult.Yes)
-        Dim grid As BandedGridView = EnterTab(frm)
+        Dim grid As BandedGridView = OpenedAsIndividualPlan(rup).Designer.DReduceNew.Grid
         Dim numbers = Enumerable.Range(0, grid.RowCount).Select(Function(h) grid.GetDataRow(h)).
             Where(Function(r) Equals(r("Name"), "История")).Select(Function(r) Convert.ToString(r("Number"))).OrderBy(Function(n) n).ToArray()
         Assert.Equal({"1", "2"}, numbers)
