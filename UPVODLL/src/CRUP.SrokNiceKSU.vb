@@ -89,7 +89,7 @@ Partial Public Class CRUP
         If strname = "" Then Exit Function
         ' The count and the characters both come from the trimmed string. For a one-character
         ' name the loop runs zero times.
-        For i = 1 To Trim(strname).Length - 1
+        For i = 1 To strname.Length - 1
             ZamenaBigOnSmall = ZamenaBigOnSmall & VB.LCase(strname(i))
         Next
         ' The first character is kept as given, not upper-cased, so "SMITH" gives "Smith". An

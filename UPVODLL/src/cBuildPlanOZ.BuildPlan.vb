@@ -260,14 +260,10 @@ Partial Public Class cBuildPlanOZ
                         ' Types 10 and 11 are never adjusted. iPr ends as the last matching type
                         ' in the collection.
                         If vz.IsAud And vz.InAudN And vz.TypeID <> 10 And vz.TypeID <> 11 Then
-                            ' hMax tracks the largest hours seen here. The check below uses the
-                            ' chosen column instead.
-                            If Main.GetValueIsDBNull(row(vz.AttrH + CStr((C - 1) * CountI + I))) > hMax Then
-                                hMax = CInt(Main.GetValueIsDBNull(row(vz.AttrH + CStr((C - 1) * CountI + I))))
-                            End If
                             iPr = vz.ID
                         End If
                     Next
+                    ' hMax is the hours of the chosen column.
                     hMax = CInt(Main.GetValueIsDBNull(row(RUPNew.Plan.GetVZ(iPr).AttrH + CStr((C - 1) * CountI + I))))
                     IsCorrect = True
                     ' A reduction is skipped while hMax is no more than the step, so hours are
