@@ -99,8 +99,9 @@ Partial Public Class cBuildPlanOZ
                             ' exam column or this loop never ends. Each pass takes up to 9 exam
                             ' hours away until self-study is no longer negative or exam hours
                             ' reach zero, and the exam value itself is not taken below zero.
-                            Do While Main.GetValueIsDBNull(rowOZ("ЧасовСР" & ((i - 1) * CountI + II))) < 0 AndAlso Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) > 0
-                                rowOZ.Item(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II)) = IIf(Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) > 9, Main.GetValueIsDBNull(rowOZ(RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II))) - 9, 0)
+                            Dim exam As String = RUPNew.Plan.GetVZ(108).AttrH & ((i - 1) * CountI + II)
+                            Do While Main.GetValueIsDBNull(rowOZ("ЧасовСР" & ((i - 1) * CountI + II))) < 0 AndAlso Main.GetValueIsDBNull(rowOZ(exam)) > 0
+                                rowOZ.Item(exam) = IIf(Main.GetValueIsDBNull(rowOZ(exam)) > 9, Main.GetValueIsDBNull(rowOZ(exam)) - 9, 0)
                             Loop
                         End If
                     End If
