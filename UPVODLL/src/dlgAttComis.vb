@@ -254,7 +254,7 @@ Public Class dlgAttComis
             Dim dsW As New clsWorkSpace(ofd.FileName, True, "", "", "", OfflineDB, Nothing)
             Dim rowsC As dsSOLBEFEN.ДолжЛица_ПланыRow()
             ' This removes the rows of this type for the current plan and OOP before importing.
-            rowsC = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0))
+            rowsC = myRUP.PlanDS.ДолжЛица_Планы.Select(OwnRowsFilter())
             For Each r As dsSOLBEFEN.ДолжЛица_ПланыRow In rowsC
                 r.Delete()
             Next
@@ -278,10 +278,15 @@ Public Class dlgAttComis
         End If
     End Sub
 
+    ''' <summary>The filter of this dialog's rows of ДолжЛица_Планы: its type, this plan and its OOP.</summary>
+    Private Function OwnRowsFilter() As String
+        Return "Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0)
+    End Function
+
     Private Sub bOK_Click(sender As System.Object, e As System.EventArgs) Handles bOK.Click
         ' The check and the fallback both look at rows of the current type, plan and OOP.
-        If Main.isFileExistsDorreVan AndAlso myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0) + " And Утвердил=True").Length = 0 Then
-            Dim rows() As dsSOLBEFEN.ДолжЛица_ПланыRow = myRUP.PlanDS.ДолжЛица_Планы.Select("Тип=" & type & " AND [КодПлана]=" & myRUP.MyPlanRow("Код") & " AND " + myRUP.DefFilterOOPCode("КодООП", 0)) 'выбираем все должностные лица данного плана
+        If Main.isFileExistsDorreVan AndAlso myRUP.PlanDS.ДолжЛица_Планы.Select(OwnRowsFilter() & " And Утвердил=True").Length = 0 Then
+            Dim rows() As dsSOLBEFEN.ДолжЛица_ПланыRow = myRUP.PlanDS.ДолжЛица_Планы.Select(OwnRowsFilter()) 'выбираем все должностные лица данного плана
             If rows.Length > 0 Then
                 rows(0).Утвердил = True 'выбираем первого председателем (утверждающий)
             End If
