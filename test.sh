@@ -9,14 +9,15 @@ dotnet build Curricula.sln -v q -nologo || { echo "0 passed, 1 failed"; exit 1; 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
 export HOME=$(mktemp -d)
+run() { timeout 1800 xvfb-run -a mono "$runner" "$1" -noshadow -parallel none 2>&1; }
 passed=0; failed=0; skipped=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   [ -f "$dll" ] || continue
-  out=$(timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
+  out=$(run "$dll")
   if ! echo "$out" | grep -qE 'Total: [0-9]+'; then
     echo "$out" | grep -m1 -A30 -E 'Native stacktrace|Assertion|Got a SIG|FATAL|Stacktrace:'
     echo "$dll: the runner died without its summary; running it once more"
-    out=$(timeout 1800 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1)
+    out=$(run "$dll")
   fi
   echo "$out" | grep -vE '^\s*$' | tail -40
   line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
