@@ -65,13 +65,14 @@ Public Class frmExport
         ' The same button starts and stops the run. A click while running only flips Stoped, and
         ' the loop picks this up.
         Stoped = Not Stoped
+        If Stoped Then Exit Sub
         If txtSource.Tag Is Nothing Then
             MessageBox.Show("Не указаны планы, для которых необходимо выполнить операцию. Укажите планы.", "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Stoped = True : Exit Sub
         End If
 
         If txtTarget.Text = "" Then
-            If MessageBox.Show("Путь к папке, в которую необходимо поместить результаты не указан. Поместить планы в папку с исходными планами?", "Ошибка", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then txtTarget.Text = txtSource.Text Else Stoped = True : Exit Sub
+            If MessageBox.Show("Путь к папке, в которую необходимо поместить результаты не указан. Поместить планы в папку с исходными планами?", "Ошибка", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then txtTarget.Text = If(FromDB, DefTrgtPath(), IO.Path.GetDirectoryName(CType(txtSource.Tag, String())(0))) Else Stoped = True : Exit Sub
         End If
         If Not IO.Directory.Exists(txtTarget.Text) Then
             If MessageBox.Show("Путь к папке, в которую необходимо поместить результаты не существует. Хотите создать указанный каталог? Иначе укажите корректный путь.", "Ошибка", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
@@ -113,10 +114,15 @@ Public Class frmExport
                 rm = New frnMain(True)
                 rm.pu = AddressOf ProgressUpd
             Catch ex As Exception
-                ' Setting Stoped here makes the next pass of the loop report the abort and leave.
-                Stoped = True : MessageBox.Show("Операция прервана из-за проблем с подгрузкой плана..." & vbNewLine & ex.Message) : Continue For
+                ' A plan that fails to load reports the abort and leaves at once.
+                Stoped = True : MessageBox.Show("Операция прервана из-за проблем с подгрузкой плана..." & vbNewLine & ex.Message) : AddRow("Операция была прервана пользователем или программой (в случае критической ошибки)...", True, True, 10) : sContainer.Panel1.Enabled = True : Main.file_name = old_file_name : Me.Cursor = old_cursor : If chkSaveLog.Checked AndAlso MessageBox.Show("Операция прервана. Хотите сохранить текущий отчет?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then SaveLog(trgt) : Exit Sub Else Exit Sub
             End Try
-            If rm Is Nothing OrElse rm.myRUP Is Nothing Then AddRow("Ошибка! Не удалось загрузить план " & s & "!", False, True, 10) : Continue For
+            If rm Is Nothing OrElse rm.myRUP Is Nothing Then
+                AddRow("Ошибка! Не удалось загрузить план " & s & "!", False, True, 10)
+                If rm IsNot Nothing Then rm.Designer?.Dispose() : rm.Close() : rm.Dispose()
+                n += 1
+                Continue For
+            End If
             Dim fname As String = rm.myRUP.FileName
             lblInfo.Text = "[ " & n.ToString & " из " & i.ToString & " ] План: " & fname : Me.Update()
             AddRow(fname, True, True, 11)
