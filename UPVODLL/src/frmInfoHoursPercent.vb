@@ -192,10 +192,15 @@ Public Class frmInfoHoursPercent
         'сделать копию с расширением txt_ext
         Try
             ' The export goes to the temporary folder first. An export error only shows a message,
-            ' and the copy step below still runs.
+            ' and no copy is made.
             Print(False, CopyT, tmp_path)
         Catch ex As Exception
             MsgBox("Ошибка при создании Excel-копии", MsgBoxStyle.Information, "Предупреждение")
+            Try
+                IO.Directory.Delete(copy_tmp_dir, True)
+            Catch
+            End Try
+            Exit Sub
         End Try
 
         file_txt_postfix = ""
