@@ -359,7 +359,7 @@ Public Class frmParamDistribute
         fPlan.MaxHoursForEx = 36
 
         fPlan.MaxHinWTO = Me.fPlan.RUP.Norms.HInWeek
-        fPlan.MaxHinWEx = Me.fPlan.RUP.Norms.HInWeek
+        fPlan.MaxHinWEx = Me.fPlan.RUP.Norms.HInWeekEx
         fPlan.FixHoursForEx = False
         fPlan.IntZETDisc = True
         fPlan.WithKSR = False
