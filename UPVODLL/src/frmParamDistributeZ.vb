@@ -171,7 +171,7 @@ Public Class frmParamDistributeZ
             SaveParamDistribute()
         End If
 
-        ' Must follow SaveParamDistribute, because the export reads the per-term hours it just
+        ' Must follow SaveParamDistribute, because the export reads the unit values it just
         ' copied from the grid.
         If Not MyDistribute.DPhizRow Is Nothing Then
             Me.ExportHAndZETFizkult()
@@ -201,10 +201,10 @@ Public Class frmParamDistributeZ
                 fPlan.isStudyFizkInCourse(iC) = .MyGridFizkultZ.isFizkStudyInCourse(iC)
                 For iI As Integer = 1 To .CountI
                     ' Columns are numbered across courses: with CountI = 2, course 3 term 2 gives
-                    ' index 6, "ЧасовИтого6". Every term of a course receives the course's unit
-                    ' total.
-                    .DPhizRow("ЧасовИтого" & CStr((iC - 1) * .CountI + iI)) = fPlan.HoursFizkForImestr(iC, iI)
-                    .DPhizRow("ZET" & CStr((iC - 1) * .CountI + iI)) = fPlan.ZETFizkForCourse(iC)
+                    ' index 6, "ЧасовИтого6". In distribution mode every term of a course receives
+                    ' the course's unit total; in editor mode each term receives its own units.
+                    .DPhizRow("ЧасовИтого" & CStr((iC - 1) * .CountI + iI)) = .MyGridFizkultZ.Grid.Cell(.MyGridFizkultZ.RowChToIMestr, .MyGridFizkultZ.ColFirstCourse + (iC - 1) * .CountI + iI - 1).IntegerValue
+                    .DPhizRow("ZET" & CStr((iC - 1) * .CountI + iI)) = If(IsDistribute, fPlan.ZETFizkForCourse(iC), fPlan.ZETFizkForImestr(iC, iI))
                 Next
             Next
             .DPhizRow("HoursPereatt") = .MyGridFizkultZ.ChPhizPerezach
