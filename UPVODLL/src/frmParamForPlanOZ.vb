@@ -123,7 +123,7 @@ Public Class frmParamForPlanOZ
         ' This reads MyRUPOch, so MyRUPOch must be set at 743 before this call.
         InfoAboutSrokObuchForPlan()
 
-        If chkTitul.Checked And chkPlan.Checked And chkIGA.Checked And chkPract.Checked And chkNormy.Checked And chkSvod.Checked And chkImportSpec.Checked = True Then
+        If chkTitul.Checked = False And chkPlan.Checked = False And chkIGA.Checked = False And chkPract.Checked = False And chkNormy.Checked = False And chkSvod.Checked = False And chkImportSpec.Checked = False Then
             MsgBox("Не выбраны для переноса данные из УП дневников!", vbExclamation, "Внимание!")
         ElseIf (chkMinAudCh.Checked = True And UpDownMaxAudCh.Value < UpDownMinAudCh.Value) Then
             MsgBox("Значение минимальной аудиторной нагрузки в неделю больше чем значение максимальной аудиторной нагрузки!", vbExclamation, "Внимание!")
