@@ -130,7 +130,7 @@ Public Class frmParamForPlanZ
                 Next
                 ' Rows for courses beyond the current study length start hidden. The study-length
                 ' handlers show them again when the term is extended.
-                If I > SrokObuch Then
+                If I > Math.Ceiling(SrokObuch) Then
                     .Row(I).Visible = False
                 End If
             Next
@@ -204,6 +204,7 @@ Public Class frmParamForPlanZ
         Dim dlgOpen = New OpenFileDialog
         Dim RInfo As RUPInfo = Nothing
         Dim флБылаАктивной As Boolean
+        Dim прежнийКод As Integer = ActionCode
         Dim vWS As clsWorkSpace
         Dim myGrid As FlexCell.Grid
         Dim MyRowZN As ЗаездыНормыRow
@@ -222,6 +223,8 @@ Public Class frmParamForPlanZ
             OpenFilePlan(FFileNameZ, RInfo)
             If ActionCode = 0 Then
                 isFileZOpen = False
+                ActionCode = прежнийКод
+                btnOk.Enabled = флБылаАктивной
                 Exit Sub
             End If
             vWS = New clsWorkSpace(Not RInfo.NewDS, RInfo.EduForm, RInfo.GOS, "", "", "", Constants.OfflineDB, Nothing)
@@ -237,7 +240,7 @@ Public Class frmParamForPlanZ
                     ' grid row, so it must lie within 1..CountC of the full-time plan. Zero values
                     ' are shown blank, and the row is shown even if it lies beyond the current
                     ' study length.
-                    If Not MyRowZN.IsКурсNull Then
+                    If Not MyRowZN.IsКурсNull AndAlso MyRowZN.Курс >= 1 AndAlso MyRowZN.Курс <= FFormMain.myRUP.CountC Then
                         myGrid.Cell(MyRowZN.Курс, 0).Text = MyRowZN.Курс
                         myGrid.Cell(MyRowZN.Курс, 1).Text = If(Main.GetValueIsDBNull(MyRowZN("Дней")) = 0, "", Main.GetValueIsDBNull(MyRowZN("Дней")))
                         myGrid.Cell(MyRowZN.Курс, 2).Text = If(Main.GetValueIsDBNull(MyRowZN("Дорога")) = 0, "", Main.GetValueIsDBNull(MyRowZN("Дорога")))
@@ -255,7 +258,7 @@ Public Class frmParamForPlanZ
         ActionCode = 1
         If Not System.IO.File.Exists(fname) Then
             MessageBox.Show("Указанный файл не был найден!", "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Exit Sub
+            ActionCode = 0 : Exit Sub
         End If
         vRInfo = New RUPInfo(fname, Nothing, False, False)
         If vRInfo.FError Then
@@ -300,6 +303,13 @@ Public Class frmParamForPlanZ
         End If
     End Sub
 
+    Private Sub ReleaseNewForm()
+        MyBuildPlanZ = Nothing
+        If FFormMainNew IsNot Nothing Then FFormMainNew.Dispose()
+        FFormMainNew = Nothing
+        Main.file_name = FFormMain.myRUP.FileName
+    End Sub
+
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOk.Click
         Dim COC, COC1, I As Integer
         Dim SrokNew As Single
@@ -334,15 +344,15 @@ Public Class frmParamForPlanZ
 
             Select Case FMyRUPZ.EduForm
                 Case 1
-                    FFormMain.Text = "УП ВО(" & Chr(34) & "специалисты (ЗФО)" & Chr(34) & ") "
+                    FFormMainNew.Text = "УП ВО(" & Chr(34) & "специалисты (ЗФО)" & Chr(34) & ") "
                 Case 2
-                    FFormMain.Text = "УП ВО(" & Chr(34) & "бакалавры (ЗФО)" & Chr(34) & ") "
+                    FFormMainNew.Text = "УП ВО(" & Chr(34) & "бакалавры (ЗФО)" & Chr(34) & ") "
                 Case 3
-                    FFormMain.Text = "УП ВО(" & Chr(34) & "магистры (ЗФО)" & Chr(34) & ") "
+                    FFormMainNew.Text = "УП ВО(" & Chr(34) & "магистры (ЗФО)" & Chr(34) & ") "
                 Case 13, eFormType.Перекв
-                    FFormMain.Text = "УП ДО "
+                    FFormMainNew.Text = "УП ДО "
                 Case Else
-                    FFormMain.Text = "УП ВО "
+                    FFormMainNew.Text = "УП ВО "
             End Select
         End If
 
@@ -355,17 +365,20 @@ Public Class frmParamForPlanZ
         If Not chkTitul.Checked And Not chkPlan.Checked And Not chkIGA.Checked And Not chkPract.Checked _
                 And Not chkNormy.Checked And Not chkSvod.Checked And Not chkImportSpec.Checked And Not chkImportSesZ.Checked Then
             MsgBox("Не выбраны для переноса данные из УП дневников!", vbExclamation, "Внимание!")
+            ReleaseNewForm()
             Exit Sub
         End If
         ' The min/max comparison applies only when the minimum is enabled.
         If chkMinAudCh.Checked And UpDownMaxAudCh.Value < UpDownMinAudCh.Value Then
             MsgBox("Значение минимальной аудиторной нагрузки больше чем значение максимальной аудиторной нагрузки в год!", vbExclamation, "Внимание!")
+            ReleaseNewForm()
             Exit Sub
         End If
 
         ' RUPZ2 is set only by btnUseFile.
         If chkImportSesZ.Checked And RUPZ2 Is Nothing Then
             MsgBox("Не выбран файл заочной формы обучения для импорта графика сессий!", vbExclamation, "Внимание!")
+            ReleaseNewForm()
             Exit Sub
         End If
 
@@ -378,17 +391,18 @@ Public Class frmParamForPlanZ
             .HoursZach = UpDownHoursZach.Value
             .HoursZachO = UpDownHoursZachO.Value
             ' Example: length 4.5 plus 1 year 3 months gives NewSrokObuch 5.75, NewSrokYear 5 and
-            ' NewSrokMongth 3 + 6 = 9. Only month totals above 12 carry into a year.
+            ' NewSrokMongth 3 + 6 = 9. Month totals of 12 or more carry into a year.
             .NewSrokObuch = .SrokObuch + UpDownSrokYear.Value + UpDownSrokMongth.Value / 12
             .NewSrokYear = Int(.SrokObuch) + UpDownSrokYear.Value
             .NewSrokMongth = UpDownSrokMongth.Value + (.SrokObuch - Int(.SrokObuch)) * 12
-            If .NewSrokMongth > 12 Then .NewSrokMongth -= 12 : .NewSrokYear += 1
+            If .NewSrokMongth >= 12 Then .NewSrokMongth -= 12 : .NewSrokYear += 1
             ' SrokNew is the last course, FirstCourse + ceiling(NewSrokObuch) - 1. For example,
             ' FirstCourse 1 and 5.75 give course 6, which must not exceed CountC.
             SrokNew = .FirstCourse + If(.NewSrokObuch - Int(.NewSrokObuch) = 0, .NewSrokObuch, Int(.NewSrokObuch) + 1) - 1
             If SrokNew > .CountC Then
                 MsgBox("Невозможно построить учебный план на " & .NewSrokYear & If(.NewSrokObuch < 5, " года", " лет") & If(.NewSrokMongth > 0, " и" & .NewSrokMongth & If(.NewSrokMongth < 5, " месяца", " месяцев"), "") _
                 & ", начиная обучение с " & .FirstCourse & " курса", MsgBoxStyle.Critical, "Внимание!")
+                ReleaseNewForm()
                 Exit Sub
             End If
         End With
