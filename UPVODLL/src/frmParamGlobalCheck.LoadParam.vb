@@ -269,9 +269,9 @@ Partial Public Class frmParamGlobalCheck
         If Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")) <> "" Then
             Me.CcbSymGYPinSession.Properties.Items(0).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "К") > 0, CheckState.Checked, CheckState.Unchecked)
             Me.CcbSymGYPinSession.Properties.Items(1).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "У") > 0, CheckState.Checked, CheckState.Unchecked)
-            Me.CcbSymGYPinSession.Properties.Items(2).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "П") > 0, CheckState.Checked, CheckState.Unchecked)
-            ' InStrRev finds substrings, so a stored "Пд" also matches the "П" test on the line
-            ' above. A string with only "Пд" therefore checks items 2 and 3.
+            Me.CcbSymGYPinSession.Properties.Items(2).CheckState = If(InStrRev(Replace(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Пд", ""), "П") > 0, CheckState.Checked, CheckState.Unchecked)
+            ' InStrRev finds substrings, so "Пд" is removed before the "П" test on the line
+            ' above. A string with only "Пд" therefore checks item 3 alone.
             Me.CcbSymGYPinSession.Properties.Items(3).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Пд") > 0, CheckState.Checked, CheckState.Unchecked)
             Me.CcbSymGYPinSession.Properties.Items(4).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Д") > 0, CheckState.Checked, CheckState.Unchecked)
             Me.CcbSymGYPinSession.Properties.Items(5).CheckState = If(InStrRev(Main.GetStrValueIsDBNull(Me.fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Г") > 0, CheckState.Checked, CheckState.Unchecked)
