@@ -197,15 +197,15 @@ Partial Public Class frmParamGlobalCheck
         End If
         ' The stored string lists the schedule symbols allowed in a session. Item indexes 0 to 7
         ' are tied to the symbols in this exact order, so reordering the list items breaks the
-        ' mapping. Matching is by substring. A stored "Пд" therefore also checks the "П" and "Д"
-        ' items, "Дп" also checks "Д", and "Гп" also checks "Г".
+        ' mapping. Matching is by substring. The two-letter symbols "Пд", "Дп" and "Гп" are removed
+        ' before the one-letter symbols they contain are matched.
         If GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")) <> "" Then
             CcbSymGYPinSession.Properties.Items(0).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "К") > 0, CheckState.Checked, CheckState.Unchecked)
             CcbSymGYPinSession.Properties.Items(1).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "У") > 0, CheckState.Checked, CheckState.Unchecked)
-            CcbSymGYPinSession.Properties.Items(2).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "П") > 0, CheckState.Checked, CheckState.Unchecked)
+            CcbSymGYPinSession.Properties.Items(2).CheckState = If(InStrRev(Replace(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Пд", ""), "П") > 0, CheckState.Checked, CheckState.Unchecked)
             CcbSymGYPinSession.Properties.Items(3).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Пд") > 0, CheckState.Checked, CheckState.Unchecked)
-            CcbSymGYPinSession.Properties.Items(4).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Д") > 0, CheckState.Checked, CheckState.Unchecked)
-            CcbSymGYPinSession.Properties.Items(5).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Г") > 0, CheckState.Checked, CheckState.Unchecked)
+            CcbSymGYPinSession.Properties.Items(4).CheckState = If(InStrRev(Replace(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Дп", ""), "Д") > 0, CheckState.Checked, CheckState.Unchecked)
+            CcbSymGYPinSession.Properties.Items(5).CheckState = If(InStrRev(Replace(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Гп", ""), "Г") > 0, CheckState.Checked, CheckState.Unchecked)
             CcbSymGYPinSession.Properties.Items(6).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Дп") > 0, CheckState.Checked, CheckState.Unchecked)
             CcbSymGYPinSession.Properties.Items(7).CheckState = If(InStrRev(GetStrValueIsDBNull(fRup.PlanParamRow("strGYPSymbolInSessionZ")), "Гп") > 0, CheckState.Checked, CheckState.Unchecked)
         Else
