@@ -103,6 +103,8 @@ Partial Public Class frmParamGlobalCheck
             Label45.Enabled = False
             chkDVVpersent1p3.Enabled = False
             chkDVVpersent30.Enabled = False
+            NumericUpDown45.Enabled = False
+            NumericUpDown44.Enabled = False
         End If
     End Sub
 
