@@ -76,7 +76,7 @@ Partial Public Class frmParamGlobalCheck
                 Try
                     Dim Links As String = ""
                     Dim _Shifr As String = ShifrSpec
-                    Dim Lenght As Single = 0
+                    Dim Lenght As Double = 0
 
                     ' From standard 3.5 on, a non-empty КодООП is used directly as the standard
                     ' code, and the lookup is skipped.
@@ -153,14 +153,14 @@ Partial Public Class frmParamGlobalCheck
                                     ' standard 3.5.
                                     title = If(fRup.EduForm = 1, "Специальность ", "Направление ") + Row.Шифр + If(fRup.OST >= 3.5, "", fRup.Title.SpecCode2) + " " + Row.Название
                                     Lenght = GetValueIsDBNull(Row("СрокЛет")) + GetValueIsDBNull(Row("СрокМес")) / 12
+                                    fRup.MyPlanRow.КодООП = Row.Код
+                                    fRup.MyPlanRow.КодАктивногоООП = Row.Код
+                                    fRup.MyPlanRow.Титул = title
+                                    ' These editors are kept in step with the plan row, so the form
+                                    ' shows the new specialty at once.
+                                    RupDesigner.Form.SpecCodeEdit.EditValue = fRup.MyPlanRow("КодООП")
+                                    RupDesigner.Form.mSpecNameEdit.Text = title
                                 End If
-                                fRup.MyPlanRow.КодООП = Row.Код
-                                fRup.MyPlanRow.КодАктивногоООП = Row.Код
-                                fRup.MyPlanRow.Титул = title
-                                ' These editors are kept in step with the plan row, so the form
-                                ' shows the new specialty at once.
-                                RupDesigner.Form.SpecCodeEdit.EditValue = fRup.MyPlanRow("КодООП")
-                                RupDesigner.Form.mSpecNameEdit.Text = title
                             End If
                             dial.Dispose()
 
@@ -171,6 +171,8 @@ Partial Public Class frmParamGlobalCheck
                             Catch ex As Exception
                                 ShifrSpec = ""
                             End Try
+                            Links = ""
+                            _Shifr = ShifrSpec
                             If ShifrSpec.Length > 6 Then
                                 _Shifr = ShifrSpec.Replace(".", "").Replace("_", "")
                                 Links = " OR госМетрики.ШифрСпец = ? OR госМетрики.ШифрСпец = ?" _
@@ -200,7 +202,7 @@ Partial Public Class frmParamGlobalCheck
                                         ' This pass compares numerically, against the length of
                                         ' the specialty chosen in the dialog. If the dialog was
                                         ' cancelled, that length is 0.
-                                        If CDbl(Row("СрокОсвоения").ToString) = Lenght Then
+                                        If CDbl(Row("СрокОсвоения").ToString) = CDbl(Lenght.ToString) Then
                                             KodGos = Row("КодГОС").ToString
                                         End If
                                     Else
