@@ -5,6 +5,9 @@ Imports System.Windows.Forms
 
 Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
+    ' Checks cleared and hidden by SetPropertiesSPO. AutoCheck does not tick them.
+    Private ReadOnly fHiddenCleared As New List(Of CheckBox)
+
 
     ''' <summary>
     ''' Reparents shared controls onto the SPO tab pages and paints the checks that matter for this
@@ -267,6 +270,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
             chkKontRH.Checked = False
             chkKontRHYear.Checked = False
             chkKontRHObj.Checked = False
+            fHiddenCleared.AddRange({chkKontRH, chkKontRHYear, chkKontRHObj})
         End If
         ' For OST below 4 the professional-module checks are cleared as well as hidden, so a stale
         ' tick cannot remain.
@@ -279,6 +283,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
             chkOneVDOneProfMod.Visible = False
             chkPKSumProfMod.Visible = False
             chkPKProfMod.Visible = False
+            fHiddenCleared.AddRange({chkVDProfMod, chkOneVDOneProfMod, chkPKSumProfMod, chkPKProfMod})
         Else
             ' Only sets the starting state here. It depends on chkVDProfMod's current value.
             chkOneVDOneProfMod.Enabled = chkVDProfMod.Checked
@@ -498,7 +503,8 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Walks the whole control tree from the form, or from pc when given. It sets every CheckBox,
-    ''' visible or hidden, and every TreeList node. Each assignment raises CheckedChanged, so
+    ''' visible or hidden, except that checks cleared and hidden by SetPropertiesSPO are not ticked,
+    ''' and every TreeList node. Each assignment raises CheckedChanged, so
     ''' dependent fields are enabled or disabled along the way. RadioButtons are not CheckBoxes and
     ''' are left as they are.
     ''' </summary>
@@ -509,7 +515,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         If pc IsNot Nothing Then enm = pc.Controls
         Dim cnt As Control
         For Each cnt In enm
-            If TypeOf cnt Is CheckBox Then
+            If TypeOf cnt Is CheckBox AndAlso Not (check AndAlso fHiddenCleared.Contains(DirectCast(cnt, CheckBox))) Then
                 DirectCast(cnt, CheckBox).Checked = check
             End If
             If TypeOf cnt Is DevExpress.XtraTreeList.TreeList Then
