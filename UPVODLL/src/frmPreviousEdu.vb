@@ -288,13 +288,13 @@ Public Class frmPreviousEdu
                                 Case 0, 3
                                     foundPadeg(0).Значение = "перевод внутри Современного технического университета"
                                 Case 1
-                                    foundPadeg(0).Значение = "перевод внутри Современного технического университета"
+                                    foundPadeg(0).Значение = "перевода внутри Современного технического университета"
                                 Case 2
-                                    foundPadeg(0).Значение = "перевод внутри Современного технического университета"
+                                    foundPadeg(0).Значение = "переводу внутри Современного технического университета"
                                 Case 4
-                                    foundPadeg(0).Значение = "перевод внутри Современного технического университета"
+                                    foundPadeg(0).Значение = "переводом внутри Современного технического университета"
                                 Case 5
-                                    foundPadeg(0).Значение = "перевод внутри Современного технического университета"
+                                    foundPadeg(0).Значение = "переводе внутри Современного технического университета"
                             End Select
                         End If
                     Next
@@ -502,11 +502,10 @@ Public Class frmPreviousEdu
         Else
             ' A row logged as added gets no field entries, because OK treats the whole row as new.
             If TableChanges.Select("Status = " & 1 & " AND IdRow = " & r("Код")).Length = 0 Then
-                ' Each field keeps a single Status 2 entry, which is updated in place on later
-                ' edits.
+                ' Each field keeps a single Status 2 entry. Later edits update only its new value,
+                ' so the first old value is kept.
                 Dim r1() As DataRow = TableChanges.Select("Status = " & 2 & " AND IdRow = " & r("Код") & " AND TableName = 'ПредОбразование' AND FieldName = '" & e.Column.FieldName & "'")
                 If r1.Length > 0 Then
-                    r1(0)("OldValue") = r(e.Column.FieldName, DataRowVersion.Current)
                     r1(0)("NewValue") = r(e.Column.FieldName)
                 Else
                     fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), 2, e.Column.FieldName, r(e.Column.FieldName, DataRowVersion.Current), r(e.Column.FieldName))
