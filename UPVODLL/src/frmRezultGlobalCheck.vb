@@ -73,10 +73,11 @@ Public Class frmRezultGlobalCheck
                 If MsgBox(CStr(IIf(isInspect, "Сохранить результаты входного контроля УП в файл ", "Сохранить результаты глобальной проверки УП в файл ")) & NameFileSave & "?", _
                 MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Внимание") = MsgBoxResult.Yes Then
                     Try
-                        ' A failed delete is ignored here, so the move below then throws.
+                        ' A failed delete is reported here, and the move below is skipped.
                         If File.Exists(NameFileSave) Then File.Delete(NameFileSave)
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Внимание")
+                        Exit Sub
                     End Try
                     ' Directory.Move also renames a single file. It throws if the target exists,
                     ' which is why the old copy is deleted first.
