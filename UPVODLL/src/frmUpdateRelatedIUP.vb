@@ -125,12 +125,13 @@ Public Class frmUpdateRelatedIUP
                 Try
                     Dim path As String = "Отчет_результаты_изменений_" & fRUP.MyPlanRow.ИмяФайла & ".xls"
                     ' With bResult True the report keeps all columns but lists only rows selected
-                    ' for correction; writing or opening errors are swallowed silently.
+                    ' for correction; writing or opening errors are shown in a message.
                     Print(True, 1, folderName & "\" & path, True)
                     If (MsgBox("Процесс выполнен успешно. Отчет с результатами изменений " & path &
                               " создан в папке " & folderName & vbCrLf & "Открыть папку?", MsgBoxStyle.YesNo, "Сообщение") =
                      MsgBoxResult.Yes) Then Shell("explorer /select, """ & System.IO.Path.Combine(folderName, path) & """", AppWinStyle.NormalFocus)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
             Else
                 MessageBox.Show("Ошибка при попытке внести изменения в следующие файлы: " & vbLf & FilesError, "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -320,50 +321,53 @@ Public Class frmUpdateRelatedIUP
 
         End With
 
-        printableComponentLink1.Landscape = True
-        printableComponentLink1.Component = Me.gcCheckIUPRez
+        Try
+            printableComponentLink1.Landscape = True
+            printableComponentLink1.Component = Me.gcCheckIUPRez
 
-        ' The document is built from the grid's current state, so the hiding, filtering and
-        ' flagPrint above must all happen before this call.
-        printableComponentLink1.CreateDocument()
+            ' The document is built from the grid's current state, so the hiding, filtering and
+            ' flagPrint above must all happen before this call.
+            printableComponentLink1.CreateDocument()
 
-        printableComponentLink1.PrintingSystem.Document.ScaleFactor = 1.0F
-        ' CopyT picks the output: 1 is xls, 2 is pdf, 3 is docx. Any other value previews or
-        ' prints, and flagPreview matters only then.
-        If CopyT = 1 Then
-            Dim xlsOptions As New DevExpress.XtraPrinting.XlsExportOptions()
-            xlsOptions.ExportMode = DevExpress.XtraPrinting.XlsExportMode.SingleFile
-            printableComponentLink1.ExportToXls(filePath, xlsOptions)
-        ElseIf CopyT = 2 Then
-            printableComponentLink1.ExportToPdf(filePath)
-        ElseIf CopyT = 3 Then
-            printableComponentLink1.ExportToDocx(filePath)
-        ElseIf flagPreview Then
-            printableComponentLink1.ShowPreviewDialog()
-        Else
-            Try
-                ' A new PrinterSettings names the default printer, so this prints there without a
-                ' dialog.
-                Dim settingsPrinter As New System.Drawing.Printing.PrinterSettings()
-                printableComponentLink1.Print(settingsPrinter.PrinterName)
-            Catch ex As Exception
-                MessageBox.Show(ex.Message)
-            End Try
-        End If
-        flagPrint = False
-        With gvCheckIUPRez
-            If Not bResult Then
-                .Columns("IsSelect").Visible = True
-                .Bands("gBandSelect").Visible = True
-                For i = 0 To countFiles - 1
-                    .Columns("IsSelect" & CStr(i)).Visible = True
-                    .Bands("gBandSelect" & CStr(i)).Visible = True
-                Next
+            printableComponentLink1.PrintingSystem.Document.ScaleFactor = 1.0F
+            ' CopyT picks the output: 1 is xls, 2 is pdf, 3 is docx. Any other value previews or
+            ' prints, and flagPreview matters only then.
+            If CopyT = 1 Then
+                Dim xlsOptions As New DevExpress.XtraPrinting.XlsExportOptions()
+                xlsOptions.ExportMode = DevExpress.XtraPrinting.XlsExportMode.SingleFile
+                printableComponentLink1.ExportToXls(filePath, xlsOptions)
+            ElseIf CopyT = 2 Then
+                printableComponentLink1.ExportToPdf(filePath)
+            ElseIf CopyT = 3 Then
+                printableComponentLink1.ExportToDocx(filePath)
+            ElseIf flagPreview Then
+                printableComponentLink1.ShowPreviewDialog()
             Else
-                .ActiveFilter.Clear()
+                Try
+                    ' A new PrinterSettings names the default printer, so this prints there without a
+                    ' dialog.
+                    Dim settingsPrinter As New System.Drawing.Printing.PrinterSettings()
+                    printableComponentLink1.Print(settingsPrinter.PrinterName)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
+                End Try
             End If
+        Finally
+            flagPrint = False
+            With gvCheckIUPRez
+                If Not bResult Then
+                    .Columns("IsSelect").Visible = True
+                    .Bands("gBandSelect").Visible = True
+                    For i = 0 To countFiles - 1
+                        .Columns("IsSelect" & CStr(i)).Visible = True
+                        .Bands("gBandSelect" & CStr(i)).Visible = True
+                    Next
+                Else
+                    .ActiveFilter.Clear()
+                End If
 
-        End With
+            End With
+        End Try
     End Sub
     Private Sub tsbPrintResultCheck_Click(sender As Object, e As EventArgs) Handles tsbPrintResultCheck.Click
         Try
@@ -383,6 +387,7 @@ Public Class frmUpdateRelatedIUP
             If MsgBox("Отчет с результатами сравнения " & path & " успешно создан в папке " & folderName & vbCrLf & "Открыть папку?", MsgBoxStyle.YesNo, "Сообщение") = MsgBoxResult.Yes Then _
                     Shell("explorer /select, """ & System.IO.Path.Combine(folderName, path) & """", AppWinStyle.NormalFocus)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
     Private Sub tsmiSaveAsPDFFile_Click(sender As Object, e As EventArgs) Handles tsmiSaveAsPDFFile.Click
@@ -514,7 +519,7 @@ Public Class frmUpdateRelatedIUP
         ' the mouse.
         Dim row As DataRow = CType(view.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView).GetFocusedDataRow
         If Not info.Band Is Nothing AndAlso InStr(info.Band.Name, "gBandSelect") > 0 Then
-            If info.InBandPanel Then
+            If info.InBandPanel AndAlso info.Band.Name <> "gBandSelect" Then
                 ' A header click toggles the whole per-file column and its mark in checkedColumn,
                 ' keyed by the band Tag (file index).
                 If Not checkedColumn(info.Band.Tag) Is Nothing Then
