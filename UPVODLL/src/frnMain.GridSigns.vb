@@ -58,14 +58,14 @@ Partial Public Class frnMain
     ''' Устанавливаем данные редактора "Образовательная Программа"
     ''' </summary>
     Private Sub SetEduProgramData()
-        If myRUP Is Nothing And ProgramEdit.Visible Then Return
+        If myRUP Is Nothing Then Return
         ProgramEdit.EditValue = myRUP.MyPlanRow("КодПрограммы")
         'уточняем фильтр на выбираемые записи и удаляем то, что не входит
         If TypeOf ProgramEdit.Properties.DataSource Is DataView Then
             If myRUP.EduSPO_NPO Then
                 ' SPO/NPO plans may choose programs of level 1 or 2. All other plans use level 3
                 ' only.
-                DirectCast(ProgramEdit.Properties.DataSource, DataView).RowFilter = "[Уровень]=" & CInt(1) & " OR [Уровень]=" & CInt(2)
+                DirectCast(ProgramEdit.Properties.DataSource, DataView).RowFilter = "([Уровень]=" & CInt(1) & " OR [Уровень]=" & CInt(2) & ")"
             Else
                 DirectCast(ProgramEdit.Properties.DataSource, DataView).RowFilter = "[Уровень]=" & CInt(3)
             End If
@@ -119,7 +119,7 @@ Partial Public Class frnMain
                     ' name is matched by inserting "-" and the last word of Должность before the
                     ' first space of ФИО, with the same Тип. For example, ФИО "A B" and Должность
                     ' "x y z" give "A-z B". The official's own Код is always included.
-                    Dim IDs As List(Of Integer) = myRUP.PlanDS.ДолжностныеЛица.Where(Function(it) (it.ФИО.Insert(it.ФИО.IndexOf(" "), "-" & it.Должность.Substring(it.Должность.LastIndexOf(" ") + 1)) = oGridRow.ФИО AndAlso it.Тип = oDoljLico.Тип) OrElse it.Код = oGridRow.КодДолжЛица).Select(Function(it) it.Код).ToList
+                    Dim IDs As List(Of Integer) = myRUP.PlanDS.ДолжностныеЛица.Where(Function(it) (it.ФИО.IndexOf(" ") >= 0 AndAlso it.ФИО.Insert(it.ФИО.IndexOf(" "), "-" & it.Должность.Substring(it.Должность.LastIndexOf(" ") + 1)) = oGridRow.ФИО AndAlso it.Тип = oDoljLico.Тип) OrElse it.Код = oGridRow.КодДолжЛица).Select(Function(it) it.Код).ToList
                     If IDs.Count > 0 Then
                         ' Only one approver is kept per plan among rows with Тип 0 or null, within
                         ' the current ООП filter.
