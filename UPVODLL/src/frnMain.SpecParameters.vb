@@ -428,6 +428,7 @@ Partial Public Class frnMain
                 If CInt(ar_year(1)) <> CInt(ar_year(0) + 1) Then
                     txtUchYearEdit.EditValue = CStr(CInt(ar_year(0))) + "-" + CStr(CInt(ar_year(0) + 1))
                     txtUchYearEdit.Update()
+                    Exit Sub
                 End If
             End If
             Try
