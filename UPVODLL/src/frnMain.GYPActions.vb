@@ -66,7 +66,7 @@ Partial Class frnMain
         Try
             ' DBNull and values that are not dates throw in Convert.ToDateTime, so the plan field
             ' is stored as DBNull rather than keeping its old date.
-            myRUP.MyPlanRow("ДатаГОСа") = Convert.ToDateTime(OSTDateEdit.EditValue)
+            myRUP.MyPlanRow("ДатаГОСа") = If(OSTDateEdit.EditValue Is Nothing, CObj(DBNull.Value), Convert.ToDateTime(OSTDateEdit.EditValue))
         Catch ex As Exception
             myRUP.MyPlanRow("ДатаГОСа") = DBNull.Value
         End Try
@@ -372,6 +372,7 @@ Partial Class frnMain
                 tpGYP_Enter(Nothing, Nothing)
             End If
         End If
+        dialog.Dispose()
     End Sub
 
     '''<summary>
@@ -692,6 +693,10 @@ Partial Class frnMain
         frm.Width = 380
         frm.Height = t + 35
         frm.ShowDialog()
+        For Each c As Control In frm.Controls
+            If c.Font IsNot frm.Font Then c.Font.Dispose()
+        Next
+        frm.Dispose()
     End Sub
 
     '''<summary>
