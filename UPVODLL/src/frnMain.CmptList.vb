@@ -297,9 +297,9 @@ Partial Public Class frnMain
             Next
 
             DesRUP.DCmpt.FillDataForDisc()
-            ' The PS competence tab is marked dirty only when the dialog actually imported PS
-            ' data.
-            myRUP.needToUpdateCmpt_CmptPS = frm.isImportPS
+            ' The PS competence tab is marked dirty when the dialog imported PS data; a flag
+            ' already set stays set.
+            myRUP.needToUpdateCmpt_CmptPS = myRUP.needToUpdateCmpt_CmptPS Or frm.isImportPS
             DesRUP.Form.Cursor = cur
             DesRUP.Form.tsStatus.Text = "Готово"
             Application.DoEvents()
@@ -329,6 +329,7 @@ Partial Public Class frnMain
             End If
         Else
             Dim nd As DevExpress.XtraTreeList.Nodes.TreeListNode = DesRUP.DCmpt.TlCmpt.FocusedNode
+            If nd Is Nothing Then Exit Sub
             Dim Vid_nd As String = Main.GetStrValueIsDBNull(nd.Tag)
             Dim row As DataRow = Nothing
             ' Mode 1 opens the card for competence nodes and mode 2 for indicator nodes. For any
