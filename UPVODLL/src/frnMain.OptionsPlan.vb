@@ -192,13 +192,13 @@ Partial Public Class frnMain
             End If
 
             If frm.isChangeTypeNameVB Then
-                If MsgBox("Найти и заменить названия блоков: " & If(myRUP.Settings.TypeNameVB = 1, """Дисциплины (модули)/Практики по выбору"" -> ""Элективные дисциплины (модули)/практики""", """Элективные дисциплины (модули)/практики"" -> ""Дисциплины (модули)/Практики по выбору""")) = MsgBoxResult.Ok Then
+                If MsgBox("Найти и заменить названия блоков: " & If(myRUP.Settings.TypeNameVB = 1, """Дисциплины (модули)/Практики по выбору"" -> ""Элективные дисциплины (модули)/практики""", """Элективные дисциплины (модули)/практики"" -> ""Дисциплины (модули)/Практики по выбору"""), MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     myRUP.ModulPlan.ChangeNameVB()
                 End If
             End If
 
             If frm.isChangeTypeIndexVB Then
-                If MsgBox("Найти и заменить индексы блоков по выбору: " & If(myRUP.Settings.TypeIndexVB = 1, """ДВ"" -> ""ДЭ""", """ДЭ"" -> ""ДВ""")) = MsgBoxResult.Ok Then
+                If MsgBox("Найти и заменить индексы блоков по выбору: " & If(myRUP.Settings.TypeIndexVB = 1, """ДВ"" -> ""ДЭ""", """ДЭ"" -> ""ДВ"""), MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     myRUP.ModulPlan.ChangeIndexVB()
                 End If
             End If
