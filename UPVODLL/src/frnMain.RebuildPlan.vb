@@ -229,6 +229,7 @@ Partial Public Class frnMain
                            "Ошибка определения типа ФГОС для преобразования. Сообщите, пожалуйста, о проблеме разработчикам!", _
                            "Ошибка", MessageBoxButtons.OK, _
                            MessageBoxIcon.Warning)
+            Exit Sub
         End If
 
         ' Plans at 3.5 or above that are not EduSPO_NPO always get MoreAudit, whether or not a
