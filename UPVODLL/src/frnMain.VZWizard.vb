@@ -148,7 +148,8 @@ Partial Public Class frnMain
             ' so the save prompt still applies.
             Process.Start(bsiUpd.Tag)
             Me.Close()
-        Catch
+        Catch ex As Exception
+            MsgBox("Не удалось запустить обновление: " & ex.Message, MsgBoxStyle.Exclamation, "Предупреждение")
         End Try
 
     End Sub
@@ -490,7 +491,7 @@ Partial Public Class frnMain
                 myRUP.AddColumnVZ()
                 'обновляем все значения таблицы
                 For Each RWork In myRUP.Plan.TableVZ.Rows
-                    RWork("IsChange") = False
+                    If RWork.RowState <> DataRowState.Deleted Then RWork("IsChange") = False
                 Next
                 myRUP.UpdateColumnCtrl()
                 For Each RWork In myRUP.Plan.TableCtrl.Rows
