@@ -51,6 +51,7 @@ Partial Public Class frnMain
         If frm.ShowDialog() = DialogResult.OK Then
             ChangeDataSources()
         End If
+        frm.Dispose()
 
         ' Caption, null text and the profile box are reset whether or not the dialog was
         ' confirmed.
@@ -96,18 +97,19 @@ Partial Public Class frnMain
             ' Activity types are tied to the plan's КодООП, so the editor is refused when it is
             ' null.
             If myRUP.MyPlanRow.IsКодООПNull Then
-                Dim tool As New ToolTip
+                Static tool As New ToolTip
                 tool.Show("Не указан код направления/специальности. Редактор видов деятельности недоступен.", Me.btnVDedit)
                 Exit Sub
             End If
             Dim dVD As New DialogVidDeyat(myRUP)
             dVD.ShowDialog()
+            dVD.Dispose()
         End If
     End Sub
     Private Sub btnPSedit_Click(sender As System.Object, e As System.EventArgs) Handles btnPSedit.Click
         If Not myRUP Is Nothing Then
             If myRUP.MyPlanRow.IsКодООПNull Then
-                Dim tool As New ToolTip
+                Static tool As New ToolTip
                 tool.Show("Не указан код направления/специальности. Выбор профессиональных стандартов недоступен.", Me.btnPSedit)
                 Exit Sub
             End If
@@ -120,6 +122,7 @@ Partial Public Class frnMain
                 DesRUP.DTitle.FillPS()
                 myRUP.needToUpdateCmpt_CmptPS = True
             End If
+            DialogPS.Dispose()
             Me.Cursor = cs
         End If
     End Sub
