@@ -78,6 +78,7 @@ Partial Public Class frnMain
                         End If
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Предупреждение", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
                 End Try
                 ' The search runs only when the plan ended up without an ООП and has a ТипГОСа.
                 If param.FindCodeOOP <> "" AndAlso myRUP.MyPlanRow.IsКодООПNull AndAlso Not myRUP.MyPlanRow.IsТипГОСаNull Then
@@ -85,12 +86,12 @@ Partial Public Class frnMain
                     ' match with the highest Код.
                     dr = myRUP.PlanDS.ООП.Select("Шифр = '" & param.FindCodeOOP & "' AND ТипГОСа = " & myRUP.MyPlanRow.ТипГОСа.ToString & " AND КодРодительскогоООП is null AND Используется = 1", "Код DESC")
                     If dr.Length = 0 Then
-                        dr = myRUP.PlanDS.ООП.Select("Шифр = '" & param.FindCodeOOP & "' AND ТипГОСа = " & myRUP.MyPlanRow.ТипГОСа.ToString & " AND КодРодительскогоООП", "Код DESC")
+                        dr = myRUP.PlanDS.ООП.Select("Шифр = '" & param.FindCodeOOP & "' AND ТипГОСа = " & myRUP.MyPlanRow.ТипГОСа.ToString & " AND КодРодительскогоООП is null", "Код DESC")
                     End If
                     ' If the code matched nothing, the search falls back to the name and the
                     ' training program type.
                     If dr.Length = 0 Then
-                        dr = myRUP.PlanDS.ООП.Select("Название = '" & param.FindNameOOP & "' AND ТипГОСа = " & myRUP.MyPlanRow.ТипГОСа.ToString & " AND КодРодительскогоООП AND ПрограммаПодготовки = " & param.FindTProgOOP, "Код DESC")
+                        dr = myRUP.PlanDS.ООП.Select("Название = '" & param.FindNameOOP & "' AND ТипГОСа = " & myRUP.MyPlanRow.ТипГОСа.ToString & " AND КодРодительскогоООП is null AND ПрограммаПодготовки = " & param.FindTProgOOP, "Код DESC")
                     End If
                     If dr.Length > 0 Then
                         myRUP.MyPlanRow("КодООП") = dr(0).Item("Код")
@@ -348,7 +349,7 @@ Partial Public Class frnMain
 
             ' The menu is rebuilt on every right click; an item is checked when its tab is
             ' currently in TabMain, whose TabPages(name) gives Nothing for an absent tab.
-            menu.ItemLinks.Clear()
+            ReleaseLinkedItems(menu.ItemLinks)
 
             Dim menuItem As New BarSubItem(BarManagerTabs, "Отображать вкладки")
 
@@ -375,9 +376,22 @@ Partial Public Class frnMain
         FillListTabPages()
     End Sub
 
+    Private Sub ReleaseLinkedItems(ByVal links As BarItemLinkCollection)
+        Dim items As New List(Of BarItem)()
+        For Each link As BarItemLink In links
+            items.Add(link.Item)
+        Next
+        links.Clear()
+        For Each item As BarItem In items
+            Dim subItem As BarSubItem = TryCast(item, BarSubItem)
+            If Not subItem Is Nothing Then ReleaseLinkedItems(subItem.ItemLinks)
+            item.Dispose()
+        Next
+    End Sub
+
     Private Sub FillListTabPages()
         Dim menuItem As BarSubItem = bsiTabPages
-        menuItem.ClearLinks()
+        ReleaseLinkedItems(menuItem.ItemLinks)
         For Each tabP As TabPage In ListTabPages
             Dim dropDownItem = New BarCheckItem(BarManagerMainMenu, (Not TabMain.TabPages(tabP.Name) Is Nothing))
             dropDownItem.Caption = tabP.Text
@@ -394,7 +408,7 @@ Partial Public Class frnMain
         Dim item As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
 
         Dim tp As TabPage = Nothing
-        Dim preTabInd As Integer = 0
+        Dim preTabInd As Integer = -1
 
         If item.Checked Then
 
@@ -409,11 +423,11 @@ Partial Public Class frnMain
                     Exit For
                 End If
             Next
-            ' The tab goes right after that tab; when the index is 0 it goes to position 0.
-            If preTabInd > 0 Then
+            ' The tab goes right after that tab; with no shown tab before it, it goes to position 0.
+            If preTabInd >= 0 Then
                 TabMain.TabPages.Insert(preTabInd + 1, tp)
             Else
-                TabMain.TabPages.Insert(preTabInd, tp)
+                TabMain.TabPages.Insert(0, tp)
             End If
             Try
                 ' Visibility is stored as "1" or "0" under the tab's name; failures here do not
@@ -452,7 +466,7 @@ Partial Public Class frnMain
     Private Sub SubBarItem_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim bsubitem = TryCast(e.Item, BarCheckItem)
         Dim tp As TabPage = Nothing
-        Dim preTabInd As Integer = 0
+        Dim preTabInd As Integer = -1
 
         ' Same logic as ChangeVisibleTabPages for DevExpress bar items; e.Item.Name holds the tab
         ' name.
@@ -466,10 +480,10 @@ Partial Public Class frnMain
                     Exit For
                 End If
             Next
-            If preTabInd > 0 Then
+            If preTabInd >= 0 Then
                 TabMain.TabPages.Insert(preTabInd + 1, tp)
             Else
-                TabMain.TabPages.Insert(preTabInd, tp)
+                TabMain.TabPages.Insert(0, tp)
             End If
             Try
                 myRUP.ParamMng(tp.Name).Value = "1"
