@@ -207,6 +207,7 @@ Partial Public Class frnMain
 
         Dim ImageList As New ImageCollection()
         imcmbStatus.Properties.SmallImages = ImageList
+        imcmbStatus.Properties.Items.Clear()
         For Each r As DataRow In Global.DRANOLOR.Global.PlanStatusDT.Rows
             ImageList.AddImage(TryCast(r("Image"), System.Drawing.Image))
             ' The image was added just before, so Count - 1 is its index and each status item gets
@@ -251,6 +252,7 @@ Partial Public Class frnMain
         If NeedClose Then
             Me.Close()
             System.Windows.Forms.Application.Exit()
+            Exit Sub
         End If
         If Not InActive Then
             ' Lets the form close without asking the user for confirmation.
