@@ -110,6 +110,7 @@ Partial Public Class frnMain
     Private Sub bbiInfoObject_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bbiInfoObject.ItemClick
         Dim df As New DialogObjectCorrect(myRUP)
         df.ShowDialog()
+        df.Dispose()
     End Sub
 
 
@@ -140,7 +141,11 @@ Partial Public Class frnMain
                     ' The loop runs backwards because each removal shifts the later indexes. Only
                     ' ucNews children are removed; other controls in the panel stay.
                     For i As Integer = flpNews.Controls.Count - 1 To 0 Step -1
-                        If TypeOf flpNews.Controls(i) Is ucNews Then flpNews.Controls.Remove(flpNews.Controls(i))
+                        If TypeOf flpNews.Controls(i) Is ucNews Then
+                            Dim oldNews As Control = flpNews.Controls(i)
+                            flpNews.Controls.Remove(oldNews)
+                            oldNews.Dispose()
+                        End If
                     Next
                     Dim ucN As ucNews = Nothing
                     For Each No As cNews In sl.Values
