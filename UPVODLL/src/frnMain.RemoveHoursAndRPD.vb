@@ -33,7 +33,7 @@ Partial Public Class frnMain
             ' TypeHours 0 means the plan is in academic hours and is converted with 0.75;
             ' otherwise with 4/3. The two factors are reciprocals, so 40 becomes 30, and 30
             ' becomes 40 on the way back. This must run before TypeHours is flipped below.
-            rashod = IIf(GetValueIsDBNull(myRUP.PlanParamRow("TypeHours")) = 0, 0.75, 1.3333333333333333)
+            rashod = IIf(GetValueIsDBNull(myRUP.PlanParamRow("TypeHours")) = 0, 0.75D, 4D / 3D)
 
             ' Any non-zero TypeHours becomes 0, so the conversion always alternates between the
             ' two units. All captions after this line read the new value.
@@ -44,7 +44,7 @@ Partial Public Class frnMain
             DesRUP.DPlanModule.MainGridFooter.BeginUpdate()
 
             ' CInt rounds to the nearest integer, with halves going to even. For example, 36 *
-            ' 0.75 = 27, and 27 * 1.3333333333333333 = 35.99999… rounds back to 36.
+            ' 0.75 = 27, and 27 * 4/3 = 35.99999… rounds back to 36.
             DesRUP.DNorm.SetHInZET(CInt(myRUP.Norms.HInZet * rashod))
             ' Ceiling makes repeated conversions asymmetric. For example, 5 * 0.75 = 3.75 becomes
             ' 4, and 4 * 4/3 = 5.33 becomes 6.
@@ -256,6 +256,7 @@ Partial Public Class frnMain
                             Return
                         End If
                         myRUP.CreatOOPSGEU_2019(PlanStrRow, NewPath, frmNew.WSOZF, frmNew.WSZF)
+                        Report1.Dispose()
                     Else
                         Dim Otchet As String = CorPath("Dat\ReportMINOTIX.frx")
                         If Not System.IO.File.Exists(Otchet) Then
@@ -283,6 +284,7 @@ Partial Public Class frnMain
             tsStatusProgress.Maximum = 100
 
         End If
+        frmNew.Dispose()
 
     End Sub
 
