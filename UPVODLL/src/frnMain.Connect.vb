@@ -132,7 +132,7 @@ Partial Public Class frnMain
                 Dim row = View.GetDataRow(hi.RowHandle)
                 If row IsNot Nothing Then
                     ' When no work type matches the code, NameVR is Nothing.
-                    Dim NameVR As String = myRUP.PlanDS.СправочникВидыРабот.FindByКод(CType(row("Код"), Integer))?("Название")
+                    Dim NameVR As String = myRUP.PlanDS.СправочникВидыРабот.FindByКод(CType(row("КодВидаРабот"), Integer))?("Название")
                     ' The key combines row and column, so moving to another cell gives a new
                     ' tooltip object and the text is shown again.
                     Dim Key = hi.RowHandle.ToString & " - " & hi.Column.ToString
@@ -181,7 +181,7 @@ Partial Public Class frnMain
     End Sub
 
     Private Sub tsbtAddColumnELNENO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtAddColumnELNENO.Click
-        If myRUP.flagForELNENO And myRUP.ClELNENO Is Nothing Or myRUP.flagForMINOTIX And myRUP.ClZALVEREN Is Nothing Then Exit Sub
+        If myRUP.flagForELNENO And myRUP.ClELNENO Is Nothing Or myRUP.flagForZALVEREN And myRUP.ClZALVEREN Is Nothing Then Exit Sub
 
         ' The SumsName returned here must be passed to AllGridEndUpdates below; every begin needs
         ' its matching end.
