@@ -178,8 +178,8 @@ Partial Public Class frnMain
     End Sub
 
     Private Sub cboNMestr_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNMestr.SelectedIndexChanged
-        RemoveHandler StartImDateEdit.EditValueChanged, AddressOf StartImDateEdit_EditValueChanged
         If (myRUP.GYP.ActiveImestr = cboNMestr.SelectedItem) OrElse Not myRUP.IsNewGYP Then Return
+        RemoveHandler StartImDateEdit.EditValueChanged, AddressOf StartImDateEdit_EditValueChanged
         myRUP.GYP.ActiveImestr = CType(cboNMestr.SelectedItem, Integer)
         SetMinMaxDate()
         StartImDateEdit.EditValue = myRUP.GYP.FirstDate(myRUP.GYP.ActiveCourse, myRUP.GYP.ActiveImestr)
@@ -213,7 +213,7 @@ Partial Public Class frnMain
             ' No earlier term, so the lower bound is left open.
             StartImDateEdit.Properties.MinValue = Date.MinValue
         End If
-        If ((myRUP.GYP.ActiveCourse > 1) And (myRUP.GYP.ActiveCourse < myRUP.GYP.CountC)) OrElse (myRUP.GYP.ActiveCourse = myRUP.GYP.CountC And myRUP.GYP.ActiveImestr < myRUP.CountI) OrElse (myRUP.GYP.ActiveCourse = 1 And myRUP.GYP.ActiveImestr > 1) Then
+        If (myRUP.GYP.ActiveCourse < myRUP.GYP.CountC) OrElse (myRUP.GYP.ActiveCourse = myRUP.GYP.CountC And myRUP.GYP.ActiveImestr < myRUP.CountI) Then
             ' The next term is the following term of the same course, or term 1 of the next
             ' course.
             If (myRUP.GYP.ActiveCourse = myRUP.GYP.CountC) Or (myRUP.GYP.ActiveImestr < myRUP.CountI) Then
@@ -226,7 +226,7 @@ Partial Public Class frnMain
             ' The bound is the day before the next start, moved back one more day if that is a
             ' Sunday. For example, a next start on Monday gives Saturday.
             StartImDateEdit.Properties.MaxValue = If((DatePart(DateInterval.Weekday, DateAdd(DateInterval.Day, -1, myRUP.GYP.FirstDate(C, I)), FirstDayOfWeek.Monday) = 7) _
-                OrElse (DatePart(DateInterval.Weekday, DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Day, -1, myRUP.GYP.FirstDate(C, I))), FirstDayOfWeek.Monday) = 7), DateAdd(DateInterval.Day, -2, myRUP.GYP.FirstDate(C, I)), DateAdd(DateInterval.Day, -1, myRUP.GYP.FirstDate(C, I)))
+                OrElse (DatePart(DateInterval.Weekday, myRUP.GYP.FirstDate(C, I), FirstDayOfWeek.Monday) = 7), DateAdd(DateInterval.Day, -2, myRUP.GYP.FirstDate(C, I)), DateAdd(DateInterval.Day, -1, myRUP.GYP.FirstDate(C, I)))
         Else
             ' No next term matched, so the upper bound is left open.
             StartImDateEdit.Properties.MaxValue = New Date(9999, 12, 31)
@@ -242,8 +242,8 @@ Partial Public Class frnMain
         MyRows = CType(myRUP.PlanDS.ПланыГрафикиСеместры.Select("КодГрафика=" & CStr(myRUP.MyPlanRow.КодГрафика) & " and Курс=" & CStr(myRUP.GYP.ActiveCourse) & " and Семестр=1"), ПланыГрафикиСеместрыRow())
         If MyRows.Length > 0 Then
             MyRows(0)("ДлиннаяПерваяНеделя") = Not GetValueIsDBNull(MyRows(0)("ДлиннаяПерваяНеделя"))
+            tsmiLongFirstWeek.Image = If(MyRows(0)("ДлиннаяПерваяНеделя"), My.Resources.green_r, My.Resources.grayR)
         End If
-        tsmiLongFirstWeek.Image = If(MyRows(0)("ДлиннаяПерваяНеделя"), My.Resources.green_r, My.Resources.grayR)
         DesRUP.DGYP.ChangeNumWeeks()
     End Sub
 
@@ -256,8 +256,8 @@ Partial Public Class frnMain
         MyRows = CType(myRUP.PlanDS.ПланыГрафикиСеместры.Select("КодГрафика=" & CStr(myRUP.MyPlanRow.КодГрафика) & " and Курс=" & CStr(myRUP.GYP.ActiveCourse) & " and Семестр=" & CStr(myRUP.CountI)), ПланыГрафикиСеместрыRow())
         If MyRows.Length > 0 Then
             MyRows(0)("ДлиннаяПоследняяНеделя") = Not GetValueIsDBNull(MyRows(0)("ДлиннаяПоследняяНеделя"))
+            tsmiLongLastWeek.Image = If(MyRows(0)("ДлиннаяПоследняяНеделя"), My.Resources.green_r, My.Resources.grayR)
         End If
-        tsmiLongLastWeek.Image = If(MyRows(0)("ДлиннаяПоследняяНеделя"), My.Resources.green_r, My.Resources.grayR)
         DesRUP.DGYP.ChangeNumWeeks()
     End Sub
 
