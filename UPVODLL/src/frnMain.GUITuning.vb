@@ -314,7 +314,7 @@ Partial Public Class frnMain
         ' Инициализация пояснительной записки.
         Me.UcNote1.Init(Me.myRUP)
 
-        Me.bbiMilitary.Visibility = myRUP.EduVPO
+        Me.bbiMilitary.Visibility = If(myRUP.EduVPO, BarItemVisibility.Always, BarItemVisibility.Never)
 
         Me.ViewMilitaryOption()
 
