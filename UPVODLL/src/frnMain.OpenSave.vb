@@ -240,6 +240,10 @@ Partial Public Class frnMain
     ''' the academic-year check and the save see current values.
     ''' </summary>
     Private Function InitSave() As Boolean
+        If myRUP Is Nothing Then
+            Return False
+        End If
+
         If NotLegalMsg(myRUP.IsLegal, "Сохранение недоступно.") Then
             Return False
         End If
@@ -319,6 +323,7 @@ Partial Public Class frnMain
         End If
 
         DesRUP.DPlanModule.EndEdit()
+        EndEdit()
 
         If myRUP.MyPlanRow.IsУчебныйГодNull Then
             MsgBox("Не заполнено поле 'Учебный год'", MsgBoxStyle.Exclamation, "АС 'Учебные планы'")
@@ -372,6 +377,7 @@ Partial Public Class frnMain
 
             Return rez
         Else
+            d.Dispose()
             Return False
         End If
     End Function
@@ -431,6 +437,8 @@ Partial Public Class frnMain
         Catch ex As Exception
             MessageBox.Show("Во время подготовки плана к сохранению произошла ошибка:" + vbCrLf + ex.Message + vbCrLf + "Сохранение прервано.", "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DesRUP.DPlanModule.AllGridEndUpdates(s, True)
+            myRUP.Progress = Nothing
+            FinishProgress()
             Return False
         End Try
 
