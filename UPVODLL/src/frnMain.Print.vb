@@ -530,9 +530,6 @@ Partial Public Class frnMain
                         Me.DesRUP.DReduceNew.FillData(True)
                         Me.TabMain.SelectedTab = Me.tpPerezachet
                     End If
-                    If Me.TabMain.SelectedTab.Name <> Me.tpPrPreparing.Name Then
-                        Me.TabMain.SelectedTab = Me.tpPrPreparing
-                    End If
                     Me.DesRUP.DReduceNew.Print(isPreview, 0, "")
                 End If
                 If dlg.Options.PrintKaf Then
@@ -576,6 +573,7 @@ Partial Public Class frnMain
         End If
 
         Me.pPrintHide()
+        dlg.Dispose()
         dlg = Nothing
     End Sub
 
@@ -632,6 +630,7 @@ Partial Public Class frnMain
 
         Dim dlg As frmExport = New frmExport()
         dlg.ShowDialog()
+        dlg.Dispose()
     End Sub
 
     Private Sub CreateExcelCopy(ByVal sender As Object, ByVal e As EventArgs) Handles bbiExcelCopy.ItemClick, bbExcelCopy.ItemClick
