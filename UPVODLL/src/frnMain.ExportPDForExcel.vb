@@ -118,7 +118,7 @@ Partial Public Class frnMain
             End If
 
 
-            Res = ExportPDForExcel(CopyT, spath, TitleName, "", ext, options, 0)
+            Res &= If(Res <> "", vbNewLine, "") & ExportPDForExcel(CopyT, spath, TitleName, "", ext, options, 0)
         End If
 
 
