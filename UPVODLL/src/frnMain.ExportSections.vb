@@ -188,9 +188,9 @@ Partial Public Class frnMain
                 num += 1
                 StatusProgress(num * 100 / numAll, TransSheet & "/План", 1)
 
+                Dim mflag As Boolean = False
                 Try
                     If Not TabMain.SelectedTab.Name = tpNewPlan.Name Then TabMain.SelectedTab = tpNewPlan
-                    Dim mflag As Boolean = False
                     If Not Me.Visible Then
                         mflag = True
                         Me.WindowState = FormWindowState.Minimized
@@ -205,6 +205,10 @@ Partial Public Class frnMain
                         Me.Visible = False
                     End If
                 Catch ex As Exception
+                    DesRUP.DPlanModule.VisEmptyRows = True
+                    If mflag Then
+                        Me.Visible = False
+                    End If
                     If Not hidemode Then MsgBox("Ошибка при копировании раздела План", MsgBoxStyle.Information, "Предупреждение")
                     If Not pu Is Nothing Then pu(CInt(num * 100 / numAll), TransSheet & "/План", "Ошибка при копировании раздела План")
 
@@ -417,7 +421,7 @@ Partial Public Class frnMain
                     DesRUP.DSpec.Print(True, CopyT, PathSheet + "\sheetSpec" & TypeCN)
                 Catch ex As Exception
                     If Not hidemode Then MsgBox("Ошибка при копировании раздела Спец", MsgBoxStyle.Information, "Предупреждение")
-                    If Not pu Is Nothing Then pu(54, TransSheet & "/Спец", "Ошибка при копировании раздела Спец")
+                    If Not pu Is Nothing Then pu(CInt(num * 100 / numAll), TransSheet & "/Спец", "Ошибка при копировании раздела Спец")
                 End Try
             End If
         End If
@@ -912,7 +916,7 @@ Partial Public Class frnMain
                 Try
                     ' The dialog has only an OK button, so each pass retries the copy. The caption
                     ' counts the remaining attempts from 4 down to 0.
-                    If System.Windows.Forms.MessageBox.Show("Копия плана уже была создана ранее и в данный момент открыта. Закройте файл копии и нажмите ОК для продолжения сохранения новой копии.", "Ошибка [Осталось попыток:" & (5 - i).ToString + "]", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning) = Windows.Forms.DialogResult.OK Then
+                    If hidemode OrElse System.Windows.Forms.MessageBox.Show("Копия плана уже была создана ранее и в данный момент открыта. Закройте файл копии и нажмите ОК для продолжения сохранения новой копии.", "Ошибка [Осталось попыток:" & (5 - i).ToString + "]", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning) = Windows.Forms.DialogResult.OK Then
                         IO.File.Copy(PathN, IO.Path.Combine(CopyPath, MyFN + TypeCN), True)
                         Exit For
                     End If
@@ -922,7 +926,7 @@ Partial Public Class frnMain
                         ' underscore and a random number. pfil stays empty otherwise; it is used
                         ' below in the message and the Explorer selection.
                         pfil = "_" & New Random().Next.ToString()
-                        System.Windows.Forms.MessageBox.Show("Ошибка сохранения файла копии. Вероятно копия плана уже была создана ранее и в данный момент открыта. Файл копии будет сохранен с новым именем: " + MyFN + pfil + TypeCN, "Запрос подтверждения", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
+                        If Not hidemode Then System.Windows.Forms.MessageBox.Show("Ошибка сохранения файла копии. Вероятно копия плана уже была создана ранее и в данный момент открыта. Файл копии будет сохранен с новым именем: " + MyFN + pfil + TypeCN, "Запрос подтверждения", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
                         IO.File.Copy(PathN, IO.Path.Combine(CopyPath, MyFN + pfil + TypeCN), True)
                     End If
                 End Try
