@@ -128,27 +128,31 @@ Partial Public Class frnMain
         End If
 
         Dim f As frmSHeet = Nothing
-        Using doc = GetNewWorkbook(f)
-            If doc Is Nothing Then Return Nothing
-            doc.LoadDocument(path)
-            Dim sh1 As DevExpress.Spreadsheet.Worksheet = xlsx.Worksheets.Add(name)
-            ' Only the first worksheet of the loaded file is copied; the sheet lives in xlsx, so
-            ' it outlives the disposed source document.
-            sh1.CopyFrom(doc.Worksheets(0))
+        Try
+            Using doc = GetNewWorkbook(f)
+                If doc Is Nothing Then Return Nothing
+                doc.LoadDocument(path)
+                Dim sh1 As DevExpress.Spreadsheet.Worksheet = xlsx.Worksheets.Add(name)
+                ' Only the first worksheet of the loaded file is copied; the sheet lives in xlsx, so
+                ' it outlives the disposed source document.
+                sh1.CopyFrom(doc.Worksheets(0))
 
-            sh1.ActiveView.Orientation = DevExpress.Spreadsheet.PageOrientation.Landscape
-            With sh1.ActiveView.Margins
-                .Left = 30
-                .Top = 60
-                .Right = 30
-                .Bottom = 30
-                .Header = 20
-            End With
-            sh1.Cells.Alignment.ShrinkToFit = True
-            ' "@" formats every cell as text.
-            sh1.Cells.NumberFormat = "@"
-            Return sh1
-        End Using
+                sh1.ActiveView.Orientation = DevExpress.Spreadsheet.PageOrientation.Landscape
+                With sh1.ActiveView.Margins
+                    .Left = 30
+                    .Top = 60
+                    .Right = 30
+                    .Bottom = 30
+                    .Header = 20
+                End With
+                sh1.Cells.Alignment.ShrinkToFit = True
+                ' "@" formats every cell as text.
+                sh1.Cells.NumberFormat = "@"
+                Return sh1
+            End Using
+        Finally
+            If f IsNot Nothing Then f.Dispose()
+        End Try
         Return Nothing
     End Function
 
@@ -324,6 +328,7 @@ Partial Public Class frnMain
         End Try
 
         If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim oldVals() As Object = {myRUP.MyPlanRow!СрокОбучения, myRUP.MyPlanRow!СрокОбученияМесяцев, myRUP.MyPlanRow!СрокОбученияНедель, myRUP.MyPlanRow!СрокОбученияДней}
             Try
 
                 myRUP.MyPlanRow!СрокОбучения = f.YearsEdit.EditValue
@@ -333,6 +338,11 @@ Partial Public Class frnMain
                 myRUP.MyPlanRow!СрокОбученияНедель = If(Not myRUP.EduDPO AndAlso myRUP.Settings.Sokr, f.DaysEdit.EditValue, 0)
                 myRUP.MyPlanRow!СрокОбученияДней = If(myRUP.EduDPO, f.DaysEdit.EditValue, 0)
             Catch ex As Exception
+                myRUP.MyPlanRow!СрокОбучения = oldVals(0)
+                myRUP.MyPlanRow!СрокОбученияМесяцев = oldVals(1)
+                myRUP.MyPlanRow!СрокОбученияНедель = oldVals(2)
+                myRUP.MyPlanRow!СрокОбученияДней = oldVals(3)
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
         End If
