@@ -23,7 +23,8 @@ Public Class ucKaf
 
     Private Sub bbiCardKaf_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiCardKaf.ItemClick
         Dim Kaf As SOLBEFEN.dsSOLBEFEN.КафедрыRow = DesRUP.Form.UcKaf1.GridKafedry.GetFocusedDataRow
-        Dim NewItem As New UPVODLL.DialogObjects(DesRUP.RUP, Kaf)
-        NewItem.ShowDialog()
+        Using NewItem As New UPVODLL.DialogObjects(DesRUP.RUP, Kaf)
+            NewItem.ShowDialog()
+        End Using
     End Sub
 End Class
