@@ -11,6 +11,9 @@ Public Class ucListDisc
     Dim blockcolor As Color = Color.FromArgb(255, 255, 190, 162)
     Dim modcolor As Color = Color.Bisque
     Dim lstD As List(Of Integer) = Nothing
+    Dim fntBold As Font = New Font("Tahoma", 8, FontStyle.Bold)
+    Dim fntRegular As Font = New Font("Tahoma", 8)
+    Dim fntCode As Font = New Font("Times New Roman", 7)
 
     Public Sub New()
         
@@ -31,9 +34,9 @@ Public Class ucListDisc
 
     Public Sub FillData(ByRef RUP As CRUP, ByVal lstD As List(Of Integer), Optional ByVal IDProf As Integer = 0, Optional ByVal arrHide() As Integer = Nothing)
         With tList
-            Me.RUP = RUP
             ' With no plan, the method stops before touching the tree, so the previous nodes stay.
-            If Me.RUP Is Nothing Then Exit Sub
+            If RUP Is Nothing Then Exit Sub
+            Me.RUP = RUP
 
             Me.lstD = lstD
             ' No list is treated as an empty one, so nothing starts checked.
@@ -148,7 +151,7 @@ Public Class ucListDisc
         Next
 
         ' Children are added depth-first, so each node's subtree follows it directly.
-        Dim drs() As DataRow = RUP.PlanDS.ПланыСтроки.Select("КодРодителя=" & vRow!Код & " AND УровеньВложения>1 AND Дисциплина <> ''")
+        Dim drs() As DataRow = RUP.PlanDS.ПланыСтроки.Select("КодРодителя=" & vRow!Код & " AND УровеньВложения>1 AND Дисциплина <> '' " & hideType)
         For Each dr As DataRow In drs
             AddNewNode(tln, dr, hideType)
         Next
@@ -186,20 +189,26 @@ Public Class ucListDisc
         Select Case e.Node.Item("ТипОбъекта")
             Case TypeObject.Module
                 e.Appearance.BackColor = modcolor
-                e.Appearance.Font = New Font("Tahoma", 8, FontStyle.Bold)
+                e.Appearance.Font = fntBold
             Case TypeObject.Discipline
                 e.Appearance.BackColor = blockcolor
-                e.Appearance.Font = New Font("Tahoma", 8, FontStyle.Bold)
+                e.Appearance.Font = fntBold
             Case Else
                 e.Appearance.BackColor = Color.OldLace
                 If RUP.PlanDS.ПланыСтроки.FindByКод(e.Node.Item("Код")).ВидОбъекта = TypeObjectKind.Предметы Then
                     e.Appearance.BackColor = Color.White
                 End If
-                e.Appearance.Font = New Font("Tahoma", 8)
+                e.Appearance.Font = fntRegular
         End Select
         If e.Column.FieldName = "ДисциплинаКод" Then
-            e.Appearance.Font = New Font("Times New Roman", 7)
+            e.Appearance.Font = fntCode
         End If
+    End Sub
+
+    Private Sub ucListDisc_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        fntBold.Dispose()
+        fntRegular.Dispose()
+        fntCode.Dispose()
     End Sub
 
     Public Function GetSelectedDisc() As List(Of ПланыСтрокиRow)
@@ -259,7 +268,7 @@ Public Class ucListDisc
     Private Sub tsbInverSlct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbInverSlct.Click
         For Each cNode As TreeListNode In Me.tList.Nodes
             cNode.Checked = Not cNode.Checked
-            Me.ChangeChecked(cNode, Not cNode.Checked)
+            Me.ChangeChecked(cNode, cNode.Checked)
         Next
     End Sub
 
