@@ -77,6 +77,7 @@ Public Class ucNIRAsp
                     ApplyChanges(bDs, plItem, t)
                     DNIRAsp.UpdateData(t)
                 End If
+                dlg.Dispose()
             End If
         End If
 
@@ -118,6 +119,7 @@ Public Class ucNIRAsp
                 ApplyChanges(dlg.Data, t.PlanItem, t)
                 DNIRAsp.UpdateData(t)
             End If
+            dlg.Dispose()
         End If
     End Sub
 
