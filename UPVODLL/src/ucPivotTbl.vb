@@ -69,7 +69,7 @@ Public Class ucPivotTbl
         SetVisibleOptions()
         ' Only the "only minimum" view recomputes the block maxima, and it does so before FillData
         ' so the grid shows the new values; the min-max view reuses the stored ones.
-        If Not sender.Equals(bbiViewMinMaxBlocks) Then RUP.UpdateMaxValueBlocks()
+        If Not e.Item.Equals(bbiViewMinMaxBlocks) Then RUP.UpdateMaxValueBlocks()
         DRUP.DPivotTbl.FillData()
     End Sub
 
