@@ -138,7 +138,7 @@ Partial Public Class ucPlan
         Dim rowModule As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow()
 
         ' Assessment rows can be added only from a module row.
-        If rowModule.Item("TypeObject") <> SOLBEFEN.Global.TypeObject.Module_object Then
+        If rowModule Is Nothing OrElse rowModule.Item("TypeObject") <> SOLBEFEN.Global.TypeObject.Module_object Then
             MsgBox("Чтобы добавить контроль по модулю, перейдите в строку модуля.", MsgBoxStyle.Exclamation, "Внимание")
             Exit Sub
         End If
@@ -216,7 +216,7 @@ Partial Public Class ucPlan
 
         ' Showing starts from the module row, because hidden control rows are filtered out of the
         ' view and cannot be focused.
-        If rMod.Item("TypeObject") <> SOLBEFEN.Global.TypeObject.Module_object Then
+        If rMod Is Nothing OrElse rMod.Item("TypeObject") <> SOLBEFEN.Global.TypeObject.Module_object Then
             MsgBox("Чтобы показать контроль по модулю, перейдите в строку модуля.", MsgBoxStyle.Exclamation, "Внимание")
             Exit Sub
         End If
@@ -236,7 +236,7 @@ Partial Public Class ucPlan
                 strCloneFilter = Replace(strCloneFilter, "[ID] <> " & cloneRow.Item("ID"), "")
                 strCloneFilter = Trim(strCloneFilter)
                 If InStr(strCloneFilter, "And") = 1 Then
-                    strCloneFilter = Replace(strCloneFilter, "And ", "")
+                    strCloneFilter = Replace(strCloneFilter, "And ", "", 1, 1)
                 End If
             Else
                 strCloneFilter = Replace(strCloneFilter, " And [ID] <> " & cloneRow.Item("ID"), "")
