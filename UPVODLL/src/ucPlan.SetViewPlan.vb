@@ -113,6 +113,7 @@ Partial Public Class ucPlan
         DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
         myFormSetView.Close()
+        myFormSetView.Dispose()
         ' After the columns are rebuilt, the current zoom is applied again whenever the font size
         ' is not the default 1.0.
         If curFontSize <> 1.0 Then Call ZoomGridViews(0)
@@ -158,6 +159,7 @@ Partial Public Class ucPlan
 
             DesRUP.DPlanModule.MainGrid.RefreshData()
         End If
+        FormParamBlock.Dispose()
 
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, handl, False)
 
