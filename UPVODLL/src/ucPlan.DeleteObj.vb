@@ -98,7 +98,7 @@ Partial Public Class ucPlan
                     ' others are deleted.
                     For Each DataRow As DataRow In Rows
                         If Not DataRow Is Nothing Then
-                            If myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & DataRow("ID")).Length > 0 Then
+                            If myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & DataRow("ID")).Length > 0 OrElse HasLockedChild(DataRow) Then
                                 MsgStrZapret &= If(MsgStrZapret <> "", vbNewLine, "") & "Операция удаления недоступна для строки: " & DataRow("Index") & " " & Chr(34) & DataRow("Name") & Chr(34)
                             Else
                                 If maxLevelDel > DataRow("LevelNum") Then
@@ -308,6 +308,7 @@ Partial Public Class ucPlan
 
             .MainGrid.EndDataUpdate()
             .MainGridFooter.EndDataUpdate()
+            frmImport.Dispose()
 
             .UpdateGridHeight(-1, 100000, False)
 
@@ -379,4 +380,12 @@ Partial Public Class ucPlan
             End If
         End If
     End Sub
+
+    Private Function HasLockedChild(ByVal Row As DataRow) As Boolean
+        If Row("TypeObject") <> cnModule AndAlso Row("TypeObject") <> cnBlock Then Return False
+        For Each Dr As dsSOLBEFEN.ПланыСтрокиRow In myRUP.PlanDS.ПланыСтроки.Select("КодРодителя=" & Row("ID"))
+            If myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & Dr.Код).Length > 0 Then Return True
+        Next
+        Return False
+    End Function
 End Class
