@@ -81,7 +81,7 @@ Partial Public Class ucPlan
                                 If Not rowCurBase Is Nothing Then
                                     TypeObjCur = rowCurBase("ТипОбъекта")
                                 End If
-                                If Not (Not TypeObjBase = TypeObjCur Or (rowDestination("ID") = .CheckedNode("ID") And Object2LevelID > 0 And (rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыЦиклы Or rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыДисциплины)) Or (rowCurBase("ТипБлока") = 2 And rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыЦиклы And Not GetValueIsDBNull(myRUP.PlanParamRow("ElectDiscInBasePart")))) Then
+                                If Not (Not TypeObjBase = TypeObjCur Or (rowDestination("ID") = .CheckedNode("ID") And Object2LevelID > 0 And (rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыЦиклы Or rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыДисциплины)) Or (Not rowCurBase Is Nothing AndAlso rowCurBase("ТипБлока") = 2 And rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыЦиклы And Not GetValueIsDBNull(myRUP.PlanParamRow("ElectDiscInBasePart")))) Then
                                     If isModifyIndex Then
                                         rowDestination = myRUP.ModulPlan.CopyObject(rowDestination, .CheckedNode("ID"), .CheckedNode("LevelNum"))
                                         If rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыЦиклы OrElse rowDestination("TypeObject") = SOLBEFEN.Global.TypeObject.ПланыДисциплины Then
@@ -126,6 +126,7 @@ Partial Public Class ucPlan
                         End If
                     End If
                     .Close()
+                    .Dispose()
                 End With
                 If upRowLevel > 1 AndAlso Not isModifyIndex Then
                     myRUP.ModulPlan.FillRowInfo(IdParent, upRowLevel - 1, False)
