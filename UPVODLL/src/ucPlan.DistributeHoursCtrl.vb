@@ -311,14 +311,14 @@ Partial Public Class ucPlan
         DesRUP.DPlanModule.FListC.Clear()
         ' After a reset the editor holds DBNull, which converts to an empty string, so the course
         ' list stays empty.
-        If rbtFilterCourse.Enabled AndAlso chkCmbCourse.EditValue.ToString <> "" Then
+        If rbtFilterCourse.Checked AndAlso chkCmbCourse.EditValue.ToString <> "" Then
             For Each x In CType(chkCmbCourse.Properties.GetItems.GetCheckedValues, List(Of Object))
                 id = GetValueIsDBNull(x)
                 If Not DesRUP.DPlanModule.FListC.Contains(id) Then DesRUP.DPlanModule.FListC.Add(id)
             Next
         End If
         DesRUP.DPlanModule.FListI.Clear()
-        If rbtFilterPeriod.Enabled AndAlso chkCmbPeriod.EditValue.ToString <> "" Then
+        If rbtFilterPeriod.Checked AndAlso chkCmbPeriod.EditValue.ToString <> "" Then
             For Each x In CType(chkCmbPeriod.Properties.GetItems.GetCheckedValues, List(Of Object))
                 id = GetValueIsDBNull(x)
                 If Not DesRUP.DPlanModule.FListI.Contains(id) Then
