@@ -21,6 +21,7 @@ Partial Public Class ucPlan
     Private Sub tsbRalmetecRPD_Click(sender As System.Object, e As System.EventArgs) Handles tsbRalmetecRPD.Click
         'Скачаем РПД
         Dim curRow As DataRow = CType(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, GridView).GetFocusedDataRow()
+        If IsNothing(curRow) Then Exit Sub
         ' Only a filled row of type discipline or practice can produce a syllabus document.
         If Not curRow("IsNotEmpty") OrElse (curRow("TypeObject") <> SOLBEFEN.Global.TypeObject.Discipline And curRow("TypeObject") <> SOLBEFEN.Global.TypeObject.Practice) Then
             MsgBox("Перейдите в строку обычной дисциплины или практики!", MsgBoxStyle.Exclamation, "Предупреждение")
@@ -326,15 +327,15 @@ Partial Public Class ucPlan
                 If rowInfo.IsGroupRow AndAlso gridMainModules.GetGroupRowDisplayText(rowInfo.RowHandle).Trim <> "" Then
                     ' Group rows with non-blank text are underlined starting after their indent,
                     ' which is 21 pixels per level plus 20.
-                    e.Graphics.DrawLine(New Pen(Color.Black), New Point(rowInfo.Bounds.X + gridMainModules.GetRowLevel(rowInfo.RowHandle) * 21 + 20, rowInfo.Bounds.Bottom), New Point(rowInfo.Bounds.Right, rowInfo.Bounds.Bottom))
+                    e.Graphics.DrawLine(Pens.Black, New Point(rowInfo.Bounds.X + gridMainModules.GetRowLevel(rowInfo.RowHandle) * 21 + 20, rowInfo.Bounds.Bottom), New Point(rowInfo.Bounds.Right, rowInfo.Bounds.Bottom))
                 Else
                     If Not rowInfo.IsGroupRow Then
                         cell = TryCast(rowInfo, GridDataRowInfo)
                         If cell IsNot Nothing Then
                             For Each c As GridCellInfo In cell.Cells
                                 ' Each data cell gets a line along its top and bottom edges.
-                                e.Graphics.DrawLine(New Pen(Color.Black), New Point(c.Bounds.Left, c.Bounds.Top), New Point(c.Bounds.Right, c.Bounds.Top))
-                                e.Graphics.DrawLine(New Pen(Color.Black), New Point(c.Bounds.Left, c.Bounds.Bottom), New Point(c.Bounds.Right, c.Bounds.Bottom))
+                                e.Graphics.DrawLine(Pens.Black, New Point(c.Bounds.Left, c.Bounds.Top), New Point(c.Bounds.Right, c.Bounds.Top))
+                                e.Graphics.DrawLine(Pens.Black, New Point(c.Bounds.Left, c.Bounds.Bottom), New Point(c.Bounds.Right, c.Bounds.Bottom))
                             Next
                         End If
                     End If
@@ -347,6 +348,7 @@ Partial Public Class ucPlan
 
     Private Sub tsbTracks_Click(sender As Object, e As EventArgs) Handles tsbTracks.Click
         Dim dr As DataRow = CType(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, GridView).GetFocusedDataRow()
+        If IsNothing(dr) Then Exit Sub
         Dim dr_row As ПланыСтрокиRow = myRUP.PlanDS.ПланыСтроки.FindByКод(dr("ID"))
 
         ' No matching plan row means the button does nothing.
@@ -368,6 +370,7 @@ Partial Public Class ucPlan
 
             Dim dlgTrackCALVOVIO_inst As New dlgTrackCALVOVIO(myRUP, dr_row, False)
             dlgTrackCALVOVIO_inst.ShowDialog()
+            dlgTrackCALVOVIO_inst.Dispose()
 
         End If
 
