@@ -38,6 +38,7 @@ Public Class ucPrintHeaderSettings
             chkApprove.Checked = sett.PrintApprove
             chkSigns.Checked = sett.PrintSigns
             chkCaption.Checked = sett.PrintCaption
+            chkCaption_CheckedChanged(chkCaption, EventArgs.Empty)
             chkYearBegin.Checked = sett.PrintYearBegin
             chkEduForm.Checked = sett.PrintEduForm
             chkYear.Checked = sett.PrintCurrentYear
