@@ -22,6 +22,7 @@ Public Class ucSelectFiles
             ' Subfolder inclusion applies only to a folder choice.
             chkIncludeSubFolders.Enabled = False
             txtSource.Text = ""
+            listFiles.Clear()
             For Each file In openFilePlansDialog.FileNames
                 listFiles.Add(file)
                 txtSource.Text &= IO.Path.GetFileName(file) & "; "
@@ -30,6 +31,7 @@ Public Class ucSelectFiles
             ' Tag keeps the full paths of this pick; the text shows only the names.
             txtSource.Tag = openFilePlansDialog.FileNames
         End If
+        openFilePlansDialog.Dispose()
     End Sub
 
     Private Sub bSrcFolder_Click(sender As Object, e As System.EventArgs) Handles bSrcFolder.Click
@@ -39,12 +41,17 @@ Public Class ucSelectFiles
             chkIncludeSubFolders.Enabled = True
             selectedPath = SrcOpenDialog.SelectedPath
             txtSource.Text = selectedPath
+            listFiles.Clear()
             ' GetFiles with a pattern searches this folder only; nested folders are added through
             ' chkIncludeSubFolders.
             For Each file In IO.Directory.GetFiles(selectedPath, "*.plx")
                 listFiles.Add(file)
             Next
+            If chkIncludeSubFolders.Checked Then
+                GetFilesFromSubDir(selectedPath)
+            End If
         End If
+        SrcOpenDialog.Dispose()
 
     End Sub
 
