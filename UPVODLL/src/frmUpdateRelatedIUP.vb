@@ -401,6 +401,7 @@ Public Class frmUpdateRelatedIUP
             If MsgBox("Отчет с результатами сравнения " & path & " успешно создан в папке " & folderName & vbCrLf & "Открыть папку?", MsgBoxStyle.YesNo, "Сообщение") = MsgBoxResult.Yes Then _
                     Shell("explorer /select, """ & System.IO.Path.Combine(folderName, path) & """", AppWinStyle.NormalFocus)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
     Private Sub tsmiSaveAsWordFile_Click(sender As Object, e As EventArgs) Handles tsmiSaveAsWordFile.Click
@@ -414,6 +415,7 @@ Public Class frmUpdateRelatedIUP
             If MsgBox("Отчет с результатами сравнения " & path & " успешно создан в папке " & folderName & vbCrLf & "Открыть папку?", MsgBoxStyle.YesNo, "Сообщение") = MsgBoxResult.Yes Then _
                     Shell("explorer /select, """ & System.IO.Path.Combine(folderName, path) & """", AppWinStyle.NormalFocus)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Внимание", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
     Private Sub tabControlUIP_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tabControlUIP.SelectedIndexChanged
