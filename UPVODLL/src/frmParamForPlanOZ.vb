@@ -177,6 +177,8 @@ Public Class frmParamForPlanOZ
                 End If
             End With
         End If
+        ' A failed check keeps the dialog open; the new window made for this attempt goes.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then FFormMainNew.Dispose() : FFormMainNew = Nothing : file_name = FFormMain.myRUP.FileName
     End Sub
 
     Private Sub UpDownSrok_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles UpDownSrokYear.ValueChanged
