@@ -243,9 +243,12 @@ Public Class frmParamDistribute
             For c As Integer = 1 To .CountC
                 Me.fPlan.isStudyFizkInCourse(c) = .MyGridFizkult.isFizkStudyInCourse(c)
                 For I As Integer = 1 To .CountI
-                    .DPhizRow("ЧасовИтогоPj" & (c - 1) * .CountI + I) = Me.fPlan.HoursFizkForImestr(c, I)
-                    .DPhizRow("ЧасовИтого" & (c - 1) * .CountI + I) = Me.fPlan.HoursFizkForImestr(c, I)
-                    .DPhizRow(Me.fPlan.GetVZ(103).AttrH & (c - 1) * .CountI + I) = Me.fPlan.HoursFizkForImestr(c, I)
+                    ' The hours are read from the grid, since fPlan holds them only when the
+                    ' parameters are saved.
+                    Dim h As Integer = .MyGridFizkult.Grid.Cell(.MyGridFizkult.RowChToIMestr, .MyGridFizkult.ColFirstCourse + (c - 1) * .CountI + I - 1).IntegerValue
+                    .DPhizRow("ЧасовИтогоPj" & (c - 1) * .CountI + I) = h
+                    .DPhizRow("ЧасовИтого" & (c - 1) * .CountI + I) = h
+                    .DPhizRow(Me.fPlan.GetVZ(103).AttrH & (c - 1) * .CountI + I) = h
                     ' Every term of a course receives that course's total credit units.
                     .DPhizRow("ZET" & (c - 1) * .CountI + I) = Me.fPlan.ZETFizkForCourse(c)
                 Next
