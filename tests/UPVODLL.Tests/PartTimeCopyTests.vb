@@ -107,4 +107,29 @@ Public Class PartTimeCopyTests
         windows.Add(dlg.FFormMainNew)
         Assert.True(dlg.FFormMainNew.myRUP.PlanDS.EnforceConstraints)
     End Sub
+
+    <Fact>
+    Public Sub EveningCopy_WithEveryTransferTicked_IsBuilt()
+        ' "Нормы" ticked as well, so every transfer option is ticked; OK once (its messages closed), then a dialog still open closed.
+        Dim dlg As New frmParamForPlanOZ(FullTimePlan())
+        CType(dlg.Controls.Find("chkNormy", True)(0), CheckBox).Checked = True
+        Dim clicked As Boolean = False, done As Boolean = False
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o IsNot dlg)
+                                                   If box IsNot Nothing Then
+                                                       box.Close()
+                                                   ElseIf Not clicked Then
+                                                       clicked = True
+                                                       dlg.BeginInvoke(Sub()
+                                                                           CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                                                                           done = True
+                                                                       End Sub)
+                                                   ElseIf done Then
+                                                       dlg.Close()
+                                                   End If
+                                               End Sub)
+        If dlg.FFormMainNew IsNot Nothing Then windows.Add(dlg.FFormMainNew)
+        Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        Assert.Equal(CObj(72D), Cell(dlg.FFormMainNew, "Математика", "ЧасовАуд1"))
+    End Sub
 End Class
