@@ -110,7 +110,7 @@ Partial Class frnMain
         End If
 
         Try
-            myRUP.MyPlanRow("ДатаУтверСоветом") = Convert.ToDateTime(RatifDateEdit.EditValue)
+            myRUP.MyPlanRow("ДатаУтверСоветом") = If(RatifDateEdit.EditValue Is Nothing, CObj(DBNull.Value), Convert.ToDateTime(RatifDateEdit.EditValue))
         Catch ex As Exception
             myRUP.MyPlanRow("ДатаУтверСоветом") = DBNull.Value
         End Try
@@ -124,7 +124,7 @@ Partial Class frnMain
         End If
 
         Try
-            myRUP.MyPlanRow("ДатаУтверСоветомИзм") = Convert.ToDateTime(RatifChangeDateEdit.EditValue)
+            myRUP.MyPlanRow("ДатаУтверСоветомИзм") = If(RatifChangeDateEdit.EditValue Is Nothing, CObj(DBNull.Value), Convert.ToDateTime(RatifChangeDateEdit.EditValue))
         Catch ex As Exception
             myRUP.MyPlanRow("ДатаУтверСоветомИзм") = DBNull.Value
         End Try
