@@ -152,6 +152,31 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub WorkKinds_AChosenKindRemoved_LeavesThePlanGridBuilt()
+        ' Вид → виды работ on a new plan, OK with no change; then again: a kind the plan has chosen is unticked
+        ' in the dialog's grid, OK.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Click(frm, "bbiVZWizard", Function(f)
+                                      If f.Name <> "frmAddNewVZ" Then Return False
+                                      CType(f.Controls.Find("btOK", True)(0), Button).PerformClick()
+                                      Return True
+                                  End Function)
+        Dim removed As Integer = 0
+        Dim shown = Click(frm, "bbiVZWizard", Function(f)
+                                                  If f.Name <> "frmAddNewVZ" Then Return False
+                                                  Dim grid As Object = Part(f, "GridVZ")
+                                                  Dim handle As Integer = Enumerable.Range(0, grid.DataRowCount).First(Function(h) Equals(grid.GetDataRow(h)("IsSelect"), True) AndAlso Not IsDBNull(grid.GetDataRow(h)("КодТипРабот")) AndAlso grid.GetDataRow(h)("КодТипРабот") <> 7)
+                                                  removed = grid.GetDataRow(handle)("Код")
+                                                  grid.SetRowCellValue(handle, Part(f, "SelectVZCol"), False)
+                                                  CType(f.Controls.Find("btOK", True)(0), Button).PerformClick()
+                                                  Return True
+                                              End Function)
+        Assert.Empty(shown)
+        Assert.False(frm.myRUP.Plan.CollVZ.Contains(removed.ToString()))
+        Assert.NotNull(frm.Designer.DPlanModule.MainGrid.GridControl.DataSource)
+    End Sub
+
+    <Fact>
     Public Sub ComplexControl_AddedOnAnOpenedPlan()
         ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
         ' (work kind 1) in course 1, semester 1 over that discipline, OK.
