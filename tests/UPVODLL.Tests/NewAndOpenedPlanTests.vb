@@ -177,6 +177,36 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub Signatories_AnOfficialNamedWithoutInitials_IsMadeTheApprover()
+        ' Титул of a new plan: a signatory, the official "Иванов" (no initials; Должность "Ректор"), ticked
+        ' "Утвердил" in the signatories' grid.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        Dim o = rup.PlanDS.ДолжностныеЛица.NewДолжностныеЛицаRow()
+        o.ФИО = "Иванов" : o.Должность = "Ректор"
+        rup.PlanDS.ДолжностныеЛица.AddДолжностныеЛицаRow(o)
+        Dim s = rup.PlanDS.ДолжЛица_Планы.NewДолжЛица_ПланыRow()
+        s.КодПлана = rup.MyPlanRow.Код : s.КодДолжЛица = o.Код : s.Утвердил = False
+        rup.PlanDS.ДолжЛица_Планы.AddДолжЛица_ПланыRow(s)
+        Answering(Function()
+                      frm.Show()
+                      Return True
+                  End Function)
+        Dim view As Object = Part(frm, "GridSigns")
+        Dim handle As Integer = Enumerable.Range(0, view.RowCount).First(Function(h) view.GetDataRow(h) Is s)
+        view.FocusedRowHandle = handle
+        view.FocusedColumn = view.Columns("Утвердил")
+        Application.DoEvents()
+        Dim grid = CType(CType(Part(frm, "GridControlSigns"), Control).Controls(0), DataGridView)
+        Dim column As Integer = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is view.Columns("Утвердил")).Index
+        Answering(Function()
+                      grid.Rows(CInt(view.GetVisibleIndex(handle))).Cells(column).Value = True
+                      Return True
+                  End Function)
+        Assert.True(s.Утвердил)
+    End Sub
+
+    <Fact>
     Public Sub ComplexControl_AddedOnAnOpenedPlan()
         ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
         ' (work kind 1) in course 1, semester 1 over that discipline, OK.
