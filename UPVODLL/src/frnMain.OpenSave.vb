@@ -314,6 +314,10 @@ Partial Public Class frnMain
 
     Private Function SaveAs(ByVal db As Boolean) As Boolean
 
+        If myRUP Is Nothing Then
+            Return False
+        End If
+
         If NotLegalMsg(myRUP.IsLegal, "Сохранение недоступно.") Then
             Return False
         End If
