@@ -853,6 +853,7 @@ Partial Public Class frnMain
                     str &= If(str = "", "", vbCrLf) & "Обратите внимание, что вкладка План имеет очень большое число столбцов, из-за ограничения формата xls она будет урезана!"
                 End If
             End If
+            sheetHeaders.Dispose()
         End If
 
         StatusProgress(95, "", 1)
