@@ -74,4 +74,26 @@ Public Class PlanRebuildJobsTests
         Assert.Same(rebuilt, frm.myRUP)
         Assert.Equal(years + 1, rebuilt.MyPlanRow.СрокОбучения)
     End Sub
+
+    <Fact>
+    Public Sub ConvertedPlan_SearchCodeOfAProgramNotInUse_TakesThatProgram()
+        ' The converted plan (ConvertTo) has no programme; the one top-level programme of its
+        ' standard with the search code is not marked in use, so the second search must find it.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        rup.MyPlanRow("КодООП") = DBNull.Value
+        Dim oop = rup.PlanDS.ООП.NewООПRow()
+        oop.Шифр = "99.03.99"
+        oop.Название = "Программа не в работе"
+        oop.ТипГОСа = rup.MyPlanRow.ТипГОСа
+        oop.Используется = False
+        rup.PlanDS.ООП.AddООПRow(oop)
+
+        Answering(Function()
+                      frm.SetOtherParam(New CParamConvertGOS_3_plus With {.ClearSpec = True, .FindCodeOOP = "99.03.99"})
+                      Return True
+                  End Function)
+
+        Assert.Equal(Of Object)(oop.Код, rup.MyPlanRow("КодООП"))
+    End Sub
 End Class
