@@ -168,7 +168,7 @@ Public Class ucAuds
     End Sub
 
     Sub MoveRow(ByVal stp As Integer)
-        If gvAuds.GetFocusedDataRow Is Nothing Then
+        If gvAuds.GetFocusedDataRow Is Nothing AndAlso Not gvAuds.IsGroupRow(gvAuds.FocusedRowHandle) Then
             MessageBox.Show("Выберите строку или раздел для перемещения", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             Dim hnd As Integer = gvAuds.FocusedRowHandle
@@ -237,17 +237,19 @@ Public Class ucAuds
             Dim nblk As Integer = 0
             Dim nrow As Integer = 1
 
-            Dim blockN As Integer = 0
-            Dim htable As New System.Collections.Generic.SortedList(Of Integer, Integer)
-            For Each rw As dsSOLBEFEN.ПланыКабинетыRow In Rup.PlanDS.ПланыКабинеты.Select("", "Раздел ASC")
-                blockN = GetValueIsDBNull(rw("Раздел"))
+            Dim blockN As String = ""
+            Dim htable As New System.Collections.Generic.SortedList(Of String, Integer)
+            For Each rw As dsSOLBEFEN.ПланыКабинетыRow In Rup.PlanDS.ПланыКабинеты.Select("", "Раздел ASC, Номер ASC")
+                blockN = rw("Раздел").ToString
                 If Not htable.ContainsKey(blockN) Then
                     ' Each distinct key gets the next multiple of 1000, in the order first met
                     ' after sorting by Раздел.
                     htable.Add(blockN, nblk * 1000)
                     nblk += 1
+                    nrow = 1
                 End If
                 rw.Номер = nrow + htable(blockN)
+                nrow += 1
             Next
         End If
 
