@@ -337,4 +337,26 @@ Public Class NewAndOpenedPlanTests
             Assert.Equal({10}, Enumerable.Range(0, periods.Count).Where(Function(i) periods(i).CheckState = CheckState.Checked).Select(Function(i) CInt(periods(i).Value)).ToArray())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeletingSelectedRows_KeepsAModuleWithALockedRow()
+        ' A module in the compulsory part with a discipline in it locked against changes (ПланыСтрокиЗапрет), and a
+        ' discipline beside it; both selected in the plan grid, the focus on the discipline: Удалить, Да.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim rup As CRUP = frm.myRUP
+        Dim part As DataRow = CompulsoryPart(rup)
+        rup.ModulPlan.AddNewObject(CLng(part("Код")), CInt(part("Код")), 0, rup.MyPlanRow.Код, 1, 1, 1, "Модуль", True, 0, 0)
+        Dim moduleId As Integer = rup.ModulPlan.ID_Module
+        rup.ModulPlan.AddNewObject(moduleId, CInt(part("Код")), 0, rup.MyPlanRow.Код, 2, 1, 2, "Физика", True, 0, 0)
+        rup.PlanDS.ПланыСтрокиЗапрет.Rows.Add(1, rup.ModulPlan.ID_Disc)
+        Dim grid = frm.Designer.DPlanModule.MainGrid
+        Dim other As Integer = AddDiscipline(frm, part, "Математика")
+        Dim otherId = grid.GetDataRow(other)("ID")
+        grid.FocusedRowHandle = other
+        grid.SelectRow(other)
+        grid.SelectRow(Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) IsNot Nothing AndAlso Equals(grid.GetDataRow(h)("ID"), moduleId)))
+        PlanCommand(frm, "tsbtDeleteObj", Sub(f) If f.Text = "Предупреждение" Then f.DialogResult = DialogResult.Yes Else f.Close())
+        Assert.Null(rup.PlanDS.ПланыСтроки.FindByКод(CInt(otherId)))
+        Assert.NotNull(rup.PlanDS.ПланыСтроки.FindByКод(moduleId))
+    End Sub
 End Class
