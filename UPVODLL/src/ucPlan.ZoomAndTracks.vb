@@ -380,7 +380,9 @@ Partial Public Class ucPlan
 
         Dim dlg_check_tracks = New dlgTrackCALVOVIO(myRUP, Nothing, True)
 
-        If dlg_check_tracks.ShowDialog() = DialogResult.OK Then
+        Dim dlgResult As DialogResult = dlg_check_tracks.ShowDialog()
+        dlg_check_tracks.Dispose()
+        If dlgResult = DialogResult.OK Then
             Select Case dlg_check_tracks.actionCode
                 ' Action 1 always runs the check and shows the result form, whatever the outcome.
                 Case 1
