@@ -977,7 +977,7 @@ Partial Public Class cBuildPlanOZ
                         End If
                     Next
                     If NewArrZETC(i - 1)("VidObject") = VidObject.Дис Then
-                        For Each dr3 As DataRow In DTableOZ.Select("IDParent=" & NewArrZETC(i - 1)("IDParent") & " and isPhizk=false and VidObject=" & VidObject.ДВ, "Index ASC")
+                        For Each dr3 As DataRow In DTableOZ.Select("IDParent=" & GetValueIsDBNull(NewArrZETC(i - 1)("IDParent")) & " and isPhizk=false and VidObject=" & VidObject.ДВ, "Index ASC")
                             For j = FirstCourse To CountC
                                 Dim SumH, LastS As Integer
                                 SumH = 0
