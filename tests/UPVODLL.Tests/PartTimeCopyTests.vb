@@ -81,6 +81,17 @@ Public Class PartTimeCopyTests
     End Sub
 
     <Fact>
+    Public Sub ExtramuralCopy_LengthenedBySixMonths_IsBuilt()
+        ' "Увеличить срок обучения" by 6 months, OK.
+        Dim dlg As New frmParamForPlanZ(FullTimePlan())
+        CType(dlg.Controls.Find("optUvelich", True)(0), RadioButton).Checked = True
+        CType(dlg.Controls.Find("UpDownSrokMongth", True)(0), NumericUpDown).Value = 6
+        Dim made As frnMain = Copy(dlg)
+        Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        Assert.Single(made.myRUP.ModulPlan(1).Select("Name='Математика'"))
+    End Sub
+
+    <Fact>
     Public Sub EveningCopy_ShowsItsContactHoursPerSemester()
         Dim made As frnMain = Copy(New frmParamForPlanOZ(FullTimePlan()))
         For Each d In Disciplines
