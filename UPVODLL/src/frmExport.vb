@@ -101,7 +101,7 @@ Public Class frmExport
             Application.DoEvents()
             ' Every abort path puts back Main.file_name, the cursor and the enabled panel before
             ' leaving. Any new exit from the loop must do the same.
-            If Stoped Then AddRow("Операция была прервана пользователем или программой (в случае критической ошибки)...", True, True, 10) : sContainer.Panel1.Enabled = True : Main.file_name = old_file_name : Me.Cursor = old_cursor : If chkSaveLog.Checked AndAlso MessageBox.Show("Операция прервана. Хотите сохранить текущий отчет?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then SaveLog(trgt) : Exit Sub Else Exit Sub
+            If Stoped Then AbortRun(trgt, old_file_name, old_cursor) : Exit Sub
             If FromDB Then
                 ' Main.file_name is set just before frnMain is built for this plan. The value from
                 ' before the run is restored at every exit.
@@ -115,7 +115,7 @@ Public Class frmExport
                 rm.pu = AddressOf ProgressUpd
             Catch ex As Exception
                 ' A plan that fails to load reports the abort and leaves at once.
-                Stoped = True : MessageBox.Show("Операция прервана из-за проблем с подгрузкой плана..." & vbNewLine & ex.Message) : AddRow("Операция была прервана пользователем или программой (в случае критической ошибки)...", True, True, 10) : sContainer.Panel1.Enabled = True : Main.file_name = old_file_name : Me.Cursor = old_cursor : If chkSaveLog.Checked AndAlso MessageBox.Show("Операция прервана. Хотите сохранить текущий отчет?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then SaveLog(trgt) : Exit Sub Else Exit Sub
+                Stoped = True : MessageBox.Show("Операция прервана из-за проблем с подгрузкой плана..." & vbNewLine & ex.Message) : AbortRun(trgt, old_file_name, old_cursor) : Exit Sub
             End Try
             If rm Is Nothing OrElse rm.myRUP Is Nothing Then
                 AddRow("Ошибка! Не удалось загрузить план " & s & "!", False, True, 10)
@@ -168,6 +168,15 @@ Public Class frmExport
         ' SaveLog also opens the saved log.
         If chkSaveLog.Checked Then SaveLog(trgt)
         If chkClose.Checked Then Me.DialogResult = Windows.Forms.DialogResult.OK : Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Reports an aborted run, puts back Main.file_name, the cursor and the enabled panel, and offers to
+    ''' save the log.
+    ''' </summary>
+    Private Sub AbortRun(ByVal trgt As String, ByVal old_file_name As String, ByVal old_cursor As Windows.Forms.Cursor)
+        AddRow("Операция была прервана пользователем или программой (в случае критической ошибки)...", True, True, 10) : sContainer.Panel1.Enabled = True : Main.file_name = old_file_name : Me.Cursor = old_cursor
+        If chkSaveLog.Checked AndAlso MessageBox.Show("Операция прервана. Хотите сохранить текущий отчет?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then SaveLog(trgt)
     End Sub
 
     Private Sub SaveLog(ByVal target As String)
