@@ -248,7 +248,7 @@ Partial Public Class frnMain
             Return False
         End If
 
-        If myRUP Is Nothing OrElse DesRUP Is Nothing OrElse DesRUP.DPlanModule Is Nothing Then
+        If DesRUP Is Nothing OrElse DesRUP.DPlanModule Is Nothing Then
             Return False
         End If
 
@@ -322,7 +322,7 @@ Partial Public Class frnMain
             Return False
         End If
 
-        If myRUP Is Nothing OrElse DesRUP Is Nothing OrElse DesRUP.DPlanModule Is Nothing Then
+        If DesRUP Is Nothing OrElse DesRUP.DPlanModule Is Nothing Then
             Return False
         End If
 
