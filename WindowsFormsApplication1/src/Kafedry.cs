@@ -33,7 +33,7 @@ namespace WindowsFormsApplication1
             Data.ToHide.Clear();
         }
 
-        private void button1_Click(object sender, EventArgs e)
+        private void buttonOK_Click(object sender, EventArgs e)
         {
             for(int i = 0; i<checkedListFields.Items.Count; i++)
             {
@@ -80,7 +80,7 @@ namespace WindowsFormsApplication1
             this.buttonOK.TabIndex = 37;
             this.buttonOK.Text = "ОК";
             this.buttonOK.UseVisualStyleBackColor = true;
-            this.buttonOK.Click += new System.EventHandler(this.button1_Click);
+            this.buttonOK.Click += new System.EventHandler(this.buttonOK_Click);
             // 
             // checkedListFields
             // 

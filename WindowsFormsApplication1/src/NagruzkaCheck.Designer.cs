@@ -49,7 +49,7 @@ namespace WindowsFormsApplication1
             this.buttonGo.TabIndex = 1;
             this.buttonGo.Text = "Запуск";
             this.buttonGo.UseVisualStyleBackColor = true;
-            this.buttonGo.Click += new System.EventHandler(this.button1_Click);
+            this.buttonGo.Click += new System.EventHandler(this.buttonGo_Click);
             // 
             // radioAnalysis
             // 

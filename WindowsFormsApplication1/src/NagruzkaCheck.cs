@@ -17,7 +17,7 @@ namespace WindowsFormsApplication1
         /// Each click opens a new non-modal window. Repeated clicks open several copies side by
         /// side.
         /// </summary>
-        private void button1_Click(object sender, EventArgs e)
+        private void buttonGo_Click(object sender, EventArgs e)
         {
             if (radioAnalysis.Checked)
             {
