@@ -18,7 +18,7 @@ namespace WindowsFormsApplication1
     {
         public bool isInRole(string sRole, int iObjectCode, ref string sPromt)
         {
-            string sDomain = "";
+            string sLogin = "";
             string sSecurityID = "";
             int nRoleID = 0;
             int nUserID = 0;
@@ -26,7 +26,7 @@ namespace WindowsFormsApplication1
             try
             {
 
-                sDomain = System.Environment.UserName; // Пользователь windows        
+                sLogin = System.Environment.UserName; // Пользователь windows        
                 DirectoryEntry directoryEntry = new DirectoryEntry(string.Format("WinNT://{0},Computer", System.Environment.MachineName));
                 // Takes the SID of the first child of the local computer entry and drops its
                 // relative ID, leaving the machine's account-domain SID.
@@ -63,7 +63,7 @@ namespace WindowsFormsApplication1
                 else
                     sql = "SELECT * FROM Пользователи WHERE ISNULL(Удален,0)=0 AND Логин=@Login AND Sid=@Sid";
                 SqlDataAdapter dataAdapterPersonal = new SqlDataAdapter(sql, connection);
-                dataAdapterPersonal.SelectCommand.Parameters.AddWithValue("@Login", sDomain);
+                dataAdapterPersonal.SelectCommand.Parameters.AddWithValue("@Login", sLogin);
                 dataAdapterPersonal.SelectCommand.Parameters.AddWithValue("@Domain", Environment.UserDomainName);
                 dataAdapterPersonal.SelectCommand.Parameters.AddWithValue("@Sid", sMachineSID);
                 DataTable dtPersonal = new System.Data.DataTable();
@@ -81,7 +81,7 @@ namespace WindowsFormsApplication1
                         // The @Sid value is bound to the "Sid" source column, so Update takes it
                         // from the changed row.
                         updateCommand.Parameters.Add("@Sid", SqlDbType.VarChar, 200, "Sid");
-                        updateCommand.Parameters.AddWithValue("@Login", sDomain);
+                        updateCommand.Parameters.AddWithValue("@Login", sLogin);
                         updateCommand.Parameters.AddWithValue("@Domain", Environment.UserDomainName);
 
                         dataAdapterPersonal.UpdateCommand = updateCommand;
@@ -95,9 +95,9 @@ namespace WindowsFormsApplication1
                 else
                 {
                     if (dtPersonal.Rows.Count == 0)
-                        sPromt = sPromt + "Пользователь " + sDomain + " с SID=" + sMachineSID + " отсутствует в БД" + "\r\n";
+                        sPromt = sPromt + "Пользователь " + sLogin + " с SID=" + sMachineSID + " отсутствует в БД" + "\r\n";
                     else
-                        sPromt = sPromt + "Нарушена структура роли " + sRole + " пользователя: " + sDomain + " с SID=" + sMachineSID + ", записей = " + dtPersonal.Rows.Count.ToString()+ "\r\n";
+                        sPromt = sPromt + "Нарушена структура роли " + sRole + " пользователя: " + sLogin + " с SID=" + sMachineSID + ", записей = " + dtPersonal.Rows.Count.ToString()+ "\r\n";
                     return false;
                 }
                 // Both IDs are integers read from the database before they are built into the
@@ -112,7 +112,7 @@ namespace WindowsFormsApplication1
                 if ((dtPersonalRole.Rows.Count == 1 && iObjectCode > 0) || (dtPersonalRole.Rows.Count >= 1 && iObjectCode == 0))
                     if (sMachineSID == sSecurityID)
                         return true;
-                sPromt = sPromt + "Пользователь " + sDomain + "  c SID=" + sMachineSID + " не обладает ролью " + sRole +
+                sPromt = sPromt + "Пользователь " + sLogin + "  c SID=" + sMachineSID + " не обладает ролью " + sRole +
                     " в Объекте " + iObjectCode.ToString() + "\r\n";
                 return false;
             }
