@@ -86,10 +86,10 @@ namespace WindowsFormsApplication1
 
                 // The department codes are read from the selected rows before any query runs. The
                 // SQL filter below is built only from these integers.
-                int[] serlectedKafs = new int[selRows.Length];
+                int[] selectedKafs = new int[selRows.Length];
                 for (int i = 0; i < selRows.Length; i++)
                 {
-                    serlectedKafs[i] = Convert.ToInt32(gridViewKafs.GetRowCellValue(selRows[i], "КодКафедры"));
+                    selectedKafs[i] = Convert.ToInt32(gridViewKafs.GetRowCellValue(selRows[i], "КодКафедры"));
                 }
 
                 // Builds a parenthesised OR list, because it is appended after AND in each query.
@@ -97,11 +97,11 @@ namespace WindowsFormsApplication1
                 // example, codes 5 and 12 give "(КодКафедры = '5' OR КодКафедры = '12')". At least
                 // one department must be selected: with none, index 0 throws and the catch shows
                 // the message.
-                sRws = "(КодКафедры = '" + serlectedKafs[0].ToString() + "'";
+                sRws = "(КодКафедры = '" + selectedKafs[0].ToString() + "'";
 
-                for (int i = 1; i < serlectedKafs.Length; i++)
+                for (int i = 1; i < selectedKafs.Length; i++)
                 {
-                    sRws = sRws + " OR КодКафедры = '" + serlectedKafs[i].ToString() + "'";
+                    sRws = sRws + " OR КодКафедры = '" + selectedKafs[i].ToString() + "'";
                 }
 
                 sRws += ")";
