@@ -74,10 +74,10 @@ namespace WindowsFormsApplication1
                             Data.nAuth = 3;
                             for (int j = 0; j < args.Length; j++)
                             {
-                                string first = String.Join(" ", args);
+                                string commandLine = String.Join(" ", args);
                                 // This searches the whole joined command line for "-l" and "-p" as
                                 // substrings, not as separate arguments.
-                                if (first.IndexOf("-l") == -1 || first.IndexOf("-p") == -1)
+                                if (commandLine.IndexOf("-l") == -1 || commandLine.IndexOf("-p") == -1)
                                 {
                                     Data.nAuth = 2;
                                     break;
