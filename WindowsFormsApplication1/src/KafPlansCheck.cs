@@ -898,7 +898,7 @@ namespace WindowsFormsApplication1
         {
             try
             {
-                Process userManagelPr = new Process();
+                Process userManualPr = new Process();
                 // The key is opened with write access. If the key or value is missing, this throws
                 // and the executable-folder fallback runs.
                 string dir = Registry.LocalMachine.OpenSubKey(@"SOFTWARE\WOW6432Node\DORVONOR Laboratory\Setup\", true).GetValue("InstallPath").ToString();
@@ -908,14 +908,14 @@ namespace WindowsFormsApplication1
                 {
                     dir += "\\";
                 }
-                userManagelPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
-                NagruzkaCheck.OpenDoc(userManagelPr);
+                userManualPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
+                NagruzkaCheck.OpenDoc(userManualPr);
             }
             catch (Exception)
             {
                 try
                 {
-                    Process userManagelPr = new Process();
+                    Process userManualPr = new Process();
                     // The folder of the exe (under Mono the process's main module is mono itself); the
                     // check below adds the separator.
                     string dir = Application.StartupPath;
@@ -923,8 +923,8 @@ namespace WindowsFormsApplication1
                     {
                         dir += "\\";
                     }
-                    userManagelPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
-                    NagruzkaCheck.OpenDoc(userManagelPr);
+                    userManualPr.StartInfo.FileName = dir + @"Doc\ПроверкаНагрузки.docx";
+                    NagruzkaCheck.OpenDoc(userManualPr);
                     
                 }
                 catch (Exception exc)
