@@ -185,9 +185,8 @@ namespace WindowsFormsApplication1
         /// </summary>
         public static DataTable LoadKafs()
         {
-                DataTable DT_Data = new DataTable();
                 // Departments whose "Удалена" is NULL count as not deleted.
-                return DT_Data = NagrCompare.LoadTable(@"SELECT DISTINCT Код AS КодКафедры, Название AS Кафедра FROM dbo.Кафедры WHERE(ISNULL(Удалена,0) = 0)");
+                return NagrCompare.LoadTable(@"SELECT DISTINCT Код AS КодКафедры, Название AS Кафедра FROM dbo.Кафедры WHERE(ISNULL(Удалена,0) = 0)");
         }
 
         /// <summary>
@@ -252,8 +251,7 @@ namespace WindowsFormsApplication1
         /// </summary>
         public static DataTable CheckKafsOp (string sQuery, string sParam)
         {
-            DataTable dtData = new DataTable();
-            dtData = NagrCompare.LoadTable(sQuery);
+            DataTable dtData = NagrCompare.LoadTable(sQuery);
             DataColumn parm = new DataColumn();
             parm.ColumnName = "Параметр";
             dtData.Columns.Add(parm) ;
@@ -290,8 +288,7 @@ namespace WindowsFormsApplication1
         /// </summary>
         public static int[] OpGetDistinct(string sQuery)
         {
-            DataTable dtData = new DataTable();
-            dtData = NagrCompare.LoadTable(sQuery);
+            DataTable dtData = NagrCompare.LoadTable(sQuery);
             
             // One slot per row, so duplicate department codes repeat unless the query itself uses
             // DISTINCT.
