@@ -144,7 +144,6 @@ namespace WindowsFormsApplication1
                     return true;
                 }
                 string sql = "SELECT        Код FROM dbo.ПреподавателиКафедры WHERE(УчебныйГод = @Year) AND(КодПреподавателя = @KodPrep) AND(КодКафедры = @KodKaf)";
-                DataTable dt = new DataTable();
                 if (LoadTable(sql,
                         new SqlParameter("@Year", sYear ?? ""),
                         new SqlParameter("@KodPrep", sKodPrep),
@@ -172,7 +171,6 @@ namespace WindowsFormsApplication1
                     return true;
                 }
                 string sql = "SELECT        Код FROM dbo.ПланыДисциплины WHERE(Код = @KodDis) AND (ISNULL(Удалена, 0) = '0')";
-                DataTable dt = new DataTable();
                 if (LoadTable(sql, new SqlParameter("@KodDis", sKodDis)).Rows.Count == 1)
                     return true;
                 else
