@@ -39,9 +39,7 @@ FROM            dbo.НагрузкаПреподНаучный RIGHT OUTER JOIN
                          dbo.Преподаватели.Код = dbo.НагрузкаПреподУченоеЗвание.КодПреподавателя LEFT OUTER JOIN
                          dbo.НагрузкаПреподОбразование ON dbo.Преподаватели.Код = dbo.НагрузкаПреподОбразование.КодПреподавателя
 WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%')";
-            DataTable prepTable = new DataTable();
-            prepTable = BaseConn.LoadTable(loadPrepsString);
-            return prepTable;
+            return BaseConn.LoadTable(loadPrepsString);
         }
 
 
@@ -102,10 +100,9 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
         public static string Department(string department)
         {
             string dep = null;
-            DataTable dtDep = new DataTable();
             // The name is matched exactly and only the first row is used; an unknown department
             // gives null rather than an error.
-            dtDep = BaseConn.LoadTable("select Код from Кафедры where Название = '" + Quote(department) + "'");
+            DataTable dtDep = BaseConn.LoadTable("select Код from Кафедры where Название = '" + Quote(department) + "'");
             if (dtDep.Rows.Count != 0)
             {
                 dep = dtDep.Rows[0]["Код"].ToString().Trim();
@@ -117,10 +114,9 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
         {
             int id = -1;
             float hours = 0;
-            DataTable dtPost = new DataTable();
             // A substring match on the post name, so a short name can hit a longer post; the first
             // row returned wins, and an unknown post gives id -1 with zero hours.
-            dtPost = BaseConn.LoadTable("select Код, НормаВремени from СправочникДолжности where НазваниеДолжности like '%" + Quote(post.Trim()) + "%'");
+            DataTable dtPost = BaseConn.LoadTable("select Код, НормаВремени from СправочникДолжности where НазваниеДолжности like '%" + Quote(post.Trim()) + "%'");
             if (dtPost.Rows.Count != 0)
             {
                 id = Convert.ToInt32(dtPost.Rows[0]["Код"]);
@@ -137,8 +133,7 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
         public static int PostId(string post)
         {
             int id = -1;
-            DataTable dtPost = new DataTable();
-            dtPost = BaseConn.LoadTable("select Код from СправочникДолжности where НазваниеДолжности like '%" + Quote(post.Trim()) + "%'");
+            DataTable dtPost = BaseConn.LoadTable("select Код from СправочникДолжности where НазваниеДолжности like '%" + Quote(post.Trim()) + "%'");
             if (dtPost.Rows.Count != 0)
             {
                 id = Convert.ToInt32(dtPost.Rows[0]["Код"]);
@@ -155,8 +150,7 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
         {
             int id = 0;
             string checkTable = @"SELECT        Код FROM            СправочникУченаяСтепень WHERE        УченаяСтепень LIKE '%" + Quote(step) + "%'";
-            DataTable dtStep = new DataTable();
-            dtStep = BaseConn.LoadTable(checkTable);
+            DataTable dtStep = BaseConn.LoadTable(checkTable);
             if (dtStep.Rows.Count != 0)
             {
                 // When several names contain the text, the last row returned is taken, not the
@@ -192,8 +186,7 @@ WHERE        (dbo.Преподаватели.ФИО NOT LIKE '%Вакансия%
         {
             int id = 0;
             string checkTable = @"SELECT        Код FROM            СправочникУченыеЗвания WHERE        УченоеЗвание LIKE '%" + Quote(rank) + "%'";
-            DataTable dtRank = new DataTable();
-            dtRank = BaseConn.LoadTable(checkTable);
+            DataTable dtRank = BaseConn.LoadTable(checkTable);
             if (dtRank.Rows.Count != 0)
             {
                 id = Convert.ToInt32(dtRank.Rows[dtRank.Rows.Count - 1]["Код"]);
