@@ -45,8 +45,7 @@ namespace PrepsAdding
             // not deleted.
             string sQuery = @"SELECT        Код, Название FROM dbo.Кафедры WHERE isnull(Удалена, 0) = '0'";
 
-            DataTable dt = new DataTable();
-            dt = BaseConn.LoadTable(sQuery);
+            DataTable dt = BaseConn.LoadTable(sQuery);
 
             for (int i = 0; i < dt.Rows.Count; i++)
             {
@@ -552,14 +551,12 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
 
                     sqlConnection.Open();
 
-                    DataTable dtProfDev = new DataTable();
-
                     // The duplicate test is a substring match on the document details. An empty
                     // details field matches any existing record, so nothing is added for a
                     // lecturer who already has courses.
                     string sCommand = @"SELECT        COUNT(*) AS Количество FROM dbo.ПреподавателиПовышенияКвалификации WHERE(КодПреподавателя = '" + Data.PrepID.ToString() + "') AND(РеквизитыДокумента LIKE '%" + SqlText(textBoxDocDetails.Text) + "%')";
 
-                    dtProfDev = BaseConn.LoadTable(sCommand);
+                    DataTable dtProfDev = BaseConn.LoadTable(sCommand);
 
                     if (Convert.ToInt32(dtProfDev.Rows[0]["Количество"]) == 0)
                     {
@@ -600,8 +597,6 @@ AND КодКафедры = '{SqlText(comboBoxKaf.Text.Split(' ')[0])}' AND Со�
                 sqlCommand.Connection = sqlConnection;
 
                 sqlConnection.Open();
-
-                DataTable dtAddAno = new DataTable();
 
                 // Both a department and a rate are required before anything is written. This
                 // branch is used when the same lecturer is added to another department or under
@@ -851,8 +846,7 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
         {
             try
             {
-                DataTable dtLoadPrepProf = new DataTable();
-                dtLoadPrepProf = BaseConn.LoadTable("SELECT Программа, РеквизитыДокумента FROM dbo.ПреподавателиПовышенияКвалификации WHERE КодПреподавателя = '" + Data.PrepID.ToString() + "'");
+                DataTable dtLoadPrepProf = BaseConn.LoadTable("SELECT Программа, РеквизитыДокумента FROM dbo.ПреподавателиПовышенияКвалификации WHERE КодПреподавателя = '" + Data.PrepID.ToString() + "'");
                 gridControlProfDev.DataSource = dtLoadPrepProf;
             }
             catch (Exception ex)
