@@ -142,9 +142,7 @@ namespace PrepsAdding
                     client.UseDefaultCredentials = true;
                     client.Proxy.Credentials = CredentialCache.DefaultCredentials;
 
-                    string url = Data.sURL;
-                    IDocument document = await BrowsingContext.New(Configuration.Default.WithDefaultLoader()).OpenAsync(url);
-                    docum = document;
+                    docum = await BrowsingContext.New(Configuration.Default.WithDefaultLoader()).OpenAsync(Data.sURL);
                 }
                 catch (Exception ex)
                 {
@@ -489,8 +487,7 @@ namespace PrepsAdding
                     if (!String.IsNullOrEmpty(s.Trim()))
                         strs.Add(s.Trim());
                 }
-                // With no records, the list gets a single "Н/д" entry. arrPD is never returned.
-                string[] arrPD = new string[strs.Count];
+                // With no records, the list gets a single "Н/д" entry.
                 if (strs.Count == 0)
                     strs.Add("Н/д");
                 return strs;
@@ -513,8 +510,6 @@ namespace PrepsAdding
             {
                 count = count + 1;
                 var arrClass = docum.QuerySelectorAll("tr:nth-child(" + (count).ToString() + ") [itemprop=profDevelopment]");
-
-                List<string> strs = new List<string>();
 
                 // Returns the row's whole text with record boundaries lost. Use PrepProfDev_Main
                 // when records are needed separately.
