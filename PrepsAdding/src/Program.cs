@@ -475,10 +475,10 @@ namespace PrepsAdding
                 string str;
                 // Each <br> is turned into a paragraph break so that <br>-separated and
                 // <p>-wrapped records both split on "</p>". Other markup stays in the strings.
-                if (arrClass.ElementAt(0).InnerHtml.ToString().IndexOf(@"<br>") != -1)
-                    str = arrClass.ElementAt(0).InnerHtml.ToString().Trim().Replace(@"<br>", @"</p><p>");
+                if (arrClass.ElementAt(0).InnerHtml.IndexOf(@"<br>") != -1)
+                    str = arrClass.ElementAt(0).InnerHtml.Trim().Replace(@"<br>", @"</p><p>");
                 else
-                    str = arrClass.ElementAt(0).InnerHtml.ToString().Trim();
+                    str = arrClass.ElementAt(0).InnerHtml.Trim();
 
                 str = str.Replace("<p>", "");
 
@@ -513,7 +513,7 @@ namespace PrepsAdding
 
                 // Returns the row's whole text with record boundaries lost. Use PrepProfDev_Main
                 // when records are needed separately.
-                return arrClass.ElementAt(0).TextContent.Trim().Trim();
+                return arrClass.ElementAt(0).TextContent.Trim();
             }
             catch (Exception ex)
             {
