@@ -1350,13 +1350,13 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 Process myProc = new Process();
                 // The manual is looked for under the install path from the registry first. If that
                 // key is missing, the catch tries the Doc folder next to the running executable.
-                string sURL = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"SOFTWARE\WOW6432Node\DORVONOR Laboratory\Setup\", true).GetValue("InstallPath").ToString();
-                if (sURL.LastIndexOf(@"\") != sURL.Length - 1)
+                string sDir = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(@"SOFTWARE\WOW6432Node\DORVONOR Laboratory\Setup\", true).GetValue("InstallPath").ToString();
+                if (sDir.LastIndexOf(@"\") != sDir.Length - 1)
                 {
-                    sURL += @"\";
+                    sDir += @"\";
                 }
 
-                myProc.StartInfo.FileName = sURL + @"Doc\PrepsAdding.docx";
+                myProc.StartInfo.FileName = sDir + @"Doc\PrepsAdding.docx";
                 OpenDoc(myProc);
             }
             catch (Exception)
@@ -1365,13 +1365,13 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 {
                     Process myProc = new Process();
                     // The folder of the exe (under Mono the process's main module is mono itself).
-                    string sURL = Application.StartupPath;
-                    if (sURL.LastIndexOf(@"\") != sURL.Length - 1)
+                    string sDir = Application.StartupPath;
+                    if (sDir.LastIndexOf(@"\") != sDir.Length - 1)
                     {
-                        sURL += @"\";
+                        sDir += @"\";
                     }
 
-                    myProc.StartInfo.FileName = sURL + @"Doc\PrepsAdding.docx";
+                    myProc.StartInfo.FileName = sDir + @"Doc\PrepsAdding.docx";
                     OpenDoc(myProc);
                 }
                 catch (Exception ex)
