@@ -259,8 +259,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                         // The pattern matches "научный сотрудник" with either a capital or a
                         // lower-case first letter. A row in НагрузкаПреподНаучный is written only
                         // for such posts.
-                        Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                        if (MyRegex4.Matches(comboBoxPost.Text.Trim()).Count != 0)
+                        Regex rgResearcher = new Regex(@"[Н|н]аучный сотрудник");
+                        if (rgResearcher.Matches(comboBoxPost.Text.Trim()).Count != 0)
                         {
                             sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(comboBoxPost.Text.Trim())}', '" + Data.PrepID.ToString() + "')";
                             sqlCommand.CommandText = sCommand;
@@ -270,8 +270,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                     else if (comboBoxPost.Enabled == false && Program.PrepPost(nIter).Length == 1)
                     {
                         string sPost2 = Program.PrepPost(nIter)[0].Trim();
-                        Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                        if (MyRegex4.Matches(sPost2).Count != 0)
+                        Regex rgResearcher = new Regex(@"[Н|н]аучный сотрудник");
+                        if (rgResearcher.Matches(sPost2).Count != 0)
                         {
                             sCommand = $@"INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('{SqlText(sPost2)}', '" + Data.PrepID.ToString() + "')";
                             sqlCommand.CommandText = sCommand;
@@ -437,8 +437,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 dtUPD.Clear();
                 if (comboBoxPost.Enabled == true)
                 {
-                    Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                    if (MyRegex4.Matches(comboBoxPost.Text.Trim()).Count != 0)
+                    Regex rgResearcher = new Regex(@"[Н|н]аучный сотрудник");
+                    if (rgResearcher.Matches(comboBoxPost.Text.Trim()).Count != 0)
                     {
                         sCommand = $@"SELECT        COUNT(*) AS Количество FROM dbo.НагрузкаПреподНаучный WHERE(Должность LIKE '%{SqlText(comboBoxPost.Text.Trim())}%') AND(КодПреподавателя LIKE '{Data.PrepID.ToString()}')";
                         dtUPD = BaseConn.LoadTable(sCommand);
@@ -454,8 +454,8 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 else if (comboBoxPost.Enabled == false && Program.PrepPost(nIter).Length == 1)
                 {
                     string sPost = Program.PrepPost(nIter)[0].Trim();
-                    Regex MyRegex4 = new Regex(@"[Н|н]аучный сотрудник");
-                    if (MyRegex4.Matches(sPost).Count != 0)
+                    Regex rgResearcher = new Regex(@"[Н|н]аучный сотрудник");
+                    if (rgResearcher.Matches(sPost).Count != 0)
                     {
                         sCommand = $@"SELECT        COUNT(*) AS Количество FROM dbo.НагрузкаПреподНаучный WHERE(Должность LIKE '%{SqlText(sPost)}%') AND(КодПреподавателя LIKE '{Data.PrepID.ToString()}')";
                         dtUPD = BaseConn.LoadTable(sCommand);
@@ -987,56 +987,56 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 {
                     // The first match wins. It is a date like "12.05.2021", or " 2019-2020", or "
                     // 2021"; the two year forms need a leading space, which Trim removes.
-                    Regex MyRegex1 = new Regex(@"((\d{1,2})\.(\d{1,2})\.(\d{2,4}))|(\s(20(\d{2})-20(\d{2})))|(\s(20(\d{2})))");
-                    MatchCollection MyMatches1 = MyRegex1.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
+                    Regex rgYear = new Regex(@"((\d{1,2})\.(\d{1,2})\.(\d{2,4}))|(\s(20(\d{2})-20(\d{2})))|(\s(20(\d{2})))");
+                    MatchCollection yearMatches = rgYear.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
 
-                    if (MyMatches1.Count == 0)
+                    if (yearMatches.Count == 0)
                     {
                         textBoxDevYear.Text = "";
                     }
                     else
                     {
-                        textBoxDevYear.Text = MyMatches1[0].Value.Trim();
+                        textBoxDevYear.Text = yearMatches[0].Value.Trim();
                     }
 
                     // The text is taken between straight quotes or «». The first Remove drops the
                     // opening mark; the string is now one shorter, so the closing mark sits at
                     // Length-2. For example, «Основы ИКТ» becomes Основы ИКТ.
-                    Regex MyRegex2 = new Regex(@"(""|«)[A-Яа-я .,;:()-]{1,}(""|»)");
-                    MatchCollection MyMatches2 = MyRegex2.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
+                    Regex rgProg = new Regex(@"(""|«)[A-Яа-я .,;:()-]{1,}(""|»)");
+                    MatchCollection progMatches = rgProg.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
 
-                    if (MyMatches2.Count == 0)
+                    if (progMatches.Count == 0)
                     {
                         textBoxProg.Text = "";
                     }
                     else
                     {
-                        textBoxProg.Text = MyMatches2[0].ToString().Remove(0, 1).Remove(MyMatches2[0].Length - 2, 1).Trim();
+                        textBoxProg.Text = progMatches[0].ToString().Remove(0, 1).Remove(progMatches[0].Length - 2, 1).Trim();
                     }
 
                     // This matches a document number after "№", optionally with "ПП" and dash- or
                     // dot-separated groups, or a bare 11–12 digit number.
-                    Regex MyRegex3 = new Regex(@"№\s?(ПП)?\s?\d{1,}([-\.]?\d{1,})+|\d{11,12}");
-                    MatchCollection MyMatches3 = MyRegex3.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
-                    if (MyMatches3.Count == 0)
+                    Regex rgDocDetails = new Regex(@"№\s?(ПП)?\s?\d{1,}([-\.]?\d{1,})+|\d{11,12}");
+                    MatchCollection docMatches = rgDocDetails.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
+                    if (docMatches.Count == 0)
                     {
                         textBoxDocDetails.Text = "";
                     }
                     else
                     {
-                        textBoxDocDetails.Text = MyMatches3[0].Value.Trim();
+                        textBoxDocDetails.Text = docMatches[0].Value.Trim();
                     }
 
                     // This finds hours written like "72 ч"; the split keeps just the digits, "72".
-                    Regex MyRegex4 = new Regex(@"\d{1,}\sч");
-                    MatchCollection MyMatches4 = MyRegex4.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
-                    if (MyMatches4.Count == 0)
+                    Regex rgHours = new Regex(@"\d{1,}\sч");
+                    MatchCollection hoursMatches = rgHours.Matches(Program.PrepProfDev_Main(nIter)[nDevIter]);
+                    if (hoursMatches.Count == 0)
                     {
                         textBoxHours.Text = "";
                     }
                     else
                     {
-                        textBoxHours.Text = MyMatches4[0].Value.Split(' ')[0].Trim();
+                        textBoxHours.Text = hoursMatches[0].Value.Split(' ')[0].Trim();
                     }
 
                     textBoxProfDev.Text = Program.PrepProfDev_Main(nIter)[nDevIter];
@@ -1047,50 +1047,50 @@ AND(Код = (SELECT MAX(Код) FROM dbo.Преподаватели WHERE (Фа
                 {
                     // The nDev 2 variant accepts a date or any "20xx" without needing a leading
                     // space.
-                    Regex MyRegex1 = new Regex(@"(\d{1,2})\.(\d{1,2})\.(\d{2,4})|(20(\d{2}))");
-                    MatchCollection MyMatches1 = MyRegex1.Matches(asProfDev[nDevIter]);
-                    if (MyMatches1.Count == 0)
+                    Regex rgYear = new Regex(@"(\d{1,2})\.(\d{1,2})\.(\d{2,4})|(20(\d{2}))");
+                    MatchCollection yearMatches = rgYear.Matches(asProfDev[nDevIter]);
+                    if (yearMatches.Count == 0)
                     {
                         textBoxDevYear.Text = "";
                     }
                     else
                     {
-                        textBoxDevYear.Text = MyMatches1[0].Value.Trim();
+                        textBoxDevYear.Text = yearMatches[0].Value.Trim();
                     }
 
-                    Regex MyRegex2 = new Regex(@"(""|«)[A-Яа-я .,;:()-]{1,}(""|»)");
-                    MatchCollection MyMatches2 = MyRegex2.Matches(asProfDev[nDevIter]);
-                    if (MyMatches2.Count == 0)
+                    Regex rgProg = new Regex(@"(""|«)[A-Яа-я .,;:()-]{1,}(""|»)");
+                    MatchCollection progMatches = rgProg.Matches(asProfDev[nDevIter]);
+                    if (progMatches.Count == 0)
                     {
                         textBoxProg.Text = "";
                     }
                     else
                     {
-                        textBoxProg.Text = MyMatches2[0].ToString().Remove(0, 1).Remove(MyMatches2[0].Length - 2, 1).Trim();
+                        textBoxProg.Text = progMatches[0].ToString().Remove(0, 1).Remove(progMatches[0].Length - 2, 1).Trim();
                     }
 
                     // This matches "№" followed by 4–13 digits, a bare 11–12 digit number, or "ПП"
                     // numbers, with or without "№".
-                    Regex MyRegex3 = new Regex(@"№(\s|\d)\d{3,12}|\d{11,12}|№\s?ПП\s?\d{1,}|ПП\s?\d{1,}");
-                    MatchCollection MyMatches3 = MyRegex3.Matches(asProfDev[nDevIter]);
-                    if (MyMatches3.Count == 0)
+                    Regex rgDocDetails = new Regex(@"№(\s|\d)\d{3,12}|\d{11,12}|№\s?ПП\s?\d{1,}|ПП\s?\d{1,}");
+                    MatchCollection docMatches = rgDocDetails.Matches(asProfDev[nDevIter]);
+                    if (docMatches.Count == 0)
                     {
                         textBoxDocDetails.Text = "";
                     }
                     else
                     {
-                        textBoxDocDetails.Text = MyMatches3[0].Value.Trim();
+                        textBoxDocDetails.Text = docMatches[0].Value.Trim();
                     }
 
-                    Regex MyRegex4 = new Regex(@"\d{1,}\sч");
-                    MatchCollection MyMatches4 = MyRegex4.Matches(asProfDev[nDevIter]);
-                    if (MyMatches4.Count == 0)
+                    Regex rgHours = new Regex(@"\d{1,}\sч");
+                    MatchCollection hoursMatches = rgHours.Matches(asProfDev[nDevIter]);
+                    if (hoursMatches.Count == 0)
                     {
                         textBoxHours.Text = "";
                     }
                     else
                     {
-                        textBoxHours.Text = MyMatches4[0].Value.Split(' ')[0].Trim();
+                        textBoxHours.Text = hoursMatches[0].Value.Split(' ')[0].Trim();
                     }
 
                     textBoxProfDev.Text = asProfDev[nDevIter];
