@@ -127,7 +127,7 @@ namespace PrepsAdding
 			progressBarAdding.Minimum = 0;
 			progressBarAdding.Maximum = rows.Length + rows1.Length;
 			progressBarAdding.Value = 0;
-			string login = null;
+			string importLog = null;
 			for (int i = 0; i < rows.Length; i++)
 			{
 				try
@@ -237,7 +237,7 @@ namespace PrepsAdding
 								}
 								else
 								{
-									login += "Преподаватель " + sSurname + " " + sName + " " + sPatronymic + " не был(-а) добавлен(-а) на кафедру " + gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim() + ", т.к. такая кафедра не была найдена в базе данных.\r\n\r\n";
+									importLog += "Преподаватель " + sSurname + " " + sName + " " + sPatronymic + " не был(-а) добавлен(-а) на кафедру " + gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim() + ", т.к. такая кафедра не была найдена в базе данных.\r\n\r\n";
 								}
 							}
 							if (dtPreps.Columns.IndexOf("Ученая степень") != -1)
@@ -537,7 +537,7 @@ namespace PrepsAdding
 							}
 							else
 							{
-								login += "Преподаватель " + sSurname + " " + sName + " " + sPatronymic + " не был(-а) добавлен(-а) на кафедру " + gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim() + ", т.к. такая кафедра не была найдена в базе данных.\r\n\r\n";
+								importLog += "Преподаватель " + sSurname + " " + sName + " " + sPatronymic + " не был(-а) добавлен(-а) на кафедру " + gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim() + ", т.к. такая кафедра не была найдена в базе данных.\r\n\r\n";
 							}
 
 							string SDDate;
@@ -703,7 +703,7 @@ namespace PrepsAdding
 					DataTable dtPrepID = BaseConn.LoadTable(selCom);
 					if (dtPrepID.Rows.Count == 0)
 					{
-						login += "\r\nПреподаватель " + sSurname2 + " " + sName2 + " " + sPatronymic2 + " не найден. Соответствующие записи добавлены не были";
+						importLog += "\r\nПреподаватель " + sSurname2 + " " + sName2 + " " + sPatronymic2 + " не найден. Соответствующие записи добавлены не были";
 						continue;
 					}
 					Data.PrepID = Convert.ToInt32(dtPrepID.Rows[0]["Код"]);
@@ -738,9 +738,9 @@ namespace PrepsAdding
 				}
 				progressBarAdding.Value++;
 			}
-			if (login != null)
+			if (importLog != null)
 			{
-				MessageBox.Show(login, "Лог импорта");
+				MessageBox.Show(importLog, "Лог импорта");
 			}
 			MessageBox.Show("Готово!", "Импорт", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
 
