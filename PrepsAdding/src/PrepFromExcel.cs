@@ -117,11 +117,11 @@ namespace PrepsAdding
 
 		private void buttonImport_Click(object sender, EventArgs e)
 		{
-			SqlConnection C = new SqlConnection(BaseConn.ConnectionString());
-			SqlCommand Com = new SqlCommand();
-			Com.Connection = C;
-			C.Open();
-			DataTable R = new DataTable();
+			SqlConnection conn = new SqlConnection(BaseConn.ConnectionString());
+			SqlCommand comm = new SqlCommand();
+			comm.Connection = conn;
+			conn.Open();
+			DataTable dtFound = new DataTable();
 			int[] rows = gridViewPreps.GetSelectedRows();
 			int[] rows1 = gridViewEDU.GetSelectedRows();
 			progressBarAdding.Minimum = 0;
@@ -195,13 +195,13 @@ namespace PrepsAdding
 								sMail = string.Empty;
 							}
 							selCom = "UPDATE       Преподаватели SET " + PrepImpExp.SetExp(genExp)[1] + ", " + PrepImpExp.SetExp(prepExp)[2] + sMail + (dtPreps.Columns.IndexOf("Пол") != -1 ? ", ПолМуж = " + sMale : "") + " WHERE(Фамилия LIKE '" + EscapeSql(sSurname) + "') AND(Имя LIKE '" + EscapeSql(sName) + "') AND(Отчество LIKE '" + EscapeSql(sPatronymic) + "') AND(CONVERT(varchar(max), ДатаРождения, 104) like '%" + sDOB.Replace('T', ' ') + "%') ";
-							Com.CommandText = selCom;
-							Com.ExecuteNonQuery();
+							comm.CommandText = selCom;
+							comm.ExecuteNonQuery();
 
 							selCom = "SELECT КодПреподавателя FROM dbo.ПреподавателиКафедры WHERE(КодПреподавателя = '" + Data.PrepID + "') AND (УчебныйГод = '" + Data.sYear + "') AND (Совместительство = '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "')";
-							R.Clear();
-							R = BaseConn.LoadTable(selCom);
-							if (R.Rows.Count == 0)
+							dtFound.Clear();
+							dtFound = BaseConn.LoadTable(selCom);
+							if (dtFound.Rows.Count == 0)
 							{
 								string post;
 								Post p = PrepImpExp.GetPost(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
@@ -231,8 +231,8 @@ namespace PrepsAdding
 									}
 
 									selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rank + ", " + post + ", " + res + ")";
-									Com.CommandText = selCom;
-									Com.ExecuteNonQuery();
+									comm.CommandText = selCom;
+									comm.ExecuteNonQuery();
 
 								}
 								else
@@ -254,14 +254,14 @@ namespace PrepsAdding
 									string SDNum = string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim()) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim()) + "'";
 
 									selCom = "SELECT КодПреподавателя, КодСтепени FROM НагрузкаПреподУченаяСтепень WHERE КодПреподавателя = '" + Data.PrepID + "' AND КодСтепени = '" + PrepImpExp.EdStepId(prepSD) + "'";
-									R.Clear();
-									R = BaseConn.LoadTable(selCom);
-									if (R.Rows.Count == 0)
+									dtFound.Clear();
+									dtFound = BaseConn.LoadTable(selCom);
+									if (dtFound.Rows.Count == 0)
 									{
 
 										selCom = "INSERT INTO НагрузкаПреподУченаяСтепень (КодПреподавателя, КодСтепени, Дата, НомерДокумента) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdStepId(prepSD) + "', " + SDdate + ", " + SDNum + ")";
-										Com.CommandText = selCom;
-										Com.ExecuteNonQuery();
+										comm.CommandText = selCom;
+										comm.ExecuteNonQuery();
 									}
 								}
 							}
@@ -279,14 +279,14 @@ namespace PrepsAdding
 									string SBNum = string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) + "'";
 
 									selCom = "SELECT КодПреподавателя, КодЗвания FROM НагрузкаПреподУченоеЗвание WHERE КодПреподавателя = '" + Data.PrepID + "' AND КодЗвания = '" + PrepImpExp.EdRankId(prepSB) + "'";
-									R.Clear();
-									R = BaseConn.LoadTable(selCom);
-									if (R.Rows.Count == 0)
+									dtFound.Clear();
+									dtFound = BaseConn.LoadTable(selCom);
+									if (dtFound.Rows.Count == 0)
 									{
 
 										selCom = "INSERT INTO НагрузкаПреподУченоеЗвание (КодПреподавателя, КодЗвания, Дата, Номер) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdRankId(prepSB) + "', " + SBdate + ", " + SBNum + ")";
-										Com.CommandText = selCom;
-										Com.ExecuteNonQuery();
+										comm.CommandText = selCom;
+										comm.ExecuteNonQuery();
 									}
 								}
 							}
@@ -315,9 +315,9 @@ namespace PrepsAdding
 								}
 
 								selCom = "SELECT Специальность, Квалификация, КодПреподавателя FROM НагрузкаПреподОбразование WHERE Специальность like '" + QualData + "%' AND Квалификация " + prog + " AND КодПреподавателя = '" + Data.PrepID + "'";
-								R.Clear();
-								R = BaseConn.LoadTable(selCom);
-								if (R.Rows.Count == 0)
+								dtFound.Clear();
+								dtFound = BaseConn.LoadTable(selCom);
+								if (dtFound.Rows.Count == 0)
 								{
 									if (prog.IndexOf('=') != -1)
 									{
@@ -329,8 +329,8 @@ namespace PrepsAdding
 										prog = prog.Remove(0, 3);
 									}
 									selCom = "SET LANGUAGE russian; INSERT INTO НагрузкаПреподОбразование (НаименованиеОрганизации, Специальность, Квалификация, КодПреподавателя, ГодОкончания, НомерДокумента) VALUES(" + org + ", '" + QualData + "', " + prog + ", '" + Data.PrepID + "', " + YObr + ", " + Nobr + ")";
-									Com.CommandText = selCom;
-									Com.ExecuteNonQuery();
+									comm.CommandText = selCom;
+									comm.ExecuteNonQuery();
 								}
 							}
 
@@ -339,13 +339,13 @@ namespace PrepsAdding
 							if (reg.Matches(res4).Count != 0 && res4 != "" && res4 != null)
 							{
 								selCom = "SELECT Должность, КодПреподавателя FROM НагрузкаПреподНаучный WHERE Должность = '" + res4 + "' AND КодПреподавателя = '" + Data.PrepID + "'";
-								R.Clear();
-								R = BaseConn.LoadTable(selCom);
-								if (R.Rows.Count == 0)
+								dtFound.Clear();
+								dtFound = BaseConn.LoadTable(selCom);
+								if (dtFound.Rows.Count == 0)
 								{
 									selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + res4 + "', '" + Data.PrepID + "')";
-									Com.CommandText = selCom;
-									Com.ExecuteNonQuery();
+									comm.CommandText = selCom;
+									comm.ExecuteNonQuery();
 								}
 							}
 
@@ -355,13 +355,13 @@ namespace PrepsAdding
 								if (!string.IsNullOrEmpty(res9))
 								{
 									selCom = "SELECT Код FROM НагрузкаПреподРаботодатель WHERE КодПреподавателя = '" + Data.PrepID + "' AND Наименование = '" + res9 + "'";
-									R.Clear();
-									R = BaseConn.LoadTable(selCom);
-									if (R.Rows.Count == 0)
+									dtFound.Clear();
+									dtFound = BaseConn.LoadTable(selCom);
+									if (dtFound.Rows.Count == 0)
 									{
 										selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + res9 + "')";
-										Com.CommandText = selCom;
-										Com.ExecuteNonQuery();
+										comm.CommandText = selCom;
+										comm.ExecuteNonQuery();
 									}
 								}
 							}
@@ -372,13 +372,13 @@ namespace PrepsAdding
 								if (!string.IsNullOrEmpty(uid_1C))
 								{
 									selCom = "SELECT Код FROM Преподаватели WHERE Код = '" + Data.PrepID + "' AND uid_1c = '" + uid_1C + "'";
-									R.Clear();
-									R = BaseConn.LoadTable(selCom);
-									if (R.Rows.Count == 0)
+									dtFound.Clear();
+									dtFound = BaseConn.LoadTable(selCom);
+									if (dtFound.Rows.Count == 0)
 									{
 										string sqlExp = "UPDATE Преподаватели SET uid_1c = '" + uid_1C + "' where Код = '" + Data.PrepID + "'";
-										Com.CommandText = sqlExp;
-										Com.ExecuteNonQuery();
+										comm.CommandText = sqlExp;
+										comm.ExecuteNonQuery();
 									}
 								}
 							}
@@ -398,27 +398,27 @@ namespace PrepsAdding
 								if (!string.IsNullOrEmpty(login1) && !string.IsNullOrEmpty(pass1))
 								{
 									selCom = "SELECT * FROM [dbo].[Пользователи] WHERE Логин = '" + EscapeSql(login1) + "'";
-									R.Clear();
-									R = BaseConn.LoadTable(selCom);
-									if (R.Rows.Count == 0)
+									dtFound.Clear();
+									dtFound = BaseConn.LoadTable(selCom);
+									if (dtFound.Rows.Count == 0)
 									{
 										selCom = "INSERT INTO [dbo].[Пользователи]\r\n                                                ([Логин]\r\n                                                ,[ФИО]\r\n                                                ,[Пароль]\r\n                                                ,[Email]\r\n                                                ,[ДатаСозданияПароля]\r\n                                                ,[Удален])\r\n                                                VALUES ('" + EscapeSql(login1) + "', '" + EscapeSql(sSurname + " " + sName + " " + sPatronymic) + "', '" + EscapeSql(CryptWord(login1 + pass1)) + "',  '" + sMail + "', GETDATE(), 0) ";
-										Com.CommandText = selCom;
-										Com.ExecuteNonQuery();
+										comm.CommandText = selCom;
+										comm.ExecuteNonQuery();
 
-										Com.CommandText = "SELECT isnull(ID,-1) FROM dbo.Пользователи WHERE Логин = '" + EscapeSql(login1) + "'";
-										object id_user = Com.ExecuteScalar();
+										comm.CommandText = "SELECT isnull(ID,-1) FROM dbo.Пользователи WHERE Логин = '" + EscapeSql(login1) + "'";
+										object id_user = comm.ExecuteScalar();
 
 										if (Convert.ToInt32(id_user) != -1 && id_user != null && !string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()))
 										{
 											var department1 = PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim());
 											if (!string.IsNullOrEmpty(department1))
 											{
-												Com.CommandText = "INSERT INTO [dbo].[Пользователи-Роли]\r\n                                                                        ([КодПользователя]\r\n                                                                        ,[КодРоли]\r\n                                                                        ,[КодОбъекта])\r\n                                                                        VALUES  (" + Convert.ToInt32(id_user) + ",1, " + department1 + ")";
-												Com.ExecuteNonQuery();
+												comm.CommandText = "INSERT INTO [dbo].[Пользователи-Роли]\r\n                                                                        ([КодПользователя]\r\n                                                                        ,[КодРоли]\r\n                                                                        ,[КодОбъекта])\r\n                                                                        VALUES  (" + Convert.ToInt32(id_user) + ",1, " + department1 + ")";
+												comm.ExecuteNonQuery();
 
-												Com.CommandText = " UPDATE[dbo].[Преподаватели]\r\n                                                                        SET КодПользователя = " + Convert.ToInt32(id_user) + " WHERE Код = " + Data.PrepID;
-												Com.ExecuteNonQuery();
+												comm.CommandText = " UPDATE[dbo].[Преподаватели]\r\n                                                                        SET КодПользователя = " + Convert.ToInt32(id_user) + " WHERE Код = " + Data.PrepID;
+												comm.ExecuteNonQuery();
 											}
 										}
 									}
@@ -494,14 +494,14 @@ namespace PrepsAdding
 							}
 
 							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, ОбщийСтаж, МесяцевРаботы, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
-							Com.CommandText = selCom;
-							Com.ExecuteNonQuery();
+							comm.CommandText = selCom;
+							comm.ExecuteNonQuery();
 
 							// заполнение поля Код с последующим занесением его в переменную Data.PrepID
 							selCom = "SELECT Код FROM dbo.Преподаватели WHERE(Фамилия LIKE '" + EscapeSql(sSurname) + "') AND(Имя LIKE '" + EscapeSql(sName) + "') AND(Отчество LIKE '" + EscapeSql(sPatronymic) + "') ";
-							R.Clear();
-							R = BaseConn.LoadTable(selCom);
-							Data.PrepID = Convert.ToInt32(R.Rows[R.Rows.Count - 1]["Код"]);
+							dtFound.Clear();
+							dtFound = BaseConn.LoadTable(selCom);
+							Data.PrepID = Convert.ToInt32(dtFound.Rows[dtFound.Rows.Count - 1]["Код"]);
 
 
 							string post;
@@ -532,8 +532,8 @@ namespace PrepsAdding
 
 								}
 								selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rank1 + ", " + post + ", " + res2 + ")";
-								Com.CommandText = selCom;
-								Com.ExecuteNonQuery();
+								comm.CommandText = selCom;
+								comm.ExecuteNonQuery();
 							}
 							else
 							{
@@ -556,8 +556,8 @@ namespace PrepsAdding
 								SDNum1 = ((String.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim())) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim()) + "'");
 
 								selCom = "INSERT INTO НагрузкаПреподУченаяСтепень (КодПреподавателя, КодСтепени, Дата, НомерДокумента) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdStepId(rank) + "', " + SDdate1 + ", " + SDNum1 + ")";
-								Com.CommandText = selCom;
-								Com.ExecuteNonQuery();
+								comm.CommandText = selCom;
+								comm.ExecuteNonQuery();
 
 							}
 							if ((dtPreps.Columns.IndexOf("Ученое звание") != -1 && !string.IsNullOrEmpty(d1)))
@@ -571,8 +571,8 @@ namespace PrepsAdding
 								string SBNum = string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) + "'";
 
 								selCom = "INSERT INTO НагрузкаПреподУченоеЗвание (КодПреподавателя, КодЗвания, Дата, Номер) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdRankId(d1) + "', " + SBdate + ", " + SBNum + ")";
-								Com.CommandText = selCom;
-								Com.ExecuteNonQuery();
+								comm.CommandText = selCom;
+								comm.ExecuteNonQuery();
 							}
 
 
@@ -611,8 +611,8 @@ namespace PrepsAdding
 									prog = prog.Remove(0, 3);
 								}
 								selCom = "SET LANGUAGE russian; INSERT INTO НагрузкаПреподОбразование (НаименованиеОрганизации, Специальность, Квалификация, КодПреподавателя, ГодОкончания, НомерДокумента) VALUES(" + org + ", '" + QualData + "', " + prog + ", '" + Data.PrepID + "', " + YObr + ", " + Nobr + ")";
-								Com.CommandText = selCom;
-								Com.ExecuteNonQuery();
+								comm.CommandText = selCom;
+								comm.ExecuteNonQuery();
 							}
 
 							string res5 = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
@@ -620,8 +620,8 @@ namespace PrepsAdding
 							if (reg1.Matches(res5).Count != 0 && res5 != "" && res5 != null)
 							{
 								selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + res5 + "', '" + Data.PrepID + "')";
-								Com.CommandText = selCom;
-								Com.ExecuteNonQuery();
+								comm.CommandText = selCom;
+								comm.ExecuteNonQuery();
 
 							}
 
@@ -631,8 +631,8 @@ namespace PrepsAdding
 								if (!string.IsNullOrEmpty(res10))
 								{
 									selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + res10 + "')";
-									Com.CommandText = selCom;
-									Com.ExecuteNonQuery();
+									comm.CommandText = selCom;
+									comm.ExecuteNonQuery();
 								}
 							}
 							if (dtPreps.Columns.IndexOf("UIDTeacher") != -1)
@@ -642,8 +642,8 @@ namespace PrepsAdding
 								{
 
 									string sqlExp = "UPDATE Преподаватели SET uid_1c = '" + uid_1C + "' where Код = '" + Data.PrepID + "'";
-									Com.CommandText = sqlExp;
-									Com.ExecuteNonQuery();
+									comm.CommandText = sqlExp;
+									comm.ExecuteNonQuery();
 
 								}
 							}
@@ -661,22 +661,22 @@ namespace PrepsAdding
 								if (!string.IsNullOrEmpty(login1) && !string.IsNullOrEmpty(pass1))
 								{
 									selCom = "INSERT INTO [dbo].[Пользователи]\r\n                                                ([Логин]\r\n                                                ,[ФИО]\r\n                                                ,[Пароль]\r\n                                                ,[Email]\r\n                                                ,[ДатаСозданияПароля]\r\n                                                ,[Удален])\r\n                                                VALUES ('" + EscapeSql(login1) + "','" + EscapeSql(sSurname + " " + sName + " " + sPatronymic) + "', '" + EscapeSql(CryptWord(login1 + pass1)) + "', '" + sMail + "', GETDATE(),0) ";
-									Com.CommandText = selCom;
-									Com.ExecuteNonQuery();
+									comm.CommandText = selCom;
+									comm.ExecuteNonQuery();
 
-									Com.CommandText = "SELECT isnull(ID,-1) FROM dbo.Пользователи WHERE(Логин = '" + EscapeSql(login1) + "')";
-									object id_user = Com.ExecuteScalar();
+									comm.CommandText = "SELECT isnull(ID,-1) FROM dbo.Пользователи WHERE(Логин = '" + EscapeSql(login1) + "')";
+									object id_user = comm.ExecuteScalar();
 
 									if (Convert.ToInt32(id_user) != -1 && !string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()))
 									{
 										var department1 = PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim());
 										if (!string.IsNullOrEmpty(department1))
 										{
-											Com.CommandText = "INSERT INTO [dbo].[Пользователи-Роли]\r\n                                                                        ([КодПользователя]\r\n                                                                        ,[КодРоли]\r\n                                                                        ,[КодОбъекта])\r\n                                                                        VALUES  (" + Convert.ToInt32(id_user) + ",1, " + department1 + ")";
-											Com.ExecuteNonQuery();
+											comm.CommandText = "INSERT INTO [dbo].[Пользователи-Роли]\r\n                                                                        ([КодПользователя]\r\n                                                                        ,[КодРоли]\r\n                                                                        ,[КодОбъекта])\r\n                                                                        VALUES  (" + Convert.ToInt32(id_user) + ",1, " + department1 + ")";
+											comm.ExecuteNonQuery();
 
-											Com.CommandText = " UPDATE[dbo].[Преподаватели]\r\n                                                                        SET КодПользователя = " + Convert.ToInt32(id_user) + " WHERE Код = " + Data.PrepID;
-											Com.ExecuteNonQuery();
+											comm.CommandText = " UPDATE[dbo].[Преподаватели]\r\n                                                                        SET КодПользователя = " + Convert.ToInt32(id_user) + " WHERE Код = " + Data.PrepID;
+											comm.ExecuteNonQuery();
 										}
 									}
 								}
@@ -717,19 +717,19 @@ namespace PrepsAdding
 					string DPOPlace = EscapeSql(gridViewEDU.GetRowCellValue(rows1[i], "Учреждение").ToString().Trim());
 					string DPOtypeDoc = EscapeSql(gridViewEDU.GetRowCellValue(rows1[i], "Вид документа").ToString().Trim());
 					selCom = "SELECT КодПреподавателя, РеквизитыДокумента, ВидДокумента FROM dbo.ПреподавателиПовышенияКвалификации WHERE(КодПреподавателя = '" + Data.PrepID + "') AND(РеквизитыДокумента LIKE '" + DPONum + "') AND(Программа like '" + DPOprog + "')";
-					R.Clear();
-					R = BaseConn.LoadTable(selCom);
-					if (R.Rows.Count == 0)
+					dtFound.Clear();
+					dtFound = BaseConn.LoadTable(selCom);
+					if (dtFound.Rows.Count == 0)
 					{
 						selCom = "INSERT INTO ПреподавателиПовышенияКвалификации (УчебныйГод, Программа, ОбъёмЧасов, ФормаПрограммы, МестоПрохождения, РеквизитыДокумента, КодПреподавателя, ВидДокумента) VALUES('" + DPOYear + "', '" + DPOprog + "', '" + DPOCount + "', '" + DPOQual + "', '" + DPOPlace + "', '" + DPONum + "', " + Data.PrepID.ToString() + ", '" + DPOtypeDoc + "')";
-						Com.CommandText = selCom;
-						Com.ExecuteNonQuery();
+						comm.CommandText = selCom;
+						comm.ExecuteNonQuery();
 					}
-					else if (R.Rows[R.Rows.Count - 1]["ВидДокумента"] == DBNull.Value)
+					else if (dtFound.Rows[dtFound.Rows.Count - 1]["ВидДокумента"] == DBNull.Value)
 					{
 						selCom = "UPDATE ПреподавателиПовышенияКвалификации SET ВидДокумента = '" + DPOtypeDoc + "' WHERE(КодПреподавателя = '" + Data.PrepID + "') AND(РеквизитыДокумента LIKE '" + DPONum + "') AND(Программа like '" + DPOprog + "')";
-						Com.CommandText = selCom;
-						Com.ExecuteNonQuery();
+						comm.CommandText = selCom;
+						comm.ExecuteNonQuery();
 					}
 				}
 				catch (Exception ex)
