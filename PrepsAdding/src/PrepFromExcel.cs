@@ -216,21 +216,21 @@ namespace PrepsAdding
 								}
 								if (!string.IsNullOrEmpty(PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim())))
 								{
-									string rank = string.Empty;
+									string rate = string.Empty;
 									int res = 0;
 									if (string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Trim()))
 									{
-										rank = "NULL";
+										rate = "NULL";
 									}
 									else
 									{
-										rank = SqlNumber(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Replace(',', '.').Trim() ?? "");
+										rate = SqlNumber(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Replace(',', '.').Trim() ?? "");
 										float d = 0;
 										float.TryParse(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString(), out d);
 										res = Convert.ToInt32(d * p.Norm);
 									}
 
-									selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rank + ", " + post + ", " + res + ")";
+									selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rate + ", " + post + ", " + res + ")";
 									comm.CommandText = selCom;
 									comm.ExecuteNonQuery();
 
@@ -447,21 +447,21 @@ namespace PrepsAdding
 								}
 							}
 
+							string degree = null;
 							string rank = null;
-							string d1 = null;
 							string post1 = null;
 							if (dtPreps.Columns.IndexOf("Ученая степень") != -1)
 							{
 								if (!string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Ученая степень").ToString().Trim()))
 								{
-									rank = gridViewPreps.GetRowCellValue(rows[i], "Ученая степень").ToString().Trim();
+									degree = gridViewPreps.GetRowCellValue(rows[i], "Ученая степень").ToString().Trim();
 								}
 							}
 							if (dtPreps.Columns.IndexOf("Ученое звание") != -1)
 							{
 								if (!string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Ученое звание").ToString().Trim()))
 								{
-									d1 = gridViewPreps.GetRowCellValue(rows[i], "Ученое звание").ToString().Trim();
+									rank = gridViewPreps.GetRowCellValue(rows[i], "Ученое звание").ToString().Trim();
 								}
 							}
 							if (dtPreps.Columns.IndexOf("E-Mail") != -1)
@@ -493,7 +493,7 @@ namespace PrepsAdding
 								prepExp1 = "лет мес.";
 							}
 
-							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, ОбщийСтаж, МесяцевРаботы, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((d1 == null) ? "NULL" : "'" + EscapeSql(d1) + "'") + ", " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
+							selCom = "SET LANGUAGE english; INSERT INTO Преподаватели (ФИО, Фамилия, Имя, Отчество, ПолМуж, ДатаРождения, Должность, Звание, Степень, EMail, ОбщийСтаж, МесяцевРаботы, ПедСтаж, ПедСтажМесяцев) VALUES('" + EscapeSql(sSurname + " " + (sName.Length > 0 ? sName.Substring(0, 1).Trim() + "." : "") + (sPatronymic.Length > 0 ? sPatronymic.Substring(0, 1).Trim() + "." : "")) + "', '" + EscapeSql(sSurname) + "', '" + EscapeSql(sName) + "', '" + EscapeSql(sPatronymic) + "', " + sMale + ", '" + sDateOfBirth.ToString("yyyy-MM-ddTHH:mm:ss").Trim() + "', '" + EscapeSql(post1) + "', " + ((rank == null) ? "NULL" : "'" + EscapeSql(rank) + "'") + ", " + ((degree == null) ? "NULL" : "'" + EscapeSql(degree) + "'") + ", '" + sMail + "', " + PrepImpExp.SetExp(genExp1)[0] + ", " + PrepImpExp.SetExp(prepExp1)[0] + ")";
 							comm.CommandText = selCom;
 							comm.ExecuteNonQuery();
 
@@ -517,21 +517,21 @@ namespace PrepsAdding
 							}
 							if (!string.IsNullOrEmpty(PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim())))
 							{
-								string rank1 = string.Empty;
+								string rate = string.Empty;
 								int res2 = 0;
 								if (string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Trim()))
 								{
-									rank1 = "NULL";
+									rate = "NULL";
 								}
 								else
 								{
-									rank1 = SqlNumber(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Replace(',', '.').Trim() ?? "");
+									rate = SqlNumber(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString().Replace(',', '.').Trim() ?? "");
 									float d2 = 0;
 									float.TryParse(gridViewPreps.GetRowCellValue(rows[i], "Ставок").ToString(), out d2);
 									res2 = Convert.ToInt32(d2 * p.Norm);
 
 								}
-								selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rank1 + ", " + post + ", " + res2 + ")";
+								selCom = "INSERT INTO ПреподавателиКафедры (КодПреподавателя, КодКафедры, Совместительство, УчебныйГод, Ставок, КодДолжности, РазрядЕТС) VALUES('" + Data.PrepID + "', '" + PrepImpExp.Department(gridViewPreps.GetRowCellValue(rows[i], "Подразделение").ToString().Trim()) + "', '" + PrepImpExp.Condition(gridViewPreps.GetRowCellValue(rows[i], "Условия привлечения").ToString().Trim()) + "', '" + Data.sYear + "', " + rate + ", " + post + ", " + res2 + ")";
 								comm.CommandText = selCom;
 								comm.ExecuteNonQuery();
 							}
@@ -543,7 +543,7 @@ namespace PrepsAdding
 							string SDDate;
 							string SDdate1;
 							string SDNum1;
-							if ((dtPreps.Columns.IndexOf("Ученая степень") != -1 && !string.IsNullOrEmpty(rank)))
+							if ((dtPreps.Columns.IndexOf("Ученая степень") != -1 && !string.IsNullOrEmpty(degree)))
 							{
 								SDDate = string.Empty;
 								if (!string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчСтДата").ToString().Trim()))
@@ -555,12 +555,12 @@ namespace PrepsAdding
 								SDdate1 = ((String.IsNullOrEmpty(SDDate.Trim())) ? "NULL" : "'" + SDDate.Trim() + "'");
 								SDNum1 = ((String.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim())) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчСтНомерДокумента").ToString().Trim()) + "'");
 
-								selCom = "INSERT INTO НагрузкаПреподУченаяСтепень (КодПреподавателя, КодСтепени, Дата, НомерДокумента) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdStepId(rank) + "', " + SDdate1 + ", " + SDNum1 + ")";
+								selCom = "INSERT INTO НагрузкаПреподУченаяСтепень (КодПреподавателя, КодСтепени, Дата, НомерДокумента) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdStepId(degree) + "', " + SDdate1 + ", " + SDNum1 + ")";
 								comm.CommandText = selCom;
 								comm.ExecuteNonQuery();
 
 							}
-							if ((dtPreps.Columns.IndexOf("Ученое звание") != -1 && !string.IsNullOrEmpty(d1)))
+							if ((dtPreps.Columns.IndexOf("Ученое звание") != -1 && !string.IsNullOrEmpty(rank)))
 							{
 								string SBDate = string.Empty;
 								if (!string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчЗвДата").ToString().Trim()))
@@ -570,7 +570,7 @@ namespace PrepsAdding
 								string SBdate = String.IsNullOrEmpty(SBDate.Trim()) ? "NULL" : "'" + SBDate.Trim() + "'";
 								string SBNum = string.IsNullOrEmpty(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) ? "NULL" : "'" + EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "УчЗвНомерДокумента").ToString().Trim()) + "'";
 
-								selCom = "INSERT INTO НагрузкаПреподУченоеЗвание (КодПреподавателя, КодЗвания, Дата, Номер) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdRankId(d1) + "', " + SBdate + ", " + SBNum + ")";
+								selCom = "INSERT INTO НагрузкаПреподУченоеЗвание (КодПреподавателя, КодЗвания, Дата, Номер) VALUES('" + Data.PrepID + "', '" + PrepImpExp.EdRankId(rank) + "', " + SBdate + ", " + SBNum + ")";
 								comm.CommandText = selCom;
 								comm.ExecuteNonQuery();
 							}
