@@ -334,16 +334,16 @@ namespace PrepsAdding
 								}
 							}
 
-							string res4 = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
+							string postText = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
 							System.Text.RegularExpressions.Regex reg = new System.Text.RegularExpressions.Regex(@"[Н|н]аучный сотрудник");
-							if (reg.Matches(res4).Count != 0 && res4 != "" && res4 != null)
+							if (reg.Matches(postText).Count != 0 && postText != "" && postText != null)
 							{
-								selCom = "SELECT Должность, КодПреподавателя FROM НагрузкаПреподНаучный WHERE Должность = '" + res4 + "' AND КодПреподавателя = '" + Data.PrepID + "'";
+								selCom = "SELECT Должность, КодПреподавателя FROM НагрузкаПреподНаучный WHERE Должность = '" + postText + "' AND КодПреподавателя = '" + Data.PrepID + "'";
 								dtFound.Clear();
 								dtFound = BaseConn.LoadTable(selCom);
 								if (dtFound.Rows.Count == 0)
 								{
-									selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + res4 + "', '" + Data.PrepID + "')";
+									selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + postText + "', '" + Data.PrepID + "')";
 									comm.CommandText = selCom;
 									comm.ExecuteNonQuery();
 								}
@@ -351,15 +351,15 @@ namespace PrepsAdding
 
 							if (dtPreps.Columns.IndexOf("Прежнее место работы") != -1)
 							{
-								string res9 = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Прежнее место работы").ToString().Trim());
-								if (!string.IsNullOrEmpty(res9))
+								string formerEmployer = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Прежнее место работы").ToString().Trim());
+								if (!string.IsNullOrEmpty(formerEmployer))
 								{
-									selCom = "SELECT Код FROM НагрузкаПреподРаботодатель WHERE КодПреподавателя = '" + Data.PrepID + "' AND Наименование = '" + res9 + "'";
+									selCom = "SELECT Код FROM НагрузкаПреподРаботодатель WHERE КодПреподавателя = '" + Data.PrepID + "' AND Наименование = '" + formerEmployer + "'";
 									dtFound.Clear();
 									dtFound = BaseConn.LoadTable(selCom);
 									if (dtFound.Rows.Count == 0)
 									{
-										selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + res9 + "')";
+										selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + formerEmployer + "')";
 										comm.CommandText = selCom;
 										comm.ExecuteNonQuery();
 									}
@@ -615,11 +615,11 @@ namespace PrepsAdding
 								comm.ExecuteNonQuery();
 							}
 
-							string res5 = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
+							string postText = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Должность").ToString().Trim());
 							System.Text.RegularExpressions.Regex reg1 = new System.Text.RegularExpressions.Regex(@"[Н|н]аучный сотрудник");
-							if (reg1.Matches(res5).Count != 0 && res5 != "" && res5 != null)
+							if (reg1.Matches(postText).Count != 0 && postText != "" && postText != null)
 							{
-								selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + res5 + "', '" + Data.PrepID + "')";
+								selCom = "INSERT INTO НагрузкаПреподНаучный (Должность, КодПреподавателя) VALUES('" + postText + "', '" + Data.PrepID + "')";
 								comm.CommandText = selCom;
 								comm.ExecuteNonQuery();
 
@@ -627,10 +627,10 @@ namespace PrepsAdding
 
 							if (dtPreps.Columns.IndexOf("Прежнее место работы") != -1)
 							{
-								string res10 = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Прежнее место работы").ToString().Trim());
-								if (!string.IsNullOrEmpty(res10))
+								string formerEmployer = EscapeSql(gridViewPreps.GetRowCellValue(rows[i], "Прежнее место работы").ToString().Trim());
+								if (!string.IsNullOrEmpty(formerEmployer))
 								{
-									selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + res10 + "')";
+									selCom = "INSERT INTO НагрузкаПреподРаботодатель(КодПреподавателя, Наименование) VALUES('" + Data.PrepID + "', '" + formerEmployer + "')";
 									comm.CommandText = selCom;
 									comm.ExecuteNonQuery();
 								}
