@@ -21,18 +21,18 @@ namespace WindowsFormsApplication1
         {
             if (radioAnalysis.Checked)
             {
-                Errors freeWork = new Errors();
-                freeWork.Show();
+                Errors errors = new Errors();
+                errors.Show();
             }
             else if (radioNagrActions.Checked)
             {
-                NagrOrigEvents freeWork = new NagrOrigEvents();
-                freeWork.Show();
+                NagrOrigEvents nagrOrigEvents = new NagrOrigEvents();
+                nagrOrigEvents.Show();
             }
             else if (radioCheckPlans.Checked)
             {
-                KafPlansCheck freeWork = new KafPlansCheck();
-                freeWork.Show();
+                KafPlansCheck kafPlansCheck = new KafPlansCheck();
+                kafPlansCheck.Show();
             }
             else
             {
