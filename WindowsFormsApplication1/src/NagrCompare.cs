@@ -104,9 +104,9 @@ namespace WindowsFormsApplication1
                 // query text.
                 sql = "SELECT * FROM dbo.[Пользователи-Роли] WHERE КодПользователя=" + nUserID.ToString() +
                     " AND КодРоли=" + nRoleID.ToString() + (iObjectCode > 0 ? ("  AND КодОбъекта=" + iObjectCode.ToString()) : "");
-                SqlDataAdapter dataAdapterPesonalRole = new SqlDataAdapter(sql, connection);
+                SqlDataAdapter dataAdapterPersonalRole = new SqlDataAdapter(sql, connection);
                 DataTable dtPersonalRole = new System.Data.DataTable();
-                dataAdapterPesonalRole.Fill(dtPersonalRole);
+                dataAdapterPersonalRole.Fill(dtPersonalRole);
                 // With an object code, exactly one link for that object is required. With 0, one
                 // or more links for the role in any object are enough.
                 if ((dtPersonalRole.Rows.Count == 1 && iObjectCode > 0) || (dtPersonalRole.Rows.Count >= 1 && iObjectCode == 0))
