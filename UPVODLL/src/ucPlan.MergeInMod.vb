@@ -169,7 +169,7 @@ Partial Public Class ucPlan
     Private Sub tsbHideControlMod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbHideControlMod.Click
 
         Dim mainView As Grid.GridView = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView)
-        Dim rDisc As DataRow = CType(mainView.GetFocusedDataRow, DataRow)
+        Dim rDisc As DataRow = mainView.GetFocusedDataRow
 
         If Not rDisc Is Nothing Then
             If rDisc("TypeObject") <> SOLBEFEN.Global.TypeObject.Control_object Then
@@ -212,7 +212,7 @@ Partial Public Class ucPlan
     Private Sub ПоказатьКонтрольПоМодулюToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbShowControlMod.Click
 
         Dim mainView As Grid.GridView = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView)
-        Dim rMod As DataRow = CType(mainView.GetFocusedDataRow, DataRow)
+        Dim rMod As DataRow = mainView.GetFocusedDataRow
 
         ' Showing starts from the module row, because hidden control rows are filtered out of the
         ' view and cannot be focused.
@@ -257,7 +257,7 @@ Partial Public Class ucPlan
 
     Private Sub tsbПреобразоватьВЗаголовок_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbПреобразоватьВЗаголовок.Click, tsbtПреобразоватьВЗаголовок.Click
 
-        Dim rModDisc As DataRow = CType(DirectCast(DesRUP.DPlanModule.MainGridControl.FocusedView, Grid.GridView).GetFocusedDataRow(), DataRow)
+        Dim rModDisc As DataRow = DirectCast(DesRUP.DPlanModule.MainGridControl.FocusedView, Grid.GridView).GetFocusedDataRow()
 
         If Not rModDisc Is Nothing Then
 
@@ -290,7 +290,7 @@ Partial Public Class ucPlan
 
     Private Sub tsbПреобразоватьВДисциплину_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbПреобразоватьВДисциплину.Click, tsbtПреобразоватьВДисциплину.Click
 
-        Dim rModDisc As DataRow = CType(DirectCast(DesRUP.DPlanModule.MainGridControl.FocusedView, Grid.GridView).GetFocusedDataRow(), DataRow)
+        Dim rModDisc As DataRow = DirectCast(DesRUP.DPlanModule.MainGridControl.FocusedView, Grid.GridView).GetFocusedDataRow()
         If Not rModDisc Is Nothing Then
 
             If Me.myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & rModDisc.Item("ID")).Length > 0 Then
@@ -325,7 +325,7 @@ Partial Public Class ucPlan
     Private Sub tsbtWithoutZET_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbWithoutZET.Click, tsbtWithoutZET.Click
 
         Dim rDiscBDis As DataRow
-        rDiscBDis = CType(TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow, DataRow)
+        rDiscBDis = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
         If rDiscBDis Is Nothing Then Exit Sub
 
         ' Only an Editing lock blocks this toggle.
@@ -363,7 +363,7 @@ Partial Public Class ucPlan
     Private Sub tsbtAdaptation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtAdaptation.Click
 
         Dim rDiscBDis As DataRow
-        rDiscBDis = CType(TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow, DataRow)
+        rDiscBDis = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
         If rDiscBDis Is Nothing Then Exit Sub
 
         If Me.myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & rDiscBDis.Item("ID") & " and КодЗапрета=" & SOLBEFEN.Global.LockType.Editing).Length > 0 Then
@@ -386,14 +386,14 @@ Partial Public Class ucPlan
 
 
     Private Sub tsbIzPhizkult_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbIzPhizkult.Click, tsbtIzPhizkult.Click
-        Dim Field As DataRow = CType(TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow, DataRow)
+        Dim Field As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
 
         DesRUP.DPlanModule.RefreshGrid(Nothing)
     End Sub
 
     Private Sub tsbPractDiff_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtPractDiff.Click
 
-        Dim Field As DataRow = CType(TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow, DataRow)
+        Dim Field As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
         If Field Is Nothing Then Exit Sub
 
         If Me.myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & Field.Item("ID") & " and КодЗапрета=" & SOLBEFEN.Global.LockType.Editing).Length > 0 Then
@@ -409,8 +409,8 @@ Partial Public Class ucPlan
         ' True.
         If myRUP.EduSPO_NPO = True Then
 
-            DesRUP.DPlanModule.UpdateSummaryName(CType(DesRUP.DPlanModule.MainGrid, DevExpress.XtraGrid.Views.BandedGrid.BandedGridView))
-            DesRUP.DPlanModule.UpdateSummaryName(CType(DesRUP.DPlanModule.MainGridFooter, DevExpress.XtraGrid.Views.BandedGrid.BandedGridView))
+            DesRUP.DPlanModule.UpdateSummaryName(DesRUP.DPlanModule.MainGrid)
+            DesRUP.DPlanModule.UpdateSummaryName(DesRUP.DPlanModule.MainGridFooter)
 
         End If
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, strIdHandlerChanged, False)
@@ -422,7 +422,7 @@ Partial Public Class ucPlan
 
     Private Sub tsbParamPr_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtParamPr.Click
 
-        Dim rDisc As DataRow = CType(TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow, DataRow)
+        Dim rDisc As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
         If rDisc Is Nothing Then Exit Sub
 
         DesRUP.DPlanModule.ChangeDistributeHours(rDisc)
