@@ -259,7 +259,7 @@ Partial Public Class ucPlan
         FAddNewBlock = Nothing
 
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, ProjInMod_Handler, False)
-        TryCast(DesRUP.DPlanModule.MainGrid, DevExpress.XtraGrid.Views.Grid.GridView).UpdateGroupSummary()
+        DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
         RRow = Nothing
         ' Levels are searched from 1 upward, and the first level holding ID_Module wins. RRow
         ' stays Nothing if none does, and then no focusing happens.

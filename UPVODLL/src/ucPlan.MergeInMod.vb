@@ -159,8 +159,8 @@ Partial Public Class ucPlan
 
             ' Summaries are recalculated after the handlers are reattached, so group and footer
             ' totals include the added rows.
-            DirectCast(DesRUP.DPlanModule.MainGrid, Grid.GridView).UpdateGroupSummary()
-            DirectCast(DesRUP.DPlanModule.MainGridFooter, Grid.GridView).UpdateTotalSummary()
+            DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
+            DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
         End If
 
@@ -353,8 +353,8 @@ Partial Public Class ucPlan
 
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, strIdHandlerChanged, False)
 
-        DirectCast(DesRUP.DPlanModule.MainGrid, Grid.GridView).UpdateGroupSummary()
-        DirectCast(DesRUP.DPlanModule.MainGridFooter, Grid.GridView).UpdateTotalSummary()
+        DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
+        DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
         Form.tsStatus.Text = "Готово"
         Me.Cursor = myCursor
@@ -379,8 +379,8 @@ Partial Public Class ucPlan
 
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, strIdHandlerChanged, False)
 
-        DirectCast(DesRUP.DPlanModule.MainGrid, Grid.GridView).UpdateGroupSummary()
-        DirectCast(DesRUP.DPlanModule.MainGridFooter, Grid.GridView).UpdateTotalSummary()
+        DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
+        DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
     End Sub
 
@@ -415,8 +415,8 @@ Partial Public Class ucPlan
         End If
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, strIdHandlerChanged, False)
 
-        DirectCast(DesRUP.DPlanModule.MainGrid, Grid.GridView).UpdateGroupSummary()
-        DirectCast(DesRUP.DPlanModule.MainGridFooter, Grid.GridView).UpdateTotalSummary()
+        DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
+        DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
     End Sub
 

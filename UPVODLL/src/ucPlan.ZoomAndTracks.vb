@@ -481,8 +481,8 @@ Partial Public Class ucPlan
 
         DesRUP.DPlanModule.AddHandler_Grid(DesRUP.DPlanModule.MainGrid, s_updates, False)
 
-        DirectCast(DesRUP.DPlanModule.MainGrid, GridView).UpdateGroupSummary()
-        DirectCast(DesRUP.DPlanModule.MainGridFooter, GridView).UpdateTotalSummary()
+        DesRUP.DPlanModule.MainGrid.UpdateGroupSummary()
+        DesRUP.DPlanModule.MainGridFooter.UpdateTotalSummary()
 
     End Sub
 #End Region
