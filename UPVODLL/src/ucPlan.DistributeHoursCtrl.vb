@@ -312,14 +312,14 @@ Partial Public Class ucPlan
         ' After a reset the editor holds DBNull, which converts to an empty string, so the course
         ' list stays empty.
         If rbtFilterCourse.Checked AndAlso chkCmbCourse.EditValue.ToString <> "" Then
-            For Each x In CType(chkCmbCourse.Properties.GetItems.GetCheckedValues, List(Of Object))
+            For Each x In chkCmbCourse.Properties.GetItems.GetCheckedValues
                 id = GetValueIsDBNull(x)
                 If Not DesRUP.DPlanModule.FListC.Contains(id) Then DesRUP.DPlanModule.FListC.Add(id)
             Next
         End If
         DesRUP.DPlanModule.FListI.Clear()
         If rbtFilterPeriod.Checked AndAlso chkCmbPeriod.EditValue.ToString <> "" Then
-            For Each x In CType(chkCmbPeriod.Properties.GetItems.GetCheckedValues, List(Of Object))
+            For Each x In chkCmbPeriod.Properties.GetItems.GetCheckedValues
                 id = GetValueIsDBNull(x)
                 If Not DesRUP.DPlanModule.FListI.Contains(id) Then
                     DesRUP.DPlanModule.FListI.Add(id)
@@ -334,7 +334,7 @@ Partial Public Class ucPlan
         ' The department filter has no radio-button condition and applies whenever values are
         ' checked.
         If ChkCmbKafedra.EditValue.ToString <> "" Then
-            For Each x In CType(ChkCmbKafedra.Properties.GetItems.GetCheckedValues, List(Of Object))
+            For Each x In ChkCmbKafedra.Properties.GetItems.GetCheckedValues
                 id = GetValueIsDBNull(x)
                 If Not DesRUP.DPlanModule.FListKaf.Contains(id) Then DesRUP.DPlanModule.FListKaf.Add(id)
             Next
