@@ -343,7 +343,7 @@ Public Class ucAuds
         If e.IsForGroupRow AndAlso e.Column.FieldName = "Block" Then
             ' The caption comes from the first data row of the group, since all rows of a block
             ' share one section name.
-            Dim dwRowView = TryCast(gvAuds.GetDataRow(gvAuds.GetDataRowHandleByGroupRowHandle(e.GroupRowHandle)), DataRow)
+            Dim dwRowView = gvAuds.GetDataRow(gvAuds.GetDataRowHandleByGroupRowHandle(e.GroupRowHandle))
             If dwRowView IsNot Nothing Then
                 e.DisplayText = dwRowView("Раздел").ToString
             End If
