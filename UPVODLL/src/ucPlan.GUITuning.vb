@@ -42,7 +42,7 @@ Partial Public Class ucPlan
         If myRUP.EduMag And (myRUP.OST < 3.5) Then tsmiPlanIGA.Visible = True Else tsmiPlanIGA.Visible = False
         tsbDetailGIA.Visible = Not myRUP.EduOrd_Int AndAlso Not myRUP.EduAssist AndAlso Not myRUP.EduOO AndAlso myRUP.OST >= 3.5 AndAlso (Not myRUP.EduAsp OrElse Not myRUP.OST = 3.75)
 
-        tsbDetailGIA.Image = CType(If(myRUP.DetailGiA, My.Resources.NotDeatailGIA, My.Resources.DetailGIA), Image)
+        tsbDetailGIA.Image = If(myRUP.DetailGiA, My.Resources.NotDeatailGIA, My.Resources.DetailGIA)
         tsbDetailGIA.Text = If(myRUP.DetailGiA, "Отключить", "Включить") + " детализацию блока ГИА"
 
         ' The separator is shown only when at least one of the GIA buttons next to it is visible.
@@ -118,8 +118,8 @@ Partial Public Class ucPlan
 
         tsbtHoursInW.Enabled = Not GetValueIsDBNull(myRUP.PlanParamRow.Item("FlagInfoOnCourses"))
 
-        tsbtOnCourse.Image = CType(If(GetValueIsDBNull(myRUP.PlanParamRow.Item("FlagInfoOnCourses")), My.Resources.green_r, My.Resources.grayR), Image)
-        tsbtOnImestr.Image = CType(If(Not GetValueIsDBNull(myRUP.PlanParamRow.Item("FlagInfoOnCourses")), My.Resources.green_r, My.Resources.grayR), Image)
+        tsbtOnCourse.Image = If(GetValueIsDBNull(myRUP.PlanParamRow.Item("FlagInfoOnCourses")), My.Resources.green_r, My.Resources.grayR)
+        tsbtOnImestr.Image = If(Not GetValueIsDBNull(myRUP.PlanParamRow.Item("FlagInfoOnCourses")), My.Resources.green_r, My.Resources.grayR)
 
         If myRUP.ZaochF OrElse myRUP.asZaochF Then
             tsbtHours.Visible = False
@@ -441,10 +441,10 @@ Partial Public Class ucPlan
 
     Private Sub SetEnableEmptyRowsButtons()
         Dim state = (DesRUP.DPlanModule.VisEmptyRows)
-        tsmiPlanVisEmptyRows.Image = CType(If(state, My.Resources.layout_split_vertical, My.Resources.layout_join_vertical), Image)
+        tsmiPlanVisEmptyRows.Image = If(state, My.Resources.layout_split_vertical, My.Resources.layout_join_vertical)
         tsmiPlanVisEmptyRows.Text = If(state, "Скрыть", "Показать") + " пустые строки"
 
-        tsbtPlanVisEmptyRows.Image = CType(If(state, My.Resources.layout_split_vertical, My.Resources.layout_join_vertical), Image)
+        tsbtPlanVisEmptyRows.Image = If(state, My.Resources.layout_split_vertical, My.Resources.layout_join_vertical)
         tsbtPlanVisEmptyRows.Text = If(state, "Скрыть", "Показать") + " пустые строки"
     End Sub
 

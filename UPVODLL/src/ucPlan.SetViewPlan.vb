@@ -57,7 +57,7 @@ Partial Public Class ucPlan
             Try
                 RemoveHandler tsbtOnCourse.CheckedChanged, AddressOf tsbtOnCourse_Click
                 tsbtOnCourse.Checked = DesRUP.DPlanModule.IsFilterCourse
-                tsbtOnCourse.Image = CType(If(DesRUP.DPlanModule.IsFilterCourse, My.Resources.green_r, My.Resources.grayR), Image)
+                tsbtOnCourse.Image = If(DesRUP.DPlanModule.IsFilterCourse, My.Resources.green_r, My.Resources.grayR)
                 AddHandler tsbtOnCourse.CheckedChanged, AddressOf tsbtOnCourse_Click
             Catch
             End Try
@@ -66,7 +66,7 @@ Partial Public Class ucPlan
             Try
                 RemoveHandler tsbtOnImestr.CheckedChanged, AddressOf tsbtOnImestr_Click
                 tsbtOnImestr.Checked = DesRUP.DPlanModule.IsFilterImestr
-                tsbtOnImestr.Image = CType(If(DesRUP.DPlanModule.IsFilterImestr, My.Resources.green_r, My.Resources.grayR), Image)
+                tsbtOnImestr.Image = If(DesRUP.DPlanModule.IsFilterImestr, My.Resources.green_r, My.Resources.grayR)
                 AddHandler tsbtOnImestr.CheckedChanged, AddressOf tsbtOnImestr_Click
             Catch
             End Try
@@ -75,8 +75,8 @@ Partial Public Class ucPlan
             ' Course filtering is unavailable while hours are shown per week.
             tsbtOnCourse.Enabled = Not DesRUP.DPlanModule.IsHoursInW
 
-            tsbtHours.Image = CType(If(Not DesRUP.DPlanModule.IsHoursInW, My.Resources.green_r, My.Resources.grayR), Image)
-            tsbtHoursInW.Image = CType(If(DesRUP.DPlanModule.IsHoursInW, My.Resources.green_r, My.Resources.grayR), Image)
+            tsbtHours.Image = If(Not DesRUP.DPlanModule.IsHoursInW, My.Resources.green_r, My.Resources.grayR)
+            tsbtHoursInW.Image = If(DesRUP.DPlanModule.IsHoursInW, My.Resources.green_r, My.Resources.grayR)
 
             ' Per-week hours are reimported inside Begin/EndDataUpdate so the grid redraws once.
             If DesRUP.DPlanModule.IsHoursInW Then
@@ -302,7 +302,7 @@ Partial Public Class ucPlan
         myRUP.ModulPlan.ChangeDetailGIA()
 
         ' The image and text describe the next action, not the current state.
-        tsbDetailGIA.Image = CType(If(myRUP.DetailGiA, My.Resources.NotDeatailGIA, My.Resources.DetailGIA), Image)
+        tsbDetailGIA.Image = If(myRUP.DetailGiA, My.Resources.NotDeatailGIA, My.Resources.DetailGIA)
         tsbDetailGIA.Text = If(myRUP.DetailGiA, "Отключить", "Включить") & " детализацию блока ГИА"
     End Sub
 
