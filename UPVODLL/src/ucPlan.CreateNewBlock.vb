@@ -48,7 +48,7 @@ Partial Public Class ucPlan
 
         'Переменный блок - блоки
         dvCycle = New DataView(TryCast(FAddNewBlock.LookUpEditBlock.Properties.DataSource, DataTable))
-        drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("ТипБлока=3 and КодПлана=" & myRUP.MyPlanRow.Код)
+        drArr = myRUP.PlanDS.ПланыЦиклы.Select("ТипБлока=3 and КодПлана=" & myRUP.MyPlanRow.Код)
         For Each r As DataRow In drArr
             If filter.Length > 0 Then filter &= " or "
             filter &= "Код=" & r.Item("Код")
@@ -78,7 +78,7 @@ Partial Public Class ucPlan
         If Not (myRUP.asAspFGT2022) And Not (myRUP.EduSPO) Then
             ' Facultative blocks are offered here only when no variable block is marked
             ' Факультативы. Tracks are always included.
-            drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("(ТипБлока=" & TipCikla.Блок & If(TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("ТипБлока=3 and Факультативы=true").Length = 0, " or Факультативы=true", "") & " or ТипОбъекта=" & TipObj.Трек & ") and КодПлана=" & myRUP.MyPlanRow.Код)
+            drArr = myRUP.PlanDS.ПланыЦиклы.Select("(ТипБлока=" & TipCikla.Блок & If(myRUP.PlanDS.ПланыЦиклы.Select("ТипБлока=3 and Факультативы=true").Length = 0, " or Факультативы=true", "") & " or ТипОбъекта=" & TipObj.Трек & ") and КодПлана=" & myRUP.MyPlanRow.Код)
             filter = ""
             For Each r As DataRow In drArr
                 If filter.Length > 0 Then filter &= " or "
@@ -88,10 +88,10 @@ Partial Public Class ucPlan
             ' A top-level block without children is listed itself. A block with children is
             ' replaced by its direct children, so only one nesting level below the top is
             ' reachable.
-            drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("КодПлана=" & myRUP.MyPlanRow.Код & " and КодРодителя is null")
+            drArr = myRUP.PlanDS.ПланыЦиклы.Select("КодПлана=" & myRUP.MyPlanRow.Код & " and КодРодителя is null")
             filter = ""
             For Each r As DataRow In drArr
-                drArrChild = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("КодПлана=" & myRUP.MyPlanRow.Код & " and КодРодителя=" & r.Item("Код"))
+                drArrChild = myRUP.PlanDS.ПланыЦиклы.Select("КодПлана=" & myRUP.MyPlanRow.Код & " and КодРодителя=" & r.Item("Код"))
                 If drArrChild.Length = 0 Then
                     'верхний уровень
                     If filter.Length > 0 Then filter &= " or "
@@ -107,7 +107,7 @@ Partial Public Class ucPlan
         ' With tracks and a set ElectDiscInBasePart, the filter built above is discarded and only
         ' the plan's tracks are offered.
         If myRUP.HasTracks AndAlso (Not (GetValueIsDBNull(myRUP.PlanParamRow.Item("ElectDiscInBasePart")))) Then
-            drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select((If(myRUP.HasTracks, "ТипОбъекта=" & TipObj.Трек, "")) & " and КодПлана=" & myRUP.MyPlanRow.Код)
+            drArr = myRUP.PlanDS.ПланыЦиклы.Select((If(myRUP.HasTracks, "ТипОбъекта=" & TipObj.Трек, "")) & " and КодПлана=" & myRUP.MyPlanRow.Код)
             filter = ""
             For Each r As DataRow In drArr
                 If filter.Length > 0 Then filter &= " or "
@@ -153,7 +153,7 @@ Partial Public Class ucPlan
                     "ТипОбъекта=" & TipObj.Модуль) & " and УровеньВложения<" & myRUP.CountLevel - 1
         ' "and" binds tighter than "or". Without ElectDiscInBasePart this is (ТипБлока=3 and
         ' cycle) or частный, so private blocks are always included.
-        drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 and ") & "ТипОбъекта=" & TipObj.Цикл & " or ТипБлока=" & TipCikla.частный & ") and КодПлана=" & myRUP.MyPlanRow.Код)
+        drArr = myRUP.PlanDS.ПланыЦиклы.Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 and ") & "ТипОбъекта=" & TipObj.Цикл & " or ТипБлока=" & TipCikla.частный & ") and КодПлана=" & myRUP.MyPlanRow.Код)
         If drArr.Length > 0 Then
             filter &= " and ("
             For Each r As DataRow In drArr
@@ -182,7 +182,7 @@ Partial Public Class ucPlan
         ''модули
         dvModulCaf = New DataView(TryCast(FAddNewBlock.LookUpEditModulesPr.Properties.DataSource, DataTable))
         filter = "ТипОбъекта=" & TipObj.Модуль & " and УровеньВложения<" & myRUP.CountLevel - 1
-        drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 and ") & "ТипОбъекта=" & TipObj.Блок & " or ТипБлока=" & TipCikla.частный & ") And КодПлана = " & myRUP.MyPlanRow.Код)
+        drArr = myRUP.PlanDS.ПланыЦиклы.Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 and ") & "ТипОбъекта=" & TipObj.Блок & " or ТипБлока=" & TipCikla.частный & ") And КодПлана = " & myRUP.MyPlanRow.Код)
         If drArr.Length > 0 Then
             filter &= " and ("
             For Each r As DataRow In drArr
@@ -213,7 +213,7 @@ Partial Public Class ucPlan
         filter = "ТипОбъекта=" & TipObj.Модуль & " and УровеньВложения<" & myRUP.CountLevel - 1
         ' Without the flag, variable blocks or private blocks qualify. With it, only private
         ' blocks qualify.
-        drArr = TryCast(myRUP.PlanDS.ПланыЦиклы, DataTable).Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 or ") & "ТипБлока=" & TipCikla.частный & ") And КодПлана = " & myRUP.MyPlanRow.Код)
+        drArr = myRUP.PlanDS.ПланыЦиклы.Select("(" & If(bElectDiscInBasePart, "", "ТипБлока=3 or ") & "ТипБлока=" & TipCikla.частный & ") And КодПлана = " & myRUP.MyPlanRow.Код)
         If drArr.Length > 0 Then
             filter &= " and ("
             For Each r As DataRow In drArr
