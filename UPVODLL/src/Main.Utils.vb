@@ -316,7 +316,7 @@ Partial Module Main
             End If
         Next
         ' The grid's parent form must be a frnMain, or this cast throws.
-        CType(CType(fGrid.ParentForm, frnMain).bsiMainSumm, DevExpress.XtraBars.BarItem).Caption = "Сумма=" & summCell
+        CType(fGrid.ParentForm, frnMain).bsiMainSumm.Caption = "Сумма=" & summCell
     End Sub
 
 #End Region
