@@ -400,7 +400,7 @@ Module PrintHeaderFooter
 									 Color.Black, New RectangleF(x, y, recwidth, recheigth), border)
 
 		returnTB.Font = fnt
-		CType(returnTB, DevExpress.XtraPrinting.VisualBrick).BackColor = backcolor
+		returnTB.BackColor = backcolor
 		returnTB.StringFormat = New DevExpress.XtraPrinting.BrickStringFormat(alignment, StringAlignment.Far)
 
 		Return New MyTextBrick(returnTB, x, y, recwidth, recheigth)
