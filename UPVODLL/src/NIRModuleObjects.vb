@@ -304,7 +304,7 @@ Public Class NIRComponent
     End Property
     Public ReadOnly Property Num_PlanItem As Integer
         Get
-            Return If(PlanItem Is Nothing OrElse PlanItem.IsНомерNull, 0, CInt(PlanItem.Номер))
+            Return If(PlanItem Is Nothing OrElse PlanItem.IsНомерNull, 0, PlanItem.Номер)
         End Get
     End Property
     Public ReadOnly Property DateBeg As Date?
