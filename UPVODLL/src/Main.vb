@@ -190,7 +190,7 @@ Partial Module Main
             Dim startInfo As New ProcessStartInfo(myUpdatePath, strCmdLine)
             startInfo.CreateNoWindow = True
             startInfo.UseShellExecute = False
-            Dim isProcessStarted = Process.Start(startInfo)
+            Process.Start(startInfo)
         End If
     End Sub
 
