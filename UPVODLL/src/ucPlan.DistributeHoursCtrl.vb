@@ -112,7 +112,6 @@ Partial Public Class ucPlan
         Dim codeInst As String
         'Код кафедры для персонализации
         codeInst = GetIndividualNumber()
-        Dim NameInst As String = ""
         'Код для персонализации
         If myRUP.flagForMINOTIX Then
             codeInst = "MINOTIX"
