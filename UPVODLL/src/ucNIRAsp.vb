@@ -278,7 +278,7 @@ Public Class ucNIRAsp
     ''' <summary>
     ''' Handles both buttons. Changes made during Init are ignored.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbByPeriod.CheckedChanged, rbByTheme.CheckedChanged
+    Private Sub rbByPeriodOrTheme_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbByPeriod.CheckedChanged, rbByTheme.CheckedChanged
         If in_progress OrElse DesRUP Is Nothing Then Return
         DNIRAsp.ViewMode = If(rbByPeriod.Checked, 0, 1)
         Me.FillData()
