@@ -16,7 +16,7 @@ Public Class ucOrgRequirenments
         gvRequirenments.Columns.Item("IsSelect").VisibleIndex = If((Not DesRUP.RUP.HideAllOrgRequirenments), 0, -1)
     End Sub
 
-    Private Sub bbiCheckTracks_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiSelectRequirenments.ItemClick
+    Private Sub bbiSelectRequirenments_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiSelectRequirenments.ItemClick
         ' Flip first: the column, caption and refill below all read the new value.
         DesRUP.RUP.HideAllOrgRequirenments = Not DesRUP.RUP.HideAllOrgRequirenments
         gvRequirenments.Columns.Item("IsSelect").VisibleIndex = If((Not RUP.HideAllOrgRequirenments), 0, -1)
