@@ -209,7 +209,7 @@ Partial Public Class ucPlan
 
     End Sub
 
-    Private Sub ПоказатьКонтрольПоМодулюToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbShowControlMod.Click
+    Private Sub tsbShowControlMod_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbShowControlMod.Click
 
         Dim mainView As Grid.GridView = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView)
         Dim rMod As DataRow = mainView.GetFocusedDataRow
