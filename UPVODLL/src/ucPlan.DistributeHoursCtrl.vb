@@ -108,7 +108,7 @@ Partial Public Class ucPlan
         frmPersentKaf.ShowDialog()
     End Sub
 
-    Private Sub tsbtDistributeHoursCtrl_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtDistributeHoursCtrl.Click
+    Private Sub tsbtDistributeHoursCtrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtDistributeHoursCtrl.Click
         Dim codeInst As String
         'Код кафедры для персонализации
         codeInst = GetIndividualNumber()
