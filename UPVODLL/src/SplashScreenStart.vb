@@ -27,7 +27,7 @@ Public NotInheritable Class SplashScreenStart
         TopMost = False
         RunHelp(2)
     End Sub
-    Private Sub OK_Button_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         If rbtNew.Checked Then OperationCode = 2
         If rbtOpenFile.Checked Then OperationCode = 1
         If rbtLoadFromDB.Checked Then
