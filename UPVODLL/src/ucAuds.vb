@@ -339,7 +339,7 @@ Public Class ucAuds
         End If
     End Sub
 
-    Private Sub FMainGrid_CustomColumnDisplayText(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs) Handles gvAuds.CustomColumnDisplayText
+    Private Sub gvAuds_CustomColumnDisplayText(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs) Handles gvAuds.CustomColumnDisplayText
         If e.IsForGroupRow AndAlso e.Column.FieldName = "Block" Then
             ' The caption comes from the first data row of the group, since all rows of a block
             ' share one section name.
