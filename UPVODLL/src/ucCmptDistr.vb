@@ -97,7 +97,7 @@ Public Class ucCmptDistr
         DesRUP.Form.tsStatus.Text = "Выполнение операции... Пожалуйста, подождите..." : DesRUP.Form.Update()
         ' After the general refresh, the competence lists of every plan row with ТипОбъекта 6 are
         ' refilled before the tree data is rebuilt.
-        For Each strPl As dsSOLBEFEN.ПланыСтрокиRow In DesRUP.RUP.PlanDS.ПланыСтроки.Select("ТипОбъекта=" & CStr(6))
+        For Each strPl As dsSOLBEFEN.ПланыСтрокиRow In DesRUP.RUP.PlanDS.ПланыСтроки.Select("ТипОбъекта=6")
             DesRUP.RUP.ModulPlan.FillCmptList(strPl.Код, strPl.УровеньВложения, True)
         Next
         DesRUP.DCmpt.FillDataForDisc()
