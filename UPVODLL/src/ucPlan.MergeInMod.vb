@@ -386,24 +386,24 @@ Partial Public Class ucPlan
 
 
     Private Sub tsbIzPhizkult_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbIzPhizkult.Click, tsbtIzPhizkult.Click
-        Dim Field As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
+        Dim rDisc As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
 
         DesRUP.DPlanModule.RefreshGrid(Nothing)
     End Sub
 
     Private Sub tsbPractDiff_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtPractDiff.Click
 
-        Dim Field As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
-        If Field Is Nothing Then Exit Sub
+        Dim rDisc As DataRow = TryCast(DesRUP.DPlanModule.MainGrid.GridControl.FocusedView, Grid.GridView).GetFocusedDataRow
+        If rDisc Is Nothing Then Exit Sub
 
-        If Me.myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & Field.Item("ID") & " and КодЗапрета=" & SOLBEFEN.Global.LockType.Editing).Length > 0 Then
+        If Me.myRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодСтроки=" & rDisc.Item("ID") & " and КодЗапрета=" & SOLBEFEN.Global.LockType.Editing).Length > 0 Then
             MsgBox("Данная операция недоступна для выбранной строки.", MsgBoxStyle.Exclamation, "Сообщение")
             Exit Sub
         End If
 
         Dim strIdHandlerChanged As String = DesRUP.DPlanModule.RemoveHandler_Grid(DesRUP.DPlanModule.MainGrid, False)
 
-        Me.myRUP.ModulPlan.SetDifPr(Field)
+        Me.myRUP.ModulPlan.SetDifPr(rDisc)
 
         ' Summary names on both the main and footer views are refreshed only when EduSPO_NPO is
         ' True.
