@@ -29,7 +29,7 @@ Partial Module Main
     ''' <param name="bZoomHead">Увеличивать ли высоту строк заголовка</param>
     ''' <param name="bZoomFont">Увеличивать ли размер шрифта</param>
     ''' <param name="bBeginEndUpdate">Необходимо ли блокировать перерисовку строк</param>
-    Function ZoomFontInGridView0(ByRef GW As GridView, ByVal bPlus As Boolean, Optional ByRef GW1 As GridView = Nothing, _
+    Function ZoomFontInGridViewByStep(ByRef GW As GridView, ByVal bPlus As Boolean, Optional ByRef GW1 As GridView = Nothing, _
                                 Optional ByRef GW2 As GridView = Nothing, Optional ByRef GW3 As GridView = Nothing, _
                                 Optional ByVal bZoomHead As Boolean = True, Optional ByVal bZoomFont As Boolean = True, _
                                 Optional ByVal bBeginEndUpdate As Boolean = True) As Boolean
@@ -260,14 +260,14 @@ Partial Module Main
             If bBeginEndUpdate Then
                 GW.EndUpdate()
             End If
-            ZoomFontInGridView0 = True
+            ZoomFontInGridViewByStep = True
         Catch ex As Exception
             For i = locked.Count - 1 To 0 Step -1
                 locked(i).EndUpdate()
             Next
             ' Any error is shown to the user, and the function reports False instead of throwing.
             MsgBox(ex.Message)
-            ZoomFontInGridView0 = False
+            ZoomFontInGridViewByStep = False
         End Try
     End Function
     Function ShowSaveFileDialog(ByVal title As String, ByVal filter As String, ByVal fileName As String) As String

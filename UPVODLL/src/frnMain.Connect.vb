@@ -342,9 +342,9 @@ Partial Public Class frnMain
             With My.Computer.Keyboard
                 If .CtrlKeyDown Then
                     If e.Delta > 0 Then
-                        ZoomFontInGridView0(GridCompetence, True, GridObject, Nothing, Nothing, True, True, True)
+                        ZoomFontInGridViewByStep(GridCompetence, True, GridObject, Nothing, Nothing, True, True, True)
                     Else
-                        ZoomFontInGridView0(GridCompetence, False, GridObject, Nothing, Nothing, True, True, True)
+                        ZoomFontInGridViewByStep(GridCompetence, False, GridObject, Nothing, Nothing, True, True, True)
                     End If
 
                 End If
