@@ -47,7 +47,7 @@ Public Class ucSearchPanel
     End Property
 
 
-    Private Sub txtSearchDisc_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearchDisc.Click
+    Private Sub txtSearchDisc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearchDisc.Click
         UpdateInfo()
     End Sub
 
