@@ -145,7 +145,7 @@ Partial Public Class ucPlan
         tsbModuleBaseControls.Enabled = vis
         tsbModuleAllControls.Enabled = Not vis
     End Sub
-    Private Sub tsbParamBlocks_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub tsbParamBlocks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tsbParamBlocks.Click
         ' Handlers are detached before the dialog and reattached even on Cancel.
         Dim handl As String = DesRUP.DPlanModule.RemoveHandler_Grid(DesRUP.DPlanModule.MainGrid, False)
