@@ -1091,7 +1091,7 @@ namespace DRANOLOR
                         return;
                     }
                     string globText = tList.GetRowCellDisplayText(e.Node, tc);
-                    Font f = ((DevExpress.Utils.AppearanceObject)tList.Columns[tc.FieldName].AppearanceCell).Font;
+                    Font f = tList.Columns[tc.FieldName].AppearanceCell.Font;
                     float MeasureStringSpaceWidth = (float)Math.Ceiling(gStr.MeasureString(" ", f).Width);
 
 
@@ -1172,13 +1172,13 @@ namespace DRANOLOR
                     {
                         if(ptn != null)
                         {
-                            ptn.SetValue((object)1, ptn?.GetDisplayText(1) + gs);
+                            ptn.SetValue(1, ptn?.GetDisplayText(1) + gs);
                         }
                     } else if(gs != "" && ptn != null && ptn.GetDisplayText(1).Contains(gs))
                     {
                         if (ptn != null)
                         {
-                            ptn.SetValue((object)1, ptn?.GetDisplayText(1).Replace(gs, ""));
+                            ptn.SetValue(1, ptn?.GetDisplayText(1).Replace(gs, ""));
                         }
                     }
                 }

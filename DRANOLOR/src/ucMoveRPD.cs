@@ -254,13 +254,13 @@ namespace DRANOLOR
 
         int[,] GetRPArray(int id_sws, int id_tws, ref string err, ref clsWorkSpace sws)
         {
-            sws = new clsWorkSpace((int)id_sws);
+            sws = new clsWorkSpace(id_sws);
             if (sws == null || sws.PRow == null)
             {
                 err = "Не удалось загрузить исходный план";
                 return null;
             }
-            clsWorkSpace tws = new clsWorkSpace((int)id_tws);
+            clsWorkSpace tws = new clsWorkSpace(id_tws);
             if (tws == null || tws.PRow == null)
             {
                 err = "Не удалось загрузить конечный план";
@@ -814,7 +814,7 @@ namespace DRANOLOR
             {
                 string com = "";
                 SqlDataAdapter sda = new SqlDataAdapter(Global.GetSelectCommand(disc_dt) + (com != "" ? " WHERE " : "") + com, SOLBEFEN.Global.cnn);
-                sda.Fill((DataTable)disc_dt);
+                sda.Fill(disc_dt);
             }
             dlgPlDiscsT d = new dlgPlDiscsT(true);
             d.FillData("", disc_dt, new SOLBEFEN.dsSOLBEFEN.КафедрыDataTable(), "", Objects);

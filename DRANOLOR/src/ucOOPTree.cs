@@ -875,7 +875,7 @@ namespace DRANOLOR
 
                     // The listed fields keep the workspace values, so the key, level,
                     // qualification, standard type and usage flag survive the import.
-                    SOLBEFEN.Global.ImportDataRow(ds_loc.ООП[0] as DataRow, oop as DataRow, new string[] { "Код", "УровеньОбразования", "Квалификация", "ТипГОСа", "Используется" }, false);
+                    SOLBEFEN.Global.ImportDataRow(ds_loc.ООП[0], oop, new string[] { "Код", "УровеньОбразования", "Квалификация", "ТипГОСа", "Используется" }, false);
                     
 
                     ws.ImportVDFromMDB(ds_loc.ООП[0].Код, ds_loc.ВидыДеятельности, true);
@@ -894,7 +894,7 @@ namespace DRANOLOR
                             // may not be unique. The first match wins.
                             if (SOLBEFEN.Global.EqualText(rw_vd.Наименование, rw2.Наименование, 2)) //так точно, т.к. код может быть не уникальным
                             {
-                                SOLBEFEN.Global.ImportDataRow(rw_vd as DataRow, rw2 as DataRow, new string[] { "КодООП" });
+                                SOLBEFEN.Global.ImportDataRow(rw_vd, rw2, new string[] { "КодООП" });
                                 rep = rep + (rep == "" ? "" : "\r\n") + "Вид деятельности '" + rw2.Код.ToString() + " // " + rw2.Наименование + "' дополнен данными из '" + rw_vd.Код.ToString() + " // " + rw_vd.Наименование + "'.";
                                 if (sl5.ContainsKey(rw_vd.Код))
                                     sl5[rw_vd.Код] = rw2.Код;
@@ -920,7 +920,7 @@ namespace DRANOLOR
                             row_vd.Код = new_code;
                             row_vd.КодООП = oop.Код;
 
-                            SOLBEFEN.Global.ImportDataRow(rw_vd as DataRow, row_vd as DataRow, new string[] { "КодООП" });
+                            SOLBEFEN.Global.ImportDataRow(rw_vd, row_vd, new string[] { "КодООП" });
                             rep = rep + (rep == "" ? "" : "\r\n") + "Импортирован вид деятельности '" + rw_vd.Код.ToString() + " // " + rw_vd.Наименование + "', новый код: " + row_vd.Код.ToString() + ".";
                             if (sl5.ContainsKey(rw_vd.Код))
                                 sl5[rw_vd.Код] = row_vd.Код;
@@ -942,7 +942,7 @@ namespace DRANOLOR
                         if (rws.Length > 0)
                         {
                             dsSOLBEFEN.КомпетенцииRow row_cm = rws[0] as dsSOLBEFEN.КомпетенцииRow;
-                            SOLBEFEN.Global.ImportDataRow(rw_cm as DataRow, row_cm as DataRow, new string[] { "КодООП", "КодВидаДеятельности" });
+                            SOLBEFEN.Global.ImportDataRow(rw_cm, row_cm, new string[] { "КодООП", "КодВидаДеятельности" });
                             rep = rep + (rep == "" ? "" : "\r\n") + "Компетенция '" + row_cm.Код.ToString() + " // " + row_cm.ШифрКомпетенции + "' дополнена данными из '" + rw_cm.Код.ToString() + " // " + rw_cm.ШифрКомпетенции + "'.";
                             // The activity type link is changed only when the local competency has
                             // one and it maps to a different workspace activity type.
@@ -963,7 +963,7 @@ namespace DRANOLOR
                                 new_code = -1;
                             row_cm.Код = new_code;
                             row_cm.КодООП = oop.Код;
-                            SOLBEFEN.Global.ImportDataRow(rw_cm as DataRow, row_cm as DataRow, new string[] { "КодООП", "КодВидаДеятельности" });
+                            SOLBEFEN.Global.ImportDataRow(rw_cm, row_cm, new string[] { "КодООП", "КодВидаДеятельности" });
                             rep = rep + (rep == "" ? "" : "\r\n") + "Импортирована компетенция '" + rw_cm.Код.ToString() + " // " + rw_cm.ШифрКомпетенции + "', новый код: " + row_cm.Код.ToString() + ".";
                             ws.plds.Компетенции.AddКомпетенцииRow(row_cm);
                             // The row is already added, so this assignment is recorded as a change
@@ -1168,7 +1168,7 @@ namespace DRANOLOR
             // relinked to the new activity type key.
             foreach(dsSOLBEFEN.ВидыДеятельностиRow row_vd in src_oop.GetВидыДеятельностиRows())
             {
-                src_vd = row_vd as dsSOLBEFEN.ВидыДеятельностиRow;
+                src_vd = row_vd;
                 vd = ws.plds.ВидыДеятельности.NewВидыДеятельностиRow();
                 new_code = (int)SOLBEFEN.Global.GetValueIsDBNull(ws.plds.ВидыДеятельности.Compute("MIN(Код)", ""));
                 if (new_code > 0) new_code = 0;
@@ -1183,7 +1183,7 @@ namespace DRANOLOR
                 {
                     if (Convert.ToString((row_cmt as DataRow)["КодООП"]) != src_oop.Код.ToString())
                         continue;
-                    src_cmt = row_cmt as dsSOLBEFEN.КомпетенцииRow;
+                    src_cmt = row_cmt;
                     cmt = ws.plds.Компетенции.NewКомпетенцииRow();
                     new_code = (int)SOLBEFEN.Global.GetValueIsDBNull(ws.plds.Компетенции.Compute("MIN(Код)", ""));
                     if (new_code > 0) new_code = 0;
@@ -1200,7 +1200,7 @@ namespace DRANOLOR
             // they are copied here with only КодООП changed.
             foreach (dsSOLBEFEN.КомпетенцииRow row_cmt in ws.plds.Компетенции.Select("КодООП = " + src_oop.Код.ToString() + " AND КодВидаДеятельности is null"))
             {
-                src_cmt = row_cmt as dsSOLBEFEN.КомпетенцииRow;
+                src_cmt = row_cmt;
                 cmt = ws.plds.Компетенции.NewКомпетенцииRow();
                 new_code = (int)SOLBEFEN.Global.GetValueIsDBNull(ws.plds.Компетенции.Compute("MIN(Код)", ""));
                 if (new_code > 0) new_code = 0;

@@ -460,7 +460,7 @@ namespace DRANOLOR
             }
             // Columns in grControlBand never merge equal adjacent cells, even though every other
             // column does.
-            gCols = gvInfo.Bands["grControlBand"].Columns.Cast<GridColumn>() as IEnumerable<GridColumn>;
+            gCols = gvInfo.Bands["grControlBand"].Columns.Cast<GridColumn>();
             foreach (GridColumn c in gCols)
             {
                 c.OptionsColumn.AllowMerge = DevExpress.Utils.DefaultBoolean.False;
@@ -528,7 +528,7 @@ namespace DRANOLOR
             LookUpEditKafNum.NullText = "";
             LookUpEditKafNum.DisplayMember = "Номер";
             LookUpEditKafNum.ValueMember = "Код";
-            l_dv = new DataView(baseWS.plds.Кафедры as DataTable);
+            l_dv = new DataView(baseWS.plds.Кафедры);
             LookUpEditKafNum.DataSource = null;
             LookUpEditKafNum.DataSource = l_dv;
         }

@@ -162,7 +162,7 @@ namespace DRANOLOR
 
                 #region localImport
                 //Подгрузим данные из локальной базы
-                bool c = (bool)ws.plds.EnforceConstraints;
+                bool c = ws.plds.EnforceConstraints;
                 ws.plds.EnforceConstraints = false;
 
                 SOLBEFEN.Global.ImportPSFromDB(ws.plds);

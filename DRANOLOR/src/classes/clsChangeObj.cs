@@ -14,8 +14,8 @@ namespace DRANOLOR.classes
         {
             this.ObjectName = ObjectName;
             this.ObjectIdCl = ObjectIdCl;
-            this.ObjectID1 = (ObjectID1 == null) ? ((object) DBNull.Value) : ObjectID1;
-            this.ObjectID2 = (ObjectID2 == null) ? ((object) DBNull.Value) : ObjectID2;
+            this.ObjectID1 = (ObjectID1 == null) ? DBNull.Value : ObjectID1;
+            this.ObjectID2 = (ObjectID2 == null) ? DBNull.Value : ObjectID2;
             this.DiscID = DiscID;
             this.DiscName = DiscName;
             if (this.DiscID == 0)

@@ -401,8 +401,8 @@ namespace DRANOLOR.ucontrols
             {
                 if (MessageBox.Show("Вы действительно хотите удалить выбранную комиссию?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
-                int parent1_id = (int)(parent1 as DataRow)["КодКомплекснойФК"];
-                int numZk = (int)(parent1 as DataRow)["НомерКомиссии"];
+                int parent1_id = (int)parent1["КодКомплекснойФК"];
+                int numZk = (int)parent1["НомерКомиссии"];
                 DataRow[] delRows = ws.plds.КомплексныеКомиссии.Select("КодКомплекснойФК = " + parent1_id.ToString() + " AND НомерКомиссии = " + numZk.ToString());
                 // Deleted from the end of the array so each Delete call leaves the remaining
                 // entries in place.
@@ -417,11 +417,11 @@ namespace DRANOLOR.ucontrols
             }
             else if (this.ParentIsGIA_VKR && (parent1 != null) && (parent1.GetType() == typeof(SOLBEFEN.dsSOLBEFEN.ПланыРазбиенияRow)))
             {
-                int t_comis = (int)(parent1 as DataRow)["Тип"];
-                if (MessageBox.Show("Вы действительно хотите удалить комиссию "+ (parent1 as DataRow)["НомерКомиссии"].ToString() +" ("+ws.GAK_Name(t_comis)+")?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
+                int t_comis = (int)parent1["Тип"];
+                if (MessageBox.Show("Вы действительно хотите удалить комиссию "+ parent1["НомерКомиссии"].ToString() +" ("+ws.GAK_Name(t_comis)+")?", "Запрос", MessageBoxButtons.YesNo, MessageBoxIcon.Question) == DialogResult.No)
                     return;
                 
-                int numZk = (int)(parent1 as DataRow)["НомерКомиссии"];
+                int numZk = (int)parent1["НомерКомиссии"];
                 DataRow[] delRows = ws.plds.ПланыРазбиения.Select("Тип = " + t_comis.ToString()+" AND НомерКомиссии = " + numZk.ToString());
                 for (int i = delRows.Length - 1; i >= 0; i--)
                     delRows[i].Delete();
@@ -447,11 +447,11 @@ namespace DRANOLOR.ucontrols
             DataRow parent1 = gvSpecComis.GetFocusedDataRow();
             if (this.ParentIsSpesFK && (parent1 != null) && (parent1.GetType() == typeof(SOLBEFEN.dsSOLBEFEN.КомплексныеКомиссииRow)))
             {
-                AddMemberSpec(((int)(parent1 as DataRow)["КодКомплекснойФК"]), ((int)(parent1 as DataRow)["НомерКомиссии"]));
+                AddMemberSpec(((int)parent1["КодКомплекснойФК"]), ((int)parent1["НомерКомиссии"]));
             }
             else if (this.ParentIsGIA_VKR && (parent1 != null) && (parent1.GetType() == typeof(SOLBEFEN.dsSOLBEFEN.ПланыРазбиенияRow)))
             {
-                AddMemberGIA((int)(parent1 as DataRow)["Тип"], ((int)(parent1 as DataRow)["НомерКомиссии"]));
+                AddMemberGIA((int)parent1["Тип"], ((int)parent1["НомерКомиссии"]));
             }
             else
                 MessageBox.Show("Не выбрана комиссия", "Отмена операции", MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -475,7 +475,7 @@ namespace DRANOLOR.ucontrols
             // The department is copied from the plan line only when the control form has exactly
             // one line; with none or several it stays empty.
             if ((KOZ.Length == 1) && !KOZ[0].IsNull("КодСтроки"))
-                row_zn["КодКафедры"] = ws.plds.ПланыСтроки.FindByКод((int)SOLBEFEN.Global.GetValueIsDBNull(KOZ[0]["КодСтроки"]))?[(string)"КодКафедры"];
+                row_zn["КодКафедры"] = ws.plds.ПланыСтроки.FindByКод((int)SOLBEFEN.Global.GetValueIsDBNull(KOZ[0]["КодСтроки"]))?["КодКафедры"];
 
             ws.plds.КомплексныеКомиссии.AddКомплексныеКомиссииRow(row_zn);
         }
@@ -580,7 +580,7 @@ namespace DRANOLOR.ucontrols
                 e.Graphics.DrawImage(Resources.cross, new Rectangle(e.Bounds.X, e.Bounds.Y + e.Bounds.Height / 2 - 8, 16, 16));
                 e.Handled = true;
             }
-            else if ((e.Column.FieldName=="КодВидаРабот") && (view as Object).Equals((Object)gvSpecComis))
+            else if ((e.Column.FieldName=="КодВидаРабот") && view.Equals(gvSpecComis))
             {
                 
                 object val = row[e.Column.FieldName];
