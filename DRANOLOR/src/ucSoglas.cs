@@ -196,7 +196,6 @@ namespace DRANOLOR
             gvInfo.Columns["Index"].AppearanceCell.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Near;
             gvInfo.Columns["Index"].MinWidth = 60;
             gvInfo.Columns["Index"].Width = 60;
-            int clIndex2 = gvInfo.Columns["Index"].VisibleIndex;
             // These kinds of work are the classroom ones with codes 101 to 998. AddDataDisc uses
             // the same filter, so the columns and the data agree.
             System.Data.DataRow[] Rows = baseWS.plds.СправочникВидыРабот.Select("(Код > 100 AND Код < 999) AND Аудиторный = 1");

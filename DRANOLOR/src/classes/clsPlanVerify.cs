@@ -342,7 +342,6 @@ namespace DRANOLOR.classes
                 }
                 string mask = "Дисциплина";
                 DataRow[] drs3 = null;
-                DataRow[] drs4 = null;
                 dsSOLBEFEN.СправочникТипОбъектаRow tRow = null;
                 List<int> nowMatches;
                 string curpodstName = "";

@@ -234,7 +234,6 @@ namespace DRANOLOR.ucontrols
             // width of the visible columns.
             if (!gridView.IsGroupRow(e.RowHandle)) return;
             int offsetx = 5;
-            DataRow currRow = gridView.GetDataRow(e.RowHandle);
             Font font = null;
             float widthPipe = 0;
             foreach (DevExpress.XtraGrid.Columns.GridColumn column in gridView.VisibleColumns)

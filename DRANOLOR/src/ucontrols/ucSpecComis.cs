@@ -535,7 +535,6 @@ namespace DRANOLOR.ucontrols
             if (e.RowHandle < 0)
                 return;
             GridView view = sender as GridView;
-            DataRow row = view.GetDataRow(e.RowHandle);
             int dy = 5;
             System.Drawing.Font f=null;
             foreach(DevExpress.XtraGrid.Columns.GridColumn col in view.VisibleColumns)
@@ -573,7 +572,6 @@ namespace DRANOLOR.ucontrols
         private void gvSpecComis_CustomDrawCell(object sender, DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs e)
         {
             GridView view = sender as GridView;
-            Rectangle rect = e.Bounds;
             DataRow row = view.GetDataRow(e.RowHandle);
             if (e.Column.FieldName == "Delete")
             {
