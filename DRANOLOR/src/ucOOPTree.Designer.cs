@@ -191,7 +191,7 @@ namespace DRANOLOR
             this.tListOOP.CustomColumnDisplayText += new DevExpress.XtraTreeList.CustomColumnDisplayTextEventHandler(this.tListOOP_CustomColumnDisplayText);
             this.tListOOP.CellValueChanging += new DevExpress.XtraTreeList.CellValueChangedEventHandler(this.tListOOP_CellValueChanging);
             this.tListOOP.KeyDown += new System.Windows.Forms.KeyEventHandler(this.tListOOP_KeyDown);
-            this.tListOOP.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.tList_MouseDoubleClick);
+            this.tListOOP.MouseDoubleClick += new System.Windows.Forms.MouseEventHandler(this.tListOOP_MouseDoubleClick);
             // 
             // clOOP_Used
             // 

@@ -127,7 +127,7 @@ namespace DRANOLOR
             EditRow(true);
         }
 
-        private void tList_MouseDoubleClick(object sender, MouseEventArgs e)
+        private void tListOOP_MouseDoubleClick(object sender, MouseEventArgs e)
         {
             EditRow(false);
         }

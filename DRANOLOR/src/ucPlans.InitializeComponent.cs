@@ -201,7 +201,7 @@ namespace DRANOLOR
             this.gvPlan.CustomDrawCell += new DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventHandler(this.gvPlan_CustomDrawCell);
             this.gvPlan.FocusedRowChanged += new DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventHandler(this.gvPlan_FocusedRowChanged);
             this.gvPlan.FocusedColumnChanged += new DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventHandler(this.gvPlan_FocusedColumnChanged);
-            this.gvPlan.CellValueChanging += new DevExpress.XtraGrid.Views.Base.CellValueChangedEventHandler(this.GridPlan_CellValueChanging);
+            this.gvPlan.CellValueChanging += new DevExpress.XtraGrid.Views.Base.CellValueChangedEventHandler(this.gvPlan_CellValueChanging);
             this.gvPlan.KeyDown += new System.Windows.Forms.KeyEventHandler(this.gvPlan_KeyDown);
             this.gvPlan.DoubleClick += new System.EventHandler(this.gvPlan_DoubleClick);
             this.gvPlan.ValidatingEditor += new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler(this.gvPlan_ValidatingEditor);

@@ -548,7 +548,7 @@ namespace DRANOLOR
             }
         }
 
-        private void GridPlan_CellValueChanging(object sender, DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs e)
+        private void gvPlan_CellValueChanging(object sender, DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs e)
         {
             // In single-select mode, ticking one plan clears the tick on every other plan, so at
             // most one stays ticked.

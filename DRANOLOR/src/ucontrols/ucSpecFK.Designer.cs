@@ -316,7 +316,7 @@ namespace DRANOLOR.ucontrols
             this.gvSpec.CellValueChanging += new DevExpress.XtraGrid.Views.Base.CellValueChangedEventHandler(this.gvSpec_CellValueChanging);
             this.gvSpec.CustomColumnDisplayText += new DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventHandler(this.gvSpec_CustomColumnDisplayText);
             this.gvSpec.Click += new System.EventHandler(this.gvSpec_Click);
-            this.gvSpec.ValidatingEditor += new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler(this.gvSpecDisc_ValidatingEditor);
+            this.gvSpec.ValidatingEditor += new DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler(this.gvSpec_ValidatingEditor);
             // 
             // BandedGridColumn33
             // 

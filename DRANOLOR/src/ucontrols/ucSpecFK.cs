@@ -203,7 +203,7 @@ namespace DRANOLOR.ucontrols
             return;
         }
 
-        private void gvSpecDisc_ValidatingEditor(object sender, BaseContainerValidateEditorEventArgs e)
+        private void gvSpec_ValidatingEditor(object sender, BaseContainerValidateEditorEventArgs e)
         {
             GridView GridView = sender as GridView;                      
             

@@ -204,7 +204,7 @@ namespace DRANOLOR.forms.Report
             this.chkToWord.TabIndex = 8;
             this.chkToWord.Text = "Автоматически сохранить в формате MS Word (рекомендуется)";
             this.chkToWord.UseVisualStyleBackColor = true;
-            this.chkToWord.CheckedChanged += new System.EventHandler(this.checkBox1_CheckedChanged);
+            this.chkToWord.CheckedChanged += new System.EventHandler(this.chkToWord_CheckedChanged);
             // 
             // txtPath
             // 

@@ -78,7 +78,7 @@ namespace DRANOLOR.forms.Report
             }
         }
 
-        private void checkBox1_CheckedChanged(object sender, EventArgs e)
+        private void chkToWord_CheckedChanged(object sender, EventArgs e)
         {
             // Only the text box is disabled; the browse button stays usable.
             txtPath.Enabled = chkToWord.Checked;

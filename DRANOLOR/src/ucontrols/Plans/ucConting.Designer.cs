@@ -92,8 +92,8 @@ namespace DRANOLOR.ucontrols.Plans
             this.dgvCont.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect;
             this.dgvCont.Size = new System.Drawing.Size(732, 126);
             this.dgvCont.TabIndex = 0;
-            this.dgvCont.CellValueChanged += new System.Windows.Forms.DataGridViewCellEventHandler(this.dataGridView1_CellValueChanged);
-            this.dgvCont.EditingControlShowing += new System.Windows.Forms.DataGridViewEditingControlShowingEventHandler(this.dataGridView1_EditingControlShowing);
+            this.dgvCont.CellValueChanged += new System.Windows.Forms.DataGridViewCellEventHandler(this.dgvCont_CellValueChanged);
+            this.dgvCont.EditingControlShowing += new System.Windows.Forms.DataGridViewEditingControlShowingEventHandler(this.dgvCont_EditingControlShowing);
             // 
             // Column1
             // 

@@ -154,7 +154,7 @@ namespace DRANOLOR.ucontrols.Plans
         /// <summary>
         /// изменение таблицы
         /// </summary>
-        private void dataGridView1_CellValueChanged(object sender, DataGridViewCellEventArgs e)
+        private void dgvCont_CellValueChanged(object sender, DataGridViewCellEventArgs e)
         {
             // Filldata is true while the grid is filled or cleared from code; those writes must
             // not be saved back into the plan.
@@ -223,7 +223,7 @@ namespace DRANOLOR.ucontrols.Plans
             ws.UpdateContKP(c, Profile);
         }
 
-        private void dataGridView1_EditingControlShowing(object sender, DataGridViewEditingControlShowingEventArgs e)
+        private void dgvCont_EditingControlShowing(object sender, DataGridViewEditingControlShowingEventArgs e)
         {
             (e.Control as TextBox).KeyPress += new KeyPressEventHandler(tb_KeyPress);
         }

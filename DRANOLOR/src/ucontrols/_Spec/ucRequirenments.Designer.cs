@@ -213,7 +213,7 @@ namespace DRANOLOR.ucontrols._Spec
             this.gvRequirenments.SortInfo.AddRange(new DevExpress.XtraGrid.Columns.GridColumnSortInfo[] {
             new DevExpress.XtraGrid.Columns.GridColumnSortInfo(this.clOrg, DevExpress.Data.ColumnSortOrder.Ascending)});
             this.gvRequirenments.FocusedRowChanged += new DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventHandler(this.gvRequirenments_FocusedRowChanged);
-            this.gvRequirenments.DoubleClick += new System.EventHandler(this.gvDS_DoubleClick);
+            this.gvRequirenments.DoubleClick += new System.EventHandler(this.gvRequirenments_DoubleClick);
             // 
             // clId
             // 

@@ -176,7 +176,7 @@ namespace DRANOLOR.ucontrols._Spec
         {
             Edit();
         }
-        private void gvDS_DoubleClick(object sender, EventArgs e)
+        private void gvRequirenments_DoubleClick(object sender, EventArgs e)
         {
             Edit();
         }
