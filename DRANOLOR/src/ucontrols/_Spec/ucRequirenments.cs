@@ -95,13 +95,13 @@ namespace DRANOLOR.ucontrols._Spec
             clOrg.ColumnEdit = Global.GetBaseLookUp(dt_org, "Id", "Name");
 
             //Добавление колонок с типом ГОСа и полным наименованием ООП
-            dt_oop.Columns.Add("Type", typeof(string), "IIF(ТипГОСа = 3, 'ФГОС-3', IIF(ТипГОСа = 3.5, 'ФГОС-3+', IIF(ТипГОСа = 3.75 AND Квалификация = " + 7.ToString() + ", 'ФГТ', IIF(ТипГОСа = 3.75, 'ФГОС-3++', IIF(ТипГОСа = 4, 'ФГОС-4', IIF(ТипГОСа = 4.5, 'ФГОС-5', ''))))))");
+            dt_oop.Columns.Add("Type", typeof(string), "IIF(ТипГОСа = 3, 'ФГОС-3', IIF(ТипГОСа = 3.5, 'ФГОС-3+', IIF(ТипГОСа = 3.75 AND Квалификация = " + ((int)Квалификация.Бакалавр).ToString() + ", 'ФГТ', IIF(ТипГОСа = 3.75, 'ФГОС-3++', IIF(ТипГОСа = 4, 'ФГОС-4', IIF(ТипГОСа = 4.5, 'ФГОС-5', ''))))))");
             dt_oop.Columns.Add("LongName", typeof(string), "Шифр + ' ' + Название");
             
             // Only top-level programmes are loaded, plus those with type 3.75 and qualification 7,
             // which are loaded even when they have a parent. Links to other programmes will not
             // appear in the tree.
-            SqlDataAdapter da_oop2 = new SqlDataAdapter(Global.GetSelectCommand(dt_oop) + " WHERE КодРодительскогоООП is null OR (ТипГОСа = 3.75 AND Квалификация = " + 7.ToString() +") Order by Шифр ASC", Global.cnn);
+            SqlDataAdapter da_oop2 = new SqlDataAdapter(Global.GetSelectCommand(dt_oop) + " WHERE КодРодительскогоООП is null OR (ТипГОСа = 3.75 AND Квалификация = " + ((int)Квалификация.Бакалавр).ToString() +") Order by Шифр ASC", Global.cnn);
             da_oop2.Fill(dt_oop);
 
 
