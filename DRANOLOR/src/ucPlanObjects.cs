@@ -306,7 +306,7 @@ namespace DRANOLOR
                 gvInfo.Columns[strColName].Tag = r.Код;
                 gvInfo.Columns[strColName].Visible = false;
             }
-            AddChildColumnInModGrid(gvInfo, bands["grZETBand"], "ZETFact", "ZETFact", "Факт", Convert.ToString(isSummary ? "ZETFact" : null), true);
+            AddChildColumnInModGrid(gvInfo, bands["grZETBand"], "ZETFact", "ZETFact", "Факт", isSummary ? "ZETFact" : null, true);
             gvInfo.Columns["ZETFact"].Width = ClColWidth;
             GridBand bND = bands["grZETBand"];
             bND.Columns["ZETFact"].OptionsColumn.AllowEdit = false;
@@ -316,7 +316,7 @@ namespace DRANOLOR
             // If the band "grBandHinZET" is not in the view, the indexer returns null, and
             // AddChildColumnInModGrid then adds the column to the view with no band.
             AddChildColumnInModGrid(gvInfo, bands["grBandHinZET"], "grHinZETCol", "HinZET", "Часов в з.е.");
-            AddChildColumnInModGrid(gvInfo, bands["gridHoursBand"], "HPlanItogo", "HPlanItogo", "По плану", Convert.ToString(isSummary ? "HPlanItogo" : null));
+            AddChildColumnInModGrid(gvInfo, bands["gridHoursBand"], "HPlanItogo", "HPlanItogo", "По плану", isSummary ? "HPlanItogo" : null);
             gvInfo.Columns["HPlanItogo"].Width = ClColWidth;
             GridBand bC;
             for (int c = 1; c <= countC; c++)
@@ -334,7 +334,7 @@ namespace DRANOLOR
                     ghBand.Name = "grImBand" + i.ToString();
                     // Semesters are numbered across the whole plan, not per course. For example,
                     // with 2 semesters per course, course 2, semester 1 is semester 3.
-                    ghBand.Caption = Convert.ToString(countI == 1 ? "-" : "Сем." + SOLBEFEN.Global.GetStrImestrNum((c - 1) * countI + i));
+                    ghBand.Caption = countI == 1 ? "-" : "Сем." + SOLBEFEN.Global.GetStrImestrNum((c - 1) * countI + i);
                     ghBand.AppearanceHeader.Options.UseFont = true;
                     ghBand.AppearanceHeader.Font = new Font("Arial Narrow", 9F, FontStyle.Bold);
                     if (countI == 1)
@@ -346,7 +346,7 @@ namespace DRANOLOR
                     // "[abbr" + global semester + "]", and "[abbr_S" + global session + "]".
                     // Changing one without the other makes the row assignment throw.
                     string strColName = "ZET" + Convert.ToString((c - 1) * countI + i);
-                    AddChildColumnInModGrid(gvInfo, ghBand, strColName, strColName, Convert.ToString("з.е." + (baseWS.PRow.КодФормыОбучения == 2 & countS > 0 & countI == 1 ? "  на курсе" : "")), Convert.ToString(isSummary ? strColName : null));
+                    AddChildColumnInModGrid(gvInfo, ghBand, strColName, strColName, "з.е." + (baseWS.PRow.КодФормыОбучения == 2 & countS > 0 & countI == 1 ? "  на курсе" : ""), isSummary ? strColName : null);
                     gvInfo.Columns[strColName].Tag = SOLBEFEN.Global.ViewWorks.vwZET;
                     gvInfo.Columns[strColName].Width = ClContrWidth;
                     gvInfo.Columns[strColName].Visible = false;
@@ -384,7 +384,7 @@ namespace DRANOLOR
                     // Sessions use the same global numbering as semesters. For example, with 3
                     // sessions per course, course 2, session 1 is session 4.
                     string strColName = "ZET_S" + Convert.ToString((c - 1) * countS + s);
-                    AddChildColumnInModGrid(gvInfo, gs, strColName, strColName, "з.е.", Convert.ToString(isSummary ? strColName : null), false);
+                    AddChildColumnInModGrid(gvInfo, gs, strColName, strColName, "з.е.", isSummary ? strColName : null, false);
                     gvInfo.Columns[strColName].Tag = SOLBEFEN.Global.ViewWorks.vwZET;
                     gvInfo.Columns[strColName].Visible = false;
                     foreach (dsSOLBEFEN.СправочникВидыРаботRow r in foundRows)

@@ -212,7 +212,7 @@ namespace DRANOLOR
             }
 
             // Блон для з.е. и часов
-            AddChildColumnInModGrid(gvInfo, bands["grZETBand"], "ZETFact", "ZETFact", "Факт", Convert.ToString(isSummary ? "ZETFact" : null), true);
+            AddChildColumnInModGrid(gvInfo, bands["grZETBand"], "ZETFact", "ZETFact", "Факт", isSummary ? "ZETFact" : null, true);
             gvInfo.Columns["ZETFact"].Width = ClColWidth;
             GridBand zetBand = bands["grZETBand"];
             zetBand.Columns["ZETFact"].OptionsColumn.AllowEdit = false;
@@ -220,7 +220,7 @@ namespace DRANOLOR
             zetBand.Columns["ZETFact"].AppearanceCell.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center;
             zetBand.Columns["ZETFact"].Fixed = DevExpress.XtraGrid.Columns.FixedStyle.Left;
             AddChildColumnInModGrid(gvInfo, bands["grBandHinZET"], "grHinZETCol", "HinZET", "Часов в ЗЕТ", null, true);
-            AddChildColumnInModGrid(gvInfo, bands["gridHoursBand"], "HPlanItogo", "HPlanItogo", "По плану", Convert.ToString(isSummary ? "HPlanItogo" : null), true);
+            AddChildColumnInModGrid(gvInfo, bands["gridHoursBand"], "HPlanItogo", "HPlanItogo", "По плану", isSummary ? "HPlanItogo" : null, true);
             gvInfo.Columns["HPlanItogo"].Width = ClColWidth;
             // Цикл по курсам
             int cntCourses = baseWS.PRow.ЧислоКурсов;
@@ -260,7 +260,7 @@ namespace DRANOLOR
                     nm = "ZET" + Convert.ToString((i - 1) * cntSems + j);
                     // For form of study code 2, with sessions and one semester per course, the ZET
                     // caption gets a suffix so that it reads as a per-course value.
-                    AddChildColumnInModGrid(gvInfo, newBandChild, nm, nm, Convert.ToString("ЗЕТ" + ((baseWS.PRow.КодФормыОбучения == 2 && cntSes > 0 && cntSems == 1) ? "  на курсе" : "")), Convert.ToString(isSummary ? nm : null), true);
+                    AddChildColumnInModGrid(gvInfo, newBandChild, nm, nm, "ЗЕТ" + ((baseWS.PRow.КодФормыОбучения == 2 && cntSes > 0 && cntSems == 1) ? "  на курсе" : ""), isSummary ? nm : null, true);
                     gvInfo.Columns[nm].Tag = SOLBEFEN.Global.ViewWorks.ZET;
                     gvInfo.Columns[nm].Width = ClContrWidth;
                     gvInfo.Columns[nm].Visible = false;
@@ -299,7 +299,7 @@ namespace DRANOLOR
                     newBand.Children.Add(newBandChild);
 
                     nm = "ZET_S" + Convert.ToString((i - 1) * cntSes + j);
-                    AddChildColumnInModGrid(gvInfo, newBandChild, nm, nm, "ЗЕТ", Convert.ToString(isSummary ? nm : null), false);
+                    AddChildColumnInModGrid(gvInfo, newBandChild, nm, nm, "ЗЕТ", isSummary ? nm : null, false);
                     gvInfo.Columns[nm].Tag = SOLBEFEN.Global.ViewWorks.ZET;
                     gvInfo.Columns[nm].Visible = false;
 
