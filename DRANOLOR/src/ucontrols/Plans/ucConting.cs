@@ -282,19 +282,19 @@ namespace DRANOLOR.ucontrols.Plans
                     }
                     return;
                 }
-                string qwe = "Для плана " + ws.PRow.ИмяФайла + " обнаружены следующие несоответствия:";
+                string mismatchText = "Для плана " + ws.PRow.ИмяФайла + " обнаружены следующие несоответствия:";
                 foreach (DataRow r in comparetable.Rows)
                 {
-                    qwe += "\r\n" + r["errtext"].ToString();
+                    mismatchText += "\r\n" + r["errtext"].ToString();
                 }                
-                DialogResult a = XtraMessageBox.Show(qwe + "\r\nХотите исправить несоответствия и обновить контингент в плане?\r\n" +
+                DialogResult answer = XtraMessageBox.Show(mismatchText + "\r\nХотите исправить несоответствия и обновить контингент в плане?\r\n" +
                     (hasstudcard ? "Да - скорректировать план набора и контингент в плане, используя фактический контингент групп\r\nНет - обновить контингент в плане, используя только план набора\r\nОтмена - отменить операцию" : "")
                     , "Результат", hasstudcard ? MessageBoxButtons.YesNoCancel : MessageBoxButtons.YesNo, MessageBoxIcon.Question);
                 // With student cards, Yes corrects using the actual group contingent and No uses
                 // only the admission plan; without them only Yes applies the update.
-                if (a == DialogResult.Yes || (hasstudcard && a == DialogResult.No))
+                if (answer == DialogResult.Yes || (hasstudcard && answer == DialogResult.No))
                 {
-                    ws.MakeContEquals(allconting, Profile, (hasstudcard && a == DialogResult.Yes));
+                    ws.MakeContEquals(allconting, Profile, (hasstudcard && answer == DialogResult.Yes));
                     Clear();
                     FillData();
                 }
