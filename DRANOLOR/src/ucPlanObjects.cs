@@ -615,7 +615,7 @@ namespace DRANOLOR
             // The data source is detached during the fill and set again only after
             // BandsVisibility, so the grid binds once to the finished rows.
             gcInfo.DataSource = null;
-            var l = "";
+            var colName = "";
             int i = -1, j = -1, r;
             dsSOLBEFEN.ПланыRow planrow = null;
             DataRow[] audRows = baseWS.plds.СправочникВидыРабот.Select("(Код > 100 AND Код < 999) AND Аудиторный = 1");
@@ -660,7 +660,7 @@ namespace DRANOLOR
                                 " and КодВидаРаботы = " + r3.Код + " and КодТипаЧасов=" + "1" + 
                                 " and IsNull(Семестр,0)>0 and IsNull(Сессия,0)=0", "Курс ASC, Семестр ASC"))
                             {
-                                l = "[" + r3.Аббревиатура + "]";
+                                colName = "[" + r3.Аббревиатура + "]";
                                 i = Convert.ToInt32(r4["Курс"]);
                                 j = Convert.ToInt32(r4["Семестр"]);
                                 // The global semester number is appended once for each unit of
@@ -668,11 +668,11 @@ namespace DRANOLOR
                                 // number twice in a row.
                                 for (r = 1; r <= (int)SOLBEFEN.Global.GetValueIsDBNull(r4["Количество"]); r++)
                                 {
-                                    row[l] = row[l]?.ToString() + SOLBEFEN.Global.GetStrImestrNum((i - 1) * countI + j);
+                                    row[colName] = row[colName]?.ToString() + SOLBEFEN.Global.GetStrImestrNum((i - 1) * countI + j);
                                 }
                                 // A column is shown once any record has a positive count; a later
                                 // record with a zero count does not hide it again.
-                                if (SOLBEFEN.Global.GetValueIsDBNull(r4["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
+                                if (SOLBEFEN.Global.GetValueIsDBNull(r4["Количество"]) > 0) gvInfo.Columns[colName].Visible = true;
                             }
                         }
                         if (!r2.IsЗЕТфактNull())
@@ -699,13 +699,13 @@ namespace DRANOLOR
                                 {
                                     i = Convert.ToInt32(r6["Курс"]);
                                     j = Convert.ToInt32(r6["Сессия"]);
-                                    l = "[" + r5.Аббревиатура + "_S" + ((i - 1) * countS + j).ToString() + "]";
-                                    if (gvInfo.Columns[l] == null)
+                                    colName = "[" + r5.Аббревиатура + "_S" + ((i - 1) * countS + j).ToString() + "]";
+                                    if (gvInfo.Columns[colName] == null)
                                     {
                                         continue;
                                     }
-                                    row[l] = r6["Количество"];
-                                    if (SOLBEFEN.Global.GetValueIsDBNull(r6["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
+                                    row[colName] = r6["Количество"];
+                                    if (SOLBEFEN.Global.GetValueIsDBNull(r6["Количество"]) > 0) gvInfo.Columns[colName].Visible = true;
                                 }
                             }
                         }
@@ -719,13 +719,13 @@ namespace DRANOLOR
                                 {
                                     i = Convert.ToInt32(r8["Курс"]);
                                     j = Convert.ToInt32(r8["Семестр"]);
-                                    l = "[" + r7.Аббревиатура + ((i - 1) * countI + j).ToString() + "]";
-                                    if (gvInfo.Columns[l] == null)
+                                    colName = "[" + r7.Аббревиатура + ((i - 1) * countI + j).ToString() + "]";
+                                    if (gvInfo.Columns[colName] == null)
                                     {
                                         continue;
                                     }
-                                    row[l] = r8["Количество"];
-                                    if (SOLBEFEN.Global.GetValueIsDBNull(r8["Количество"]) > 0) gvInfo.Columns[l].Visible = true;
+                                    row[colName] = r8["Количество"];
+                                    if (SOLBEFEN.Global.GetValueIsDBNull(r8["Количество"]) > 0) gvInfo.Columns[colName].Visible = true;
                                 }
                             }
                         }
