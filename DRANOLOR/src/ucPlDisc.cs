@@ -152,11 +152,11 @@ namespace DRANOLOR
             string filter = "";
             DataRow[] rows;
             rows = Plans.Table.Select(filter_string);
-            string q = "";
+            string planCodes = "";
             for (int i = 0; i < rows.Length; i++)
-                q += (q != "" ? ", " : "") + rows[i]["Код"].ToString();
-            if (q != "")
-                filter = "КодПлана IN (" + q + ")";
+                planCodes += (planCodes != "" ? ", " : "") + rows[i]["Код"].ToString();
+            if (planCodes != "")
+                filter = "КодПлана IN (" + planCodes + ")";
             else
                 filter = "1=0";
 
