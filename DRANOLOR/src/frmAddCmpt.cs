@@ -163,15 +163,15 @@ namespace DRANOLOR
             lTargets.Items.Clear();
             List<object> result = fTarget.GetTargets();
             ListViewItem li = null;
-            string pith;
+            string path;
             foreach (object o in result)
             {
                 if (o == null) continue;
 
-                pith = GetPath(o as DevExpress.XtraTreeList.Nodes.TreeListNode);
+                path = GetPath(o as DevExpress.XtraTreeList.Nodes.TreeListNode);
 
-                li = new ListViewItem(pith);
-                li.ToolTipText = pith;
+                li = new ListViewItem(path);
+                li.ToolTipText = path;
                 li.Tag = (o as DevExpress.XtraTreeList.Nodes.TreeListNode).Tag;
                 lTargets.Items.Add(li);
             }
