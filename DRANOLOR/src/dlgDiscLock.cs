@@ -74,13 +74,13 @@ namespace DRANOLOR
                 "Дисциплина = '" + disc.Дисциплина.Replace("'", "''") + "')";
             SqlDataAdapter da = new SqlDataAdapter(SOLBEFEN.Global.GetSelectCommand(baseWS.plds.ПланыСтроки) + sql, SOLBEFEN.Global.cnn);
             da.Fill(baseWS.plds.ПланыСтроки);
-            string por = "Select * From ПланыНовыеЧасы Where КодОбъекта IN (Select Код From ПланыСтроки" + sql + ")";
-            SqlDataAdapter da2 = new SqlDataAdapter(por, SOLBEFEN.Global.cnn);
+            string hoursQuery = "Select * From ПланыНовыеЧасы Where КодОбъекта IN (Select Код From ПланыСтроки" + sql + ")";
+            SqlDataAdapter da2 = new SqlDataAdapter(hoursQuery, SOLBEFEN.Global.cnn);
             da2.Fill(baseWS.plds.ПланыНовыеЧасы);
             // This reuses the hours query text for the lock table by swapping the table name and
-            // the key column name. Any change to por must keep both of those names literally
+            // the key column name. Any change to hoursQuery must keep both of those names literally
             // present, or this query will break.
-            SqlDataAdapter da3 = new SqlDataAdapter(por.Replace("ПланыНовыеЧасы", "ПланыСтрокиЗапрет").Replace("КодОбъекта", "КодСтроки"), SOLBEFEN.Global.cnn);
+            SqlDataAdapter da3 = new SqlDataAdapter(hoursQuery.Replace("ПланыНовыеЧасы", "ПланыСтрокиЗапрет").Replace("КодОбъекта", "КодСтроки"), SOLBEFEN.Global.cnn);
             da3.Fill(baseWS.plds.ПланыСтрокиЗапрет);
 
             string t;
