@@ -383,7 +383,7 @@ namespace DRANOLOR
                                 // With "only with contingent" enabled, splits for courses that
                                 // have no contingent of any kind for this profile are skipped.
                                 if (chkOnlyWithCont.Checked)
-                                    if (ws.plds.ПланыКонтингент.Select("КодПлана=" + ws.PRow.Код.ToString() + " AND Курс = " + ((DataRow)pr)["Курс"].ToString()
+                                    if (ws.plds.ПланыКонтингент.Select("КодПлана=" + ws.PRow.Код.ToString() + " AND Курс = " + pr["Курс"].ToString()
                                         + " and IsNull(КодООП,0)=" + prof.ToString()
                                         + " AND (ЧислоОбучающихся > 0 OR ЧислоГрупп > 0 OR ЧислоПолучДопКвалификацию > 0 OR ЧислоСдающихКандидатскиеЭкзамены > 0 OR ЧислоСоискателей > 0)").Length == 0) continue;
                                 // Norm row 7 matches practice kind 7 unless its name contains
@@ -391,14 +391,14 @@ namespace DRANOLOR
                                 // "преддип". Every other norm row matches its own practice kind.
                                 // The && operators bind tighter than ||, which is what makes each
                                 // line a separate alternative.
-                                if ((int)w["Код"] == 7 && Convert.ToInt32(((DataRow)pr)["ВидПрактики"]) == 7 && ((DataRow)pr)["Название"].ToString().IndexOf("преддип", StringComparison.CurrentCultureIgnoreCase) < 0 ||
-                                    (int)w["Код"] == 72 && (Convert.ToInt32(((DataRow)pr)["ВидПрактики"]) == 72 || ((DataRow)pr)["Название"].ToString().IndexOf("преддип", StringComparison.CurrentCultureIgnoreCase) >= 0) ||
-                                    (int)w["Код"] != 7 && (int)w["Код"] != 72 && (int)w["Код"] == Convert.ToInt32(((DataRow)pr)["ВидПрактики"]))
+                                if ((int)w["Код"] == 7 && Convert.ToInt32(pr["ВидПрактики"]) == 7 && pr["Название"].ToString().IndexOf("преддип", StringComparison.CurrentCultureIgnoreCase) < 0 ||
+                                    (int)w["Код"] == 72 && (Convert.ToInt32(pr["ВидПрактики"]) == 72 || pr["Название"].ToString().IndexOf("преддип", StringComparison.CurrentCultureIgnoreCase) >= 0) ||
+                                    (int)w["Код"] != 7 && (int)w["Код"] != 72 && (int)w["Код"] == Convert.ToInt32(pr["ВидПрактики"]))
                                 {
-                                    Norma_StudPract = (decimal)SOLBEFEN.Global.GetValueIsDBNull(((DataRow)pr)["НормативНаСтуд"]);
-                                    Norma_StudPractWeek = (decimal)SOLBEFEN.Global.GetValueIsDBNull(((DataRow)pr)["НормативНаСтудВНед"]);
-                                    Norma_GroupPract = (decimal)SOLBEFEN.Global.GetValueIsDBNull(((DataRow)pr)["НормативНаПодгр"]);
-                                    Norma_GroupPractWeek = (decimal)SOLBEFEN.Global.GetValueIsDBNull(((DataRow)pr)["НормативНаПодгрВНед"]);
+                                    Norma_StudPract = (decimal)SOLBEFEN.Global.GetValueIsDBNull(pr["НормативНаСтуд"]);
+                                    Norma_StudPractWeek = (decimal)SOLBEFEN.Global.GetValueIsDBNull(pr["НормативНаСтудВНед"]);
+                                    Norma_GroupPract = (decimal)SOLBEFEN.Global.GetValueIsDBNull(pr["НормативНаПодгр"]);
+                                    Norma_GroupPractWeek = (decimal)SOLBEFEN.Global.GetValueIsDBNull(pr["НормативНаПодгрВНед"]);
 
                                     // The four values are compared independently, so one split can
                                     // produce up to four rows.
@@ -865,7 +865,7 @@ namespace DRANOLOR
                     {
                         // The contingent slot is chosen per record, as described for
                         // CountStudInCourse.
-                        num_stud_c = CountStudInCourse[w.Курс][((DataRow)w)["КодООП"].ToString() != ((DataRow)ws.PRow)["КодООП"].ToString() ? 0 : 1];
+                        num_stud_c = CountStudInCourse[w.Курс][w["КодООП"].ToString() != ws.PRow["КодООП"].ToString() ? 0 : 1];
 
                         // The highest board number of this record gives its number of boards. No
                         // boards at all leaves the record unchecked.

@@ -916,7 +916,7 @@ namespace DRANOLOR
                 }
                 // The department code is read through the untyped row, so a null code is copied as
                 // a DBNull value.
-                newRow["Kaf"] = ((DataRow)d)["КодКафедры"];
+                newRow["Kaf"] = d["КодКафедры"];
 
                 maindt.Rows.Add(newRow);
             }

@@ -397,10 +397,10 @@ namespace DRANOLOR.Login
             DialogResult = DialogResult.Cancel;
             if (curRole == null || curUser == null || !this.AccessGrantedMsg(curRole)) return;
             //Если у роли указывается конкретный объект - собираем уже выбранные объекты пользователя
-            if (((DataRow)curRole)["Объект"].ToString() != "" && !withoutDeleting)
-                curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + ((DataRow)curRole)["Объект"].ToString() + "' AND КодОбъекта is not null") as dsRole._Пользователи_РолиRow[];
+            if (curRole["Объект"].ToString() != "" && !withoutDeleting)
+                curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта is not null") as dsRole._Пользователи_РолиRow[];
             var isExeptRole = IsExeptRole(curRole.Имя);
-            if (((DataRow)curRole)["Объект"].ToString() == "Планы")
+            if (curRole["Объект"].ToString() == "Планы")
             {
                 frmPlans frm = new frmPlans(curUsRole, isExeptRole);
                 DialogResult = frm.ShowDialog();
@@ -416,7 +416,7 @@ namespace DRANOLOR.Login
                     }).ToArray();
                 }
             }
-            else if (((DataRow)curRole)["Объект"].ToString() == "ПланыСтроки")
+            else if (curRole["Объект"].ToString() == "ПланыСтроки")
             {
                 frmPlDisc frm = new frmPlDisc(curUsRole, isExeptRole);
                 DialogResult = frm.ShowDialog();
@@ -432,7 +432,7 @@ namespace DRANOLOR.Login
                     }).ToArray();
                 }
             }
-            else if (((DataRow)curRole)["Объект"].ToString() == "ООП")
+            else if (curRole["Объект"].ToString() == "ООП")
             {
                 frmOOP frm = new frmOOP(curUsRole, isExeptRole);
                 DialogResult = frm.ShowDialog();
@@ -449,7 +449,7 @@ namespace DRANOLOR.Login
                 }
 
             }
-            else if (((DataRow)curRole)["Объект"].ToString() != "" && ((DataRow)curRole)["Столбец"].ToString() != "")
+            else if (curRole["Объект"].ToString() != "" && curRole["Столбец"].ToString() != "")
             {
                 frmObjList frm = new frmObjList(curRole, curUsRole, isExeptRole);
                 DialogResult = frm.ShowDialog();
@@ -460,7 +460,7 @@ namespace DRANOLOR.Login
                 }
             }
             //Первостепенная роль
-            if (((DataRow)curRole)["Объект"].ToString() == "" || (isExeptRole && (AddedObjects == null || AddedObjects.Length == 0)))
+            if (curRole["Объект"].ToString() == "" || (isExeptRole && (AddedObjects == null || AddedObjects.Length == 0)))
             {
                 AddedObjects = new CreateRoleOptions[] { new CreateRoleOptions { curRole = curRole, curUser = curUser, objectId = null, objectName = "" } };
             }
@@ -483,10 +483,10 @@ namespace DRANOLOR.Login
                 string dNum = string.Join(", ", DeletedObjects);
                 if (dNum != "")
                 {
-                    dsRole._Пользователи_РолиRow[] curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + ((DataRow)curRole)["Объект"].ToString() + "' AND КодОбъекта IN (" + dNum + ")") as dsRole._Пользователи_РолиRow[];
+                    dsRole._Пользователи_РолиRow[] curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта IN (" + dNum + ")") as dsRole._Пользователи_РолиRow[];
                     for (int i = curUsRole.Length - 1; i >= 0; i--)
                     {
-                        ((DataRow)curUsRole[i]).Delete();
+                        curUsRole[i].Delete();
                     }
                 }
             }
@@ -497,24 +497,24 @@ namespace DRANOLOR.Login
             //Если такой роли еще нет, добавляем
             dsRole._Пользователи_РолиRow newRole = null;
             DataRow[] curRow = null;
-            if (((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + ((DataRow)op.curRole)["Объект"].ToString() + "' AND КодОбъекта " + (op.objectId == null ? " is null" : " = " + op.objectId.ToString())).Length == 0)
+            if (((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + op.curRole["Объект"].ToString() + "' AND КодОбъекта " + (op.objectId == null ? " is null" : " = " + op.objectId.ToString())).Length == 0)
             {
-                curRow = this.rds._Пользователи_Роли.Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + ((DataRow)op.curRole)["Объект"].ToString() + "' AND КодОбъекта is null");
+                curRow = this.rds._Пользователи_Роли.Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + op.curRole["Объект"].ToString() + "' AND КодОбъекта is null");
                 if (curRow.Length != 0)
                     newRole = curRow[0] as dsRole._Пользователи_РолиRow;
                 else
                     newRole = this.rds._Пользователи_Роли.New_Пользователи_РолиRow();
 
-                newRole["Роль"] = ((DataRow)op.curRole)["Имя"];
-                newRole["Объект"] = ((DataRow)op.curRole)["Объект"];
+                newRole["Роль"] = op.curRole["Имя"];
+                newRole["Объект"] = op.curRole["Объект"];
                 if (op.objectId == null || op.objectId == 0)
                     newRole["КодОбъекта"] = DBNull.Value;
                 else
                     newRole["КодОбъекта"] = op.objectId;
 
                 newRole["ИмяОбъекта"] = op.objectName;
-                newRole["КодРоли"] = ((DataRow)op.curRole)["Код"];
-                newRole["КодПользователя"] = ((DataRow)op.curUser)["ID"];
+                newRole["КодРоли"] = op.curRole["Код"];
+                newRole["КодПользователя"] = op.curUser["ID"];
 
                 if (newRole.RowState == DataRowState.Detached)
                     this.rds._Пользователи_Роли.Add_Пользователи_РолиRow(newRole);
@@ -538,7 +538,7 @@ namespace DRANOLOR.Login
                 dsRole.РолиRow curRole = rds.Роли.FindByКод(curUsRole.КодРоли);
                 if (curRole == null) return;
                 if (!this.AccessGrantedMsg(curRole)) return;
-                if (((DataTable)this.rds.РолиПрава).Select("КодРоли = " + ((DataRow)curRole)["Код"].ToString()).Length != 0)
+                if (((DataTable)this.rds.РолиПрава).Select("КодРоли = " + curRole["Код"].ToString()).Length != 0)
                 {
                     frmRoleSettings frs = new frmRoleSettings(this.rds, curUsRole);
                     frs.ShowDialog();
@@ -603,7 +603,7 @@ namespace DRANOLOR.Login
                     drow = this.rds.ПользователиДоступ.NewПользователиДоступRow();
                     drow.КодДоступа = rpRow.Код;
                     drow.КодРолиПользователя = curUsRole.Код;
-                    drow["Значение"] = ((DataRow)rpRow).IsNull("ПоУмолчанию") ? false : rpRow["ПоУмолчанию"];
+                    drow["Значение"] = rpRow.IsNull("ПоУмолчанию") ? false : rpRow["ПоУмолчанию"];
                     this.rds.ПользователиДоступ.AddПользователиДоступRow(drow);
                 }
             }

@@ -449,14 +449,14 @@ namespace DRANOLOR.classes
                                 { // 1 match
                                     // Place in plan is compared by the course code string; this
                                     // runs only on an exact single match.
-                                    if (VerifyParam.Check_DiscPlace && ((DataRow)((dsSOLBEFEN.ПланыСтрокиRow)drs2[0]))["ДисциплинаКод"].ToString() != ((DataRow)dRow)["ДисциплинаКод"].ToString())
+                                    if (VerifyParam.Check_DiscPlace && drs2[0]["ДисциплинаКод"].ToString() != dRow["ДисциплинаКод"].ToString())
                                     {
                                         bRet = true;
-                                        AddError(curpodstName, mask + " / '" + dRow.Дисциплина + "' / разное место в плане: старый план - " + ((DataRow)((dsSOLBEFEN.ПланыСтрокиRow)drs2[0]))["ДисциплинаКод"].ToString() + "; новый план - " + ((DataRow)dRow)["ДисциплинаКод"].ToString(), 7);
+                                        AddError(curpodstName, mask + " / '" + dRow.Дисциплина + "' / разное место в плане: старый план - " + drs2[0]["ДисциплинаКод"].ToString() + "; новый план - " + dRow["ДисциплинаКод"].ToString(), 7);
                                     }
                                     if (VerifyParam.Check_DiscKaf) {
-                                        kafOldRow = podst.oldWS.plds.Кафедры.FindByКод((int)Global.GetValueIsDBNull(((DataRow)((dsSOLBEFEN.ПланыСтрокиRow)drs2[0]))["КодКафедры"]));
-                                        kafNewRow = podst.newWS.plds.Кафедры.FindByКод((int)Global.GetValueIsDBNull(((DataRow)dRow)["КодКафедры"]));
+                                        kafOldRow = podst.oldWS.plds.Кафедры.FindByКод((int)Global.GetValueIsDBNull(drs2[0]["КодКафедры"]));
+                                        kafNewRow = podst.newWS.plds.Кафедры.FindByКод((int)Global.GetValueIsDBNull(dRow["КодКафедры"]));
                                         if (kafNewRow == null)
                                         {
                                             bRet = true;
@@ -472,7 +472,7 @@ namespace DRANOLOR.classes
                                             bRet = true;
                                             AddError(curpodstName, mask + " / '" + dRow.Дисциплина + "' / в старом плане не указана кафедра!", 8);
                                         }
-                                        if (kafOldRow != null && kafNewRow != null && ((DataRow)dRow)["КодКафедры"].ToString() != ((DataRow)((dsSOLBEFEN.ПланыСтрокиRow)drs2[0]))["КодКафедры"].ToString())
+                                        if (kafOldRow != null && kafNewRow != null && dRow["КодКафедры"].ToString() != drs2[0]["КодКафедры"].ToString())
                                         {
                                             // A department change is reported only if the old
                                             // department is still active, so moving a course away
