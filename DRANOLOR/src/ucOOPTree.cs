@@ -381,7 +381,7 @@ namespace DRANOLOR
             {
                 // A top-level competency shows its ШифрКомпетенции in the index column. An
                 // indicator (КодРодителя set) shows its Номер there instead.
-                tn = tListCmpt.AppendNode(new object[] { (rw.IsКодРодителяNull() ? rw.ШифрКомпетенции : (rw as DataRow)["Номер"].ToString()), (rw as DataRow)["Наименование"].ToString(),  (rw as DataRow)["Источник"], (rw as DataRow)["Тип"], (rw as DataRow)["Вид"] }, parent_tn);
+                tn = tListCmpt.AppendNode(new object[] { (rw.IsКодРодителяNull() ? rw.ШифрКомпетенции : rw["Номер"].ToString()), rw["Наименование"].ToString(),  rw["Источник"], rw["Тип"], rw["Вид"] }, parent_tn);
                 tn.Tag = rw;
                 // The recursion follows КодРодителя, so indicators nest under their competency at
                 // any depth. Each node's Tag holds the DataRow, which the edit and delete handlers
@@ -859,7 +859,7 @@ namespace DRANOLOR
                     if (ds_loc.ООП.Count > 1)
                         return "Найдено более одного совпадения с '" + oop.Шифр + "'";
                     if (ds_loc.ООП[0].IsИсточникNull())
-                        (ds_loc.ООП[0] as DataRow)["Источник"] = 0;
+                        ds_loc.ООП[0]["Источник"] = 0;
 
                     // When both sides carry Изменен and the local copy is not newer, the programme
                     // is updated only if NeedUpdCmptOrVD finds missing activity types or
@@ -868,7 +868,7 @@ namespace DRANOLOR
                     {
                         if (ds_loc.ООП[0].IsИзмененNull() || ds_loc.ООП[0].Изменен <= oop.Изменен)
                         {
-                            if (!NeedUpdCmptOrVD((int)(oop as DataRow)["Код"], (int)(ds_loc.ООП[0] as DataRow)["Код"], oop.ТипГОСа, oop.Квалификация, cn))
+                            if (!NeedUpdCmptOrVD((int)oop["Код"], (int)ds_loc.ООП[0]["Код"], oop.ТипГОСа, oop.Квалификация, cn))
                                 return "Обновление не требуется";
                         }
                     }
@@ -1158,8 +1158,8 @@ namespace DRANOLOR
             if (parent_oop != null)
                 trg_oop.КодРодительскогоООП = parent_oop.Код;
             else
-                (trg_oop as DataRow)["КодРодительскогоООП"] = DBNull.Value;
-            (trg_oop as DataRow)["Источник"] = 1;//источник (не ЕИС)
+                trg_oop["КодРодительскогоООП"] = DBNull.Value;
+            trg_oop["Источник"] = 1;//источник (не ЕИС)
             trg_oop.SetДатаДокументаNull();
             trg_oop.SetНомерДокументаNull();
             ws.plds.ООП.AddООПRow(trg_oop);
@@ -1181,7 +1181,7 @@ namespace DRANOLOR
 
                 foreach(dsSOLBEFEN.КомпетенцииRow row_cmt in src_vd.GetКомпетенцииRows())
                 {
-                    if (Convert.ToString((row_cmt as DataRow)["КодООП"]) != src_oop.Код.ToString())
+                    if (Convert.ToString(row_cmt["КодООП"]) != src_oop.Код.ToString())
                         continue;
                     src_cmt = row_cmt;
                     cmt = ws.plds.Компетенции.NewКомпетенцииRow();
