@@ -194,7 +194,7 @@ namespace DRANOLOR.Login
             if (anu.ShowDialog() == DialogResult.OK)
             {
                 dsRole.ПользователиRow user = null;
-                if (((DataTable)this.rds.Пользователи).Select("Логин = '" + anu.txtLogin.Text.Replace("'", "''") + "'").Length != 0)
+                if (this.rds.Пользователи.Select("Логин = '" + anu.txtLogin.Text.Replace("'", "''") + "'").Length != 0)
                 {
                     MessageBox.Show("Пользователь с таким логином уже существует.", "Внимание!", MessageBoxButtons.OK);
                     return;
@@ -287,7 +287,7 @@ namespace DRANOLOR.Login
         {
             DataRow row = this.gvRoles.GetFocusedDataRow();
             if (row == null) return;
-            if (((DataTable)this.rds.РолиПрава).Select("КодРоли = " + row["Код"].ToString()).Length != 0)
+            if (this.rds.РолиПрава.Select("КодРоли = " + row["Код"].ToString()).Length != 0)
             {
                 if (!this.AccessGrantedMsg(row as dsRole.РолиRow)) return;
                 frmRoleSettings frs = new frmRoleSettings(this.rds, row as dsRole.РолиRow);
@@ -398,7 +398,7 @@ namespace DRANOLOR.Login
             if (curRole == null || curUser == null || !this.AccessGrantedMsg(curRole)) return;
             //Если у роли указывается конкретный объект - собираем уже выбранные объекты пользователя
             if (curRole["Объект"].ToString() != "" && !withoutDeleting)
-                curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта is not null") as dsRole._Пользователи_РолиRow[];
+                curUsRole = this.rds._Пользователи_Роли.Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта is not null") as dsRole._Пользователи_РолиRow[];
             var isExeptRole = IsExeptRole(curRole.Имя);
             if (curRole["Объект"].ToString() == "Планы")
             {
@@ -483,7 +483,7 @@ namespace DRANOLOR.Login
                 string dNum = string.Join(", ", DeletedObjects);
                 if (dNum != "")
                 {
-                    dsRole._Пользователи_РолиRow[] curUsRole = ((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта IN (" + dNum + ")") as dsRole._Пользователи_РолиRow[];
+                    dsRole._Пользователи_РолиRow[] curUsRole = this.rds._Пользователи_Роли.Select("КодПользователя = " + curUser.ID.ToString() + " AND КодРоли = " + curRole.Код.ToString() + " AND Объект = '" + curRole["Объект"].ToString() + "' AND КодОбъекта IN (" + dNum + ")") as dsRole._Пользователи_РолиRow[];
                     for (int i = curUsRole.Length - 1; i >= 0; i--)
                     {
                         curUsRole[i].Delete();
@@ -497,7 +497,7 @@ namespace DRANOLOR.Login
             //Если такой роли еще нет, добавляем
             dsRole._Пользователи_РолиRow newRole = null;
             DataRow[] curRow = null;
-            if (((DataTable)this.rds._Пользователи_Роли).Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + op.curRole["Объект"].ToString() + "' AND КодОбъекта " + (op.objectId == null ? " is null" : " = " + op.objectId.ToString())).Length == 0)
+            if (this.rds._Пользователи_Роли.Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + op.curRole["Объект"].ToString() + "' AND КодОбъекта " + (op.objectId == null ? " is null" : " = " + op.objectId.ToString())).Length == 0)
             {
                 curRow = this.rds._Пользователи_Роли.Select("КодПользователя = " + op.curUser.ID.ToString() + " AND КодРоли = " + op.curRole.Код.ToString() + " AND Объект = '" + op.curRole["Объект"].ToString() + "' AND КодОбъекта is null");
                 if (curRow.Length != 0)
@@ -538,7 +538,7 @@ namespace DRANOLOR.Login
                 dsRole.РолиRow curRole = rds.Роли.FindByКод(curUsRole.КодРоли);
                 if (curRole == null) return;
                 if (!this.AccessGrantedMsg(curRole)) return;
-                if (((DataTable)this.rds.РолиПрава).Select("КодРоли = " + curRole["Код"].ToString()).Length != 0)
+                if (this.rds.РолиПрава.Select("КодРоли = " + curRole["Код"].ToString()).Length != 0)
                 {
                     frmRoleSettings frs = new frmRoleSettings(this.rds, curUsRole);
                     frs.ShowDialog();
@@ -598,7 +598,7 @@ namespace DRANOLOR.Login
             //дефолтные параметры для роли
             foreach (dsRole.РолиПраваRow rpRow in curRole.GetРолиПраваRows())
             {
-                if (((DataTable)this.rds.ПользователиДоступ).Select("КодДоступа = " + rpRow.Код.ToString() + " AND КодРолиПользователя = " + curUsRole.Код.ToString()).Length == 0)
+                if (this.rds.ПользователиДоступ.Select("КодДоступа = " + rpRow.Код.ToString() + " AND КодРолиПользователя = " + curUsRole.Код.ToString()).Length == 0)
                 {
                     drow = this.rds.ПользователиДоступ.NewПользователиДоступRow();
                     drow.КодДоступа = rpRow.Код;
