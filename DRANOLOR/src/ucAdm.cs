@@ -91,7 +91,7 @@ namespace DRANOLOR
             SOLBEFEN.dsRole rl = new SOLBEFEN.dsRole();
             SOLBEFEN.Global.GetRoles(rl, 0, "");
             Boolean hasSecAdm = false;
-            Boolean hasPLSAdm = false;
+            Boolean hasLoadAdm = false;
             Boolean hasPlsAdm = false;
             Boolean hasPlsRPDAdm = false;
             Boolean hasPlsDev = false;
@@ -113,7 +113,7 @@ namespace DRANOLOR
                 else
                 if (rr.Роль == "Администратор-Планы") hasPlsAdm = true;
                 else
-                if (rr.Роль == "Администратор-Нагрузка") hasPLSAdm = true;
+                if (rr.Роль == "Администратор-Нагрузка") hasLoadAdm = true;
                 else
                 if (rr.Роль == "Администратор-РПД") hasPlsRPDAdm = true;
                 else
@@ -127,7 +127,7 @@ namespace DRANOLOR
             iCreateSQLUser.Visible = false;
             iParameters.Visible = hasSecAdm || hasPlsAdm;
             grHandbooks.Visible = hasSecAdm || hasPlsAdm;
-            iRole.Visible = hasSecAdm || hasPlsAdm || hasPLSAdm || hasPlsRPDAdm || !hasOtherRoles;
+            iRole.Visible = hasSecAdm || hasPlsAdm || hasLoadAdm || hasPlsRPDAdm || !hasOtherRoles;
             iLogs.Visible = iRole.Visible;
 
             iRPDRole.Visible = hasPlsRPDAdm || hasRPDAdm;
@@ -139,10 +139,10 @@ namespace DRANOLOR
 
             iPlMoveRPD.Visible = !hasNoConnectToDB;
 
-            iPlPreem.Visible = hasNoConnectToDB || hasSecAdm || hasPlsAdm || hasPLSAdm || hasPlsRPDAdm || hasPlsDev;
-            iPlPreemNew.Visible = hasSecAdm || hasPlsAdm || hasPLSAdm || hasPlsRPDAdm || hasPlsDev;
-            iPlSoglas.Visible = hasNoConnectToDB || hasSecAdm || hasPlsAdm || hasPLSAdm || hasPlsRPDAdm || hasPlsDev;
-            iPlContingent.Visible = hasPlsAdm || hasPLSAdm || hasPlsDev;
+            iPlPreem.Visible = hasNoConnectToDB || hasSecAdm || hasPlsAdm || hasLoadAdm || hasPlsRPDAdm || hasPlsDev;
+            iPlPreemNew.Visible = hasSecAdm || hasPlsAdm || hasLoadAdm || hasPlsRPDAdm || hasPlsDev;
+            iPlSoglas.Visible = hasNoConnectToDB || hasSecAdm || hasPlsAdm || hasLoadAdm || hasPlsRPDAdm || hasPlsDev;
+            iPlContingent.Visible = hasPlsAdm || hasLoadAdm || hasPlsDev;
 
             // The three track items are shown only to plan administrators whose HasTracks value is
             // non-empty; the link handlers additionally require the value "2950".
