@@ -88,7 +88,7 @@ namespace SOLBEFEN
                             // and the refresh branch store it.
                             int ProgramType = GetProgramType(eduform, ost, local_oop, cn);
                             bool neednewdata = false;
-                            row = (dsSOLBEFEN.ООПRow)oopdt.FindByКод((int)local_oop["Код"]);
+                            row = oopdt.FindByКод((int)local_oop["Код"]);
                             if (row == null) // нет такой строки в таблице
                             {
                                 neednewdata = true;

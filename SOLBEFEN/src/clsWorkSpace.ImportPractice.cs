@@ -391,11 +391,11 @@ namespace SOLBEFEN
                     // Semester within the course: number 3 with 2 semesters per course gives 3 -
                     // (2 - 1) * 2 = 1. A missing or zero number makes K or S non-positive, and the
                     // node is skipped.
-                    S = (int)Kurs - ((int)K - 1) * (int)plan.dataR.СеместровНаКурсе;
+                    S = Kurs - (K - 1) * (int)plan.dataR.СеместровНаКурсе;
                     if (K > 0 && S > 0)
                     {
                         ChasInZet = Global.GetValAttrib(ChildrenNode, "ПланЗЕТ");
-                        AddZET(drw.Код, (int)K, (int)S, (int)Global.ВидРаботы.ПланЗЭТ, 1, ChasInZet);
+                        AddZET(drw.Код, K, S, (int)Global.ВидРаботы.ПланЗЭТ, 1, ChasInZet);
 
                         //данные о строке (отдельный узел "Часы" на каждый ном. строчка)
                         drwNC = plds.ПланыНовыеЧасы.NewПланыНовыеЧасыRow();
@@ -734,8 +734,8 @@ namespace SOLBEFEN
                                 drwC.КодОбъекта = drw.Код;
                                 drwC.КодВидаРаботы = (int)Global.ВидРаботы.ПланЗЭТ;
                                 drwC.КодТипаЧасов = (int)Global.ТипЧасов.КВсем;
-                                drwC.Курс = (short)k;
-                                drwC.Семестр = (byte)s;
+                                drwC.Курс = k;
+                                drwC.Семестр = s;
                                 drwC.Количество = Period * Zet / plan.GraphFact.dataR.КоличествоЧастейВНеделе;
                                 plds.ПланыНовыеЧасы.AddПланыНовыеЧасыRow(drwC);
 
@@ -743,8 +743,8 @@ namespace SOLBEFEN
                                 drwC.КодОбъекта = drw.Код;
                                 drwC.КодВидаРаботы = (int)Global.ВидРаботы.ПланНеделиДни;
                                 drwC.КодТипаЧасов = (int)Global.ТипЧасов.КВсем;
-                                drwC.Курс = (short)k;
-                                drwC.Семестр = (byte)s;
+                                drwC.Курс = k;
+                                drwC.Семестр = s;
                                 // Integer division splits the part count into whole weeks and
                                 // leftover parts; with 6 parts per week, Period 14 gives 2 weeks.
                                 drwC.Недель = Period / plan.GraphFact.dataR.КоличествоЧастейВНеделе;

@@ -719,7 +719,7 @@ public partial class clsWorkSpace : IDisposable
                             }
                             // With no heading line, the exam line is created at top level (parent
                             // 0).
-                            int vPar = itt == null ? 0 : (int)itt.Код;
+                            int vPar = itt == null ? 0 : itt.Код;
                             dsSOLBEFEN.ПланыСтрокиRow kvItt = AddNewObject(vPar, vBlock.Код, plan.dataR.КодООП, plan, (int)enTypeObject.Theme, (int)enBlockNomer.First, (int)enLineNomer.Second, "Квалификационный экзамен");
                             int numC, numI;
                             numC = 0;

@@ -309,7 +309,7 @@ namespace SOLBEFEN
                 if (r.RowState != DataRowState.Deleted && r.IsКодУровняОбразованияNull())
                 {
                     r.КодУровняОбразования = Global.EduFormOldToNew(r.КодТипаПлана);
-                    r["КодТипаПлана"] = (int)0;
+                    r["КодТипаПлана"] = 0;
                     bEdForm = true;
                 }
             if (plds.Уровень_образования.Rows.Count == 0)
