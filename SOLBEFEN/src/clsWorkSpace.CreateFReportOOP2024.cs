@@ -422,7 +422,7 @@ namespace SOLBEFEN
                 // Only distributions of this plan are listed, newest first. A nonzero idKS narrows
                 // the list to that single record.
                 dt_ks = Global.FillDT("SELECT НагрузкаКС.Код, НагрузкаКС.Название, '[' + НагрузкаКС.УчебныйГод + '] ' + НагрузкаКС.ИмяФайла AS План, НагрузкаКС.КодБазовогоПлана, НагрузкаКС.КодООП, НагрузкаКС.КодПрофиль, НагрузкаКС.КодУровняОбразования, НагрузкаКС.КодФормыОбучения, НагрузкаКС.Курс, ООП.Шифр + ' ' + ООП.Название AS Направление, ООП_1.Название AS Профиль FROM НагрузкаКС LEFT OUTER JOIN ООП AS ООП_1 ON НагрузкаКС.КодПрофиль = ООП_1.Код LEFT OUTER JOIN ООП ON НагрузкаКС.КодООП = ООП.Код WHERE КодБазовогоПлана = "
-                    + PRow.Код + (idKS != 0 ? " AND НагрузкаКС.Код = " + idKS : "") + " ORDER BY НагрузкаКС.Код DESC", (SqlConnection)null);
+                    + PRow.Код + (idKS != 0 ? " AND НагрузкаКС.Код = " + idKS : "") + " ORDER BY НагрузкаКС.Код DESC", null);
             }
 
             // Offline, or when the query returns null, a table is built with the columns the
@@ -569,7 +569,7 @@ namespace SOLBEFEN
                 // This matches the newest-first order in the dialog list.
                 if (idKS == 0)
                 {
-                    dt_ks = Global.FillDT("SELECT * From НагрузкаКС WHERE КодБазовогоПлана = " + PRow.Код + " ORDER BY Код DESC", (SqlConnection)null);
+                    dt_ks = Global.FillDT("SELECT * From НагрузкаКС WHERE КодБазовогоПлана = " + PRow.Код + " ORDER BY Код DESC", null);
                     if (dt_ks.Rows.Count > 0)
                     {
                         idKS = (int)dt_ks.Rows[0]["Код"];
@@ -591,7 +591,7 @@ namespace SOLBEFEN
             {
                 // Only object types 2, 3, 4 and 6 are loaded. They are ordered by Код so that the
                 // grouping below sees records in a stable order.
-                dt_s = Global.FillDT($"SELECT * From НагрузкаКСДисциплины Where {(idKS != 0 ? $"КодКС = {idKS} AND " : "")} КодПлана = {PRow.Код} AND ТипОбъекта IN (2, 3, 4, 6)  ORDER BY Код", (SqlConnection)null);
+                dt_s = Global.FillDT($"SELECT * From НагрузкаКСДисциплины Where {(idKS != 0 ? $"КодКС = {idKS} AND " : "")} КодПлана = {PRow.Код} AND ТипОбъекта IN (2, 3, 4, 6)  ORDER BY Код", null);
                 List<int> cnt_dt = new List<int>();
                 // With sorting by teacher, one block is written per distinct included teacher
                 // before the disciplines are listed. The records written there are collected in

@@ -242,7 +242,7 @@ namespace SOLBEFEN
                     if (!need_add)
                     {
                         dsSOLBEFEN.ПланыПрофСтандартыRow rowc = plds.ПланыПрофСтандарты.NewПланыПрофСтандартыRow();
-                        Global.ImportDataRow(rowb, (DataRow)rowc, new string[] { "КодПлана" },false);
+                        Global.ImportDataRow(rowb, rowc, new string[] { "КодПлана" },false);
                         // Copied rows are moved to the current plan.
                         rowc.КодПлана = PRow.Код;
                         plds.ПланыПрофСтандарты.AddПланыПрофСтандартыRow(rowc);
