@@ -245,7 +245,6 @@ namespace SOLBEFEN
             }
 
 
-            XmlNode root = xdoc.DocumentElement;
             XmlNode xndocument = xdoc.SelectSingleNode("//Документ/План"); //формат 2.1
             XmlNode xndocument2 = xdoc.SelectSingleNode("//Планы");        //формат 2.0
             XmlNode xndocument3 = xdoc.SelectSingleNode("//Документ");        //формат 3.0 (DataSet)
@@ -671,7 +670,6 @@ namespace SOLBEFEN
             }
 
 
-            XmlNode root = xdoc.DocumentElement;
             XmlNode xndocument = xdoc.SelectSingleNode("//Документ/План"); //формат 2.1
             XmlNode xndocument2 = xdoc.SelectSingleNode("//Планы");        //формат 2.0
             XmlNode xndocument3 = xdoc.SelectSingleNode("//Документ");        //формат 3.0 (DataSet)

@@ -189,7 +189,6 @@ namespace SOLBEFEN
             SyncVD();
             //привязка на компетенцию
             dsSOLBEFEN.КомпетенцииRow cRow = null;
-            dsSOLBEFEN.КомпетенцииRow cTestRow = null;
             dsSOLBEFEN.ПланыКомпетенцииRow pcTestRow = null;
             dsSOLBEFEN.ООПRow oopRow = null;
             // Sorting by parent code puts rows without a parent first (nulls sort first), so

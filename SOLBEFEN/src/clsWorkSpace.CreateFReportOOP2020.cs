@@ -287,7 +287,7 @@ OUTER JOIN ООП ON НагрузкаКС.КодООП = ООП.Код WHERE К�
 
             #region Таблица 2.1 Кадровое обеспечение
 
-            dsSOLBEFEN.ООПRow drOPElement; bool bSPO;
+            dsSOLBEFEN.ООПRow drOPElement;
             drOPElement = null;
             if (!PRow.IsКодООПNull())
                 drOPElement = plds.ООП.FindByКод(PRow.КодООП);

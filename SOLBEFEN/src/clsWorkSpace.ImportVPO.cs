@@ -327,7 +327,6 @@ namespace SOLBEFEN
             // to. They are switched back on at the end, where any violation is reported instead of
             // thrown.
             plds.EnforceConstraints = false;
-            XmlNode Root = xdoc.SelectSingleNode("//Документ/План");
             SOLBEFEN.Plan.clsPlans Plan = new SOLBEFEN.Plan.clsPlans(this,false);
             FError = !importPlans(xdoc, Plan, file_name, ref oldv);
             // Standard types below 3.5 get the older block layout and the rest the newer one.

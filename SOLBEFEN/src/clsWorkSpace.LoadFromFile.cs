@@ -148,9 +148,8 @@ namespace SOLBEFEN
                         }
                     }
                 }
-                catch (System.InvalidCastException xt)
+                catch (System.InvalidCastException)
                 {
-                    string s = xt.Message;
                 }
             }
             // Cells with course 0 are removed, walking backwards so the removals do not disturb

@@ -1025,7 +1025,6 @@ namespace SOLBEFEN
                                 {
                                     if (cRaspNode.Name == "РаспределениеСтудентовПоКафедрам")
                                     {
-                                        int distNum = (int)Global.GetValAttrib(cRaspNode, "Ном");
                                         int cafNum = (int)Global.GetValAttrib(cRaspNode, "Кафедра");
                                         int stdNum = (int)Global.GetValAttrib(cRaspNode, "Студентов");
                                         if (cRabNum <= cRabRow.Length && cRabRow[cRabNum - 1] != null)

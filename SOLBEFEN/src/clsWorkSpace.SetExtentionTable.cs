@@ -603,7 +603,6 @@ namespace SOLBEFEN
             }
             else
             {
-                DataRow[] rows = this.plds.ПланыРазбиения.Select("КодПланыНовыеЧасы=" + vRow["КодПланыНовыеЧасы"].ToString());
                 // A row with a department makes sure a department-less placeholder also exists for
                 // the same hours row.
                 this.AddNullKafRow((int)vRow["КодПланыНовыеЧасы"]);

@@ -312,7 +312,6 @@ namespace SOLBEFEN
             var oopName = plds.ООП.FindByКод(prof == 0 ? PRow.КодООП : prof)?.Название;
 
             var ltgiafilter = GetGIAFilter("КодВидаРаботы", prof);
-            var r1 = plds.ПланыРазбиения.Select(ltgiafilter);
 
             const int k = 1;
             // Commission type 1 may have only one commission number above the first.

@@ -211,7 +211,7 @@ namespace SOLBEFEN
             // not renumber a row that has already been placed.
             if(!plds.ООП.Columns.Contains("CHK")) plds.ООП.Columns.Add(new DataColumn("CHK", typeof(int)));
 
-            dsSOLBEFEN.ООПRow row = null, main_oop = null;
+            dsSOLBEFEN.ООПRow row = null;
             DataRow[] mrow = null;
             bool include_tgos;
             // Walks backwards because RemoveOOP removes rows and may decrement i; the bounds check

@@ -845,8 +845,6 @@ namespace SOLBEFEN
             DataRow drPar = vLevelNum > 1 ? plds.ПланыСтроки.Rows.Find(vParentID) : null;
             DataRow drBlock = plds.ПланыЦиклы.Rows.Find(vBlockID);
             DataRow drOOP = plds.ООП.Rows.Find(vIDProfil);
-            DataRow drTO = plds.СправочникТипОбъекта.Rows.Find(vTypeObject);
-            DataRow drVO = plds.СправочникВидОбъекта.Rows.Find(vVidObject);
             
             nRow = plds.ПланыСтроки.NewПланыСтрокиRow();
             if(drPar != null) nRow.КодРодителя = (int)Global.SetValueIsDBNull(vParentID, typeof(int));
