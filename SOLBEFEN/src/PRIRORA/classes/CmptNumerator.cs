@@ -24,7 +24,7 @@ namespace PRIRORA.classes
         }
         public void RenumerateCmpt()
         {
-            var strNums = list.OrderBy(r => {
+            var sortedRows = list.OrderBy(r => {
                 // Sorting uses only the digits of the code, so "ОК-2" and "ПК-2" both sort as 2.
                 var sn = Regex.Replace(r.ШифрКомпетенции.STrim(), @"[^0-9]", "");
                 long res = 0;
@@ -33,7 +33,7 @@ namespace PRIRORA.classes
                 return res;
             });
             int num = 0;
-            var l = strNums.ToList();
+            var l = sortedRows.ToList();
             // Numbers run on from DefNumber, so with DefNumber 10 three rows get 11, 12 and 13.
             l.ForEach(r => r.Номер = this.DefNumber + ++num);
         }
