@@ -626,17 +626,17 @@ namespace SOLBEFEN
                         for (int i = delta; i > 0; i--)
                         {
                             int firstweek = 1;
-                            int numbe1 = 1;
+                            int nextCourseFirstWeek = 1;
                             // The first week of the next course, i+1, which is already shifted,
                             // sets how many weeks the new course gets: with
                             // Min(НомерПервойНедели)=1 the loop runs w=1..52.
                             string str = $"КодГрафика = {PRow.КодГрафика} AND Курс = {i + 1}";
                             if (plds.ПланыГрафикиЯчейки.Select(str).Length > 0)
-                                numbe1 = (int)Global.GetValueIsDBNull(
+                                nextCourseFirstWeek = (int)Global.GetValueIsDBNull(
                                     plds.ПланыГрафикиЯчейки.Compute(
                                         "Min(НомерПервойНедели)", str));
                             int cursem = 1;
-                            for (int w = firstweek; w <= 51 + numbe1; w++)
+                            for (int w = firstweek; w <= 51 + nextCourseFirstWeek; w++)
                             {
                                 // A new semester starts once the week inside the current semester
                                 // passes 52/cilsem: with cilsem=2 the limit is 26, so week 27
