@@ -331,7 +331,7 @@ namespace SOLBEFEN
                 Table.TableCell cl8 = null;
                 Table.TableCell cl9 = null;
 
-                var discname11 = "";
+                var discName = "";
 
                 // Distinct discipline codes for this teacher, sorted ascending. Their count fixes
                 // how many rows are added and where the last row falls.
@@ -341,7 +341,7 @@ namespace SOLBEFEN
                 foreach (DataRow itD in dtDisc.Rows)
                 {
                     nr++;
-                    discname11 = Convert.ToString(Global.ExecuteScalar("SELECT Дисциплина  " +
+                    discName = Convert.ToString(Global.ExecuteScalar("SELECT Дисциплина  " +
                         "From [ПланыДисциплины] WHERE Код = " + itD["КодДисциплины"].ToString()));
 
                     // With unionHours, the totals run across all disciplines and are shown only on
@@ -376,7 +376,7 @@ namespace SOLBEFEN
                     // Border choice keeps a continuous column. The first of several rows has no
                     // bottom line, the last has no top, middle rows have side lines only, and a
                     // single row is fully boxed.
-                    AddRowCell(row, discname11, HorzAlign.Left, VertAlign.Top,
+                    AddRowCell(row, discName, HorzAlign.Left, VertAlign.Top,
                         nr == 1 && nr != dtDisc.Rows.Count ? BorderLines.Left | BorderLines.Top | BorderLines.Right :
                          nr != 1 && nr == dtDisc.Rows.Count ? BorderLines.Left | BorderLines.Bottom | BorderLines.Right :
                          nr == 1 && nr == dtDisc.Rows.Count ? BorderLines.All : BorderLines.Left | BorderLines.Right, true);
