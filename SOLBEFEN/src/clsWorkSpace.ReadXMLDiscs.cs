@@ -896,22 +896,22 @@ namespace SOLBEFEN
                 switch (node_attrib.Name)
                 {
                     case "ИзученоЭкз":
-                        iCountX = 1;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizExam;
                         break;
                     case "ИзученоЗач":
-                        iCountX = 2;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizCredit;
                         break;
                     case "ИзученоЗачО":
-                        iCountX = 3;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizCreditWMark;
                         break;
                     case "ИзученоКП":
-                        iCountX = 4;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizKPExam;
                         break;
                     case "ИзученоКР":
-                        iCountX = 5;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizKRExam;
                         break;
                     case "ИзученоОц":
-                        iCountX = 8;
+                        iCountX = (int)ELTARIO_Types.otContrl.mizMark;
                         break;
                     case "ИзученоЭссе":
                     case "ИзученоЕссе":
