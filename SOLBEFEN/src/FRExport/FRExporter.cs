@@ -19,8 +19,8 @@ namespace FRExport
                 // The reporting library is loaded into a separate domain so its assembly can be
                 // released afterwards by unloading the domain.
                 var domain = AppDomain.CreateDomain("Domain1");
-                var obj = (FRAssemblyLoader)domain.CreateInstanceAndUnwrap(typeof(FRAssemblyLoader).Assembly.FullName, typeof(FRAssemblyLoader).FullName);
-                obj.ExportToWord(fastReportDll, rep, path, wisiwig, matrixBased);
+                var loader = (FRAssemblyLoader)domain.CreateInstanceAndUnwrap(typeof(FRAssemblyLoader).Assembly.FullName, typeof(FRAssemblyLoader).FullName);
+                loader.ExportToWord(fastReportDll, rep, path, wisiwig, matrixBased);
                 // Skipped when an exception is thrown, so a failed export leaves the domain
                 // loaded.
                 AppDomain.Unload(domain);
@@ -32,7 +32,7 @@ namespace FRExport
         }
 
         /// <summary>
-        /// Deriving from MarshalByRefObject makes calls on obj run inside the new domain, where the
+        /// Deriving from MarshalByRefObject makes calls on the loader run inside the new domain, where the
         /// library is loaded.
         /// </summary>
         private class FRAssemblyLoader : MarshalByRefObject
