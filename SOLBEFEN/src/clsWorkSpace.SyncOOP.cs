@@ -160,32 +160,32 @@ namespace SOLBEFEN
         public TrashRow[] DataCleaning(bool with_delete = false)
         {
             List<TrashRow> trash_rows = new List<TrashRow>();
-            DataRow[] dt = plds.ПланыНовыеЧасы.Select("Количество <> 0");
-            for(int i = 0; i < dt.Length; i++)
+            DataRow[] nonzeroRows = plds.ПланыНовыеЧасы.Select("Количество <> 0");
+            for(int i = 0; i < nonzeroRows.Length; i++)
             {
-                dsSOLBEFEN.ПланыНовыеЧасыRow или = (dsSOLBEFEN.ПланыНовыеЧасыRow)dt[i];
+                dsSOLBEFEN.ПланыНовыеЧасыRow keptRow = (dsSOLBEFEN.ПланыНовыеЧасыRow)nonzeroRows[i];
                 // Rows already reported as duplicates are not used as a reference again, so each
                 // group is reported only once.
-                if (trash_rows.Any(it => it.Row == или)) continue;
+                if (trash_rows.Any(it => it.Row == keptRow)) continue;
                 plds.ПланыНовыеЧасы.ToList().Where(it =>
                 {
-                    if (it.Код == или.Код) return false;
+                    if (it.Код == keptRow.Код) return false;
                     foreach (DataColumn c in plds.ПланыНовыеЧасы.Columns)
                     {
                         if (c.ColumnName == plds.ПланыНовыеЧасы.КодColumn.ColumnName) continue;
                         if (c.ColumnName == plds.ПланыНовыеЧасы.КоличествоColumn.ColumnName) continue;
-                        if (it[c].ToString() != или[c].ToString()) return false;
+                        if (it[c].ToString() != keptRow[c].ToString()) return false;
                     }
                     return true;
                 }).ToList().ForEach(it =>
                 {
-                    dsSOLBEFEN.ПланыСтрокиRow obj_row = plds.ПланыСтроки.FindByКод(или.КодОбъекта);
+                    dsSOLBEFEN.ПланыСтрокиRow obj_row = plds.ПланыСтроки.FindByКод(keptRow.КодОбъекта);
                     string object_str = obj_row?.ДисциплинаКод + " " + obj_row?.Дисциплина;
-                    string vz_str = plds.СправочникВидыРабот.FindByКод(или.КодВидаРаботы)?.Аббревиатура;
+                    string vz_str = plds.СправочникВидыРабот.FindByКод(keptRow.КодВидаРаботы)?.Аббревиатура;
                     // A session above 0 makes the period read by session; otherwise it reads by
                     // semester.
-                    string period_str = "Курс " + Global.GetValueIsDBNull(или["Курс"]) + (Global.GetValueIsDBNull(или["Сессия"]) > 0 ? ", сессия " + Global.GetValueIsDBNull(или["Сессия"]) : ", семестр " + Global.GetValueIsDBNull(или["Семестр"]));
-                    trash_rows.Add(new TrashRow(it, object_str + " / " + vz_str + " / " + period_str + " / Несколько значений! Уже указано значение: " + Global.GetValueIsDBNull(или["Количество"]) + " / Дублирующее значение: " + Global.GetValueIsDBNull(it["Количество"]).ToString()));
+                    string period_str = "Курс " + Global.GetValueIsDBNull(keptRow["Курс"]) + (Global.GetValueIsDBNull(keptRow["Сессия"]) > 0 ? ", сессия " + Global.GetValueIsDBNull(keptRow["Сессия"]) : ", семестр " + Global.GetValueIsDBNull(keptRow["Семестр"]));
+                    trash_rows.Add(new TrashRow(it, object_str + " / " + vz_str + " / " + period_str + " / Несколько значений! Уже указано значение: " + Global.GetValueIsDBNull(keptRow["Количество"]) + " / Дублирующее значение: " + Global.GetValueIsDBNull(it["Количество"]).ToString()));
                 });
             }
             if (with_delete) for (int i = trash_rows.Count - 1; i >= 0; i--) trash_rows[i].Row?.Delete();
