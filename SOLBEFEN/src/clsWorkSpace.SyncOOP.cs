@@ -527,7 +527,7 @@ namespace SOLBEFEN
         private int CheckVD(int VDcode, int OOPcode)
         {
             if (OOPcode == 0) return -1;
-            DataTable row = new DataTable();
+            DataTable vdTable = new DataTable();
             if (offline)
             {
                 if (dbfile == "") return -1;
@@ -537,7 +537,7 @@ namespace SOLBEFEN
                 {
                     conn.Open();
                     OleDbDataAdapter vd_read = new OleDbDataAdapter("SELECT Код, КодГОС FROM госВидыДеятельности WHERE Код = " + VDcode + ";", conn);
-                    vd_read.Fill(row);
+                    vd_read.Fill(vdTable);
                     conn.Close();
                 }
                 catch { conn.Close(); return -1; }
@@ -547,12 +547,12 @@ namespace SOLBEFEN
                 try
                 {
                     SqlDataAdapter vd_read = new SqlDataAdapter("SELECT Код, КодООП FROM ВидыДеятельности WHERE Код = " + VDcode, Global.cnn);
-                    vd_read.Fill(row);
+                    vd_read.Fill(vdTable);
                 }
                 catch { return -1; }
             }
-            string code_col = row.Columns.Contains("КодГОС") ? "КодГОС" : "КодООП";
-            foreach (DataRow r in row.Rows)
+            string code_col = vdTable.Columns.Contains("КодГОС") ? "КодГОС" : "КодООП";
+            foreach (DataRow r in vdTable.Rows)
                 if (Global.GetValueIsDBNull(r[code_col]) != OOPcode) return 0;
                 else return 1;
             return -1;
