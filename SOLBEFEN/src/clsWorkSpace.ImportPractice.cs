@@ -592,12 +592,12 @@ namespace SOLBEFEN
                         drwP.Курс = (short)K;
                         drwP.Семестр = (byte)S;
                         Period = 0;
-                        foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow dt in drrr)
+                        foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow cell in drrr)
                         {
                             // Each graph cell adds its fraction of a week times credits per week;
                             // a cell split into 2 parts with 1.5 credits per week adds 0.5 * 1.5 =
                             // 0.75.
-                            Period += 1f / dt.КоличествоЧастейВНеделе * plan.dataR.ЗЕТвНеделю;
+                            Period += 1f / cell.КоличествоЧастейВНеделе * plan.dataR.ЗЕТвНеделю;
                         }
                         drwP.Количество = Period;
                         Zet += Period;
@@ -704,13 +704,13 @@ namespace SOLBEFEN
                 if ((DE != 0 && plan.dataR.ДвИГА == true) || (OED != 0 && plan.dataR.ГвИГА == true))
                 {
                     drrr = plds.ПланыГрафикиЯчейки.Select("(" + (DE > 0 ? "КодВидаДеятельности = " + DE + (OED > 0 ? " OR " : "") : "") + (OED > 0 ? "КодВидаДеятельности = " + OED : "") + ") AND КодГрафика = " + plan.dataR.КодГрафика);
-                    foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow dt in drrr)
+                    foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow cell in drrr)
                     {
                         // Integer division: each cell adds parts-per-week of the graph divided by
                         // the cell's parts, e.g. a graph with 6 parts per week gives 6 for a
                         // full-week cell and 3 for a half-week cell, so Period counts parts, not
                         // weeks.
-                        Period = Period + plan.GraphFact.dataR.КоличествоЧастейВНеделе / dt.КоличествоЧастейВНеделе;
+                        Period = Period + plan.GraphFact.dataR.КоличествоЧастейВНеделе / cell.КоличествоЧастейВНеделе;
                     }
                     // Integer Period times float Zet, then divided by parts per week: with 6
                     // parts, 12 counted parts and Zet 1.5, credits are 12 * 1.5 / 6 = 3.
@@ -721,11 +721,11 @@ namespace SOLBEFEN
                         for (byte s = 1; s <= plan.dataR.СеместровНаКурсе; s++)
                         {
                             Period = 0;
-                            foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow dt in drrr)
+                            foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow cell in drrr)
                             {
-                                if (dt.Курс == k && dt.Семестр == s)
+                                if (cell.Курс == k && cell.Семестр == s)
                                 {
-                                    Period = Period + plan.GraphFact.dataR.КоличествоЧастейВНеделе / dt.КоличествоЧастейВНеделе;
+                                    Period = Period + plan.GraphFact.dataR.КоличествоЧастейВНеделе / cell.КоличествоЧастейВНеделе;
                                 }
                             }
                             if (Period > 0)
