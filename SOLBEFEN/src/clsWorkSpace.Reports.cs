@@ -353,15 +353,15 @@ namespace SOLBEFEN
                         shrate = 0;
                     }
 
-                    foreach (DataRow dt in dtKadr.Select("Включить = 1 AND КодДисциплины = " + itD["КодДисциплины"].ToString()  
+                    foreach (DataRow kadrRow in dtKadr.Select("Включить = 1 AND КодДисциплины = " + itD["КодДисциплины"].ToString()  
                         + " AND КодПреподавателя = " + codePrep.ToString()))
                     {
-                        kontactr += (float)Global.GetValueIsDBNull(dt["КонтактнаяРабота"]);
-                        shrate += (float)Global.GetValueIsDBNull(dt["ДоляСтавки"]);
+                        kontactr += (float)Global.GetValueIsDBNull(kadrRow["КонтактнаяРабота"]);
+                        shrate += (float)Global.GetValueIsDBNull(kadrRow["ДоляСтавки"]);
 
                         // A Код is added once, however many disciplines the same load row matches.
-                        if (!lstUsed.Contains((int)dt["Код"]))
-                            lstUsed.Add((int)dt["Код"]);
+                        if (!lstUsed.Contains((int)kadrRow["Код"]))
+                            lstUsed.Add((int)kadrRow["Код"]);
                     }
 
                     Table.TableRow row = new Table.TableRow();
