@@ -372,7 +372,7 @@ namespace SOLBEFEN
                 // the user, so the import can still return success with inconsistent data.
                 plds.EnforceConstraints = true;
             }
-            catch (Exception e)
+            catch (Exception)
             {
                 string TextErr = Global.CheckConstrainsText(plds);
                 if (TextErr != "") MessageBox.Show(TextErr);

@@ -492,7 +492,7 @@ namespace SOLBEFEN
             {
                 plds.EnforceConstraints = true;
             }
-            catch (System.Exception exp)
+            catch (System.Exception)
             {
                 string text = Global.CheckConstrainsText(this.plds);
                 if (text != "")

@@ -956,7 +956,7 @@ namespace SOLBEFEN
                     if (tran != null) { tran.Rollback(); }
                     Upd?.Invoke(0);
                 }
-                catch (Exception e1)
+                catch (Exception)
                 {
                     ;
                 }
@@ -1042,7 +1042,7 @@ namespace SOLBEFEN
                     {
                         Global.HideCorrectionHBDT(tb, false, Global.cnn);
                     }
-                    catch (Exception e)
+                    catch (Exception)
                     {
                         ;
                     }
