@@ -64,12 +64,12 @@ namespace SOLBEFEN
             // Finds top-level competences of this category that fall outside the activity filter
             // but are still linked to a discipline of the active OOP. They are added back by Код,
             // so a linked competence is never dropped from the matrix.
-            foreach (dsSOLBEFEN.ПланыКомпетенцииRow КодКомп in plds.ПланыКомпетенции.Select("КодРодителя is null AND NOT (" + AddDiscipliness + ") AND " + FltCmptType))
+            foreach (dsSOLBEFEN.ПланыКомпетенцииRow cmptRow in plds.ПланыКомпетенции.Select("КодРодителя is null AND NOT (" + AddDiscipliness + ") AND " + FltCmptType))
             {
-                if (КодКомп.RowState == DataRowState.Deleted || КодКомп.RowState == DataRowState.Detached) continue;
-                if (plds.ПланыКомпетенцииДисциплины.Select("КодКомпетенции = " + КодКомп.Код.ToString() + ids).Length > 0)
+                if (cmptRow.RowState == DataRowState.Deleted || cmptRow.RowState == DataRowState.Detached) continue;
+                if (plds.ПланыКомпетенцииДисциплины.Select("КодКомпетенции = " + cmptRow.Код.ToString() + ids).Length > 0)
                 {
-                    idkomp = idkomp + (idkomp != "" ? ", " : "") + КодКомп.Код.ToString();
+                    idkomp = idkomp + (idkomp != "" ? ", " : "") + cmptRow.Код.ToString();
                 }
             }
             if (idkomp != "") idkomp = " OR Код IN (" + idkomp + ")";
@@ -105,11 +105,11 @@ namespace SOLBEFEN
             // 700 = 1075) and the eighth starts a new band.
             int rstWidth = 375;
 
-            foreach (dsSOLBEFEN.ПланыКомпетенцииRow КодКомпетенции in КС)
+            foreach (dsSOLBEFEN.ПланыКомпетенцииRow cmptRow in КС)
             {
                 // The heading cell is rotated 270 degrees. The text height, measured at a wrap
                 // width of 300, therefore becomes the column width.
-                cmptWidth = GetWidth(300, КодКомпетенции["Наименование"].ToString(), fnt);
+                cmptWidth = GetWidth(300, cmptRow["Наименование"].ToString(), fnt);
                 cntL++;
 
                 if ((rstWidth + cmptWidth) > 1080)
@@ -140,7 +140,7 @@ namespace SOLBEFEN
                 else
                     tblCmpts.Rows[0][3].ColSpan += 1;
 
-                tcell = CmptTbl_AddCell(tblCmpts.Rows[1], КодКомпетенции.ШифрКомпетенции + ": " + КодКомпетенции.Наименование, HorzAlign.Left, BorderLines.All);
+                tcell = CmptTbl_AddCell(tblCmpts.Rows[1], cmptRow.ШифрКомпетенции + ": " + cmptRow.Наименование, HorzAlign.Left, BorderLines.All);
                 tcell.Angle = 270;
                 tcell.Font = fnt;
                 int cod = 0;
@@ -162,7 +162,7 @@ namespace SOLBEFEN
                         // Если представление совместимости с профстандартом установлено каждый в отдельности
                         if (PParamRow != null && !PParamRow.IsProfStdModeNull() && PParamRow.ProfStdMode == 2)
                         {
-                            DataRow[] КР = plds.ПланыКомпетенции.Select("КодРодителя = " + КодКомпетенции.Код.ToString());
+                            DataRow[] КР = plds.ПланыКомпетенции.Select("КодРодителя = " + cmptRow.Код.ToString());
                             foreach (dsSOLBEFEN.ПланыКомпетенцииRow ПЧКР in КР)
                             {
                                 if (plds.ПланыКомпетенцииДисциплины.Select("КодСтроки = " + cod.ToString() + "AND КодКомпетенции = " + ПЧКР.Код.ToString()).Length > 0)
@@ -173,7 +173,7 @@ namespace SOLBEFEN
                             }
                         }
                         else
-                            if (plds.ПланыКомпетенцииДисциплины.Select("КодСтроки = " + cod.ToString() + "AND КодКомпетенции = " + КодКомпетенции.Код.ToString()).Length > 0)
+                            if (plds.ПланыКомпетенцииДисциплины.Select("КодСтроки = " + cod.ToString() + "AND КодКомпетенции = " + cmptRow.Код.ToString()).Length > 0)
                             {
                                 tcell.Text = "+";
                             }
