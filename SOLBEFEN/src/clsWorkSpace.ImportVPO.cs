@@ -655,10 +655,10 @@ namespace SOLBEFEN
                                 }
                                 else
                                 {
-                                    dsSOLBEFEN.ФормаОбученияRow бwhr = plds.ФормаОбучения.NewФормаОбученияRow();
-                                    бwhr.ФормаОбучения = "очно-заочная";
-                                    plds.ФормаОбучения.AddФормаОбученияRow(бwhr);
-                                    row.КодФормыОбучения = бwhr.Код;
+                                    dsSOLBEFEN.ФормаОбученияRow formRow = plds.ФормаОбучения.NewФормаОбученияRow();
+                                    formRow.ФормаОбучения = "очно-заочная";
+                                    plds.ФормаОбучения.AddФормаОбученияRow(formRow);
+                                    row.КодФормыОбучения = formRow.Код;
                                 }
                                 break;
                         }
