@@ -1075,13 +1075,13 @@ namespace SOLBEFEN
 
                 // Rows without an ООП take the plan's ООП, so that every row is tied to the plan's
                 // programme.
-                foreach (dsSOLBEFEN.ПланыСтрокиRow с in plds.ПланыСтроки)
+                foreach (dsSOLBEFEN.ПланыСтрокиRow prw in plds.ПланыСтроки)
                 {
-                    if (с.RowState != DataRowState.Detached && с.RowState != DataRowState.Deleted)
+                    if (prw.RowState != DataRowState.Detached && prw.RowState != DataRowState.Deleted)
                     {
-                        if (с.IsКодООПNull() && PRow != null && !PRow.IsКодООПNull())
+                        if (prw.IsКодООПNull() && PRow != null && !PRow.IsКодООПNull())
                         {
-                            с.КодООП = PRow.КодООП;
+                            prw.КодООП = PRow.КодООП;
                         }
                     }
                 }
