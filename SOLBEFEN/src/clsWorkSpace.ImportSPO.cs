@@ -134,12 +134,12 @@ public partial class clsWorkSpace : IDisposable
                             // semester are turned into StateExams cells, in week order, until the
                             // budget runs out. With 6 parts per week each cell takes 1 from the
                             // budget, so 12 cells are converted.
-                            foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow г in plds.ПланыГрафикиЯчейки.Select("КодГрафика = " +
+                            foreach (dsSOLBEFEN.ПланыГрафикиЯчейкиRow cell in plds.ПланыГрафикиЯчейки.Select("КодГрафика = " +
                                 PRow.КодГрафика.ToString() + " AND Курс = " + vCr.ToString() + " AND Семестр = " + vSemN.ToString() + " AND КодВидаДеятельности = " + ((int)enDeyatType.PracticeNotUse).ToString(),
                                 "Курс ASC, Семестр ASC, НомерНедели ASC, НомерЧастиНедели ASC"))
                             {
-                                г.КодВидаДеятельности = (int)enDeyatType.StateExams;
-                                vBudget -= 6.0 / г.КоличествоЧастейВНеделе;
+                                cell.КодВидаДеятельности = (int)enDeyatType.StateExams;
+                                vBudget -= 6.0 / cell.КоличествоЧастейВНеделе;
                                 if (vBudget <= 0)
                                     break;
                             }
