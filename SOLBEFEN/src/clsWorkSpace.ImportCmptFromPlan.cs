@@ -183,7 +183,7 @@ namespace SOLBEFEN
         #region Перепривязка дисциплин к компетенциям
         public void ImportCmptLink(clsWorkSpace sws, bool option_select = false, int id_profile = 0) {
             if(sws == null) return;
-            SortedDictionary<int, int> dicСompetitions = new SortedDictionary<int, int>();
+            SortedDictionary<int, int> dicCompetitions = new SortedDictionary<int, int>();
             //Создаем соответвие между импортируемыми компетенциями и существующими ралее
             dsSOLBEFEN.ПланыКомпетенцииRow cmpt_current = null;
             foreach(DataRow cmpt_import_var in sws.plds.ПланыКомпетенции.Select("КодРодителя is null" + (option_select && sws.plds.ПланыКомпетенции.Columns["Select"] != null ? " and Select" : ""))) {
@@ -195,14 +195,14 @@ namespace SOLBEFEN
                         // otherwise top-level codes are paired.
                         if (sws.PParamRow == null || sws.PParamRow.ProfStdMode != 2) {
                             // Duplicates are skipped so the first match per imported code wins.
-                            if (!dicСompetitions.ContainsKey(cmpt_import.Код))
-                                dicСompetitions.Add(cmpt_import.Код, cmpt_current.Код);
+                            if (!dicCompetitions.ContainsKey(cmpt_import.Код))
+                                dicCompetitions.Add(cmpt_import.Код, cmpt_current.Код);
                         } else {
                             foreach (dsSOLBEFEN.ПланыКомпетенцииRow cmpt_import_child in sws.plds.ПланыКомпетенции.Select("КодРодителя=" + cmpt_import.Код +
                                 (option_select && sws.plds.ПланыКомпетенции.Columns["Select"] != null ? " and Select" : ""))) {
                                 dsSOLBEFEN.ПланыКомпетенцииRow cmpt_current_child = GetCmptByIndexAndIDParent(cmpt_import_child, cmpt_current.Код, plds.ПланыКомпетенции) as dsSOLBEFEN.ПланыКомпетенцииRow;
-                                if (cmpt_current_child != null && !dicСompetitions.ContainsKey(cmpt_import_child.Код))
-                                    dicСompetitions.Add(cmpt_import_child.Код, cmpt_current_child.Код);
+                                if (cmpt_current_child != null && !dicCompetitions.ContainsKey(cmpt_import_child.Код))
+                                    dicCompetitions.Add(cmpt_import_child.Код, cmpt_current_child.Код);
                             }
                         }
                     }
@@ -221,8 +221,8 @@ namespace SOLBEFEN
                                 dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow row = (dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow)var_row;
                                 // Links whose competence has no counterpart in this plan are
                                 // dropped.
-                                if(dicСompetitions.ContainsKey(row.КодКомпетенции))
-                                    UpdateInfoCmpt(staff_current.Код, dicСompetitions[row.КодКомпетенции]);
+                                if(dicCompetitions.ContainsKey(row.КодКомпетенции))
+                                    UpdateInfoCmpt(staff_current.Код, dicCompetitions[row.КодКомпетенции]);
                             }
                         }
                     }
