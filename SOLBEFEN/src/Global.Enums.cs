@@ -102,7 +102,7 @@ namespace SOLBEFEN
         public enum TypeBlock { Block1 = 1, Block2 = 2, Block3 = 3 }
         public enum TypeOldBlock { ПрочиеДисциплины = 0, ВыбранныеДисциплины = 2, Практика = 3, ГосЭкзамен = 6, БлокРаботы = 7 }
         public enum cycleDisciplines { Базовая = 1, Вариативная = 2 }
-        public enum typeDiscСycle { Vobor = 2, Fizcult = 4, FVcycle = 5, Gia = 9, VcycleAspir = 7, FVcycleAspir = 8 }
+        public enum typeDiscCycle { Vobor = 2, Fizcult = 4, FVcycle = 5, Gia = 9, VcycleAspir = 7, FVcycleAspir = 8 }
         public enum typeCmpt { All = 0, Common = 1, Professional = 3, UK = 4 }
 
         /// <summary>Виды работ (коды СправочникВидыРабот) при импорте.</summary>

@@ -235,19 +235,19 @@ namespace SOLBEFEN
             // are printed but not added. For example, 200 + 30 + 10 = 240.
             float ZetBase, ZetAll = 0;
             ZetBase = GetZET(PRow, 1); ZetAll = ZetBase; SetCellValue(report, "Cell9", ZetBase.ToString());
-            ZetBase = GetZET(PRow, (int)typeDiscСycle.Vobor); SetCellValue(report, "Cell14", ZetBase.ToString());
+            ZetBase = GetZET(PRow, (int)typeDiscCycle.Vobor); SetCellValue(report, "Cell14", ZetBase.ToString());
             SetCellValue(report, "Cell435", ZetBase.ToString());
-            ZetBase = GetZET(PRow, (int)typeDiscСycle.Fizcult); SetCellValue(report, "Cell19", ZetBase.ToString());
+            ZetBase = GetZET(PRow, (int)typeDiscCycle.Fizcult); SetCellValue(report, "Cell19", ZetBase.ToString());
             {
-                float z1 = ZETElectDisc(PRow, (int)typeDiscСycle.Fizcult);
+                float z1 = ZETElectDisc(PRow, (int)typeDiscCycle.Fizcult);
                 // The elective physical-education share is a percentage floored to one decimal.
                 // For example, 2 of 7 credits gives 28.571…, which prints as 28.5.
                 float z2 = ZetBase == 0 ? 0 : (float)(z1 * 100) / ZetBase;
                 SetCellValue(report, "Cell60", z1.ToString());
                 SetCellValue(report, "Cell64", (Math.Floor(z2 * 10) / 10).ToString());
             }
-            int FVcycle = (int)typeDiscСycle.FVcycle;
-            if (OOPAspir) FVcycle = (int)typeDiscСycle.FVcycleAspir;
+            int FVcycle = (int)typeDiscCycle.FVcycle;
+            if (OOPAspir) FVcycle = (int)typeDiscCycle.FVcycleAspir;
             ZetBase = GetZET(PRow, FVcycle); ZetAll += ZetBase; SetCellValue(report, "Cell24", ZetBase.ToString());
             ZetBase = GetZETPart(PRow, FVcycle, 2);
             // A zero part-2 value prints as "-", while a zero part-3 value prints as empty.
@@ -263,13 +263,13 @@ namespace SOLBEFEN
             }
             if (OOPAspir)
             {
-                ZetBase = GetZET(PRow, (int)typeDiscСycle.VcycleAspir);
+                ZetBase = GetZET(PRow, (int)typeDiscCycle.VcycleAspir);
                 ZetAll += ZetBase;
                 SetCellValue(report, "Cell431", ZetBase.ToString());
-                nz = GetZETPart(PRow, (int)typeDiscСycle.VcycleAspir, 3);
+                nz = GetZETPart(PRow, (int)typeDiscCycle.VcycleAspir, 3);
                 SetCellValue(report, "Cell427", (nz == 0 ? "" : nz.ToString()));
             }
-            ZetBase = GetZET(PRow, (int)typeDiscСycle.Gia); ZetAll += ZetBase; SetCellValue(report, "Cell36", ZetBase.ToString());
+            ZetBase = GetZET(PRow, (int)typeDiscCycle.Gia); ZetAll += ZetBase; SetCellValue(report, "Cell36", ZetBase.ToString());
             SetCellValue(report, "Cell40", ZetBase.ToString());
             SetCellValue(report, "Cell44", ZetAll.ToString());
             SetCellValue(report, "Cell511", ZetAll.ToString());
