@@ -44,7 +44,7 @@ namespace SOLBEFEN
         /// <summary>Статус записи журнала изменений.</summary>
         public enum RowState { Deleted = 3, Added = 1, Modified = 2 }
         /// <summary>Статус записи журнала изменений.</summary>
-        public enum StatusEnum { Delete = 3, Add = 1, Сhange = 2 }
+        public enum StatusEnum { Delete = 3, Add = 1, Change = 2 }
         /// <summary>Статус записи журнала изменений.</summary>
         public enum AddStatus { Add = 1, Change = 2 }
         /// <summary>Статус записи журнала изменений.</summary>

@@ -68,7 +68,7 @@ Public Class DialogFacultyList
             ' Logged after Rows.Add so the Код stored is the row's value once it is in the table.
             RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Факультеты.TableName, CInt(row("Код")), StatusEnum.Add, "", Nothing, Nothing)
         Else
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Факультеты.TableName, CInt(row("Код")), StatusEnum.Сhange, e.Column.FieldName,
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Факультеты.TableName, CInt(row("Код")), StatusEnum.Change, e.Column.FieldName,
                               row(e.Column.FieldName, DataRowVersion.Current), row(e.Column.FieldName))
         End If
     End Sub
