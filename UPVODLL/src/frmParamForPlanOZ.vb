@@ -167,7 +167,7 @@ Public Class frmParamForPlanOZ
                                 AndAlso Me.MyRUPOch IsNot Nothing AndAlso Me.MyRUPOch.MyPlanRow IsNot Nothing Then
                             ' Cleared first so the new plan holds only this one link entry.
                             Me.MyRUPOZ.PlanDS.PreemInfo.Clear()
-                            Me.MyRUPOZ.MyWS.AddPreemInfo(Me.MyRUPOch.MyPlanRow.Код, Me.MyRUPOch.MyPlanRow.Item("КодАктивногоООП"), PreemInfo.Перeход_От_Очного)
+                            Me.MyRUPOZ.MyWS.AddPreemInfo(Me.MyRUPOch.MyPlanRow.Код, Me.MyRUPOch.MyPlanRow.Item("КодАктивногоООП"), PreemInfo.Переход_От_Очного)
                         End If
                     Catch ee As Exception
 
