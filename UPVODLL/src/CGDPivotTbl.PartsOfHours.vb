@@ -530,7 +530,7 @@ Partial Public Class CGDPivotTbl
 
                 ' And binds tighter than Or. Children are walked for every non-discipline row, and
                 ' for disciplines only in aspirantura.
-                If GetValueIsDBNull(myRow("СтарыйКод")) = CNs.vХVidDisciplini_Discipline And myRUP.EduAsp Or GetValueIsDBNull(myRow("СтарыйКод")) <> CNs.vХVidDisciplini_Discipline Then
+                If GetValueIsDBNull(myRow("СтарыйКод")) = CNs.vXVidDisciplini_Discipline And myRUP.EduAsp Or GetValueIsDBNull(myRow("СтарыйКод")) <> CNs.vXVidDisciplini_Discipline Then
                     For Each Rpr As DataRow In myRUP.PlanDS.ПланыЦиклы.Select("КодРодителя=" & myRow("Код"))
                         FillBlockAsp3(r, Rpr, Rpr("ТипБлока"), onlyFill, onlyZETNormFill)
                     Next
