@@ -40,7 +40,7 @@ Public Class frmParamForPlanZ
 
         ' Main and additional blocks only, without physical education and without state final
         ' attestation blocks.
-        Dim RowArr = FFormMain.myRUP.PlanDS.ПланыЦиклы.Select("(ТипБлока=" & eTипБлока.Основной & " or ТипБлока=" & eTипБлока.Дополнительный & ") and Физкультура=false and ТипОбъекта<>" & eТипОбъекта.ИГА)
+        Dim RowArr = FFormMain.myRUP.PlanDS.ПланыЦиклы.Select("(ТипБлока=" & eТипБлока.Основной & " or ТипБлока=" & eТипБлока.Дополнительный & ") and Физкультура=false and ТипОбъекта<>" & eТипОбъекта.ИГА)
         Dim I As Integer
         For I = 0 To RowArr.Length - 1
             Dim MyRow = CType(RowArr(I), ПланыЦиклыRow)
