@@ -346,7 +346,7 @@ Partial Public Class CGDPlanCourse
                         SetIntValueInCell(.Cell(R, ClKaf), drK.Номер)
                     End If
                     .Cell(R, ClKafName).Text = drK.Название
-                    .Cell(R, ClKafName).WrapText = myPlan.RUP.PlanParamRow.FlagVisibleKafNameInCourses '#1310004
+                    .Cell(R, ClKafName).WrapText = myPlan.RUP.PlanParamRow.FlagVisibleKafNameInCourses
                 End If
             End If
             SetIntValueInCell(.Cell(R, ClIDRowH), MyRow.Код)

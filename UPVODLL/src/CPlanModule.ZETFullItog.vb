@@ -26,7 +26,7 @@ Partial Public Class CPlanModule
                 ' For EduSPO_NPO or asAspFGT2022 plans only rows without a parent are summed.
                 val = Main.GetValueIsDBNull(RUP.PlanDS.ПланыЦиклы.Compute("Sum(ЗЕТмин)", "КодПлана=" & RUP.MyPlanRow.Код & " and ТипБлока=" & SOLBEFEN.Global.TypeBlock.ФГОС &
                                                                         If(RUP.EduSPO_NPO OrElse RUP.asAspFGT2022, " AND КодРодителя is null", "")))
-                '#5547 А также Разрез по ЗЕТ ОП отдельно: для 2022 года мин макс ЗЕТ ОП не добавляем в БУП 
+                ' А также Разрез по ЗЕТ ОП отдельно: для 2022 года мин макс ЗЕТ ОП не добавляем в БУП 
                 If fRUP.asAspFGT2022 Then val = 0
 
             Case 11
@@ -72,7 +72,7 @@ Partial Public Class CPlanModule
             Case 12
                 val = Main.GetValueIsDBNull(RUP.PlanDS.ПланыЦиклы.Compute("Sum(ЗЕТмакс)", "КодПлана=" & RUP.MyPlanRow.Код & " and ТипБлока=" & SOLBEFEN.Global.TypeBlock.ФГОС &
                                                                         If(RUP.EduSPO_NPO OrElse RUP.asAspFGT2022, " AND КодРодителя is null", "")))
-                '#5547 А также Разрез по ЗЕТ ОП отдельно: для 2022 года мин макс ЗЕТ ОП не добавляем в БУП 
+                ' А также Разрез по ЗЕТ ОП отдельно: для 2022 года мин макс ЗЕТ ОП не добавляем в БУП 
                 If fRUP.asAspFGT2022 Then val = 0
 
             Case 11
