@@ -138,7 +138,7 @@ Partial Public Class CGDPlanModule
                         r.Inflate(-5, 0)
                         d += 1
                     End If
-                    If CBool(CBool(GetValueIsDBNull(rPS("NotCalcInSumKont"))) AndAlso fRUP.asZaochF) Then
+                    If CBool(GetValueIsDBNull(rPS("NotCalcInSumKont"))) AndAlso fRUP.asZaochF Then
                         r = e.Bounds
                         r.Inflate(-1 - 8 * d, -1)
                         e.Graphics.FillRectangle(Brushes.LimeGreen, r)
@@ -238,18 +238,18 @@ Partial Public Class CGDPlanModule
             ' column. Third, session columns minus HPlan, Inter, Dist and PrPreparing. Matching
             ' cells get a separator line on their left.
             If Not FirstZETorHoursColVisible(False) = "" AndAlso CBool((InStr(e.Column.FieldName, FirstZETorHoursColVisible(False)))) AndAlso
-                CBool(InStr(e.Column.FieldName, "HPlan") = 0) AndAlso CBool(InStr(e.Column.FieldName, "Inter") = 0) AndAlso
-                CBool(InStr(e.Column.FieldName, "Dist") = 0) AndAlso _
-                CBool(e.Column.FieldName <> "ZETFact") AndAlso
-                CBool(e.Column.FieldName <> "HinZET") AndAlso
-                CBool(e.Column.FieldName <> "ETFact") OrElse _
-                CBool(e.Column.FieldName = FirstItogHoursColVisible) OrElse
-                CBool(e.Column.FieldName = "Kaf") OrElse
-                CBool(e.Column.FieldName = FirstControlColVisible) OrElse
-                CBool(InStr(e.Column.FieldName, StrSesColVisible) > 0 _
-                      AndAlso StrSesColVisible <> "") AndAlso CBool(InStr(e.Column.FieldName, "HPlan") = 0) _
-                      AndAlso CBool(InStr(e.Column.FieldName, "Inter") = 0) AndAlso
-                      CBool(InStr(e.Column.FieldName, "Dist") = 0) AndAlso CBool(InStr(e.Column.FieldName, "PrPreparing") = 0) Then
+                InStr(e.Column.FieldName, "HPlan") = 0 AndAlso InStr(e.Column.FieldName, "Inter") = 0 AndAlso
+                InStr(e.Column.FieldName, "Dist") = 0 AndAlso _
+                e.Column.FieldName <> "ZETFact" AndAlso
+                e.Column.FieldName <> "HinZET" AndAlso
+                e.Column.FieldName <> "ETFact" OrElse _
+                e.Column.FieldName = FirstItogHoursColVisible OrElse
+                e.Column.FieldName = "Kaf" OrElse
+                e.Column.FieldName = FirstControlColVisible OrElse
+                (InStr(e.Column.FieldName, StrSesColVisible) > 0 _
+                      AndAlso StrSesColVisible <> "") AndAlso InStr(e.Column.FieldName, "HPlan") = 0 _
+                      AndAlso InStr(e.Column.FieldName, "Inter") = 0 AndAlso
+                      InStr(e.Column.FieldName, "Dist") = 0 AndAlso InStr(e.Column.FieldName, "PrPreparing") = 0 Then
 
                 r = e.Bounds
                 r.Inflate(1, 1)
@@ -303,7 +303,7 @@ Partial Public Class CGDPlanModule
                                                                   e.Column.FieldName = "HinZET" OrElse e.Column.FieldName = "HoursItogo")
             ' Each of the following blocks repaints the whole cell. For a column that matches
             ' several of them, the last matching block sets the final look.
-            If CBool(QQQ) Then
+            If QQQ Then
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)
@@ -314,7 +314,7 @@ Partial Public Class CGDPlanModule
                 e.Handled = True
             End If
 
-            If CBool(e.Column.FieldName = "HinZET") OrElse CBool(e.Column.FieldName = "ETFact") Then
+            If e.Column.FieldName = "HinZET" OrElse e.Column.FieldName = "ETFact" Then
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)
@@ -323,7 +323,7 @@ Partial Public Class CGDPlanModule
                 e.Handled = True
             End If
 
-            If CBool(e.Column.FieldName = LastItogHoursColVisible And fRUP.Settings.Sokr) Then
+            If e.Column.FieldName = LastItogHoursColVisible And fRUP.Settings.Sokr Then
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)

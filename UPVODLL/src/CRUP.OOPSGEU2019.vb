@@ -55,7 +55,7 @@ Partial Public Class CRUP
             End If
         End If
         If wsZF IsNot Nothing Then
-            ExistZF = CBool(wsZF.plds IsNot Nothing)
+            ExistZF = wsZF.plds IsNot Nothing
             For Each myDisRow As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In wsZF.plds.ПланыСтроки.Select("Дисциплина='" & Replace(mydis.Дисциплина, "'", "''") & "'")
                 myrowZF = myDisRow
                 Exit For
