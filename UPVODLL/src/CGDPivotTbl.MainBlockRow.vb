@@ -215,7 +215,7 @@ Partial Public Class CGDPivotTbl
                 If Not MyRow Is Nothing Then
                     AudForItog = CSng(myRUP.ModulPlan.HoursBlockAud(CLng(MyRow("Код")), 0, 0, 0, False))
                 Else
-                    AudForItog = CSng(myRUP.ModulPlan.HoursAudFullItogWithFTD(0, 0, 0, vTypeBlock = 12))
+                    AudForItog = CSng(myRUP.ModulPlan.HoursAudFullItogWithFTD(0, 0, 0, vTypeBlock = TypeBlock.TotalComponent))
                 End If
             End If
 
@@ -290,7 +290,7 @@ Partial Public Class CGDPivotTbl
                 If myRUP.EduSPO3p3pp Then
                     Dim audOneFTD As Single = 0
                     ' True only for block type 12.
-                    Dim FTD As Boolean = vTypeBlock = 12
+                    Dim FTD As Boolean = vTypeBlock = TypeBlock.TotalComponent
                     If Not MyRow Is Nothing Then
 
                         SetSngValueInCell(.Cell(rFirst, 9), myRUP.ModulPlan.GetVarSPO(MyRow("Код"), 1))
