@@ -623,9 +623,6 @@ Partial Public Class CGDPivotTbl
             Dim nom As Integer = 0
             Dim denom As Integer = 0
             Dim Percent As Single = myRUP.ModulPlan.PersentLectVsAud(nom, denom)
-            denom = CInt(denom)
-            nom = CInt(nom)
-            Percent = CSng(Percent)
             .Cell(Rw3Lect, firstCol).Text = ""
             ' The lecture-share text appears only for bachelor, specialist and master plans
             ' with a positive percentage; otherwise the merged row stays empty. With nom 36

@@ -11,7 +11,7 @@ Imports DRANOLOR
 Partial Public Class CGDPlanModule
 
     Private Sub op_CustomizeCell(ByVal ea As DevExpress.Export.CustomizeCellEventArgs)
-        Dim row As System.Data.DataRow = CType(CType(FMainGrid.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView).GetFocusedDataRow, System.Data.DataRow)
+        Dim row As System.Data.DataRow = CType(FMainGrid.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView).GetFocusedDataRow
 
         ' Only the "HPlan" column for entry 101 of ColumnsVZColl is rewritten; other cells export
         ' as shown.

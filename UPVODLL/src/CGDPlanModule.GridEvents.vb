@@ -79,7 +79,7 @@ Partial Public Class CGDPlanModule
                                                           FGridChild3.FocusedRowChanged
         Dim t As GridView = TryCast(sender, GridView)
 
-        Dim view As GridViewInfo = DirectCast(TryCast(t.GetViewInfo(), GridViewInfo), GridViewInfo)
+        Dim view As GridViewInfo = TryCast(t.GetViewInfo(), GridViewInfo)
 
         Dim rowinfo1 As GridRowInfo = view.GetGridRowInfo(e.PrevFocusedRowHandle)
         Dim rowinfo2 As GridRowInfo = view.GetGridRowInfo(e.FocusedRowHandle)

@@ -195,7 +195,7 @@ Partial Public Class CGDReduceNew
     ''' </summary>
     Private Sub fGrid_CustomSummaryCalculate(ByVal sender As Object, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Handles fGrid.CustomSummaryCalculate
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim FocusedComment As DevExpress.XtraGrid.Columns.GridColumn = CType(CType(view.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView), DevExpress.XtraGrid.Views.Base.ColumnView).FocusedColumn
+        Dim FocusedComment As DevExpress.XtraGrid.Columns.GridColumn = CType(view.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView).FocusedColumn
         Dim item As DevExpress.XtraGrid.GridSummaryItem = TryCast(e.Item, DevExpress.XtraGrid.GridSummaryItem)
 
         ' Rows with no data row are skipped at the Calculate stage.

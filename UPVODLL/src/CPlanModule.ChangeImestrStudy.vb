@@ -145,7 +145,7 @@ Partial Public Class CPlanModule
         If Main.GetValueIsDBNull(vDisc("ZET" & ((Course2 - 1) * vRUP.CountI + Im2))) = 0 Then
             For Each ccc As CControlType In RUP.Plan.ControlsColl
                 If InStr(Main.GetStrValueIsDBNull(vDisc(ccc.ExtShortName)), Main.GetStrImestrNum((Course2 - 1) * vRUP.CountI + Im2)) > 0 Then
-                    For h As Integer = 1 To CInt(CStr(vDisc(ccc.ExtShortName)).Split(Main.GetStrImestrNum((Course2 - 1) * vRUP.CountI + Im2)).Length) - 1
+                    For h As Integer = 1 To CStr(vDisc(ccc.ExtShortName)).Split(Main.GetStrImestrNum((Course2 - 1) * vRUP.CountI + Im2)).Length - 1
                         ' Each pass removes one occurrence of the source term code and appends the
                         ' destination code, so the marks end up naming the destination term.
                         vDisc(ccc.ExtShortName) = Replace(Main.GetStrValueIsDBNull(vDisc(ccc.ExtShortName)), Main.GetStrImestrNum((Course2 - 1) * vRUP.CountI + Im2), "", 1, 1)

@@ -22,12 +22,12 @@ Partial Public Class CPlanModule
                     If IsDBNull(Disc(ColumnsVZColl(1002).Name & CStr((c - 1) * CountI + i))) = False Then
                         If RUP.ZaochF = False And RUP.asZaochF = False Then
 
-                            Dim nW_t As Int32 = fRUP.GYP(CInt(c))(CInt(i)).nW_T
-                            Dim nD_t As Int32 = fRUP.GYP(CInt(c))(CInt(i)).nD_T
+                            Dim nW_t As Int32 = fRUP.GYP(c)(i).nW_T
+                            Dim nD_t As Int32 = fRUP.GYP(c)(i).nD_T
                             ' A positive actual week count from the plan replaces the schedule's
                             ' weeks, and the days are then set to zero.
-                            If fRUP.Plan.WeekTOFact(CInt(c), CInt(i)) > 0 Then
-                                nW_t = fRUP.Plan.WeekTOFact(CInt(c), CInt(i))
+                            If fRUP.Plan.WeekTOFact(c, i) > 0 Then
+                                nW_t = fRUP.Plan.WeekTOFact(c, i)
                                 nD_t = 0
                             End If
 
@@ -45,7 +45,7 @@ Partial Public Class CPlanModule
                                     ' Parents are refreshed only after the child's value is
                                     ' written, because their sum reads it.
                                     If Disc("LevelNum") > 1 Then
-                                        FillDataHinWForParent(Disc("IDParent"), Disc("LevelNum") - 1, vz, CInt(c), CInt(i))
+                                        FillDataHinWForParent(Disc("IDParent"), Disc("LevelNum") - 1, vz, c, i)
                                     End If
                                 End If
                             Next
@@ -56,7 +56,7 @@ Partial Public Class CPlanModule
                                 If vz.InAudN Then
                                     Disc(vz.AttrH & "ВНед" & CStr((c - 1) * CountI + i)) = SetValueIsDBNull(Disc(vz.AttrH & CStr((c - 1) * CountI + i)))
                                     If Disc("LevelNum") > 1 Then
-                                        FillDataHinWForParent(Disc("IDParent"), Disc("LevelNum") - 1, vz, CInt(c), CInt(i))
+                                        FillDataHinWForParent(Disc("IDParent"), Disc("LevelNum") - 1, vz, c, i)
                                     End If
                                 End If
                             Next

@@ -28,7 +28,7 @@ Partial Public Class CRUP
 
         ' Without a template nothing else runs: no dialog and no report.
         If Not IO.File.Exists(PathFrx) Then
-            MsgBox("Не найден шаблон протокола! Путь: " & CStr(PathFrx), MsgBoxStyle.Critical)
+            MsgBox("Не найден шаблон протокола! Путь: " & PathFrx, MsgBoxStyle.Critical)
             Exit Sub
         Else
             Dim temp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow() = CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя Is null", "Номер ASC")
@@ -630,7 +630,7 @@ Partial Public Class CRUP
                 Debug_Invisible.ActiveDocument.Close
                 Debug_Invisible.Quit
                 Debug_Invisible = Nothing
-                MsgBox("Протокол успешно создан в папке: " & CStr(PathWord) & ".docx", MsgBoxStyle.Information)
+                MsgBox("Протокол успешно создан в папке: " & PathWord & ".docx", MsgBoxStyle.Information)
                 Finally
                     If Debug_Invisible IsNot Nothing Then Debug_Invisible.Quit(0)
                 End Try
