@@ -378,21 +378,21 @@ Partial Public Class CGDCmpt
         ' Color.Empty.
         Select Case DRANOLOR.[Global].UpVOColorStyle
             Case 1  ' Style 1 - Blue -----------------------------------------------
-                cPaleBlue = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
-                cPaleBlue2 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(132, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(228, Byte), Integer))
-                cPale1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(251, Byte), Integer), CType(CType(255, Byte), Integer))
-                cPale12 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(154, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(243, Byte), Integer))
-                cCol3 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(193, Byte), Integer), CType(CType(216, Byte), Integer), CType(CType(247, Byte), Integer))
-                cCol4 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(106, Byte), Integer), CType(CType(153, Byte), Integer), CType(CType(228, Byte), Integer))
-                cCol5 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(231, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(254, Byte), Integer))
+                cPaleBlue = System.Drawing.Color.FromArgb(255, 221, 236, 254)
+                cPaleBlue2 = System.Drawing.Color.FromArgb(255, 132, 171, 228)
+                cPale1 = System.Drawing.Color.FromArgb(255, 247, 251, 255)
+                cPale12 = System.Drawing.Color.FromArgb(255, 154, 190, 243)
+                cCol3 = System.Drawing.Color.FromArgb(255, 193, 216, 247)
+                cCol4 = System.Drawing.Color.FromArgb(255, 106, 153, 228)
+                cCol5 = System.Drawing.Color.FromArgb(255, 231, 242, 254)
             Case 2  ' Style 2 - Green -----------------------------------------------
-                cPaleBlue = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(222, Byte), Integer))
-                cPaleBlue2 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(184, Byte), Integer), CType(CType(199, Byte), Integer), CType(CType(146, Byte), Integer))
-                cPale1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(244, Byte), Integer))
-                cPale12 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(197, Byte), Integer), CType(CType(207, Byte), Integer), CType(CType(170, Byte), Integer))
-                cCol3 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(223, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(195, Byte), Integer))
-                cCol4 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(213, Byte), Integer), CType(CType(222, Byte), Integer), CType(CType(183, Byte), Integer))
-                cCol5 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(244, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(222, Byte), Integer))
+                cPaleBlue = System.Drawing.Color.FromArgb(255, 244, 247, 222)
+                cPaleBlue2 = System.Drawing.Color.FromArgb(255, 184, 199, 146)
+                cPale1 = System.Drawing.Color.FromArgb(255, 254, 255, 244)
+                cPale12 = System.Drawing.Color.FromArgb(255, 197, 207, 170)
+                cCol3 = System.Drawing.Color.FromArgb(255, 223, 230, 195)
+                cCol4 = System.Drawing.Color.FromArgb(255, 213, 222, 183)
+                cCol5 = System.Drawing.Color.FromArgb(255, 244, 247, 222)
                 ' Последний случай - цвета с сайта http://colorscheme.ru
         End Select
 

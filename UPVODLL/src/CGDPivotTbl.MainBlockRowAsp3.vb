@@ -341,8 +341,8 @@ Partial Public Class CGDPivotTbl
                         End If
                         .Range(r1, nC, r1, nL).Merge()
                         .Range(r2, nC, r2, nL).Merge()
-                        .Cell(r1, nC).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
-                        .Cell(r2, nC).BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(223, Byte), Integer), CType(CType(223, Byte), Integer))
+                        .Cell(r1, nC).BackColor = System.Drawing.Color.FromArgb(255, 255, 255, 255)
+                        .Cell(r2, nC).BackColor = System.Drawing.Color.FromArgb(255, 219, 223, 223)
                         SetIntValueInCell(.Cell(r1, nC), n_Max)
                         SetIntValueInCell(.Cell(r2, nC), n_Fact)
                         ' Marks planned exam hours above the limit for the salmon fill.
