@@ -25,7 +25,7 @@ Partial Public Class CGDCmpt
 
 
     Private Sub fTlPSCmpList_NodeCellStyle(ByVal sender As Object, ByVal e As GetCustomNodeCellStyleEventArgs) Handles fTlPSCmpList.NodeCellStyle
-        Dim boColor, boColor2, bpColor, bpColor2, opColor, opColor2, tpColor, tpColor2, xpColor, xpColor1 As Color
+        Dim boColor, boColor2, bpColor, bpColor2, opColor, tpColor, xpColor As Color
         Dim cs As Integer = DRANOLOR.[Global].UpVOColorStyle
         ' Only styles 1 and 2 set colours. For any other value the local colours stay
         ' Color.Empty.

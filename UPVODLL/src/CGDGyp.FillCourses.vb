@@ -72,7 +72,7 @@ Partial Public Class CGDGyp
                             Next J
                         Else
                             Dim RowF As Integer, RowL As Integer
-                            Dim ColF As Integer, ColL, NeedMerge As Integer
+                            Dim NeedMerge As Integer
                             ' A course block is one header row at StartCourseRow followed by
                             ' CountD day rows, because RowL works out to StartCourseRow + CountD.
                             RowF = StartCourseRow(Course) + 1

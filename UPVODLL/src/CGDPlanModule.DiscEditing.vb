@@ -160,7 +160,6 @@ Partial Public Class CGDPlanModule
 	Public Sub ConvertToMainDisc()
 		Dim HorizontScrollValue As Integer
 		Dim FMainViewIndex As Integer
-		Dim HasMainView As Boolean
 		Dim MainView As DevExpress.XtraGrid.Views.Grid.GridView
 		Dim dRow As DataRow
 		HorizontScrollValue = FVScrollBar.Value

@@ -297,8 +297,6 @@ Public Class CGDPractice
                 Dim vPlanNRow As ПланыНовыеЧасыRow = myPlanMod.RUP.PlanDS.ПланыНовыеЧасы.FindByКод(GetValueIsDBNull(vRow!КодПланыНовыеЧасы))
                 If vPlanNRow IsNot Nothing Then
                     Dim vPlanSRow As ПланыСтрокиRow
-                    Dim vPlanDefRow As ПланыРазбиенияRow
-                    Dim vPlanDefNullRow As DataRow()
 
                     vPlanSRow = myPlanMod.RUP.PlanDS.ПланыСтроки.FindByКод(GetValueIsDBNull(vPlanNRow!КодОбъекта))
                     ' A split row with the plan department is added only when none with a
@@ -367,7 +365,6 @@ Public Class CGDPractice
                     Else
                         Dim vPlanDRow As ПланыНовыеЧасыRow
                         Dim vPlanSRow As ПланыСтрокиRow
-                        Dim vPlanDefRow As ПланыРазбиенияRow
 
                         ' Giving a row a department also marks it to be counted in the totals.
                         row("Суммировать") = True

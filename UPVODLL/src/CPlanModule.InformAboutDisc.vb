@@ -10,7 +10,6 @@ Partial Public Class CPlanModule
         Dim plans() As dsSOLBEFEN.ПланыНовыеЧасыRow
         Dim controlValue As Integer = 0
         Dim UpdateControlString As String = ""
-        Dim need2add As Boolean
         Dim NewRowControl As dsSOLBEFEN.ПланыНовыеЧасыRow
         'Если в дисциплине есть части элементов контроля, то суммируем их и суммарное значение отобразим в элементе контроля
         'отбор формируем по кодам объектов, а не кодам дисциплин, т.к. в FillParts() код части совпадает с кодом дисциплины

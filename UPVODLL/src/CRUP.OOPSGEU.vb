@@ -20,7 +20,7 @@ Partial Public Class CRUP
         'Создание ООП
         Dim strPath As String
         strPath = Main.CorPath("Dat\ReportMINOTIX.frx")
-        Dim a, b As String
+        Dim b As String
         Dim m_Report As Report
         m_Report = New Report
         m_Report.Load(strPath)

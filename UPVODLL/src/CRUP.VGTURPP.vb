@@ -24,12 +24,10 @@ Partial Public Class CRUP
     ''' dataset passed in is modified.
     ''' </summary>
     Public Sub CreatVGTURPP(ByVal mydis As dsSOLBEFEN.ПланыСтрокиRow, ByVal selDisc As String, ByVal zadDisc As String, ByVal iRazdel As Integer, Optional ByVal pathFoldet As String = "", Optional ByVal wsOZF As clsWorkSpace = Nothing, Optional ByVal wsZF As clsWorkSpace = Nothing)
-        Dim SelLine As dsSOLBEFEN.ПланыСтрокиRow
         Dim SelLineOZF As dsSOLBEFEN.ПланыСтрокиRow
         Dim SelLineZF As dsSOLBEFEN.ПланыСтрокиRow
 
         Dim FileExcel, FileWord As String
-        Dim PutReporter, SelfPath As String
         FileWord = CorPath("Dat\ReportZALRITRA_RPP.frx")
         FileExcel = CorPath("Dat\ReportZALRITRAAnn_RPP.frx")
 
@@ -50,8 +48,6 @@ Partial Public Class CRUP
         report2 = New Report
         Dim dateUtv As DateTime
 
-        Dim codeOP As Integer
-        Dim namevkval, FIOOts As String
 
         Dim haveOZF As Boolean = False
         Dim haveZF As Boolean = False

@@ -78,7 +78,6 @@ Public Class ClCheckCmptSPO
         End If
 
         If Not flError Then
-            Dim strSQL As String
             Dim ShifrSpecAdd As String
 
             ' Create Connection to Access Database File

@@ -6,7 +6,7 @@ Partial Public Class clMINOTIX
 	''' that copy and its block map in lstBlockIUPs.
 	''' </summary>
 	Private Sub CorrectBlockDV(ByVal vSWS As clsWorkSpace, ByVal vRow As DataRow, ByVal vIndex As Integer)
-		Dim parentRow As dsSOLBEFEN.ПланыСтрокиRow = Nothing, newParentRow As dsSOLBEFEN.ПланыСтрокиRow
+		Dim parentRow As dsSOLBEFEN.ПланыСтрокиRow = Nothing
 		Select Case vRow("IdTypeCheck")
 			Case MINOTIX_Enum.TypeCheck.AddBlock
 				parentRow = fRUP.PlanDS.ПланыСтроки.FindByКод(vRow("IdRowParent"))
