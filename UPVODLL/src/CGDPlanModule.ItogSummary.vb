@@ -337,9 +337,7 @@ Partial Public Class CGDPlanModule
     End Sub
 
     Private Function PopulateDetailTree(ByRef grid As GridView, ByVal node As DevExpress.XtraGrid.GridLevelNode, ByVal RelaitionName As String) As DevExpress.XtraGrid.GridLevelNode
-        Dim detailNode As DevExpress.XtraGrid.GridLevelNode = node.Nodes.Add(RelaitionName, grid)
-
-        Return detailNode
+        Return node.Nodes.Add(RelaitionName, grid)
 
     End Function
 
