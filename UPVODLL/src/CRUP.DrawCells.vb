@@ -63,7 +63,6 @@ Partial Public Class CRUP
     ''' empty, drops the month part. Планы must hold at least one row.
     ''' </summary>
     Public Function SrokNice(Optional ds As SOLBEFEN.dsSOLBEFEN = Nothing, Optional LongMonth As Boolean = False, Optional vFormType As Integer = 0) As String
-        Dim result As String
         Dim vds As SOLBEFEN.dsSOLBEFEN
         vds = ds
         If ds Is Nothing Then vds = Me.PlanDS
@@ -101,8 +100,7 @@ Partial Public Class CRUP
             strYears = strYears + " и " + (vds.Планы(0))("СрокОбученияМесяцев").ToString + If(LongMonth = False, " м.", " " + strMonth)
         End If
 
-        result = strYears
-        Return result
+        Return strYears
     End Function
 
     ''' <summary>
