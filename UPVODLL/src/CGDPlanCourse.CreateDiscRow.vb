@@ -15,7 +15,6 @@ Partial Public Class CGDPlanCourse
     ''' </summary>
     Private Sub CreateDiscRow(ByVal r As Integer, ByVal disc As ПланыСтрокиRow, ByVal C As Integer, ByVal vIsPrType As Boolean)
         With fGrid
-            Dim RowBackColor As Color = Color.FromArgb(255, 222, 238, 255)
             .Cell(r, ClsvCourse).Text = C
             ' The row is created hidden, and nothing in this method makes it visible.
             .Row(r).Visible = False
@@ -73,7 +72,6 @@ Partial Public Class CGDPlanCourse
                 .Cell(r, firstSemCol + ClI_nHItog).BackColor = Color.Gainsboro
                 .Cell(r, firstSemCol + ClI_nHItog).FontBold = True
                 .Cell(r, firstSemCol + ClI_nHAud).BackColor = Color.White
-                Dim tmp As New SortedDictionary(Of Integer, cVidZan)
                 .Cell(r, firstSemCol + ClI_nZET).BackColor = Color.Gainsboro
                 .Cell(r, firstSemCol + ClI_nWeeks).Border(EdgeEnum.Outside) = LineStyleEnum.None
                 .Cell(r, firstSemCol + ClI_nET).BackColor = Color.FromArgb(255, 209, 209, 209)

@@ -185,8 +185,6 @@ Public Class CGDPractice
         Dim cm As New DataViewManager(myPlanMod.RUP.PlanDS)
         Dim dv As DataView = cm.CreateDataView(myPlanMod.RUP.PlanDS.ПланыНовыеЧасы)
         Dim vClause As String = ""
-        Dim vClauseD As String = ""
-        Dim vClauseA As String = ""
         'фильтр выбирает из вида занятий не только практики, но и то что НЕ входит в НП 
         'для рассредоточенных занятий на практике выводится все что входит в ООП
         '(не уникальная запись для объекта) можно было не выводить
@@ -525,7 +523,6 @@ Public Class CGDPractice
 
         Dim gv As GridView = TryCast(sender, GridView)
         Dim row As DataRow = gv.GetDataRow(e.RowHandle)
-        Dim bounds As Rectangle = e.Bounds
         If Not (e.Column.FieldName <> "Delete" And e.Column.FieldName <> "Недель" And e.Column.FieldName <> "Дней") Then
             ' The delete icon is drawn only on rows that have a department. Empty-department rows
             ' get no delete button.
@@ -956,8 +953,6 @@ Public Class CGDPractice
     End Sub
 
     Private Sub fGrid_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles fGrid.MouseDown
-        Dim pt As New Point(e.X, e.Y)
-        Dim hitTable As New DataTable()
         Dim hi As BandedGridHitInfo = fGrid.CalcHitInfo(e.Location)
         If hi Is Nothing Then Return
         If hi.Band IsNot Nothing AndAlso hi.HitTest = BandedGridHitTest.Band Then

@@ -947,7 +947,6 @@ Public Class CGDSpec
     ''' </summary>
     Private Sub fDGrid_CustomDrawCell(ByVal sender As Object, ByVal e As RowCellCustomDrawEventArgs) Handles gvSpec.CustomDrawCell, gvSpecDisc.CustomDrawCell, gvComis.CustomDrawCell
         Dim Grid As GridView = TryCast(sender, GridView)
-        Dim rect As Rectangle = e.Bounds
 
         Dim dr As DataRow = Grid.GetDataRow(e.RowHandle)
 

@@ -72,7 +72,6 @@ Partial Public Class CPlanModule
 
         End If
         Dim ConditionSelect As String = ""
-        Dim addone As Boolean = False
         If vLevelNum > 1 Then
             ConditionSelect = "IDParent=" & IDParent & If(IsDisciplComponentPlace, "", " and (IsNull(IDProfil,0)=" & GetValueIsDBNull(row("IDProfil")) & " or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодООП")) & If(GetValueIsDBNull(row("IDProfil")) = GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")) Or GetValueIsDBNull(row("IDProfil")) = GetValueIsDBNull(RUP.MyPlanRow("КодООП")), " or IsNull(IDProfil,0)=" & GetValueIsDBNull(RUP.MyPlanRow("КодАктивногоООП")), "") & ")")
 

@@ -62,10 +62,8 @@ Partial Public Class CRUP
         Dim sName As String = "", sCodeSpec As String = ""
         rep.Load(PathReport)
         rep.BeginInit()
-        Dim dt As DataTable = New DataTable()
         Dim dtKaf As DataTable = New DataTable()
         Dim dtSign As DataTable = New DataTable()
-        Dim dr As DataRow = Nothing
 
         ParamProt = New clParamProt(Me)
 

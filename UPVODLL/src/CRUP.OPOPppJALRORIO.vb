@@ -34,7 +34,6 @@ Partial Public Class CRUP
         End If
 
         Dim ProfName As String = ""
-        Dim obuch As String = ""
 
         '****************************************************
         '******************** Чтение госТексты **************

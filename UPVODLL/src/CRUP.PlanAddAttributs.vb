@@ -39,7 +39,7 @@ Partial Public Class CRUP
             End If
 
             Dim bOther As Boolean = False
-            Dim sNameZav As String = "", sFIOZav As String = "", sZvanZav As String = ""
+            Dim sNameZav As String = ""
             ' BeginInit is closed by EndInit before Prepare. No exit path lies between the two, so
             ' every parameter and data source set below falls inside the pair.
             report1.BeginInit()

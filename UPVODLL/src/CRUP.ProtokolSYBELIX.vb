@@ -61,7 +61,6 @@ Partial Public Class CRUP
         If dldOo.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
 
 
-            Dim sf As String = ""
             If Not (Title.SpecCode Is Nothing) Then
                 Dim sSpecCode As String = CType(Title.SpecCode, String)
                 Report1.SetParameterValue("sSpecCode", Title.SpecCode)
@@ -162,7 +161,6 @@ Partial Public Class CRUP
             Dim dt As New DataTable
             Dim dr As DataRow = Nothing
 
-            Dim vidS As String = ""
 
             Dim CW23 As dsSOLBEFEN.СправочникВидыРаботDataTable
             CW23 = PlanDS.СправочникВидыРабот

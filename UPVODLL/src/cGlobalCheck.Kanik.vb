@@ -322,10 +322,6 @@ Viz:
                                 Dim n_w As Integer = Rup.GYP(kurs, Line).nW_IGA
                                 Dim n_d As Integer = Rup.GYP(kurs, Line).nD_IGA
 
-                                'n_W_IGA, n_D_IGA
-                                Dim n_W_IGA As Integer = 0
-                                Dim n_D_IGA As Integer = 0
-
                                 'n_G
                                 j = 0
                                 k = 0

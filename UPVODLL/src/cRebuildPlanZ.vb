@@ -562,7 +562,6 @@ Public Class cRebuildPlanZ
     End Sub
 
     Private Sub ImportGraphik()
-        Dim NumberWeek As Integer = 0
         Dim NumberFirstWeek As Integer = 1
         Dim NumberFirstWeekSrc As Integer = 0
         RUPNew.PlanDS.ПланыГрафикиЯчейки.Clear()

@@ -38,7 +38,6 @@ Public Class clCALVOVIO
     End Sub
 
     Public Sub CheckTracks()
-        Dim TracksForCheck As List(Of String) = New List(Of String)
         Dim drr As DataRow
 
         ' With no tracks at all, only error 1 is recorded and the other two checks are skipped,

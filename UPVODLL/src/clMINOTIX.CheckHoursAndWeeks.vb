@@ -216,7 +216,6 @@ Partial Public Class clMINOTIX
             Dim lstCodeObj As New List(Of Integer)
             Dim lstCodeObj4Kurs As New List(Of Integer)
             Dim lstCodeObj4Sem As New List(Of Integer)
-            Dim lstCodeObjIUPNew As New Dictionary(Of Integer, Integer)
             Dim CodeObjs As dsSOLBEFEN.ПланыНовыеЧасыRow()
             Dim CodeObjIUP As Integer = 0
             Dim NewValue As Single = 0

@@ -10,8 +10,6 @@ Partial Public Class clMINOTIX
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub CheckKaf(ByVal lstWS_IUP As List(Of clsWorkSpace), ByRef isCheck As Boolean)
-        Dim lstPIDs As New List(Of Integer)
-        Dim lstValues As New List(Of Integer)
         Dim lstRows As ПланыСтрокиRow() = CType(fRUP.PlanDS.ПланыСтроки.Select("(ТипОбъекта=" & CBRS.Common.TypesObjRUP.Discipline & " or ТипОбъекта=" & CBRS.Common.TypesObjRUP.Practice & _
                                         "or ТипОбъекта=" & CBRS.Common.TypesObjRUP.GIA & ") and Дисциплина<>''", "Порядок ASC"), ПланыСтрокиRow())
         Dim ObjName As String
