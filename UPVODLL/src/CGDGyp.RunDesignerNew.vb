@@ -226,22 +226,22 @@ Partial Public Class CGDGyp
         For wd = 1 To dayCnt
             ' Weekday counted with Monday as 1, so Monday lands on WeekDayFirstRow and Sunday six
             ' rows below.
-            Dim nnn As Integer = DatePart(DateInterval.Weekday, currDate, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1)
-            grid.Cell(WeekDayFirstRow + nnn - 1, WeekDayFirstCol + iCol).Text = currDate.Day
+            Dim weekDayNum As Integer = DatePart(DateInterval.Weekday, currDate, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1)
+            grid.Cell(WeekDayFirstRow + weekDayNum - 1, WeekDayFirstCol + iCol).Text = currDate.Day
             '===============================
             ' "Выходные дни помечать красным"
             '===============================
             If myGYP.RUP.PlanDS.ПланыГрафикиЯчейки.Select("DateElementGYP=#" & currDate.ToString("MM/dd/yyyy") & "# and КодВидаДеятельности=" & 15).Length > 0 Then
-                grid.Cell(WeekDayFirstRow + nnn - 1, WeekDayFirstCol + iCol).ForeColor = Color.FromArgb(&HD6, &H2F, &H29)
+                grid.Cell(WeekDayFirstRow + weekDayNum - 1, WeekDayFirstCol + iCol).ForeColor = Color.FromArgb(&HD6, &H2F, &H29)
             End If
             ' The column advances only after a Sunday or the final day, so each column holds one
             ' Monday-to-Sunday week.
-            If nnn = 7 OrElse wd = dayCnt Then
-                If nnn = 7 Then
+            If weekDayNum = 7 OrElse wd = dayCnt Then
+                If weekDayNum = 7 Then
                     '===============================
                     ' "Выходные дни помечать красным"
                     '===============================
-                    grid.Cell(WeekDayFirstRow + nnn - 1, WeekDayFirstCol + iCol).ForeColor = Color.FromArgb(&HD6, &H2F, &H29)
+                    grid.Cell(WeekDayFirstRow + weekDayNum - 1, WeekDayFirstCol + iCol).ForeColor = Color.FromArgb(&HD6, &H2F, &H29)
                 End If
                 'Определение номера месяца+заполнение заголовок месяца
                 If Not (DatePart(DateInterval.Month, currDate, FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) = curM) Or (Not (DatePart(DateInterval.Month, DateAdd(DateInterval.Day, 1, currDate), FirstDayOfWeek.Monday, FirstWeekOfYear.Jan1) = curM)) Or wd = dayCnt Then

@@ -296,14 +296,14 @@ Partial Public Class CGDPlanModule
 
             ' AndAlso binds tighter than OrElse, so IsWithoutZE only governs the first group.
             ' Session-hour, ZET, HinZET and HoursItogo columns always match.
-            Dim QQQ As Boolean = PlanMod.RUP.IsWithoutZE AndAlso (e.Column.FieldName.StartsWith("ЧасовИтого") OrElse
+            Dim boldLeftLine As Boolean = PlanMod.RUP.IsWithoutZE AndAlso (e.Column.FieldName.StartsWith("ЧасовИтого") OrElse
                                                                   e.Column.FieldName = "HPlanItogo") OrElse
                                                                   (e.Column.FieldName.StartsWith("ЧасовИтого_S") OrElse
                                                                   e.Column.FieldName.StartsWith("ZET") AndAlso e.Column.FieldName <> "ZETFact" OrElse
                                                                   e.Column.FieldName = "HinZET" OrElse e.Column.FieldName = "HoursItogo")
             ' Each of the following blocks repaints the whole cell. For a column that matches
             ' several of them, the last matching block sets the final look.
-            If QQQ Then
+            If boldLeftLine Then
                 r = e.Bounds
                 r.Inflate(1, 1)
                 e.Appearance.FillRectangle(e.Cache, r)

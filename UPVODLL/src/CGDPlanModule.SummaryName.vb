@@ -63,21 +63,21 @@ Partial Public Class CGDPlanModule
                     ' ControlsColl is looked up by the string keys "1", "2" and "3", so all three
                     ' must exist for these captions to be built.
                     Dim iC As Integer = 1
-                    Dim FooCtrl = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
+                    Dim ctrlType = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
                     vGrid.Columns("Name").Summary.Add(DevExpress.Data.SummaryItemType.Custom,
                                                       "NameFooCtrlEx",
-                                              " " & UCase(FooCtrl.Name) & " (" & FooCtrl.Abbr & ")")
+                                              " " & UCase(ctrlType.Name) & " (" & ctrlType.Abbr & ")")
                     iC = 2
-                    FooCtrl = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
+                    ctrlType = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
                     vGrid.Columns("Name").Summary.Add(DevExpress.Data.SummaryItemType.Custom,
                                                    "NameFooCtrlZ",
-                                              " " & UCase(FooCtrl.Name) & " (" & FooCtrl.Abbr & ")")
+                                              " " & UCase(ctrlType.Name) & " (" & ctrlType.Abbr & ")")
 
                     iC = 3
-                    FooCtrl = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
+                    ctrlType = fModPlan.RUP.Plan.ControlsColl(iC.ToString)
                     vGrid.Columns("Name").Summary.Add(DevExpress.Data.SummaryItemType.Custom,
                                                 "NameFooCtrlZo",
-                                              " " & UCase(FooCtrl.Name) & " (" & FooCtrl.Abbr & ")")
+                                              " " & UCase(ctrlType.Name) & " (" & ctrlType.Abbr & ")")
                 End If
                 If fRUP.EduSPO3pp Then
                     vGrid.Columns("Name").Summary.Add(DevExpress.Data.SummaryItemType.Custom,

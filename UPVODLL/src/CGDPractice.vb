@@ -410,10 +410,10 @@ Public Class CGDPractice
 
     Private Sub fDGrid_Click(ByVal Sender As Object, ByVal e As EventArgs) Handles fDGrid.Click
         Dim g As GridView = TryCast(Sender, GridView)
-        Dim ppp As DataRow = g.GetFocusedDataRow()
+        Dim rowToDelete As DataRow = g.GetFocusedDataRow()
         ' Any answer other than No confirms the delete.
         If g.FocusedColumn.FieldName = "Delete" AndAlso MsgBox("Вы действительно хотите удалить строку?", MsgBoxStyle.YesNo, "Подтверждение") <> MsgBoxResult.No Then
-            ppp.Delete()
+            rowToDelete.Delete()
             Me.fGrid.UpdateGroupSummary()
             Me.fGrid.UpdateTotalSummary()
         End If
@@ -534,18 +534,18 @@ Public Class CGDPractice
         End If
     End Sub
     Private Sub fDGrid_RowCellStyle(ByVal sender As Object, ByVal e As RowCellStyleEventArgs) Handles fDGrid.RowCellStyle
-        Dim rrr As DataRow = TryCast(sender, GridView).GetDataRow(e.RowHandle)
+        Dim gridRow As DataRow = TryCast(sender, GridView).GetDataRow(e.RowHandle)
         Dim res As Boolean = False
-        If rrr IsNot Nothing Then
-            If Not IsDBNull(rrr("Суммировать")) Then
-                res = rrr("Суммировать")
+        If gridRow IsNot Nothing Then
+            If Not IsDBNull(gridRow("Суммировать")) Then
+                res = gridRow("Суммировать")
             End If
             If e.Column.FieldName = "Трудоемкость" Then
                 e.Appearance.BackColor = System.Drawing.Color.LightGray
             End If
             If e.Column.FieldName <> "Трудоемкость" Then
                 e.Appearance.BackColor = Constants.cPaleGreen
-                If e.Column.FieldName <> "КодКафедры" And (IsDBNull(rrr("КодКафедры"))) Then
+                If e.Column.FieldName <> "КодКафедры" And (IsDBNull(gridRow("КодКафедры"))) Then
                     e.Appearance.BackColor = Color.White
                 End If
                 ' Weeks and days of rows not being summed are drawn grey and italic to show they
@@ -560,10 +560,10 @@ Public Class CGDPractice
     End Sub
     Private Sub fDGrid_ShowingEditor(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles fDGrid.ShowingEditor
         Dim v = TryCast(sender, GridView)
-        Dim rrr As DataRow = v.GetFocusedDataRow
-        If rrr IsNot Nothing Then
+        Dim gridRow As DataRow = v.GetFocusedDataRow
+        If gridRow IsNot Nothing Then
             ' On a row without a department, only the department and workload cells can be edited.
-            If v.FocusedColumn.FieldName <> "Трудоемкость" And v.FocusedColumn.FieldName <> "КодКафедры" And (IsDBNull(rrr("КодКафедры"))) Then
+            If v.FocusedColumn.FieldName <> "Трудоемкость" And v.FocusedColumn.FieldName <> "КодКафедры" And (IsDBNull(gridRow("КодКафедры"))) Then
                 e.Cancel = True
             End If
         End If
@@ -625,7 +625,7 @@ Public Class CGDPractice
 
     Private Sub fGrid_CustomSummaryCalculate(ByVal sender As Object, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Handles fGrid.CustomSummaryCalculate
         Dim gridView1 As GridView = DirectCast(sender, GridView)
-        Dim xx As GridSummaryItem = TryCast(DirectCast(e.Item, GridSummaryItem), GridSummaryItem)
+        Dim sumItem As GridSummaryItem = TryCast(DirectCast(e.Item, GridSummaryItem), GridSummaryItem)
         If e.IsTotalSummary = True Then
             'Total Summary calculation  
         Else
@@ -640,15 +640,15 @@ Public Class CGDPractice
             sumDays = 0
         End If
         If e.SummaryProcess = CustomSummaryProcess.Calculate Then
-            If xx.FieldName = clName Then
+            If sumItem.FieldName = clName Then
                 Return
             End If
-            If xx.FieldName = "Трудоемкость" Then
+            If sumItem.FieldName = "Трудоемкость" Then
                 'Calculate your resources CustomSummaryEventArgs.FieldValue - value taken from the current row depending  
                 'on the SummaryItem.FieldName property e.RowHandle - Summary item handle (the grouping row handle or the GridControl.TotalSumId constant) e.IsTotalSummary - defines if the current summary item is a group or a total one  
                 sumfield += GetValueIsDBNull(e.FieldValue)
             End If
-            If xx.FieldName = "Недель" Or xx.FieldName = "Дней" Then
+            If sumItem.FieldName = "Недель" Or sumItem.FieldName = "Дней" Then
                 Dim groupRows = gridView1.GetDataRow(e.RowHandle).GetChildRows("FK_ПланыРазбиения_ПланыНовыеЧасы")
                 For Each ss As DataRow In groupRows
                     ' Rows whose Суммировать reads as 0 are left out of both the week and the day
@@ -656,8 +656,8 @@ Public Class CGDPractice
                     If GetValueIsDBNull(ss("Суммировать")) = 0 Then
                         Continue For
                     End If
-                    If Not IsDBNull(ss(xx.FieldName)) Then
-                        sumfield += Convert.ToInt32(ss(xx.FieldName))
+                    If Not IsDBNull(ss(sumItem.FieldName)) Then
+                        sumfield += Convert.ToInt32(ss(sumItem.FieldName))
                     End If
                     ' Days are collected for the Недель item as well, because they are carried
                     ' over into whole weeks at Finalize.
@@ -666,30 +666,30 @@ Public Class CGDPractice
             End If
         End If
         If e.SummaryProcess = CustomSummaryProcess.Finalize Then
-            If xx.FieldName = "НедельПлан" Then
+            If sumItem.FieldName = "НедельПлан" Then
                 ' Plan totals do not come from rows. They are added once at Finalize from the
                 ' module sums.
                 sumfield += myPlanMod.PlanWeeks_Sum(0, 0, 0, True, True)
                 sumDays += myPlanMod.PlanDays_Sum(0, 0, 0, True, True)
             End If
-            If xx.FieldName = "ДнейПлан" Then
+            If sumItem.FieldName = "ДнейПлан" Then
                 sumfield += myPlanMod.PlanDays_Sum(0, 0, 0, True, True)
             End If
 
-            If xx.FieldName = "Недель" Or xx.FieldName = "НедельПлан" = True Then
+            If sumItem.FieldName = "Недель" Or sumItem.FieldName = "НедельПлан" = True Then
                 ' Every six summed days count as one extra week. For example, 14 days add 2 weeks
                 ' here, and the remaining 2 days are shown as a fraction in the Дней cell.
                 If sumDays >= 6 Then sumfield += sumDays \ 6
             End If
 
-            Select Case xx.FieldName
+            Select Case sumItem.FieldName
                 Case "План"
                     e.TotalValue = If(e.IsTotalSummary, "Итого по плану", "План")
                 Case "Факт"
                     e.TotalValue = If(e.IsTotalSummary, "Итого по факту", "Факт")
                 Case Else
                     'Потому что при circle Недель может быть до 6, а даже если по 0 дней не считаем
-                    If xx.FieldName = "Дней" Or xx.FieldName = "ДнейПлан" Then
+                    If sumItem.FieldName = "Дней" Or sumItem.FieldName = "ДнейПлан" Then
 
                     Else
                         e.TotalValue = SetValueIsDBNull(sumfield)
@@ -699,13 +699,13 @@ Public Class CGDPractice
                     End If
             End Select
 
-            If xx.FieldName = "Дней" Then
+            If sumItem.FieldName = "Дней" Then
                 ' The warning tag is cleared first, so a warning from an earlier calculation does
                 ' not stay on the footer.
                 gridView1.Columns("Дней").Summary(0).Tag = ""
             End If
 
-            If xx.FieldName = "Дней" Or xx.FieldName = "ДнейПлан" = True Then
+            If sumItem.FieldName = "Дней" Or sumItem.FieldName = "ДнейПлан" = True Then
                 ' Summary(0) of Недель is read here, so the week summary has to be finalized
                 ' before the day summary.
                 Dim curweeks As Integer = GetValueIsDBNull(gridView1.Columns("Недель").Summary(0).SummaryValue)
@@ -727,7 +727,7 @@ Public Class CGDPractice
                         e.TotalValue = ""
                 End Select
 
-                If xx.FieldName = "Дней" Then
+                If sumItem.FieldName = "Дней" Then
                     'Потом точно суммарные дни
                     Dim sumW As Integer = GetValueIsDBNull(gridView1.Columns("Недель").Summary(1).SummaryValue) * 6
 
