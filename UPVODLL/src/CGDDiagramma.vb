@@ -341,7 +341,7 @@ Public Class CGDDiagramma
             Dim ZETHours As Integer = 0
 
             Dim dr() As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow =
-                CType(myPlan.RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & MyDisc.Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and Курс=" & C & " and Семестр=" & I), System.Data.DataRow())
+                myPlan.RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & MyDisc.Код & " and КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and Курс=" & C & " and Семестр=" & I)
             If dr.Length > 0 Then
                 ZET = GetValueIsDBNull(dr(0)("Количество"))
             End If
@@ -351,7 +351,7 @@ Public Class CGDDiagramma
             ' 2 units.
             If myPlan.RUP.EduSPO AndAlso myPlan.RUP.IsWithoutZE OrElse
             GetValueIsDBNull(MyDisc("СчитатьБезЗЕТ")) Then
-                dr = CType(myPlan.RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & MyDisc.Код & " and КодВидаРаботы=" & 1000 & " and КодТипаЧасов=" & 1 & " and Курс=" & C & " and Семестр=" & I), System.Data.DataRow())
+                dr = myPlan.RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & MyDisc.Код & " and КодВидаРаботы=" & 1000 & " and КодТипаЧасов=" & 1 & " and Курс=" & C & " and Семестр=" & I)
                 If dr.Length > 0 Then
                     ZET = GetSngValueWithExc(GetValueIsDBNull(dr(0)("Количество")) / If(GetValueIsDBNull(MyDisc("ЧасовВЗЕТ")) > 0, MyDisc("ЧасовВЗЕТ"), 36), myPlan.RUP.Norms.ZETExc)
                     ZETHours = GetValueIsDBNull(dr(0)("Количество"))

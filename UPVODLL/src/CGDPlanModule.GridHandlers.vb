@@ -33,7 +33,7 @@ Partial Public Class CGDPlanModule
         ' The new parent cannot become its own child.
         If Not row("ID") = vIDParent Then
 
-          If (TryCast(row.GetChildRows("Children_" & row.Item("LevelNum")), DataRow()).Length > 0) Then
+          If (row.GetChildRows("Children_" & row.Item("LevelNum")).Length > 0) Then
             For Each child_row As DataRow In row.GetChildRows("Children_" & row.Item("LevelNum"))
               InportChildRows(child_row)
               child_row("LevelNum") += 1
@@ -101,7 +101,7 @@ Partial Public Class CGDPlanModule
   Private Sub InportChildRows(ByVal row As DataRow)
     ' The relation name comes from the row's current level, so descendants are moved before this
     ' row's LevelNum is raised.
-    If (TryCast(row.GetChildRows("Children_" & row.Item("LevelNum")), DataRow()).Length > 0) Then
+    If (row.GetChildRows("Children_" & row.Item("LevelNum")).Length > 0) Then
       For Each child_row As DataRow In row.GetChildRows("Children_" & row.Item("LevelNum"))
         InportChildRows(child_row)
         child_row("LevelNum") += 1

@@ -625,7 +625,7 @@ Public Class CGDPractice
 
     Private Sub fGrid_CustomSummaryCalculate(ByVal sender As Object, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Handles fGrid.CustomSummaryCalculate
         Dim gridView1 As GridView = DirectCast(sender, GridView)
-        Dim sumItem As GridSummaryItem = TryCast(DirectCast(e.Item, GridSummaryItem), GridSummaryItem)
+        Dim sumItem As GridSummaryItem = DirectCast(e.Item, GridSummaryItem)
         If e.IsTotalSummary = True Then
             'Total Summary calculation  
         Else

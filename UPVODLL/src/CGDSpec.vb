@@ -991,7 +991,7 @@ Public Class CGDSpec
     End Sub
 
     Private Sub gvComis_CustomDrawGroupRow(sender As Object, e As RowObjectCustomDrawEventArgs) Handles gvComis.CustomDrawGroupRow
-        Dim gi As GridGroupRowInfo = TryCast(TryCast(e.Info, GridGroupRowInfo), GridGroupRowInfo)
+        Dim gi As GridGroupRowInfo = TryCast(e.Info, GridGroupRowInfo)
         ' Only group level 1, the commission number, gets the "Комиссия" prefix.
         If gi IsNot Nothing AndAlso gi.Level = 1 Then 'проверка на уровень группы
             gi.GroupText = "Комиссия " & gi.GroupValueText

@@ -112,7 +112,7 @@ Partial Public Class CPlanModule
 
             ' Child rows follow the parent's new value without a prompt, even if the user answered
             ' No.
-            If (TryCast(vRow.GetChildRows("Children_" & vRow("LevelNum")), DataRow()).Length > 0) Then
+            If (vRow.GetChildRows("Children_" & vRow("LevelNum")).Length > 0) Then
                 For Each childrow As DataRow In vRow.GetChildRows("Children_" & vRow("LevelNum"))
                     SetElective(childrow, vRow("Elective"))
                 Next
