@@ -17,7 +17,7 @@ Partial Public Class CGDCmpt
     Private Function FindTFInd(ByVal vIdOTF As Integer, ByVal vIdCmpt As Integer) As Boolean
         Dim defFilter As String = ""
         Dim f As Boolean
-        Dim Rows() As DataRow = CType(myPlanMod.RUP.PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя=" & vIdCmpt, "Номер ASC")
+        Dim Rows() As DataRow = myPlanMod.RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & vIdCmpt, "Номер ASC")
         Dim k As Integer
         Dim row As ПланыКомпетенцииRow
         'Проверка среди всех компетенций 
@@ -30,24 +30,24 @@ Partial Public Class CGDCmpt
         Next
         If defFilter <> "" Then defFilter &= ")"
         f = False
-        Dim Rows1() As DataRow = CType(myPlanMod.RUP.PlanDS.псФункции, DataTable).Select("КодОбщФункции=" & vIdOTF, "Шифр ASC")
+        Dim Rows1() As DataRow = myPlanMod.RUP.PlanDS.псФункции.Select("КодОбщФункции=" & vIdOTF, "Шифр ASC")
         For k = 0 To Rows1.Length - 1
             Dim row1 As псФункцииRow = CType(Rows1(k), псФункцииRow)
             'Проверка среди ТФ характеристике ОТФ
             'Для этого проверяем есть ли для данной ТФ хар-ки в связях с проф стандартами и если есть, то проверяем связана ли данная ТФ с
             'выбранной копетенцией. Если нет, то проверяем есть ли связи данной ТФ с этой компетенцие вообще и добавляем новые связи
-            If CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("КодТФ = " & row1.Код).Length <> 0 Then
+            If myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & row1.Код).Length <> 0 Then
                 ' Without this check an empty filter would match every link of this function,
                 ' which the test above already found, so a plan without indicators would always
                 ' count as matched.
                 If defFilter <> "" AndAlso _
-                    CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("КодТФ = " & row1.Код & defFilter).Length > 0 Then
+                    myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & row1.Код & defFilter).Length > 0 Then
                     f = True
                 ElseIf FindXFInd(row1.Код, vIdCmpt) Then
                     f = True
                 Else
                     Dim Rows2() As DataRow = _
-                        CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("КодТФ = " & row1.Код & " and КодКомпетенции=" & vIdCmpt, "ШифрТФ")
+                        myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодТФ = " & row1.Код & " and КодКомпетенции=" & vIdCmpt, "ШифрТФ")
                     For l As Integer = 0 To Rows2.Length - 1
                         Dim row2 As ПланыКомпетенцииПрофСтандартыRow = CType(Rows2(l), ПланыКомпетенцииПрофСтандартыRow)
                         AddNewNode(row1.Код, vIdCmpt, row2, "{TF}")
@@ -63,7 +63,7 @@ Partial Public Class CGDCmpt
     Private Function FindXFInd(ByVal vIdTF As Integer, ByVal vIdCmpt As Integer) As Boolean
         Dim defFilter As String = ""
         Dim f As Boolean
-        Dim Rows() As DataRow = CType(myPlanMod.RUP.PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя=" & vIdCmpt, "Номер ASC")
+        Dim Rows() As DataRow = myPlanMod.RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & vIdCmpt, "Номер ASC")
         Dim k As Integer
         Dim row As ПланыКомпетенцииRow
         For k = 0 To Rows.Length - 1
@@ -74,10 +74,10 @@ Partial Public Class CGDCmpt
         f = False
         If defFilter <> "" Then
             'проверка среди пк выбранной ТФ. Для этого при наличии пк у ТФ проверяем связаны ли именно с выбранной компетенцией. И если нет, то добавляем 
-            Dim Rows1() As DataRow = CType(myPlanMod.RUP.PlanDS.псХарактеристикиФункций, DataTable).Select("КодФункции=" & vIdTF, "Тип ASC")
+            Dim Rows1() As DataRow = myPlanMod.RUP.PlanDS.псХарактеристикиФункций.Select("КодФункции=" & vIdTF, "Тип ASC")
             For k = 0 To Rows1.Length - 1
                 Dim row1 As псХарактеристикиФункцийRow = CType(Rows1(k), псХарактеристикиФункцийRow)
-                If CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("КодХФ = " & row1.Код & defFilter).Length > 0 Then
+                If myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодХФ = " & row1.Код & defFilter).Length > 0 Then
                     f = True
                     Exit For
                 End If
@@ -87,13 +87,13 @@ Partial Public Class CGDCmpt
         ' competency has no indicators. It adds a node for every direct link of a characteristic
         ' to the competency.
         If Not f Then
-            Dim Rows1() As DataRow = CType(myPlanMod.RUP.PlanDS.псХарактеристикиФункций, DataTable).Select("КодФункции=" & vIdTF, "Тип ASC")
+            Dim Rows1() As DataRow = myPlanMod.RUP.PlanDS.псХарактеристикиФункций.Select("КодФункции=" & vIdTF, "Тип ASC")
             For k = 0 To Rows1.Length - 1
                 Dim row1 As псХарактеристикиФункцийRow = CType(Rows1(k), псХарактеристикиФункцийRow)
                 ''Проверяем есть ли для данной хар-ки в связях с проф стандартами и если есть, то проверяем связана ли данная характеристика с 
                 ''выбранной копетенцией. Если нет, то проверяем есть ли связи данной ТФ с этой компетенцие вообще и добавляем новые связи
                 Dim Rows2() As DataRow = _
-                        CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("КодХФ = " & row1.Код & " and КодКомпетенции=" & vIdCmpt, "КодХФ")
+                        myPlanMod.RUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("КодХФ = " & row1.Код & " and КодКомпетенции=" & vIdCmpt, "КодХФ")
                 For l As Integer = 0 To Rows2.Length - 1
                     Dim row2 As ПланыКомпетенцииПрофСтандартыRow = CType(Rows2(l), ПланыКомпетенцииПрофСтандартыRow)
                     AddNewNode(row1.Код, vIdCmpt, row2, "{XF}")
@@ -161,7 +161,7 @@ Partial Public Class CGDCmpt
             Tl.DeleteNode(myObj)
         Next
         If vNode.Tag = "{Cmpt}" Then 'Обработка Проверок по Компетентности 
-            Dim Rows() As DataRow = CType(myPlanMod.RUP.PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя=" & vNode("ID"), "Номер ASC")
+            Dim Rows() As DataRow = myPlanMod.RUP.PlanDS.ПланыКомпетенции.Select("КодРодителя=" & vNode("ID"), "Номер ASC")
             Dim i As Integer
             For i = 0 To Rows.Length - 1
                 Dim row As ПланыКомпетенцииRow = CType(Rows(i), ПланыКомпетенцииRow)
@@ -184,7 +184,7 @@ Partial Public Class CGDCmpt
         ' This restricts discipline links to live plan rows of the current program. When no such
         ' rows exist the filter stays empty and the links are selected by competency and profile
         ' only.
-        Dim Rows2() As DataRow = CType(myPlanMod.RUP.PlanDS.ПланыСтроки, DataTable).Select(myPlanMod.RUP.DefFilterOOPCode("КодООП", 0) & " and Дисциплина<>''")
+        Dim Rows2() As DataRow = myPlanMod.RUP.PlanDS.ПланыСтроки.Select(myPlanMod.RUP.DefFilterOOPCode("КодООП", 0) & " and Дисциплина<>''")
         Dim j As Integer
         For j = 0 To Rows2.Length - 1
             Dim rd As ПланыСтрокиRow = CType(Rows2(j), ПланыСтрокиRow)
@@ -195,7 +195,7 @@ Partial Public Class CGDCmpt
         If tmpDiscId <> "" Then tmpDiscId &= ")"
 
         Dim rows3() As ПланыКомпетенцииДисциплиныRow = _
-            CType(CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииДисциплины, DataTable).Select("КодКомпетенции = " & vNode("ID") & tmpDiscId & _
+            CType(myPlanMod.RUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодКомпетенции = " & vNode("ID") & tmpDiscId & _
                                                                                                " and " & myPlanMod.RUP.DefFilterOOPCode("КодПрофиля", 0), "Порядок ASC"), ПланыКомпетенцииДисциплиныRow())
         For Each row As ПланыКомпетенцииДисциплиныRow In rows3
             KeyNode += 1
@@ -208,7 +208,7 @@ Partial Public Class CGDCmpt
         ' Numbering continues after the highest Номер among the parent's competencies. With no
         ' parent node, the whole table is used. For example, a maximum of 4 and three child nodes
         ' gives 5, 6 and 7.
-        Dim maxNum As Integer = GetValueIsDBNull(CType(myPlanMod.RUP.PlanDS.ПланыКомпетенции, DataTable).Compute("Max(Номер)", If(vParentNode IsNot Nothing, "КодРодителя=" & vParentNode("ID"), "")))
+        Dim maxNum As Integer = GetValueIsDBNull(myPlanMod.RUP.PlanDS.ПланыКомпетенции.Compute("Max(Номер)", If(vParentNode IsNot Nothing, "КодРодителя=" & vParentNode("ID"), "")))
         Dim nodes As New List(Of TreeListNode)
         For Each nd As TreeListNode In If(vParentNode Is Nothing, TlCmpt.Nodes, vParentNode.Nodes)
             nodes.Add(nd)
@@ -243,7 +243,7 @@ Partial Public Class CGDCmpt
         tl.BeginUnboundLoad()
         Dim rootnode As TreeListNode = Nothing
         ' Only top-level blocks of the current plan with block type 1 or 4 become roots.
-        Dim rows As DataRow() = CType(myPlanMod.RUP.PlanDS.ПланыЦиклы, DataTable).Select("КодПлана=" & myPlanMod.RUP.MyPlanRow.Код & " and КодРодителя is null and (ТипБлока=" & 1 & " or ТипБлока=" & 4 & ")", "Номер ASC")
+        Dim rows As DataRow() = myPlanMod.RUP.PlanDS.ПланыЦиклы.Select("КодПлана=" & myPlanMod.RUP.MyPlanRow.Код & " and КодРодителя is null and (ТипБлока=" & 1 & " or ТипБлока=" & 4 & ")", "Номер ASC")
         Dim Node As TreeListNode
         ' The reset makes keys start at 1 on every rebuild.
         KeyNode = 0
@@ -258,7 +258,7 @@ Partial Public Class CGDCmpt
         tl.EndUnboundLoad()
     End Sub
     Private Sub CreateBlockNodes(ByVal tl As TreeList, ByVal rootnode As TreeListNode, ByVal vIDParent As Integer)
-        Dim rowsPart As DataRow() = CType(myPlanMod.RUP.PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя=" & vIDParent, "Номер ASC")
+        Dim rowsPart As DataRow() = myPlanMod.RUP.PlanDS.ПланыЦиклы.Select("КодРодителя=" & vIDParent, "Номер ASC")
         Dim Node As TreeListNode
         ' A block without parts gets its disciplines attached directly. Parts recurse, so only
         ' parts with no sub-parts receive disciplines.
@@ -275,7 +275,7 @@ Partial Public Class CGDCmpt
         Dim filter As String = ""
         ' If any discipline row has no number, sorting by number would be ambiguous, so the order
         ' falls back to the index.
-        If CType(myPlanMod.RUP.PlanDS.ПланыСтроки, DataTable).Select("IsNull(Номер,0)=0 And Дисциплина <>''").Length > 0 Then
+        If myPlanMod.RUP.PlanDS.ПланыСтроки.Select("IsNull(Номер,0)=0 And Дисциплина <>''").Length > 0 Then
             filter = "Index ASC"
         Else
             filter = "Number ASC, VidObject ASC"
@@ -333,7 +333,7 @@ Partial Public Class CGDCmpt
     Public Sub CollapseDVB()
         'Свертывание Видов работ и Практик при установленном флаге в таблице Планы
         If GetValueIsDBNull(RUP.PlanParamRow("CollapseBlkInOtherTab")) Then
-            Dim rows As DataRow() = CType(RUP.PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта=" & TypeObject.VB)
+            Dim rows As DataRow() = RUP.PlanDS.ПланыСтроки.Select("ТипОбъекта=" & TypeObject.VB)
             For Each rowDs As ПланыСтрокиRow In rows
                 Dim Node As TreeListNode = TlDisc.FindNodeByFieldValue("ID", rowDs.Код)
 

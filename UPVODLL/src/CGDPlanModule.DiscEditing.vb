@@ -23,10 +23,10 @@ Partial Public Class CGDPlanModule
 				Dim Str As String = ""
 				' Build a comma list of the row codes with ban code 1. If the list is empty,
 				' the lock check is skipped.
-				For Each RowPlanObj As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиЗапретRow In CType(fRUP.PlanDS.ПланыСтрокиЗапрет, DataTable).Select("КодЗапрета=1")
+				For Each RowPlanObj As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиЗапретRow In fRUP.PlanDS.ПланыСтрокиЗапрет.Select("КодЗапрета=1")
 					Str &= If(Str = "", "", ", ") & RowPlanObj.КодСтроки
 				Next
-				If Str <> "" AndAlso CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select("КодОбъекта IN (" & Str & ") and КодВидаРаботы=" & VZ.ID & " and КодТипаЧасов=1" & " and IsNull(Курс,0)>0 and " & "(IsNull(Семестр,0)>0 or IsNull(Сессия,0)>0) and " & "IsNull(Количество,0)>0").Length > 0 Then
+				If Str <> "" AndAlso fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта IN (" & Str & ") and КодВидаРаботы=" & VZ.ID & " and КодТипаЧасов=1" & " and IsNull(Курс,0)>0 and " & "(IsNull(Семестр,0)>0 or IsNull(Сессия,0)>0) and " & "IsNull(Количество,0)>0").Length > 0 Then
 					MessageBox.Show("Невозможно исключить из плана вид занятий/работ: " & VZ.Name & " , так как по нему указаны часы в плане и наложен запрет на их редактирование.", "Внимание!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 					Return False
 				End If
@@ -43,22 +43,22 @@ Partial Public Class CGDPlanModule
 		' same view types, even though CollVZ is changed inside the loop.
 		Dim CollVZInSes = fRUP.Plan.CollVZInSes
 		Dim ColCollVZInSes() As Integer = CollVZInSes.Select(Function(vz) vz.ID).ToArray
-		Dim RowPlanObj_St() As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow = CType(fRUP.PlanDS.ПланыСтроки, DataTable).Select("IsNull(ЧасовПоЗЕТ,0)>0")
+		Dim RowPlanObj_St() As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow = fRUP.PlanDS.ПланыСтроки.Select("IsNull(ЧасовПоЗЕТ,0)>0")
 		For Each RowST As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In RowPlanObj_St
 			' Subtract this row's session-type hours from its credit-unit total before those
 			' hour rows are deleted further down, because Compute reads them. For example, 144
 			' with 4 and 6 session hours becomes 134. Session plans filter by Сессия, semester
 			' plans by Семестр.
-			RowST.ЧасовПоЗЕТ -= GetValueIsDBNull(CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND " & "IsNull(Курс,0)>0 and " & If(fRUP.CountS > 0, "IsNull(Сессия,0)>0", "IsNull(Семестр,0)>0")))
+			RowST.ЧасовПоЗЕТ -= GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND " & "IsNull(Курс,0)>0 and " & If(fRUP.CountS > 0, "IsNull(Сессия,0)>0", "IsNull(Семестр,0)>0")))
 			For Kurs As Integer = 1 To fRUP.CountC
 				If fRUP.CountS > 0 Then
 					Dim sumSubjAtt As Decimal = 0
 					For Ses As Integer = 1 To fRUP.CountS
 						' Only the first matching work type 1000 row for this course and
 						' session is reduced.
-						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Сессия,0)=" & Ses)
+						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Сессия,0)=" & Ses)
 						If Row.Length > 0 Then
-							Dim CountObj As Decimal = GetValueIsDBNull(CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " AND IsNull(Курс,0)=" & Kurs & " and IsNull(Сессия,0)=" & Ses))
+							Dim CountObj As Decimal = GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " AND IsNull(Курс,0)=" & Kurs & " and IsNull(Сессия,0)=" & Ses))
 							sumSubjAtt += CountObj
 							If CountObj > 0 Then
 								Row(0).Количество -= CountObj
@@ -69,7 +69,7 @@ Partial Public Class CGDPlanModule
 					' semester 1, session 0 row of work type 1000. For example, sessions
 					' holding 4 and 6 reduce that row by 10.
 					If sumSubjAtt > 0 Then
-						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=1 and IsNull(Сессия,0)=0")
+						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=1 and IsNull(Сессия,0)=0")
 						If Row.Length > 0 Then
 							Row(0).Количество -= sumSubjAtt
 						End If
@@ -77,9 +77,9 @@ Partial Public Class CGDPlanModule
 				Else
 					' семестровая
 					For Sem As Integer = 1 To fRUP.CountI
-						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & Sem)
+						Dim Row As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = fRUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта = " & RowST.Код & " AND КодВидаРаботы = 1000 and КодТипаЧасов=1" & " and IsNull(Количество,0)>0 AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & Sem)
 						If Row.Length > 0 Then
-							Dim CountObj = GetValueIsDBNull(CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & Sem))
+							Dim CountObj = GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта = " & RowST.Код & " AND КодВидаРаботы IN (" & String.Join(",", ColCollVZInSes) & ") and КодТипаЧасов=1" & " AND IsNull(Курс,0)=" & Kurs & " and IsNull(Семестр,0)=" & Sem))
 							If CountObj > 0 Then
 								Row(0).Количество -= CountObj
 							End If
@@ -107,7 +107,7 @@ Partial Public Class CGDPlanModule
 					If VZ.ID <> 108 Then rdelcol.Delete()
 				End If
 				'Удаление новых часов
-				Dim ДельСтроки_Новыеч() As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow = CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select("КодВидаРаботы=" & VRow.КодВидаРабот)
+				Dim ДельСтроки_Новыеч() As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow = fRUP.PlanDS.ПланыНовыеЧасы.Select("КодВидаРаботы=" & VRow.КодВидаРабот)
 				For Each ДельСтрока As DataRow In ДельСтроки_Новыеч
 					ДельСтрока.Delete()
 				Next

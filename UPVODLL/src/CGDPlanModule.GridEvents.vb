@@ -33,7 +33,7 @@ Partial Public Class CGDPlanModule
         Dim cld As dsSOLBEFEN.ПланыЦиклыRow = Nothing
         ' Takes the section from IDPart, or from IDBlock when IDPart is null.
         If Not row.IsNull("IDPart") Then cld = fRUP.PlanDS.ПланыЦиклы.FindByКод(CInt(GetValueIsDBNull(row.Item("IDPart")))) Else cld = fRUP.PlanDS.ПланыЦиклы.FindByКод(CInt(GetValueIsDBNull(row.Item("IDBlock"))))
-        Dim dv As DataView = New DataView(DirectCast(fRUP.PlanDS.ПланыЦиклы, DataTable))
+        Dim dv As DataView = New DataView(fRUP.PlanDS.ПланыЦиклы)
         ' The filter always starts with the row's current section, so that value stays in the
         ' list. Every later entry is joined with " OR ", e.g. "Код = 5 OR Код=7 OR Код=9".
         Dim filterText As String = "Код = " + CStr(cld.Код)
@@ -44,7 +44,7 @@ Partial Public Class CGDPlanModule
         If cld.ТипБлока <> TypeBlock.БлокРемонтов AndAlso Not cld.IsТипОбъектаNull Then
             TypeObjectsFilterText = " and (ТипОбъекта=" + CStr(cld.ТипОбъекта) + ")"
         End If
-        Dim r() As System.Data.DataRow = DirectCast(fRUP.PlanDS.ПланыЦиклы, DataTable).Select("КодПлана=" & fRUP.MyPlanRow.Item("Код") & " and ТипБлока=" & TypeBlock.БлокОбъекта _
+        Dim r() As System.Data.DataRow = fRUP.PlanDS.ПланыЦиклы.Select("КодПлана=" & fRUP.MyPlanRow.Item("Код") & " and ТипБлока=" & TypeBlock.БлокОбъекта _
                 & TypeObjectsFilterText)
         For Each child As System.Data.DataRow In r
             ' A block without child sections is offered itself. A block with children offers its
@@ -54,7 +54,7 @@ Partial Public Class CGDPlanModule
             Else
                 ' For a well row, unless ElectDiscInBasePart is set, only children of type
                 ' СкважинаБлока are offered.
-                Dim c() As System.Data.DataRow = DirectCast(fRUP.PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя=" & child.Item("Код") & _
+                Dim c() As System.Data.DataRow = fRUP.PlanDS.ПланыЦиклы.Select("КодРодителя=" & child.Item("Код") & _
                                      If(CBool(row.Item("TypeObject") = TypeObject.Скважина And Not fRUP.ElectDiscInBasePart), " and ТипБлока=" + CStr(TypeBlock.СкважинаБлока), ""))
                 For Each child_ As System.Data.DataRow In c
                     filterText = filterText + (If(filterText = "", "", " OR ") + "Код=" & child_.Item("Код"))

@@ -210,7 +210,7 @@ Partial Public Class CPlanModule
                                         ' except 103, in the same year and term. The filter uses
                                         ' Сессия or Семестр depending on whether the plan has
                                         ' sessions.
-                                        Dim newVal As Decimal = curVal - Main.GetValueIsDBNull((CType(RUP.PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Количество)", "КодОбъекта=" & row.Item("ID") & " and КодТипаЧасов = 1 and " & _
+                                        Dim newVal As Decimal = curVal - Main.GetValueIsDBNull((RUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", "КодОбъекта=" & row.Item("ID") & " and КодТипаЧасов = 1 and " & _
                                                             "КодВидаРаботы > 100 AND КодВидаРаботы < 1000 AND " & _
                                                             " КодВидаРаботы <> 103 and IsNull(Курс,0)=" & iScmstr & " and " & _
                                                             If(RUP.CountS > 0, "IsNull(Сессия,0) = ", "IsNull(Семестр, 0) = ") & iKurs)))

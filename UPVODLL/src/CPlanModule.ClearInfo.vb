@@ -14,16 +14,16 @@ Partial Public Class CPlanModule
 
         ' Only direct children of the parent are read, and rows with ВидОбъекта 3 are skipped. The
         ' child list is taken once, before any competency rows are added.
-        rowsPS = CType(RUP.PlanDS.ПланыСтроки, DataTable).Select("КодРодителя = " & PlanParentRow.Код & " AND ВидОбъекта<>" & 3)
+        rowsPS = RUP.PlanDS.ПланыСтроки.Select("КодРодителя = " & PlanParentRow.Код & " AND ВидОбъекта<>" & 3)
         For k = 0 To rowsPS.Length - 1
             Dim dsRow = CType(rowsPS(k), dsSOLBEFEN.ПланыСтрокиRow)
-            rowsCI = CType(RUP.PlanDS.ПланыКомпетенцииДисциплины, DataTable).Select("КодСтроки=" & dsRow.Код)
+            rowsCI = RUP.PlanDS.ПланыКомпетенцииДисциплины.Select("КодСтроки=" & dsRow.Код)
             For j = 0 To rowsCI.Length - 1
                 ciRow = CType(rowsCI(j), dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow)
                 ' The IsNull(КодПрофиля,0) wrapper lets a parent link with no profile be compared
                 ' against the child's profile value. A competency counts as present only if it
                 ' matches on competency, row and profile.
-                Dim filtered As DataRow() = CType(RUP.PlanDS.ПланыКомпетенцииДисциплины, DataTable).Select(
+                Dim filtered As DataRow() = RUP.PlanDS.ПланыКомпетенцииДисциплины.Select(
                         "КодКомпетенции=" & ciRow.КодКомпетенции & " and КодСтроки=" & PlanParentRow.Код & " and IsNull(КодПрофиля,0)=" & GetValueIsDBNull(ciRow("КодПрофиля")))
 
                 ' Rows are added only when missing, so calling this again for the same parent adds
@@ -33,7 +33,7 @@ Partial Public Class CPlanModule
                     newCiRow("КодКомпетенции") = ciRow.КодКомпетенции
                     newCiRow("КодСтроки") = PlanParentRow.Код
                     newCiRow("КодПрофиля") = ciRow("КодПрофиля")
-                    CType(RUP.PlanDS.ПланыКомпетенцииДисциплины, DataTable).Rows.Add(newCiRow)
+                    RUP.PlanDS.ПланыКомпетенцииДисциплины.Rows.Add(newCiRow)
                 End If
 
             Next j
@@ -52,7 +52,7 @@ Partial Public Class CPlanModule
             Exit Sub
         End If
 
-        For Each pcRow As DataRow In CType(RUP.PlanDS.ПланыЦиклы, DataTable).Select(
+        For Each pcRow As DataRow In RUP.PlanDS.ПланыЦиклы.Select(
                 "КодПлана=" & RUP.MyPlanRow!Код)
             ' Every section of the plan is reset first. Any section not matched below ends up with
             ' no minimum and no maximum.

@@ -253,7 +253,7 @@ Partial Public Class CPlanModule
     Sub UpdateAllCmptList(Optional ByVal UpdateParent As Boolean = False)
         Dim FilterStr As String = ""
         FilterStr = RUP.DefFilterOOPCode("КодООП", 0)
-        Dim RowsMas = DirectCast(RUP.PlanDS.ПланыСтроки, DataTable).Select(FilterStr)
+        Dim RowsMas = RUP.PlanDS.ПланыСтроки.Select(FilterStr)
         For _ii = 0 To RowsMas.Length - 1
             ' Rows nested deeper than level 4 are skipped.
             If RowsMas(_ii).Item("УровеньВложения") > 4 Then Continue For

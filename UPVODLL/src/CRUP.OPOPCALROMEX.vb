@@ -31,7 +31,7 @@ Partial Public Class CRUP
             MsgBox("Не найден шаблон протокола! Путь: " & PathFrx, MsgBoxStyle.Critical)
             Exit Sub
         Else
-            Dim temp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow() = CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя Is null", "Номер ASC")
+            Dim temp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow() = PlanDS.ПланыКомпетенции.Select("КодРодителя Is null", "Номер ASC")
 
             Dim Report As New Report
             Report.Load(PathFrx)
@@ -158,7 +158,7 @@ Partial Public Class CRUP
             Dim B1, Summa As Single : B1 = 0 : Summa = 0
             ' Block 1 sums the top-level cycles of object type 2 and leaves out elective cycles.
             ' Blocks 2 and 3 below take types 3 and 6 without that filter.
-            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In CType(PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя Is null and ТипОбъекта = 2 and Факультативы=false") 'Блок1
+            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In PlanDS.ПланыЦиклы.Select("КодРодителя Is null and ТипОбъекта = 2 and Факультативы=false") 'Блок1
                 B1 = B1 + CSng(ZETBlockItog(rowCiklPl.Код, 0, 0, False, False))
             Next
             Summa = Summa + B1
@@ -167,14 +167,14 @@ Partial Public Class CRUP
             CType(Report.FindObject("CellB1"), TableCell).Text = B1
 
             Dim B2 As Single : B2 = 0
-            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In CType(PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя Is null and ТипОбъекта = 3") 'Блок2
+            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In PlanDS.ПланыЦиклы.Select("КодРодителя Is null and ТипОбъекта = 3") 'Блок2
                 B2 = B2 + CSng(ZETBlockItog(rowCiklPl.Код, 0, 0, False, False))
             Next
             Summa = Summa + B2
             CType(Report.FindObject("CellB2"), TableCell).Text = B2
 
             Dim B3 As Single : B3 = 0
-            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In CType(PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя Is null and ТипОбъекта = 6") 'Блок3
+            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In PlanDS.ПланыЦиклы.Select("КодРодителя Is null and ТипОбъекта = 6") 'Блок3
                 B3 = B3 + CSng(ZETBlockItog(rowCiklPl.Код, 0, 0, False, False))
             Next
             Summa = Summa + B3
@@ -255,12 +255,12 @@ Partial Public Class CRUP
 
             'Data
             TempStr = "Области профессиональной деятельности и сферы профессиональной деятельности, в которых выпускники, освоившие программу, могут осуществлять профессиональную деятельность:"
-            For Each GRow As SOLBEFEN.dsSOLBEFEN.псГруппыRow In CType(PlanDS.псГруппы, DataTable).Select("", "Код ASC") 'псГруппы
+            For Each GRow As SOLBEFEN.dsSOLBEFEN.псГруппыRow In PlanDS.псГруппы.Select("", "Код ASC") 'псГруппы
                 ' Only groups with at least one standard linked to this plan are listed. The
                 ' heading already fills TempStr, so every group starts on a new line.
-                If CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("КодПлана=" & MyPlanRow.Код & "and КодГруппыПС=" & GRow.Код).Length <> 0 Then
+                If PlanDS.ПланыПрофСтандарты.Select("КодПлана=" & MyPlanRow.Код & "and КодГруппыПС=" & GRow.Код).Length <> 0 Then
                     TempStr = TempStr + If(TempStr = "", "", vbCrLf) + GetStrValueIsDBNull(GRow("КодГруппы")) + " " + ZamenaBigOnSmall(CStr(GetStrValueIsDBNull(GRow("Группа"))))
-                    For Each PSRow As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код & " and КодГруппыПС=" & GRow.Код)
+                    For Each PSRow As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In PlanDS.ПланыПрофСтандарты.Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код & " and КодГруппыПС=" & GRow.Код)
                         TempStr = TempStr + If(TempStr = "", "", vbCrLf) + "─ " + (PlanDS.псСтандарты.FindByКод(PSRow.КодПС))("НомерВГруппе") + " " + ZamenaBigOnSmall(CStr(GetStrValueIsDBNull((PlanDS.псСтандарты.FindByКод(PSRow.КодПС))("НаименованиеСтандарта"))))
                     Next
                 End If
@@ -272,7 +272,7 @@ Partial Public Class CRUP
             ' Activity types selected for the active programme are joined with a semicolon and
             ' line break. A period closes the list, so with none selected the parameter is just
             ' ".".
-            For Each RowPlVidProf As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In CType(PlanDS.ПланыВидыДеятельности, DataTable).Select("КодООП=" & GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) & " and IsSelect=true")
+            For Each RowPlVidProf As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In PlanDS.ПланыВидыДеятельности.Select("КодООП=" & GetValueIsDBNull(MyPlanRow("КодАктивногоООП")) & " and IsSelect=true")
                 TempStr = TempStr & If(TempStr = "", "", ";" & vbCrLf) & CType(PlanDS.ВидыДеятельности.FindByКод(RowPlVidProf.КодВидаДеятельности), SOLBEFEN.dsSOLBEFEN.ВидыДеятельностиRow).Наименование
             Next
             Report.SetParameterValue("sTypeZad", TempStr & ".")
@@ -287,9 +287,9 @@ Partial Public Class CRUP
 
             Dim Num As Integer
             ' With no linked standards the table gets one blank row instead of none.
-            If (CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код, "КодГруппыПС ASC").Length > 0) Then
+            If (PlanDS.ПланыПрофСтандарты.Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код, "КодГруппыПС ASC").Length > 0) Then
                 Num = 0
-                For Each rowPlPS As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In CType(PlanDS.ПланыПрофСтандарты, DataTable).Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код, "КодГруппыПС ASC")
+                For Each rowPlPS As SOLBEFEN.dsSOLBEFEN.ПланыПрофСтандартыRow In PlanDS.ПланыПрофСтандарты.Select("IsNull(КодПС, 0)>0 and КодПлана=" & MyPlanRow.Код, "КодГруппыПС ASC")
                     Num = Num + 1
                     rowPS = dtPS.NewRow
 
@@ -325,8 +325,8 @@ Partial Public Class CRUP
 
             ' Universal competences are the top-level rows of type 2 or with a code starting "УК".
             ' Their child rows, in number order, make up the Indic column.
-            If (CType(PlanDS.ПланыКомпетенции, DataTable).Select("Тип = 2 or ШифрКомпетенции Like 'УК%'").Length > 0) Then
-                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя Is null and (Тип = 2 or ШифрКомпетенции Like 'УК%')", "Номер ASC")
+            If (PlanDS.ПланыКомпетенции.Select("Тип = 2 or ШифрКомпетенции Like 'УК%'").Length > 0) Then
+                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = 2 or ШифрКомпетенции Like 'УК%')", "Номер ASC")
                     rowUK = dtUK.NewRow
 
                     If IsDBNull(rowPlKomp("Категория")) = False Then
@@ -337,7 +337,7 @@ Partial Public Class CRUP
                     rowUK("Name") = GetStrValueIsDBNull(rowPlKomp("ШифрКомпетенции")) + " " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp("Наименование"))))
 
                     Dim Temp1 As String = ""
-                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
+                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
                         Temp1 = Temp1 + If(Temp1 = "", "", vbCrLf) + GetStrValueIsDBNull(rowPlKomp2("ШифрКомпетенции")) + " ─ " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp2("Наименование"))))
                     Next
 
@@ -360,14 +360,14 @@ Partial Public Class CRUP
 
             ' Same layout as the universal table, for type 3 or codes starting "ОПК", without the
             ' category column.
-            If (CType(PlanDS.ПланыКомпетенции, DataTable).Select("Тип = 3 or ШифрКомпетенции Like 'ОПК%'").Length > 0) Then
-                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя Is null and (Тип = 3 or ШифрКомпетенции Like 'ОПК%')", "Номер ASC")
+            If (PlanDS.ПланыКомпетенции.Select("Тип = 3 or ШифрКомпетенции Like 'ОПК%'").Length > 0) Then
+                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = 3 or ШифрКомпетенции Like 'ОПК%')", "Номер ASC")
                     rowOPK = dtOPK.NewRow
 
                     rowOPK("Name") = GetStrValueIsDBNull(rowPlKomp("ШифрКомпетенции")) + " " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp("Наименование"))))
 
                     Dim Temp1 As String = ""
-                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
+                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
                         Temp1 = Temp1 + If(Temp1 = "", "", vbCrLf) + GetStrValueIsDBNull(rowPlKomp2("ШифрКомпетенции")) + " ─ " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp2("Наименование"))))
                     Next
 
@@ -387,16 +387,16 @@ Partial Public Class CRUP
             dtPK.Columns.Add("Indic", Type.GetType("System.String"))
             dtPK.Columns.Add("PS", Type.GetType("System.String"))
 
-            If (CType(PlanDS.ПланыКомпетенции, DataTable).Select("Тип = 4 or ШифрКомпетенции Like 'ПК%'").Length > 0) Then
+            If (PlanDS.ПланыКомпетенции.Select("Тип = 4 or ШифрКомпетенции Like 'ПК%'").Length > 0) Then
                 ' Professional competences are type 4 or codes starting "ПК". Besides name and
                 ' indicators, each row gets a PS column stating what the competence was based on.
-                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя Is null and (Тип = 4 or ШифрКомпетенции Like 'ПК%')", "Номер ASC")
+                For Each rowPlKomp As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя Is null and (Тип = 4 or ШифрКомпетенции Like 'ПК%')", "Номер ASC")
                     rowPK = dtPK.NewRow
 
                     rowPK("Name") = GetStrValueIsDBNull(rowPlKomp("ШифрКомпетенции")) + " " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp("Наименование"))))
 
                     Dim Temp1 As String = ""
-                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In CType(PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
+                    For Each rowPlKomp2 As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow In PlanDS.ПланыКомпетенции.Select("КодРодителя = " & rowPlKomp.Код, "Номер ASC")
                         Temp1 = Temp1 + If(Temp1 = "", "", vbCrLf) + GetStrValueIsDBNull(rowPlKomp2("ШифрКомпетенции")) + " ─ " + Trim(CStr(GetStrValueIsDBNull(rowPlKomp2("Наименование"))))
                     Next
 
@@ -408,7 +408,7 @@ Partial Public Class CRUP
                     Dim TempListTF As New List(Of Integer)
                     Dim TempListOTF As New List(Of Integer)
 
-                    For Each row As DataRow In CType(PlanDS.ПланыКомпетенцииПрофСтандарты, DataTable).Select("(isNull(КодПС,0)>0 or isNull(КодОТФ,0)>0 or isNull(КодТФ,0)>0) and КодКомпетенции=" & rowPlKomp.Код)
+                    For Each row As DataRow In PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(isNull(КодПС,0)>0 or isNull(КодОТФ,0)>0 or isNull(КодТФ,0)>0) and КодКомпетенции=" & rowPlKomp.Код)
                         Dim rowPKPS As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииПрофСтандартыRow = row
                         Dim TF As Integer = CInt(GetValueIsDBNull(rowPKPS("КодТФ")))
                         Dim OTF As Integer = CInt(GetValueIsDBNull(rowPKPS("КодОТФ")))
@@ -450,15 +450,15 @@ Partial Public Class CRUP
 
             'типы дисциплин
             Dim TypeUchPr As String = "", TypeProPr As String = ""
-            For Each rowPlanUP As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In CType(PlanDS.ПланыСтроки, DataTable).Select("Дисциплина<>'' and СчитатьВПлане=true and ТипОбъекта = 3", "Порядок ASC")
+            For Each rowPlanUP As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In PlanDS.ПланыСтроки.Select("Дисциплина<>'' and СчитатьВПлане=true and ТипОбъекта = 3", "Порядок ASC")
                 If rowPlanUP.РассредПрактика = False Then
                     Dim KolKurs As String = ""
 
                     Dim KolDni As Integer = 0, KolNedTemp As Integer = 0
                     ' Weeks and days are summed over hour rows with hour type 1 and work kind 51
                     ' for this practice row.
-                    KolNedTemp = CInt(GetValueIsDBNull(CType(PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Недель)", "КодТипаЧасов=1 and КодОбъекта=" & rowPlanUP.Код & " and КодВидаРаботы=51")))
-                    KolDni = CInt(GetValueIsDBNull(CType(PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Дней)", "КодТипаЧасов=1 and КодОбъекта=" & rowPlanUP.Код & " and КодВидаРаботы=51")))
+                    KolNedTemp = CInt(GetValueIsDBNull(PlanDS.ПланыНовыеЧасы.Compute("Sum(Недель)", "КодТипаЧасов=1 and КодОбъекта=" & rowPlanUP.Код & " and КодВидаРаботы=51")))
+                    KolDni = CInt(GetValueIsDBNull(PlanDS.ПланыНовыеЧасы.Compute("Sum(Дней)", "КодТипаЧасов=1 and КодОбъекта=" & rowPlanUP.Код & " and КодВидаРаботы=51")))
                     ' Loose days are folded into weeks at six days per week and the remainder is
                     ' kept as days: 4 weeks and 14 days give 6 weeks and 2 days.
                     KolNedTemp = CInt(KolNedTemp + Math.Floor(KolDni / 6))
@@ -517,13 +517,13 @@ Partial Public Class CRUP
             'ГИА
             Dim TypeDis As String = ""
             ' Final attestation items are listed by name in plan order.
-            For Each rowPlanUP As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In CType(PlanDS.ПланыСтроки, DataTable).Select("Дисциплина<>'' and СчитатьВПлане=true and ТипОбъекта = 6", "Порядок ASC")
+            For Each rowPlanUP As SOLBEFEN.dsSOLBEFEN.ПланыСтрокиRow In PlanDS.ПланыСтроки.Select("Дисциплина<>'' and СчитатьВПлане=true and ТипОбъекта = 6", "Порядок ASC")
                 TypeDis = TypeDis & If(TypeDis = "", "", vbCrLf) & rowPlanUP.Дисциплина
             Next
             Report.SetParameterValue("sGIA", TypeDis)
 
             Dim GIASum As Single : GIASum = 0
-            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In CType(PlanDS.ПланыЦиклы, DataTable).Select("КодРодителя Is null and ТипОбъекта = 6") 'ЦиклГИА
+            For Each rowCiklPl As SOLBEFEN.dsSOLBEFEN.ПланыЦиклыRow In PlanDS.ПланыЦиклы.Select("КодРодителя Is null and ТипОбъекта = 6") 'ЦиклГИА
                 GIASum = GIASum + CSng(ZETBlockItog(rowCiklPl.Код, 0, 0, False, False))
             Next
             ' Credit units are converted at 36 hours each: 9 units give 324 hours. The filter is

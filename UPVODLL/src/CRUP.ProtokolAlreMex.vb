@@ -69,7 +69,7 @@ Partial Public Class CRUP
         ' Only the first approving row of type 1 becomes chairman. TblFio therefore holds at most
         ' two rows, the chairman first and the secretary last, while members appear only in
         ' sLongComs.
-        For Each R As dsSOLBEFEN.ДолжЛица_ПланыRow In DirectCast(PlanDS.ДолжЛица_Планы, DataTable).Select("Тип=" & 1 & " and Утвердил=True")
+        For Each R As dsSOLBEFEN.ДолжЛица_ПланыRow In PlanDS.ДолжЛица_Планы.Select("Тип=" & 1 & " and Утвердил=True")
             'председатель
 
             SL = "Председатель:" & vbNewLine
@@ -86,7 +86,7 @@ Partial Public Class CRUP
         SL += "Члены комиссии:" & vbNewLine
         Dim V() As dsSOLBEFEN.ДолжЛица_ПланыRow
         Dim i As Integer = 0
-        V = DirectCast(PlanDS.ДолжЛица_Планы, DataTable).Select("Тип=" & 1 & " and Утвердил=False")
+        V = PlanDS.ДолжЛица_Планы.Select("Тип=" & 1 & " and Утвердил=False")
         For Each R As dsSOLBEFEN.ДолжЛица_ПланыRow In V
             i += 1
             ' The last row with Утвердил=False is taken as the secretary and all earlier ones as
@@ -126,7 +126,7 @@ Partial Public Class CRUP
         SL = GetValueIsDBNull(Title.SpecCode)
         SL += " " & GetStrValueIsDBNull(PlanDS.ООП.FindByКод(GetValueIsDBNull(MyPlanRow("КодООП")))("Название"))
         ' The profile name is appended only when the plan has profile rows.
-        If DirectCast(PlanDS.ПланыПрофили, DataTable).Rows.Count > 0 Then
+        If PlanDS.ПланыПрофили.Rows.Count > 0 Then
             SL += ", " & GetStrValueIsDBNull(PlanDS.ООП.FindByКод(GetValueIsDBNull(MyPlanRow("КодАктивногоООП")))("Название"))
         End If
         MyRep.SetParameterValue("sSpecName", SL)
@@ -144,13 +144,13 @@ Partial Public Class CRUP
         ' Codes 1 and 4 go to the crediting table and codes 2 and 5 to the re-certification table.
         ' Object types 1 and 5 are never listed, and a section whose check fails has its band
         ' hidden.
-        If DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=1 or ТипПерезачета=4)").Length > 0 Or DirectCast(PlanDS.ПереаттестацияДетали, DataTable).Select("ТипЗачета=1 or ТипЗачета=4").Length > 0 Then
+        If PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=1 or ТипПерезачета=4)").Length > 0 Or PlanDS.ПереаттестацияДетали.Select("ТипЗачета=1 or ТипЗачета=4").Length > 0 Then
             HaventPerez = True
         Else
             HaventPerez = False
         End If
 
-        If DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=2 or ТипПерезачета=5)").Length > 0 Or DirectCast(PlanDS.ПереаттестацияДетали, DataTable).Select("ТипЗачета=2 or ТипЗачета=5").Length > 0 Then
+        If PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=2 or ТипПерезачета=5)").Length > 0 Or PlanDS.ПереаттестацияДетали.Select("ТипЗачета=2 or ТипЗачета=5").Length > 0 Then
             HaventPereatt = True
         Else
             HaventPereatt = False
@@ -167,9 +167,9 @@ Partial Public Class CRUP
         If HaventPerez = True Then
             Dim V6() As dsSOLBEFEN.ПланыСтрокиRow = Nothing
             If IsReduce = False Then
-                V6 = DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=1 or ТипПерезачета=4)", "Порядок ASC")
+                V6 = PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=1 or ТипПерезачета=4)", "Порядок ASC")
             Else
-                V6 = DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and IsNull(ТипПерезачета,0)<>0", "Порядок ASC")
+                V6 = PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and IsNull(ТипПерезачета,0)<>0", "Порядок ASC")
             End If
             Dim TblPerez As TableObject = DirectCast(MyRep.FindObject("TablePerez"), TableObject)
             ' Numbering starts at 1 and advances only for rows actually added, so lines filtered
@@ -178,7 +178,7 @@ Partial Public Class CRUP
             For Each R4 As dsSOLBEFEN.ПланыСтрокиRow In V6
                 ' Length is used as a Boolean, so any matching detail row counts as true. OrElse
                 ' skips this lookup entirely outside reduced mode.
-                If IsReduce = False OrElse DirectCast(PlanDS.ПереаттестацияДетали, DataTable).Select("КодСтроки=" & R4.Код & " and (ТипЗачета=1 or ТипЗачета=4)").Length Then
+                If IsReduce = False OrElse PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & R4.Код & " and (ТипЗачета=1 or ТипЗачета=4)").Length Then
                     CreateRow_AlreMex(TblPerez, R4, IndexPerez, IsReduce)
                     IndexPerez += 1
                 End If
@@ -191,14 +191,14 @@ Partial Public Class CRUP
         If HaventPereatt = True Then
             Dim V6() As dsSOLBEFEN.ПланыСтрокиRow = Nothing
             If IsReduce = False Then
-                V6 = DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=2 or ТипПерезачета=5)", "Порядок ASC")
+                V6 = PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and (ТипПерезачета=2 or ТипПерезачета=5)", "Порядок ASC")
             Else
-                V6 = DirectCast(PlanDS.ПланыСтроки, DataTable).Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and IsNull(ТипПерезачета,0)<>0", "Порядок ASC")
+                V6 = PlanDS.ПланыСтроки.Select("ТипОбъекта<>" & 5 & " and ТипОбъекта<>" & 1 & " and IsNull(ТипПерезачета,0)<>0", "Порядок ASC")
             End If
             Dim TblPereAtt As TableObject = DirectCast(MyRep.FindObject("TablePereAtt"), TableObject)
             Dim IndexPereAtt As Integer = 1
             For Each R4 As dsSOLBEFEN.ПланыСтрокиRow In V6
-                If IsReduce = False OrElse DirectCast(PlanDS.ПереаттестацияДетали, DataTable).Select("КодСтроки=" & R4.Код & " and (ТипЗачета=2 or ТипЗачета=5)").Length Then
+                If IsReduce = False OrElse PlanDS.ПереаттестацияДетали.Select("КодСтроки=" & R4.Код & " and (ТипЗачета=2 or ТипЗачета=5)").Length Then
                     CreateRow_AlreMex(TblPereAtt, R4, IndexPereAtt, IsReduce)
                     IndexPereAtt += 1
                 End If

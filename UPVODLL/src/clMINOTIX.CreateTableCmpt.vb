@@ -42,14 +42,14 @@ Partial Public Class clMINOTIX
         ' Competencies with no activity type are always included, along with those of every
         ' selected activity type of the active ООП.
         Dim Filter As String = "IsNull(КодВидаДеятельности,0)=0"
-        For Each vPVD As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In DirectCast(fRUP.PlanDS.ПланыВидыДеятельности, DataTable).Select("IsNull([КодООП],0)=" & GetValueIsDBNull(fRUP.MyPlanRow("КодАктивногоООП")) & " and IsSelect=true", "КодВидаДеятельности ASC")
+        For Each vPVD As SOLBEFEN.dsSOLBEFEN.ПланыВидыДеятельностиRow In fRUP.PlanDS.ПланыВидыДеятельности.Select("IsNull([КодООП],0)=" & GetValueIsDBNull(fRUP.MyPlanRow("КодАктивногоООП")) & " and IsSelect=true", "КодВидаДеятельности ASC")
             Filter &= " or IsNull(КодВидаДеятельности,0)=" & vPVD("КодВидаДеятельности")
         Next
 
 
         ' Only top-level competencies are used. Sheets.Add inserts before the active sheet, so
         ' adding them in descending Номер order leaves the sheets in ascending order.
-        Dim dsPKC() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = DirectCast(fRUP.PlanDS.ПланыКомпетенции, DataTable).Select("КодРодителя is null and (" & Filter & ")", "Номер DESC")
+        Dim dsPKC() As SOLBEFEN.dsSOLBEFEN.ПланыКомпетенцииRow = fRUP.PlanDS.ПланыКомпетенции.Select("КодРодителя is null and (" & Filter & ")", "Номер DESC")
         oXL.ScreenUpdating = False
         ' Alerts must be off before the loop, or each Delete would ask for confirmation.
         oXL.DisplayAlerts = False
@@ -80,8 +80,8 @@ Partial Public Class clMINOTIX
                 ' If no discipline qualifies, the prefix stays empty and both queries below cover
                 ' every hours row.
                 DisFilter &= If(DisFilter = "", "", ")  and ")
-                Dim dsPS As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Select(DisFilter & "КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and IsNull(Курс,0)>0 and IsNull(Семестр,0)>0 and IsNull(Количество,0)>0", "Курс ASC, Семестр ASC, Количество ASC")
-                Dim sumZ As Decimal = GetValueIsDBNull(CType(fRUP.PlanDS.ПланыНовыеЧасы, DataTable).Compute("Sum(Количество)", DisFilter & "КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and IsNull(Курс,0)>0 and IsNull(Семестр,0)>0 and IsNull(Количество,0)>0"))
+                Dim dsPS As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow() = fRUP.PlanDS.ПланыНовыеЧасы.Select(DisFilter & "КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and IsNull(Курс,0)>0 and IsNull(Семестр,0)>0 and IsNull(Количество,0)>0", "Курс ASC, Семестр ASC, Количество ASC")
+                Dim sumZ As Decimal = GetValueIsDBNull(fRUP.PlanDS.ПланыНовыеЧасы.Compute("Sum(Количество)", DisFilter & "КодВидаРаботы=" & 50 & " and КодТипаЧасов=" & 1 & " and IsNull(Курс,0)>0 and IsNull(Семестр,0)>0 and IsNull(Количество,0)>0"))
                 ' The sheet is already added, so a competency with no matching hours still gets an
                 ' empty sheet.
                 If dsPS.Length > 0 Then
