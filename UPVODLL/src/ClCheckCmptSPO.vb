@@ -426,7 +426,7 @@ Public Class ClCheckCmptSPO
     ''' Finds the plan row with the same name in the matching cycle and lists the row's Cmpt entries
     ''' not linked to it, as a Дисц element with Тип 1. Returns False when any entry is missing.
     ''' </summary>
-    Private Function CheckKompetenceSPO(ByRef ResultXml As Xml.XmlTextWriter, vTableCmpt As DataTable, vRowObjCmpt As DataRow, ByRef b As Boolean) As Boolean
+    Private Function CheckKompetenceSPO(ByRef ResultXml As Xml.XmlTextWriter, vTableCmpt As DataTable, vRowObjCmpt As DataRow, ByRef flOshib As Boolean) As Boolean
         Dim vProg As Integer = 0
         Dim arCmpt(1) As String
         Dim strCmpt As String
@@ -480,9 +480,9 @@ Public Class ClCheckCmptSPO
         End If
         If StrCmptError <> "" Then
             ' XmlTextWriter accepts attributes only before an element's first child, so
-            ' "Отклонение" is written only while b (the caller's flOshib) is still False. The
+            ' "Отклонение" is written only while flOshib is still False. The
             ' caller sets it after the first False return, before any further child is written.
-            If Not b And FlCmptError Then ResultXml.WriteAttributeString("Отклонение", "1")
+            If Not flOshib And FlCmptError Then ResultXml.WriteAttributeString("Отклонение", "1")
             FlCmptError = True
             ResultXml.WriteStartElement("Дисц")
             ResultXml.WriteAttributeString("Тип", "1")
@@ -499,7 +499,7 @@ Public Class ClCheckCmptSPO
     ''' practice rows. Missing ones go into a Дисц element with Тип 2 per cycle, or 3 for all
     ''' practices combined.
     ''' </summary>
-    Private Function CheckKompetencePrSPO(ByRef ResultXml As Xml.XmlTextWriter, vTableCmpt As DataTable, vRowObjCmpt As DataRow, ByRef b As Boolean) As Boolean
+    Private Function CheckKompetencePrSPO(ByRef ResultXml As Xml.XmlTextWriter, vTableCmpt As DataTable, vRowObjCmpt As DataRow, ByRef flOshib As Boolean) As Boolean
         Dim arCmpt(1) As String
         Dim strCmpt As String
         Dim FlCmptError As Boolean
@@ -548,7 +548,7 @@ Public Class ClCheckCmptSPO
             End If
         Next
         If StrCmptError <> "" Then
-            If Not b And FlCmptError Then ResultXml.WriteAttributeString("Отклонение", "1")
+            If Not flOshib And FlCmptError Then ResultXml.WriteAttributeString("Отклонение", "1")
             FlCmptError = True
             ResultXml.WriteStartElement("Дисц")
             ResultXml.WriteAttributeString("Тип", If(FForm.chkEveryPrCmptTrue.Checked, "2", "3"))
