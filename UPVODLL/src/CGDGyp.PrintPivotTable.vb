@@ -568,12 +568,12 @@ ExitForFillcC:
 
                 fGrid_PivotTable.Range(Me.RwPT_TFirst, FirstRow, Me.RwPT_TLast, FirstRow).Merge()
                 '--
-                Dim tt As String = myGYP.RUP.Settings.PeriodAbbr
-                If myGYP.RUP.EduOO Then tt = If(Me.CountI = 2, "п/годие", "четв.")
+                Dim periodLabel As String = myGYP.RUP.Settings.PeriodAbbr
+                If myGYP.RUP.EduOO Then periodLabel = If(Me.CountI = 2, "п/годие", "четв.")
 
                 ' Non-school periods are numbered across courses, e.g. with CountI 2, period 1 of
                 ' course 2 becomes number 3.
-                If Me.CountI > 1 Then fGrid_PivotTable.Cell(RowsC_LinePeriod, FirstRow).Text = If(r = dictColCourses(c) + 1, "Всего", tt & " " & CStr(If(Me.myGYP.RUP.EduOO, r, GetStrImestrNum((c - 1) * Me.CountI + r)))) 'номер триместра
+                If Me.CountI > 1 Then fGrid_PivotTable.Cell(RowsC_LinePeriod, FirstRow).Text = If(r = dictColCourses(c) + 1, "Всего", periodLabel & " " & CStr(If(Me.myGYP.RUP.EduOO, r, GetStrImestrNum((c - 1) * Me.CountI + r)))) 'номер триместра
 
                 For i = RowsC_LineFirst To RowsC_LineDlitelnost
                     '-------------------------
