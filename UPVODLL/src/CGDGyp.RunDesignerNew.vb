@@ -318,8 +318,8 @@ Partial Public Class CGDGyp
             If grid.Cols > 1 + CountWeeks Then
                 ' Clears the padding columns beyond the last week, from the month row to the end
                 ' of the weekday rows.
-                For dddd = 1 + CountWeeks + 1 - If(deltaC <> 0, 0, 1) To grid.Cols - 1
-                    grid.Range(MonthRow, dddd, pr + WeekDays.Count - 1, dddd).ClearAll()
+                For colIdx = 1 + CountWeeks + 1 - If(deltaC <> 0, 0, 1) To grid.Cols - 1
+                    grid.Range(MonthRow, colIdx, pr + WeekDays.Count - 1, colIdx).ClearAll()
                 Next
             End If
         End If

@@ -860,20 +860,20 @@ Partial Public Class CRUP
                 End Try
                 ' Late-bound COM object, so this file depends on Option Strict Off. Word stays
                 ' hidden throughout.
-                Dim dddd = CreateObject("Word.Application")
-                dddd.Visible = False
-                dddd.Documents.Open(filePath + ".docx")
+                Dim WordApp = CreateObject("Word.Application")
+                WordApp.Visible = False
+                WordApp.Documents.Open(filePath + ".docx")
                 ' Styles(-1) is Word's Normal style, so the font change reaches all text based on
                 ' it.
-                dddd.ActiveDocument.Styles(-1).Font.Name = "Times New Roman"
-                dddd.ActiveDocument.Styles(-1).Font.Size = If(IsCALVOVIO, 10, 12)
-                dddd.ActiveDocument.Styles(-1).LanguageID = 1049
+                WordApp.ActiveDocument.Styles(-1).Font.Name = "Times New Roman"
+                WordApp.ActiveDocument.Styles(-1).Font.Size = If(IsCALVOVIO, 10, 12)
+                WordApp.ActiveDocument.Styles(-1).LanguageID = 1049
 
 
                 ' Without IsCALVOVIO, the first table keeps its spacing and only later tables are
                 ' reset. With IsCALVOVIO, every table is reset.
                 Dim nac As Integer = 0
-                For Each tbl In dddd.ActiveDocument.Tables
+                For Each tbl In WordApp.ActiveDocument.Tables
                     If Not IsCALVOVIO Then
                         nac = nac + 1
                         If nac = 1 Then
@@ -896,19 +896,19 @@ Partial Public Class CRUP
 
                 ' A failed save is reported, Word is closed without saving and the method ends.
                 Try
-                    dddd.ActiveDocument.SaveAs(filePath + ".docx")
+                    WordApp.ActiveDocument.SaveAs(filePath + ".docx")
                 Catch ex As Exception
                     MsgBox("Файл уже открыт. Операция прервана")
-                    dddd.ActiveDocument.Close(0)
-                    dddd.Quit()
-                    dddd = Nothing
+                    WordApp.ActiveDocument.Close(0)
+                    WordApp.Quit()
+                    WordApp = Nothing
                     Exit Sub
                 End Try
 
-                dddd.ActiveDocument.SaveAs(filePath + ".docx")
-                dddd.ActiveDocument.Close()
-                dddd.Quit()
-                dddd = Nothing
+                WordApp.ActiveDocument.SaveAs(filePath + ".docx")
+                WordApp.ActiveDocument.Close()
+                WordApp.Quit()
+                WordApp = Nothing
                 MsgBox("Шаблон ОПОП успешно создан в папке: " & filePath & ".docx", MsgBoxStyle.Information)
             End If
 
