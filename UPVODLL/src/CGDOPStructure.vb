@@ -203,9 +203,8 @@ Public Class CGDOPStructure
         Dim rows() As DataRow = RUP.PlanDS.ПланыСтруктураОП.Select
         For Each r As dsSOLBEFEN.ПланыСтруктураОПRow In rows
             If Not r.IsTypeNull AndAlso r.Type = type Then
-                Dim rr = DirectCast(r, DataRow)
-                rr("MinH") = minv
-                rr("MaxH") = maxv
+                r("MinH") = minv
+                r("MaxH") = maxv
             End If
         Next
     End Sub

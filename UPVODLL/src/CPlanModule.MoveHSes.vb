@@ -108,7 +108,7 @@ Partial Public Class CPlanModule
                 Else
                     ' When summing, the quantities are added; when replacing, the source quantity
                     ' overwrites the target.
-                    nRows(0).Количество = CSng(If(bMove, GetValueIsDBNull(CType(nRows(0), DataRow)("Количество")) + GetValueIsDBNull(CType(rRow, DataRow)("Количество")), GetValueIsDBNull(CType(rRow, DataRow)("Количество"))))
+                    nRows(0).Количество = CSng(If(bMove, GetValueIsDBNull(nRows(0)("Количество")) + GetValueIsDBNull(rRow("Количество")), GetValueIsDBNull(rRow("Количество"))))
                     rRow.Количество = 0
                 End If
             Next

@@ -443,16 +443,16 @@ Partial Public Class CPlanModule
                 ' Session-bound hours and hours on Module1 or Branch rows must have no
                 ' distributions, so all of theirs are removed.
                 If (Not rw.IsСессияNull AndAlso rw.Сессия > 0) OrElse (Not myRow.IsТипОбъектаNull AndAlso (myRow.ТипОбъекта = TypeObject.Module1 OrElse myRow.ТипОбъекта = TypeObject.Branch)) Then
-                    rwsRazdel = fRUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & CType(rw, DataRow).Item("Код").ToString)
+                    rwsRazdel = fRUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & rw.Item("Код").ToString)
                     For idrow As Integer = rwsRazdel.Length - 1 To 0 Step -1
                         rwsRazdel(idrow).Delete()
                     Next
                 ElseIf rw.Семестр > 0 Then
                     ' Other semester hours keep exactly one distribution without a department. A
                     ' zeroed one is added if none exists, and extras beyond the first are deleted.
-                    rwsRazdel = fRUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & CType(rw, DataRow).Item("Код").ToString & " and IsNull(КодКафедры,0)=0 ")
+                    rwsRazdel = fRUP.PlanDS.ПланыРазбиения.Select("КодПланыНовыеЧасы=" & rw.Item("Код").ToString & " and IsNull(КодКафедры,0)=0 ")
                     If rwsRazdel.Length = 0 Then
-                        AddDistr(CType(rw, DataRow).Item("Код"), 0, 0, 0, 0, 0, 0, 0, 0, False, "", 0, False)
+                        AddDistr(rw.Item("Код"), 0, 0, 0, 0, 0, 0, 0, 0, False, "", 0, False)
                     ElseIf rwsRazdel.Length > 1 Then
                         For idrow As Integer = rwsRazdel.Length - 1 To 1 Step -1
                             rwsRazdel(idrow).Delete()

@@ -325,13 +325,13 @@ Partial Public Class cBuildPlanOZ
         RUPNew.PlanDS.ЗаездыНормы.Clear()
         For Each rowZ As ЗаездыНормыRow In FFormZ.RUPZ2.PlanDS.ЗаездыНормы.Rows
             Dim rowZIn As ЗаездыНормыRow = RUPNew.PlanDS.ЗаездыНормы.NewЗаездыНормыRow()
-            SOLBEFEN.Global.ImportDataRow(CType(rowZ, System.Data.DataRow), rowZIn, New String() {"КодПлана"}, False, False)
+            SOLBEFEN.Global.ImportDataRow(rowZ, rowZIn, New String() {"КодПлана"}, False, False)
             rowZIn.КодПлана = RUPNew.MyPlanRow.Код
             RUPNew.PlanDS.ЗаездыНормы.AddЗаездыНормыRow(rowZIn)
         Next
         For Each rowS As ЗаездыRow In FFormZ.RUPZ2.PlanDS.Заезды.Rows
             Dim rowSIn As ЗаездыRow = RUPNew.PlanDS.Заезды.NewЗаездыRow
-            SOLBEFEN.Global.ImportDataRow(CType(rowS, System.Data.DataRow), rowSIn, New String() {"КодПлана"}, False, False)
+            SOLBEFEN.Global.ImportDataRow(rowS, rowSIn, New String() {"КодПлана"}, False, False)
             rowSIn.КодПлана = RUPNew.MyPlanRow.Код
             ' Sessions outside the new plan's semester or session count are dropped.
             If GetValueIsDBNull(rowSIn("Семестр")) <= Me.RUPNew.CountI And GetValueIsDBNull(rowSIn("Сессия")) <= Me.RUPNew.CountS Then
