@@ -1191,7 +1191,7 @@ Public Class CGDHoursDisc
         ' Runs only for practice rows, and only when the plan flag FlagPractInPrH is set and not
         ' null.
         If Not CBool(DRow("TypeObject") <> TypeObject.Practice) AndAlso Not fModPlan.RUP.PlanParamRow.IsFlagPractInPrHNull AndAlso
-        CBool(fModPlan.RUP.PlanParamRow.FlagPractInPrH) Then
+        fModPlan.RUP.PlanParamRow.FlagPractInPrH Then
             Dim vz = fModPlan.RUP.Plan.GetVZ(103)
             If Not vz Is Nothing Then
                 Dim C As Integer = (e.Row - 2) \ (fCountI + fCountS) + 1

@@ -192,7 +192,7 @@ Public Class CGDTitle
             End If
             'Специальность
             If RUP.MyPlanRow.IsТитулNull = False Then
-                .mSpecNameEdit.EditValue = CStr(RUP.MyPlanRow.Титул)
+                .mSpecNameEdit.EditValue = RUP.MyPlanRow.Титул
             End If
 
             If RUP.MyPlanRow.IsВоеннаяСпециальностьNull = False Then

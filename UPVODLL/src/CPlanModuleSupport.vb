@@ -75,7 +75,7 @@ Partial Public Class CPlanModule
         Dim vDS As dsSOLBEFEN = If(ds Is Nothing, fRUP.PlanDS, ds)
         Dim vNumber As Integer = 0
 
-        vNumber = CInt(vRow.Номер)
+        vNumber = vRow.Номер
         ' Shifts the siblings in the same block and parent whose Номер is at or above vRow's,
         ' leaving vRow itself alone. With vRow at 3 and vStep 1, siblings 3 and 4 become 4 and
         ' 5. vRow.Номер must not be empty, or CInt fails.
@@ -112,7 +112,7 @@ Partial Public Class CPlanModule
                 drbc("PNumber") = r.Порядок
             End If
             If vDS.ПланыСтроки.Select("IsNull(КодРодителя,0)=" & r.Код & " and (Дисциплина<>'' or IsNull(Номер,0)<>0)", "Номер ASC").Length > 0 Then
-                Dim vNumber_1 As Integer = CInt(r.Порядок)
+                Dim vNumber_1 As Integer = r.Порядок
                 UpdatePNumberChildObject(vNumber_1, r, vDS)
             End If
         Next

@@ -1211,8 +1211,8 @@ Viz:
                                                                         r.КодТипаЧасов = CNs.ЧасыГИА AndAlso r.Курс = newKurs).Select(Function(r) r).OrderBy(Function(hr) hr.Сессия).ToArray
 
                         For Each rowHours As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow In rows1
-                            If Not listAllSessionPlan.Contains(CInt(rowHours.Сессия)) Then
-                                listAllSessionPlan.Add(CInt(rowHours.Сессия))
+                            If Not listAllSessionPlan.Contains(rowHours.Сессия) Then
+                                listAllSessionPlan.Add(rowHours.Сессия)
                             End If
                         Next
 
@@ -1220,8 +1220,8 @@ Viz:
                                                                     r.КодТипаЧасов = CNs.ЧасыГИА AndAlso r.Курс = newKurs).Select(Function(r) r).OrderBy(Function(hr) hr.Сессия).ToArray
 
                         For Each rowHours As SOLBEFEN.dsSOLBEFEN.ПланыНовыеЧасыRow In rows12
-                            If Not listAllSessionPlanSort.Contains(CInt(rowHours.Сессия)) Then
-                                listAllSessionPlanSort.Add(CInt(rowHours.Сессия))
+                            If Not listAllSessionPlanSort.Contains(rowHours.Сессия) Then
+                                listAllSessionPlanSort.Add(rowHours.Сессия)
                             End If
                         Next
                         If Rup.IsNewGYP = True Then

@@ -287,7 +287,7 @@ Public Class clParamProt
     ''' <summary>FormType of the plan's own study form (Планы.КодФормыОбучения) in case i.</summary>
     Public ReadOnly Property FormType(ByVal i As Integer) As String
         Get
-            Return FormType(CInt(fRup.MyPlanRow.КодФормыОбучения), i)
+            Return FormType(fRup.MyPlanRow.КодФормыОбучения, i)
         End Get
     End Property
 
