@@ -177,7 +177,7 @@ Public Class frmParamDistribute
         End If
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtIntZETFizk.CheckedChanged
+    Private Sub rbtIntZETFizk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtIntZETFizk.CheckedChanged
         isIntZET = True
         ' Late-bound Focused check. Checked values set from code in Load or btnAuto do not
         ' recalculate credit units unless the button holds focus.
@@ -191,7 +191,7 @@ Public Class frmParamDistribute
         End If
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtNotIntZETFizk.CheckedChanged
+    Private Sub rbtNotIntZETFizk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtNotIntZETFizk.CheckedChanged
         isIntZET = False
         If sender.focused Then
             Me.MyDistribute.MyGridFizkult.isSelRowZET = False
@@ -201,7 +201,7 @@ Public Class frmParamDistribute
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' ActionCode is 0 for Cancel and 1 for OK.
         Me.ActionCode = 0
         fPlan.SaveParam = Me.chkSaveParam.Checked
@@ -213,7 +213,7 @@ Public Class frmParamDistribute
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.ActionCode = 1
         Me.fPlan.SaveParam = Me.chkSaveParam.Checked
         ' Editor mode always saves, because the edited grid values exist only in the form until
@@ -316,7 +316,7 @@ Public Class frmParamDistribute
         End With
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveParam.CheckedChanged
+    Private Sub chkSaveParam_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveParam.CheckedChanged
         If IsDistribute Then
             Me.fPlan.SaveParam = Me.chkSaveParam.Checked
         End If
@@ -466,7 +466,7 @@ Public Class frmParamDistribute
         End If
     End Sub
 
-    Private Sub SpinEdit1_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditPersentKSR.EditValueChanged
+    Private Sub spEditPersentKSR_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditPersentKSR.EditValueChanged
         ' This is a fraction, not a percent. The spin edit is capped at 1, steps by 0.01 and shows
         ' it with the p0 mask, so 0.1 means 10%.
         Me.PersentKSR = Me.spEditPersentKSR.EditValue
@@ -478,7 +478,7 @@ Public Class frmParamDistribute
         Me.isKSRfromAud = (Me.RadioGroup1.SelectedIndex = 1)
     End Sub
 
-    Private Sub SpinEdit2_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditHoursKSR.EditValueChanged
+    Private Sub spEditHoursKSR_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditHoursKSR.EditValueChanged
         Me.HoursKSR = Me.spEditHoursKSR.EditValue
     End Sub
 
