@@ -121,7 +121,7 @@ Public Class frmParamDistributeZ
         End If
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtIntZETFizk.CheckedChanged
+    Private Sub rbtIntZETFizk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtIntZETFizk.CheckedChanged
         isIntZET = True
 
         ' Only a focused button, meaning a user click, recalculates; programmatic changes in Load
@@ -132,7 +132,7 @@ Public Class frmParamDistributeZ
         End If
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtNotIntZETFizk.CheckedChanged
+    Private Sub rbtNotIntZETFizk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtNotIntZETFizk.CheckedChanged
         isIntZET = False
 
         If sender.focused Then
@@ -150,7 +150,7 @@ Public Class frmParamDistributeZ
     ''' Cancel still saves the parameters when the box is checked in distribution mode; only
     ''' ActionCode and isGoodBuild mark the cancellation.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ActionCode = 0
         fPlan.SaveParam = chkSaveParam.Checked
         If (fPlan.SaveParam And IsDistribute) Then
@@ -162,7 +162,7 @@ Public Class frmParamDistributeZ
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ActionCode = 1
         fPlan.SaveParam = chkSaveParam.Checked
 
@@ -278,7 +278,7 @@ Public Class frmParamDistributeZ
         IntZETforDisc = False
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveParam.CheckedChanged
+    Private Sub chkSaveParam_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveParam.CheckedChanged
         If (IsDistribute) Then
             fPlan.SaveParam = chkSaveParam.Checked
         End If
@@ -343,7 +343,7 @@ Public Class frmParamDistributeZ
         WithKSR = chkWithKSR.Checked
     End Sub
 
-    Private Sub SpinEdit1_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditPersentKSR.EditValueChanged
+    Private Sub spEditPersentKSR_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditPersentKSR.EditValueChanged
         ' The value is a fraction: the editor's maximum is 1, its step is 0.01 and mask p0 shows
         ' 0.1 as 10%.
         PersentKSR = CSng(spEditPersentKSR.EditValue)
@@ -356,7 +356,7 @@ Public Class frmParamDistributeZ
         isKSRfromAud = (RadioGroup1.SelectedIndex = 1)
     End Sub
 
-    Private Sub SpinEdit2_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditHoursKSR.EditValueChanged
+    Private Sub spEditHoursKSR_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles spEditHoursKSR.EditValueChanged
         HoursKSR = CInt(spEditHoursKSR.EditValue)
     End Sub
 
