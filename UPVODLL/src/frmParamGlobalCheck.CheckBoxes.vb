@@ -36,7 +36,7 @@ Partial Public Class frmParamGlobalCheck
         Next
     End Sub
 
-    Private Sub CheckBox47_CheckedChanged(sender As Object, e As EventArgs) Handles chkSrokO.CheckedChanged
+    Private Sub chkSrokO_CheckedChanged(sender As Object, e As EventArgs) Handles chkSrokO.CheckedChanged
         If chkSrokO.Checked = True Then
             numSrokOYear.Enabled = True
             numSrokOMonth.Enabled = True
@@ -61,7 +61,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPItog.CheckedChanged
+    Private Sub chkOOPItog_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPItog.CheckedChanged
         If chkOOPItog.Checked = True Then
             NumericUpDown1.Enabled = True
         Else
@@ -69,7 +69,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPyear.CheckedChanged
+    Private Sub chkOOPyear_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPyear.CheckedChanged
         If chkOOPyear.Checked = True Then
             NumericUpDown2.Enabled = True
         Else
@@ -82,7 +82,7 @@ Partial Public Class frmParamGlobalCheck
     ''' boxes' Checked values, so the previous choice between them comes back when the rule is
     ''' turned on again.
     ''' </summary>
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent.CheckedChanged
+    Private Sub chkDVVpersent_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent.CheckedChanged
         If chkDVVpersent.Checked = True Then
             Label42.Enabled = True
             Label44.Enabled = True
@@ -114,7 +114,7 @@ Partial Public Class frmParamGlobalCheck
     ''' the value it already has. WinForms raises no CheckedChanged when Checked is set to its
     ''' current value, so the exchange stops after one round.
     ''' </summary>
-    Private Sub CheckBox52_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent30.CheckedChanged
+    Private Sub chkDVVpersent30_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent30.CheckedChanged
         If chkDVVpersent30.Checked = True Then
             chkDVVpersent1p3.Checked = False
 
@@ -139,7 +139,7 @@ Partial Public Class frmParamGlobalCheck
     ''' chkZETDiscMinNotRazdel only make sense while this rule is on. Only their Enabled state
     ''' changes; their Checked values stay as they are while disabled.
     ''' </summary>
-    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles chkZETDiscMin.CheckedChanged
+    Private Sub chkZETDiscMin_CheckedChanged(sender As Object, e As EventArgs) Handles chkZETDiscMin.CheckedChanged
         If chkZETDiscMin.Checked = True Then
             NumericUpDown5.Enabled = True
             chkZETDiscMinNotDB.Enabled = True
@@ -156,7 +156,7 @@ Partial Public Class frmParamGlobalCheck
     ''' that one, and unchecking it checks that one, which in turn re-enables NumericUpDown44 and
     ''' NumericUpDown45 through that box's handler.
     ''' </summary>
-    Private Sub CheckBox51_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent1p3.CheckedChanged
+    Private Sub chkDVVpersent1p3_CheckedChanged(sender As Object, e As EventArgs) Handles chkDVVpersent1p3.CheckedChanged
         If chkDVVpersent1p3.Checked = True Then
             chkDVVpersent30.Checked = False
 
@@ -171,7 +171,7 @@ Partial Public Class frmParamGlobalCheck
     ''' One check box gates two limits, numHinW54 and numHinWEx54, which are always enabled and
     ''' disabled together.
     ''' </summary>
-    Private Sub CheckBox9_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinW54.CheckedChanged
+    Private Sub chkHinW54_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinW54.CheckedChanged
         If chkHinW54.Checked = True Then
             numHinW54.Enabled = True
             numHinWEx54.Enabled = True
@@ -181,7 +181,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox10_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAudit.CheckedChanged
+    Private Sub chkHinWAudit_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAudit.CheckedChanged
         If chkHinWAudit.Checked = True Then
             numHinWAuditMax.Enabled = True
             numHinWAuditMin.Enabled = True
@@ -191,7 +191,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox11_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAuditSr.CheckedChanged
+    Private Sub chkHinWAuditSr_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAuditSr.CheckedChanged
         If chkHinWAuditSr.Checked = True Then
             numHinAuditSrMax.Enabled = True
             numHinAuditSrMin.Enabled = True
@@ -205,7 +205,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox12_CheckedChanged(sender As Object, e As EventArgs) Handles chkLect.CheckedChanged
+    Private Sub chkLect_CheckedChanged(sender As Object, e As EventArgs) Handles chkLect.CheckedChanged
         If chkLect.Checked = True Then
             numLectMax.Enabled = True
             numLectMin.Enabled = True
@@ -215,7 +215,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox13_CheckedChanged(sender As Object, e As EventArgs) Handles chkInter.CheckedChanged
+    Private Sub chkInter_CheckedChanged(sender As Object, e As EventArgs) Handles chkInter.CheckedChanged
         If chkInter.Checked = True Then
             numInterMax.Enabled = True
             numInterMin.Enabled = True
@@ -230,7 +230,7 @@ Partial Public Class frmParamGlobalCheck
     ''' numCntrlExSemMax and Label18 follow chkCntrlExSem's own handler, which runs only when that
     ''' box's Checked value changes.
     ''' </summary>
-    Private Sub CheckBox18_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlEx.CheckedChanged
+    Private Sub chkCntrlEx_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlEx.CheckedChanged
         If chkCntrlEx.Checked = True Then
             numCntrlExMax.Enabled = True
             numCntrlExMin.Enabled = True
@@ -242,7 +242,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox19_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlExSem.CheckedChanged
+    Private Sub chkCntrlExSem_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlExSem.CheckedChanged
         If chkCntrlExSem.Checked = True Then
             numCntrlExSemMax.Enabled = True
             Label18.Enabled = True
@@ -256,7 +256,7 @@ Partial Public Class frmParamGlobalCheck
     ''' Same rule as the exam group: chkCntrlZachSem is only enabled or disabled here.
     ''' numCntrlZachSemMax and Label19 follow that box's own handler.
     ''' </summary>
-    Private Sub CheckBox21_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlZach.CheckedChanged
+    Private Sub chkCntrlZach_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlZach.CheckedChanged
         If chkCntrlZach.Checked = True Then
             numCntrlZachMax.Enabled = True
             numCntrlZachMin.Enabled = True
@@ -268,7 +268,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox20_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlZachSem.CheckedChanged
+    Private Sub chkCntrlZachSem_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlZachSem.CheckedChanged
         If chkCntrlZachSem.Checked = True Then
             numCntrlZachSemMax.Enabled = True
             Label19.Enabled = True
@@ -283,7 +283,7 @@ Partial Public Class frmParamGlobalCheck
     ''' boxes and their counts. Each count field is enabled even when its own box is unchecked; the
     ''' sub-boxes here have no handlers that change this.
     ''' </summary>
-    Private Sub CheckBox22_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKP.CheckedChanged
+    Private Sub chkCntrlKP_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKP.CheckedChanged
         If chkCntrlKP.Checked = True Then
             chkKPAll.Enabled = True
             numKPAllCount.Enabled = True
@@ -304,7 +304,7 @@ Partial Public Class frmParamGlobalCheck
     ''' <summary>
     ''' Same layout as the course-project group, applied to the KR boxes and counts.
     ''' </summary>
-    Private Sub CheckBox23_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKR.CheckedChanged
+    Private Sub chkCntrlKR_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKR.CheckedChanged
         If chkCntrlKR.Checked = True Then
             chkKRAll.Enabled = True
             numKRAllCount.Enabled = True
@@ -348,7 +348,7 @@ Partial Public Class frmParamGlobalCheck
     ''' Besides the minimum and maximum hours, this rule also controls the norm-hour fields
     ''' numNormHoursEx and numNormHoursZ with their labels. All ten controls change together.
     ''' </summary>
-    Private Sub CheckBox24_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlExHours.CheckedChanged
+    Private Sub chkCntrlExHours_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlExHours.CheckedChanged
         If chkCntrlExHours.Checked = True Then
             numCntrlExHoursMin.Enabled = True
             numCntrlExHoursMax.Enabled = True
@@ -375,7 +375,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox27_CheckedChanged(sender As Object, e As EventArgs) Handles chkHoursKSRForKR.CheckedChanged
+    Private Sub chkHoursKSRForKR_CheckedChanged(sender As Object, e As EventArgs) Handles chkHoursKSRForKR.CheckedChanged
         If chkHoursKSRForKR.Checked = True Then
             numHoursKSRForKRMax.Enabled = True
             numHoursKSRForKRMin.Enabled = True
@@ -389,7 +389,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox28_CheckedChanged(sender As Object, e As EventArgs) Handles chkHoursKSRForKP.CheckedChanged
+    Private Sub chkHoursKSRForKP_CheckedChanged(sender As Object, e As EventArgs) Handles chkHoursKSRForKP.CheckedChanged
         If chkHoursKSRForKP.Checked = True Then
             numHoursKSRForKPMax.Enabled = True
             numHoursKSRForKPMin.Enabled = True
@@ -403,7 +403,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox34_CheckedChanged(sender As Object, e As EventArgs) Handles chkHolidaysWeeks.CheckedChanged
+    Private Sub chkHolidaysWeeks_CheckedChanged(sender As Object, e As EventArgs) Handles chkHolidaysWeeks.CheckedChanged
         If chkHolidaysWeeks.Checked = True Then
             numHolidaysWeeksMax.Enabled = True
             numHolidaysWeeksMin.Enabled = True
@@ -413,7 +413,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox41_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysZET.CheckedChanged
+    Private Sub chkPhysZET_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysZET.CheckedChanged
         If chkPhysZET.Checked = True Then
             numPhysZET.Enabled = True
         Else
@@ -421,7 +421,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox42_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysHours.CheckedChanged
+    Private Sub chkPhysHours_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysHours.CheckedChanged
         If chkPhysHours.Checked = True Then
             numPhysHours.Enabled = True
         Else
@@ -429,7 +429,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox48_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysHoursPract.CheckedChanged
+    Private Sub chkPhysHoursPract_CheckedChanged(sender As Object, e As EventArgs) Handles chkPhysHoursPract.CheckedChanged
         If chkPhysHoursPract.Checked = True Then
             numPhysHoursPract.Enabled = True
         Else
@@ -453,7 +453,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox81_CheckedChanged(sender As Object, e As EventArgs) Handles chkElectPhysHours.CheckedChanged
+    Private Sub chkElectPhysHours_CheckedChanged(sender As Object, e As EventArgs) Handles chkElectPhysHours.CheckedChanged
         If chkElectPhysHours.Checked Then
             numElectPhysHours.Enabled = True
         Else
@@ -466,7 +466,7 @@ Partial Public Class frmParamGlobalCheck
     ''' FirstPositionSPO when it is true. Unlike the term handler, this one reads fRup without a
     ''' Nothing check, so a plan must be assigned before the form is shown.
     ''' </summary>
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnDefault.Click
+    Private Sub btnDefault_Click(sender As Object, e As EventArgs) Handles btnDefault.Click
         If Not fRup.EduSPO_NPO Then
             FirstPosition()
         Else

@@ -214,7 +214,7 @@ Partial Public Class frmParamGlobalCheck
     ''' Counting electives only makes sense when electives are checked, so the option is disabled
     ''' otherwise.
     ''' </summary>
-    Private Sub CheckBox43_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHasFacult.CheckedChanged
+    Private Sub chkHasFacult_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHasFacult.CheckedChanged
         If chkHasFacult.Checked Then
             chkCountFacult.Enabled = True
         Else : chkCountFacult.Enabled = False
@@ -224,7 +224,7 @@ Partial Public Class frmParamGlobalCheck
     ''' <summary>
     ''' The maximum field is enabled only when both this box and chkMaxDayGYPLastAtt are checked.
     ''' </summary>
-    Private Sub CheckBox79_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGYPLastAtt.CheckedChanged
+    Private Sub chkGYPLastAtt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGYPLastAtt.CheckedChanged
         If chkGYPLastAtt.Checked Then
             CcbSymGYP.Enabled = True
             numGYPLastAttMin.Enabled = True
@@ -246,7 +246,7 @@ Partial Public Class frmParamGlobalCheck
     ''' When the max drops below the min, the min follows it. The min's Minimum is lowered first
     ''' because NumericUpDown throws on a value below Minimum.
     ''' </summary>
-    Private Sub NumericUpDown15_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCntrlExMax.ValueChanged
+    Private Sub numCntrlExMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numCntrlExMax.ValueChanged
         If numCntrlExMax.Value < numCntrlExMin.Value Then
             If numCntrlExMin.Minimum > numCntrlExMax.Value Then numCntrlExMin.Minimum = numCntrlExMax.Value
             numCntrlExMin.Value = numCntrlExMax.Value
@@ -258,7 +258,7 @@ Partial Public Class frmParamGlobalCheck
     ''' Keeps min ≤ max by raising the max. The max's own handler then finds the pair ordered, so it
     ''' does not loop.
     ''' </summary>
-    Private Sub NumericUpDown56_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numGYPLastAttMin.ValueChanged
+    Private Sub numGYPLastAttMin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numGYPLastAttMin.ValueChanged
         If numGYPLastAttMin.Value > numGYPLastAttMax.Value Then
             numGYPLastAttMax.Value = numGYPLastAttMin.Value
         End If
@@ -267,13 +267,13 @@ Partial Public Class frmParamGlobalCheck
     ''' <summary>
     ''' Keeps min ≤ max by lowering the min when the max is reduced.
     ''' </summary>
-    Private Sub NumericUpDown55_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numGYPLastAttMax.ValueChanged
+    Private Sub numGYPLastAttMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numGYPLastAttMax.ValueChanged
         If numGYPLastAttMin.Value > numGYPLastAttMax.Value Then
             numGYPLastAttMin.Value = numGYPLastAttMax.Value
         End If
     End Sub
 
-    Private Sub CheckBox80_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMaxDayGYPLastAtt.CheckedChanged
+    Private Sub chkMaxDayGYPLastAtt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMaxDayGYPLastAtt.CheckedChanged
         If chkMaxDayGYPLastAtt.Checked Then
             numGYPLastAttMax.Enabled = True
         Else
@@ -281,7 +281,7 @@ Partial Public Class frmParamGlobalCheck
         End If
     End Sub
 
-    Private Sub CheckBox83_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCntrlZachHours.CheckedChanged
+    Private Sub chkCntrlZachHours_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCntrlZachHours.CheckedChanged
         If chkCntrlZachHours.Checked Then
             numCntrlZHoursMin.Enabled = True
             numCntrlZHoursMax.Enabled = True

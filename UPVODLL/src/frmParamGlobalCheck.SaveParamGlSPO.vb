@@ -269,7 +269,7 @@ Partial Public Class frmParamGlobalCheck
     ''' The grid and both radio buttons follow this checkbox, and they are disabled while it is
     ''' unchecked.
     ''' </summary>
-    Private Sub CheckBox26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHoursKratNed.CheckedChanged
+    Private Sub chkHoursKratNed_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHoursKratNed.CheckedChanged
         Me.GridWeekTO.Enabled = Me.chkHoursKratNed.Checked
         Me.rbtHoursKratNedVZ.Enabled = Me.chkHoursKratNed.Checked
         Me.rbtHoursKratNedSum.Enabled = Me.chkHoursKratNed.Checked

@@ -309,19 +309,19 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
     End Sub
 
-    Private Sub CheckBox56_CheckedChanged(sender As Object, e As EventArgs) Handles chkEqZET36.CheckedChanged
+    Private Sub chkEqZET36_CheckedChanged(sender As Object, e As EventArgs) Handles chkEqZET36.CheckedChanged
         numEqZET36.Enabled = chkEqZET36.Checked
     End Sub
 
-    Private Sub CheckBox60_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKonR.CheckedChanged
+    Private Sub chkCntrlKonR_CheckedChanged(sender As Object, e As EventArgs) Handles chkCntrlKonR.CheckedChanged
         numCntrlMaxKonR.Enabled = chkCntrlKonR.Checked
     End Sub
 
-    Private Sub CheckBox14_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAuditMin.CheckedChanged
+    Private Sub chkHinWAuditMin_CheckedChanged(sender As Object, e As EventArgs) Handles chkHinWAuditMin.CheckedChanged
         numMinKontact.Enabled = chkHinWAuditMin.Checked
     End Sub
 
-    Private Sub CheckBox7_CheckedChanged(sender As Object, e As EventArgs) Handles chkZETisInt.CheckedChanged
+    Private Sub chkZETisInt_CheckedChanged(sender As Object, e As EventArgs) Handles chkZETisInt.CheckedChanged
         rbtIntCourseZET.Enabled = chkZETisInt.Checked
         rbtIntImestrZET.Enabled = chkZETisInt.Checked
     End Sub
@@ -340,7 +340,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub NumericUpDown8_ValueChanged(sender As Object, e As EventArgs) Handles numHinWAuditMin.ValueChanged
+    Private Sub numHinWAuditMin_ValueChanged(sender As Object, e As EventArgs) Handles numHinWAuditMin.ValueChanged
         ' For extramural, aspirant and EduOrd_Int plans the audit minimum is not allowed to push
         ' the maximum.
         If fRup.ZaochF OrElse fRup.asZaochF OrElse fRup.EduAsp OrElse fRup.EduOrd_Int Then Return
@@ -351,35 +351,35 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub NumericUpDown10_ValueChanged(sender As Object, e As EventArgs) Handles numHinAuditSrMin.ValueChanged
+    Private Sub numHinAuditSrMin_ValueChanged(sender As Object, e As EventArgs) Handles numHinAuditSrMin.ValueChanged
         If numHinAuditSrMax.Value < numHinAuditSrMin.Value Then
             If numHinAuditSrMax.Minimum > numHinAuditSrMin.Value Then numHinAuditSrMax.Minimum = numHinAuditSrMin.Value
             numHinAuditSrMax.Value = numHinAuditSrMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown12_ValueChanged(sender As Object, e As EventArgs) Handles numLectMin.ValueChanged
+    Private Sub numLectMin_ValueChanged(sender As Object, e As EventArgs) Handles numLectMin.ValueChanged
         If numLectMax.Value < numLectMin.Value Then
             If numLectMax.Minimum > numLectMin.Value Then numLectMax.Minimum = numLectMin.Value
             numLectMax.Value = numLectMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown14_ValueChanged(sender As Object, e As EventArgs) Handles numInterMin.ValueChanged
+    Private Sub numInterMin_ValueChanged(sender As Object, e As EventArgs) Handles numInterMin.ValueChanged
         If numInterMax.Value < numInterMin.Value Then
             If numInterMax.Minimum > numInterMin.Value Then numInterMax.Minimum = numInterMin.Value
             numInterMax.Value = numInterMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown16_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlExMin.ValueChanged
+    Private Sub numCntrlExMin_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlExMin.ValueChanged
         If numCntrlExMax.Value < numCntrlExMin.Value Then
             If numCntrlExMax.Minimum > numCntrlExMin.Value Then numCntrlExMax.Minimum = numCntrlExMin.Value
             numCntrlExMax.Value = numCntrlExMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown20_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlZachMin.ValueChanged
+    Private Sub numCntrlZachMin_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlZachMin.ValueChanged
         If numCntrlZachMax.Value < numCntrlZachMin.Value Then
             If numCntrlZachMax.Minimum > numCntrlZachMin.Value Then numCntrlZachMax.Minimum = numCntrlZachMin.Value
             numCntrlZachMax.Value = numCntrlZachMin.Value
@@ -387,7 +387,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
     End Sub
 
 
-    Private Sub NumericUpDown24_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlExHoursMin.ValueChanged
+    Private Sub numCntrlExHoursMin_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlExHoursMin.ValueChanged
         If numCntrlExHoursMax.Value < numCntrlExHoursMin.Value Then
             If numCntrlExHoursMax.Minimum > numCntrlExHoursMin.Value Then numCntrlExHoursMax.Minimum = numCntrlExHoursMin.Value
             numCntrlExHoursMax.Value = numCntrlExHoursMin.Value
@@ -395,7 +395,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
     End Sub
 
-    Private Sub NumericUpDown59_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlZHoursMin.ValueChanged
+    Private Sub numCntrlZHoursMin_ValueChanged(sender As Object, e As EventArgs) Handles numCntrlZHoursMin.ValueChanged
         If numCntrlZHoursMax.Value < numCntrlZHoursMin.Value Then
             If numCntrlZHoursMax.Minimum > numCntrlZHoursMin.Value Then numCntrlZHoursMax.Minimum = numCntrlZHoursMin.Value
             numCntrlZHoursMax.Value = numCntrlZHoursMin.Value
@@ -403,28 +403,28 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
     End Sub
 
-    Private Sub NumericUpDown26_ValueChanged(sender As Object, e As EventArgs) Handles numHoursKSRForKRMin.ValueChanged
+    Private Sub numHoursKSRForKRMin_ValueChanged(sender As Object, e As EventArgs) Handles numHoursKSRForKRMin.ValueChanged
         If numHoursKSRForKRMax.Value < numHoursKSRForKRMin.Value Then
             If numHoursKSRForKRMax.Minimum > numHoursKSRForKRMin.Value Then numHoursKSRForKRMax.Minimum = numHoursKSRForKRMin.Value
             numHoursKSRForKRMax.Value = numHoursKSRForKRMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown28_ValueChanged(sender As Object, e As EventArgs) Handles numHoursKSRForKPMin.ValueChanged
+    Private Sub numHoursKSRForKPMin_ValueChanged(sender As Object, e As EventArgs) Handles numHoursKSRForKPMin.ValueChanged
         If numHoursKSRForKPMax.Value < numHoursKSRForKPMin.Value Then
             If numHoursKSRForKPMax.Minimum > numHoursKSRForKPMin.Value Then numHoursKSRForKPMax.Minimum = numHoursKSRForKPMin.Value
             numHoursKSRForKPMax.Value = numHoursKSRForKPMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown34_ValueChanged(sender As Object, e As EventArgs) Handles numHolidaysWeeksMin.ValueChanged
+    Private Sub numHolidaysWeeksMin_ValueChanged(sender As Object, e As EventArgs) Handles numHolidaysWeeksMin.ValueChanged
         If numHolidaysWeeksMax.Value < numHolidaysWeeksMin.Value Then
             If numHolidaysWeeksMax.Minimum > numHolidaysWeeksMin.Value Then numHolidaysWeeksMax.Minimum = numHolidaysWeeksMin.Value
             numHolidaysWeeksMax.Value = numHolidaysWeeksMin.Value
         End If
     End Sub
 
-    Private Sub NumericUpDown36_ValueChanged(sender As Object, e As EventArgs) Handles numHolidaysWinterWeeksMin.ValueChanged
+    Private Sub numHolidaysWinterWeeksMin_ValueChanged(sender As Object, e As EventArgs) Handles numHolidaysWinterWeeksMin.ValueChanged
         If numHolidaysWinterWeeksMax.Value < numHolidaysWinterWeeksMin.Value Then
             ' Split over lines but the same rule: the maximum is never left below the minimum.
             If numHolidaysWinterWeeksMax.Minimum > numHolidaysWinterWeeksMin.Value Then
@@ -434,7 +434,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub CheckBox35_CheckedChanged(sender As Object, e As EventArgs) Handles chkHolidaysWinterWeeks.CheckedChanged
+    Private Sub chkHolidaysWinterWeeks_CheckedChanged(sender As Object, e As EventArgs) Handles chkHolidaysWinterWeeks.CheckedChanged
         If chkHolidaysWinterWeeks.Checked = True Then
             numHolidaysWinterWeeksMax.Enabled = True
             numHolidaysWinterWeeksMin.Enabled = True
@@ -444,11 +444,11 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub TabPage6_Click(sender As Object, e As EventArgs) Handles tpDisciplines.Click
+    Private Sub tpDisciplines_Click(sender As Object, e As EventArgs) Handles tpDisciplines.Click
 
     End Sub
 
-    Private Sub CheckBox64_CheckedChanged(sender As Object, e As EventArgs) Handles chkLecOP.CheckedChanged
+    Private Sub chkLecOP_CheckedChanged(sender As Object, e As EventArgs) Handles chkLecOP.CheckedChanged
         If chkLecOP.Checked = True Then
             numMaxLecOP.Enabled = True
         Else
@@ -456,7 +456,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub CheckBox65_CheckedChanged(sender As Object, e As EventArgs) Handles chkSemOP.CheckedChanged
+    Private Sub chkSemOP_CheckedChanged(sender As Object, e As EventArgs) Handles chkSemOP.CheckedChanged
         If chkSemOP.Checked = True Then
             numMaxSemOP.Enabled = True
         Else
@@ -465,7 +465,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
 
     End Sub
 
-    Private Sub CheckBox50_CheckedChanged(sender As Object, e As EventArgs) Handles chkMinBase.CheckedChanged
+    Private Sub chkMinBase_CheckedChanged(sender As Object, e As EventArgs) Handles chkMinBase.CheckedChanged
         If chkMinBase.Checked = True Then
             numMinBase.Enabled = True
         Else
@@ -473,7 +473,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub CheckBox67_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPYearNew.CheckedChanged
+    Private Sub chkOOPYearNew_CheckedChanged(sender As Object, e As EventArgs) Handles chkOOPYearNew.CheckedChanged
         If chkOOPYearNew.Checked = True Then
             NumericUpDown38.Enabled = True
         Else
@@ -542,7 +542,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         Next
     End Sub
 
-    Private Sub CheckBox69_CheckedChanged(sender As Object, e As EventArgs) Handles chkPKDBVar.CheckedChanged
+    Private Sub chkPKDBVar_CheckedChanged(sender As Object, e As EventArgs) Handles chkPKDBVar.CheckedChanged
         If chkPKDBVar.Checked = True Then
             rbPkOrPsk.Enabled = True
             rbPkAndPsk.Enabled = True
@@ -556,7 +556,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
     ''' Clearing this check also clears chkKontPereatt before disabling it, so a disabled box never
     ''' stays ticked. Ticking it only re-enables chkKontPereatt and leaves it unticked.
     ''' </summary>
-    Private Sub CheckBox70_CheckedChanged(sender As Object, e As EventArgs) Handles chkKontB1.CheckedChanged
+    Private Sub chkKontB1_CheckedChanged(sender As Object, e As EventArgs) Handles chkKontB1.CheckedChanged
         If chkKontB1.Checked = True Then
             numKontB1PercentMin.Enabled = True
             numKontB1PercentMax.Enabled = True
@@ -569,7 +569,7 @@ Partial Public Class frmParamGlobalCheck : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub CheckBox74_CheckedChanged(sender As Object, e As EventArgs) Handles chkGExCmpt.CheckedChanged
+    Private Sub chkGExCmpt_CheckedChanged(sender As Object, e As EventArgs) Handles chkGExCmpt.CheckedChanged
         If chkGExCmpt.Checked = True Then
             RadioButton9.Enabled = True
             RadioButton10.Enabled = True
