@@ -868,7 +868,7 @@ Public Class DialogOpenFile
 #End Region
 
 #Region "Обработка событий на форме"
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ActionCode = 0
         Me.Close()
     End Sub
