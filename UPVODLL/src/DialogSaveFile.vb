@@ -170,7 +170,7 @@ Public Class DialogSaveFile
         If rbNetPathServer.Checked Then rbNetPathUO.Text = If(uoPath <> "", uoPath & p1, "Не указан путь к ресурсу учебного отдела") : rbNetPathUO.Enabled = CBool(If(uoPath = "", 0, 1)) : rbNetPathServer.Text = s1 : rbPathMain.Text = AppPath() & p1
 
     End Sub
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ActionCode = 0
         Me.Close()
     End Sub
