@@ -374,7 +374,7 @@ Public Class DialogPlanSettings
     ''' This writes to the plan row as soon as the selection changes, including when Load sets the
     ''' index. Cancel does not undo it.
     ''' </summary>
-    Private Sub cmbEduType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEduTypeAsp.SelectedIndexChanged
+    Private Sub cmbEduTypeAsp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEduTypeAsp.SelectedIndexChanged
         fRup.PlanParamRow.TypeNameEduType = cmbEduTypeAsp.SelectedIndex
         fRup.MyPlanRow.EduTypeName = cmbEduTypeAsp.SelectedItem
     End Sub
