@@ -175,7 +175,7 @@ Public Class dlgAttComis
         ShowPersonManager()
     End Sub
 
-    Private Sub GridSigns_ShowingEditor(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles gvSigns.ShowingEditor
+    Private Sub gvSigns_ShowingEditor(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles gvSigns.ShowingEditor
         If gvSigns.FocusedColumn.FieldName = "Активный" OrElse gvSigns.FocusedColumn.FieldName = "Утвердил" Then
             ' Check boxes are locked on the new-item row until a person is chosen.
             If gvSigns.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle Then e.Cancel = True
@@ -186,7 +186,7 @@ Public Class dlgAttComis
         If gvSigns.FocusedColumn.FieldName = "Дата" AndAlso (dr Is Nothing OrElse Not dr("Утвердил")) Then e.Cancel = True
     End Sub
 
-    Private Sub GridSigns_CellValueChanging(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvSigns.CellValueChanging
+    Private Sub gvSigns_CellValueChanging(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvSigns.CellValueChanging
         Dim gv As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         Dim dr As DataRow = gv.GetFocusedDataRow
         If dr IsNot Nothing Then
