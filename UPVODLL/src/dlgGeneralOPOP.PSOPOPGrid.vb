@@ -63,7 +63,7 @@ Partial Public Class dlgGeneralOPOP
 
 #Region "Работа с шаблоном Отчета"
 
-    Private Sub bSrcFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSrc.Click
+    Private Sub bSrc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSrc.Click
         Using file As New OpenFileDialog
         file.Filter = "Файл шаблона (*.frx)|*.frx;"
         file.Multiselect = False
