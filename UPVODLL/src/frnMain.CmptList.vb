@@ -211,7 +211,7 @@ Partial Public Class frnMain
         DesRUP.DCmpt.FillDataForPSCmpt(myRUP.ShowAllCmpt)
     End Sub
 
-    Private Sub tabpRequirenments_Enter(sender As Object, e As EventArgs) Handles tabpOrgRequire.Enter
+    Private Sub tabpOrgRequire_Enter(sender As Object, e As EventArgs) Handles tabpOrgRequire.Enter
         DesRUP.DCmpt.FillDataOrgRequirenments(Not myRUP.HideAllOrgRequirenments)
     End Sub
 

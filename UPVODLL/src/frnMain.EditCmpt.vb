@@ -274,7 +274,7 @@ Partial Public Class frnMain
         VisibleCaptionSumm()
     End Sub
 
-    Private Sub btnDiplomSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbIGAsettings.Click
+    Private Sub tsbIGAsettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbIGAsettings.Click
         Dim c As New DialogDiplomSettings
         ' Indices 1, 2 and 3 follow the same order as the NewComisCount calls below. Each call is
         ' followed by a refill of its own table.
@@ -301,7 +301,7 @@ Partial Public Class frnMain
         End If
     End Sub
 
-    Private Sub tpDiplom_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpIGA.Enter
+    Private Sub tpIGA_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpIGA.Enter
         tpIGA_GAK.Text = myRUP.Diplom.GAK_Name
         tpIGA_GEK.Text = myRUP.Diplom.GEK_Name
         tpIGA_VEx.Text = myRUP.Diplom.Vex_Name
@@ -335,7 +335,7 @@ Partial Public Class frnMain
         End If
     End Sub
 
-    Private Sub tpSpecAsp_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpSpec.Enter
+    Private Sub tpSpec_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpSpec.Enter
         ' The numbers are recalculated between BeginDataUpdate and EndDataUpdate, so the grid
         ' redraws once instead of once per row.
         If myRUP.needToUpdatePNumber Then
@@ -351,7 +351,7 @@ Partial Public Class frnMain
         InvisibleCaptionSumm()
     End Sub
 
-    Private Sub tpDiagramma_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpDC.Enter
+    Private Sub tpDC_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tpDC.Enter
         Dim c As Cursor = Cursor
         Cursor = Cursors.WaitCursor
         ' The progress callback is attached only while FillData runs and is detached afterwards.

@@ -245,7 +245,7 @@ Partial Public Class frnMain
         InvisibleCaptionSumm()
     End Sub
 
-    Private Sub btnSrokOEdit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSrokO.DoubleClick, btnSrokOEdit.Click
+    Private Sub btnSrokOEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSrokO.DoubleClick, btnSrokOEdit.Click
         TitleSetSrokO()
     End Sub
     Public Sub TitleSetSrokO(Optional vTitle As String = "Срок обучения", Optional bHideCancel As Boolean = False, Optional bVisibleMinSrokO As Boolean = False, Optional vTextMinSrokO As String = "")

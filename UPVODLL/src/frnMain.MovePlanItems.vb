@@ -120,7 +120,7 @@ Partial Public Class frnMain
         End If
     End Sub
 
-    Private Sub chkIsSevenDayInLastW_CheckedChanged(sender As Object, e As EventArgs) Handles chkIsSevenDaysInLastW.CheckedChanged
+    Private Sub chkIsSevenDaysInLastW_CheckedChanged(sender As Object, e As EventArgs) Handles chkIsSevenDaysInLastW.CheckedChanged
         If myRUP IsNot Nothing Then
             myRUP.PlanParamRow.IsSevenDaysInLastWeekGYP = chkIsSevenDaysInLastW.Checked
             DesRUP.DGYP.FillPivotTable()

@@ -70,7 +70,7 @@ Partial Public Class frnMain
         DesRUP.DTitle.ParamEdit("")
     End Sub
 
-    Private Sub bbiOptionsCmptProfil_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiOptionsProfil.ItemClick
+    Private Sub bbiOptionsProfil_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiOptionsProfil.ItemClick
         Dim lv As GridView = TryCast(Designer.DPlanModule.MainGrid.GridControl.FocusedView, GridView)
         ' These two values are read before the dialog, which edits PlanParamRow directly.
         ' Comparing them afterwards is the only way to tell what the dialog changed.
@@ -406,7 +406,7 @@ Partial Public Class frnMain
     ''' Constants.AOC to set the check state, caption and glyph. FullCheck reruns spell checking
     ''' at once so the plan and competence grids reflect the new setting.
     ''' </summary>
-    Private Sub bbiOrphoCheck_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bchiOrphoCheck.CheckedChanged
+    Private Sub bchiOrphoCheck_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles bchiOrphoCheck.CheckedChanged
         _AOC = bchiOrphoCheck.Checked
         SetOrphoCheckText()
         FullCheck()

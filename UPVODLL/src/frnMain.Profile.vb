@@ -374,7 +374,7 @@ Partial Public Class frnMain
     ''' Если ли галочка Используется, то выбранный вид деятельности будет приязан к
     ''' текущему ОП(П)
     ''' 
-    Private Sub GridVidDeyat_CellValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvVD.CellValueChanging
+    Private Sub gvVD_CellValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvVD.CellValueChanging
 
         ' The cell is toggled by hand from the current row value, so each change event flips the
         ' stored value exactly once.
@@ -418,7 +418,7 @@ Partial Public Class frnMain
         End If
     End Sub
 
-    Private Sub GridVidDeyat_ShowingEditor(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles gvVD.ShowingEditor
+    Private Sub gvVD_ShowingEditor(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles gvVD.ShowingEditor
         Dim gv As GridView = TryCast(sender, GridView)
         Dim row As DataRow = CType(gv.GridControl.FocusedView, DevExpress.XtraGrid.Views.Base.ColumnView).GetFocusedDataRow
         ' The main flag can be edited only on rows whose IsSelect is set.
