@@ -72,7 +72,7 @@ Public Class DialogVidDeyat
 
     Private Sub GridVD_CellValueChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridVD.CellValueChanged
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim rowView As DataRow = CType(view.GetDataRow(e.RowHandle), DataRow)
+        Dim rowView As DataRow = view.GetDataRow(e.RowHandle)
 
         ' A blank name is rejected. An existing row gets its old value back, while a new grid row
         ' is dropped instead of being added.
@@ -162,7 +162,7 @@ Public Class DialogVidDeyat
 
     Private Sub GridVD_CellValueChanging(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridVD.CellValueChanging
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim rowView As DataRow = CType(view.GetDataRow(e.RowHandle), DataRow)
+        Dim rowView As DataRow = view.GetDataRow(e.RowHandle)
         If Not rowView Is Nothing Then
             ' Opening an edit here lets CancelEdit in CellValueChanged restore the value from
             ' before the change.
@@ -172,7 +172,7 @@ Public Class DialogVidDeyat
 
     Private Sub GridVD_RowCellStyle(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs) Handles GridVD.RowCellStyle
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim rowView As DataRow = CType(view.GetDataRow(e.RowHandle), DataRow)
+        Dim rowView As DataRow = view.GetDataRow(e.RowHandle)
         Dim lok As Boolean = False
         If Not rowView Is Nothing Then
             lok = GetValueIsDBNull(rowView("Код")) > 0
@@ -189,7 +189,7 @@ Public Class DialogVidDeyat
     Private Sub GridVD_ShowingEditor(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridVD.ShowingEditor
 
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim rowView As DataRow = CType(view.GetFocusedDataRow, DataRow)
+        Dim rowView As DataRow = view.GetFocusedDataRow
         Dim lok As Boolean = False
         If Not rowView Is Nothing Then
             lok = GetValueIsDBNull(rowView("Код")) > 0
@@ -201,7 +201,7 @@ Public Class DialogVidDeyat
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim rowView As DataRow = CType(GridVD.GetFocusedDataRow(), DataRow)
+        Dim rowView As DataRow = GridVD.GetFocusedDataRow()
         If rowView Is Nothing Then Exit Sub
         If GetValueIsDBNull(rowView("Код")) > 0 Then Exit Sub
 
