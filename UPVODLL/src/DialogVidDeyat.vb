@@ -222,7 +222,7 @@ Public Class DialogVidDeyat
                 ' The filter leaves out every activity already marked deleted in this session, not
                 ' just the current one.
                 For Each drTrC As DataRow In TableChanges.Select("TableName='" & MyRUP.PlanDS.ВидыДеятельности.TableName & "' and Status=" & RowState.Deleted)
-                    str &= CStr(If(str = "", "", " and ") & "Код<>") & drTrC("IDRow")
+                    str &= If(str = "", "", " and ") & "Код<>" & drTrC("IDRow")
                 Next
 
                 Dim DV As New DataView(MyRUP.PlanDS.ВидыДеятельности)
