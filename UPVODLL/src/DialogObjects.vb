@@ -95,7 +95,7 @@ Public Class DialogObjects
             DirectCast(mchkTypeObjects.Edit, RepositoryItemCheckedComboBoxEdit).Items.Add([Global].TypeObject.GIA, "ГИА", CheckState.Checked, True)
             For Each it As DevExpress.XtraEditors.Controls.CheckedListBoxItem In DirectCast(.Edit, DevExpress.XtraEditors.Repository.RepositoryItemCheckedComboBoxEdit).Items
                 If RUP.Settings.VisibleTypeObject.ContainsKey(it.Value) Then it.CheckState = If(RUP.Settings.VisibleTypeObject(it.Value), CheckState.Checked, CheckState.Unchecked)
-                If it.CheckState Then svType.Add(CType(it.Description, String))
+                If it.CheckState Then svType.Add(it.Description)
             Next
         End With
         mchkTypeObjects.EditValue = svType
@@ -175,7 +175,7 @@ Public Class DialogObjects
     End Sub
 
     Private Sub GridObjectList_RowStyle(sender As Object, e As RowStyleEventArgs) Handles GridObjectList.RowStyle
-        Dim row As DataRow = TryCast(TryCast(sender, GridView).GetDataRow(e.RowHandle), DataRow)
+        Dim row As DataRow = TryCast(sender, GridView).GetDataRow(e.RowHandle)
         If Not row Is Nothing Then
             ' Modules and elective blocks are shaded to set them apart from the items inside them.
             If row("ТипОбъекта") = [Global].TypeObject.Module OrElse row("ТипОбъекта") = [Global].TypeObject.Elective Then
