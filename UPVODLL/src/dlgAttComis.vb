@@ -45,7 +45,7 @@ Public Class dlgAttComis
 
 
         'по умолчанию показываем
-        CType(gvSigns.Columns("Дата"), DevExpress.XtraGrid.Columns.GridColumn).Visible = myRUP.PlanParamRow.FlagShowDateUtv
+        gvSigns.Columns("Дата").Visible = myRUP.PlanParamRow.FlagShowDateUtv
 
     End Sub
 
@@ -263,7 +263,7 @@ Public Class dlgAttComis
                 ' The date column's visibility flag is copied from the source plan, along with its
                 ' rows.
                 myRUP.PlanParamRow("FlagShowDateUtv") = dsW.PParamRow("FlagShowDateUtv")
-                CType(gvSigns.Columns("Дата"), DevExpress.XtraGrid.Columns.GridColumn).Visible = myRUP.PlanParamRow.FlagShowDateUtv
+                gvSigns.Columns("Дата").Visible = myRUP.PlanParamRow.FlagShowDateUtv
             End If
 
             'Защита аттестации ОПОП
