@@ -323,8 +323,8 @@ Partial Public Class frnMain
     End Sub
     'Установить фильтр для редактора на передаваемые значения
     Private Sub ChangeFilter(ByRef Editor As DevExpress.XtraEditors.LookUpEdit, ByVal sFilter As String)
-        If CType(Editor, DevExpress.XtraEditors.LookUpEdit).Properties.DataSource Is Nothing Then Exit Sub
-        Dim dv As DataView = CType(Editor, DevExpress.XtraEditors.LookUpEdit).Properties.DataSource
+        If Editor.Properties.DataSource Is Nothing Then Exit Sub
+        Dim dv As DataView = Editor.Properties.DataSource
         If Not dv Is Nothing Then dv.RowFilter = sFilter
     End Sub
     ''' <summary>
