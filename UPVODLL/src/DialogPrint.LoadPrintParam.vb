@@ -92,8 +92,7 @@ Partial Public Class DialogPrint
         Dim utvs = RUP.PlanDS.ДолжЛица_Планы.Select($"КодПлана={RUP.MyPlanRow.Код} AND КодДолжЛица is not null AND Утвердил=true AND IsNull(Тип,0)={type}")
         For i = 0 To utvs.Length - 1
             Dim row As dsSOLBEFEN.ДолжЛица_ПланыRow = utvs(i)
-            Dim drow = RUP.PlanDS.ДолжностныеЛица.FindByКод(row.КодДолжЛица)
-            Return drow
+            Return RUP.PlanDS.ДолжностныеЛица.FindByКод(row.КодДолжЛица)
         Next
         Return Nothing
     End Function
