@@ -237,7 +237,6 @@ Public Class frmElectInterHours
                 strIgnorPhozk &= " and "
             End If
         End If
-        Dim newrr As DataRow
         If chkPercentInterEdit.Checked Then
             For Each curRow As DataRow In VZInterPercentTable.Select("IsSelect=true")
                 ' Only contact-hour records are changed, and only those with a course, a semester
