@@ -287,7 +287,6 @@ Public Class DialogCompetence
     Private Sub GridListCmpt_SelectionChanged(ByVal sender As Object, ByVal e As DevExpress.Data.SelectionChangedEventArgs) Handles GridListCmpt.SelectionChanged
 
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim row As DataRow = view.GetFocusedDataRow()
 
         ' Handles are only added below. The array is cleared only when nothing is selected, so it
         ' is the union of everything selected since then.
