@@ -174,7 +174,6 @@ Public Class DialogDistribKontakt
     Private Sub GridKontAtt_ValidatingEditor(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs) Handles GridKontAtt.ValidatingEditor
 
         Dim mView As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim GridDR As DataRow = mView.GetDataRow(mView.FocusedRowHandle)
         ' Hours accept a comma or a dot; empty or non-numeric input becomes 0 and is rounded to
         ' two places, so "0,333" becomes 0.33.
         Dim Val As String = If(IsDBNull(e.Value), "", e.Value)
