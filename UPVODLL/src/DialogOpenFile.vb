@@ -466,8 +466,6 @@ Public Class DialogOpenFile
                     Exit Sub
                 End Try
             Else
-                Dim root As System.Xml.XmlElement = RInfo.Document.DocumentElement
-                Dim xnPlan As XmlNode = RInfo.Document.SelectSingleNode("//Документ/План")
                 xnTitul = RInfo.Document.SelectSingleNode("//Документ/План/Титул")
                 ReDim strCoursesInfo(koursov - 1, RInfo.CountI - 1)
                 If Not xnTitul Is Nothing Then
