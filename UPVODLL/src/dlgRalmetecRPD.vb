@@ -45,7 +45,6 @@ Public Class dlgRalmetecRPD
         OFD.Filter = FilterOpenFile
         OFD.Title = "Выберите файл учебного плана ВО по очно-заочной ф.о."
         If OFD.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim fn As String = OFD.FileName
             WSOZF = New clsWorkSpace(OFD.FileName, True, "", "", "", OfflineDB, Nothing)
             If Not WSOZF Is Nothing Then
                 ' Only form code 3 is accepted for the part-time plan; the distance plan handler
@@ -86,7 +85,6 @@ Public Class dlgRalmetecRPD
         OFD.Filter = FilterOpenFile
         OFD.Title = "Выберите файл учебного плана ВО по заочной ф.о."
         If OFD.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim fn As String = OFD.FileName
             WSZF = New clsWorkSpace(OFD.FileName, True, "", "", "", OfflineDB, Nothing)
             If Not WSZF Is Nothing Then
                 If WSZF.PRow.КодФормыОбучения <> 2 Then
