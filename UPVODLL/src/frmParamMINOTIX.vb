@@ -45,7 +45,6 @@ Public Class frmParamMINOTIX
         fd.Title = "Выберите файл учебного плана ВО по очно-заочной ф.о."
         ' Cancelling the file dialog keeps any plan that was loaded earlier.
         If fd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim lFileName As String = fd.FileName
             WSOZF = New SOLBEFEN.clsWorkSpace(fd.FileName, True, "", "", "", OfflineDB, Nothing)
             If Not (WSOZF Is Nothing) Then
                 ' Only form-of-study code 3 is accepted here. On any rejection, WSOZF is reset to
@@ -86,7 +85,6 @@ Public Class frmParamMINOTIX
         fd.Filter = FilterOpenFile
         fd.Title = "Выберите файл учебного плана ВО по заочной ф.о."
         If fd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim lFileName As String = fd.FileName
             WSZF = New SOLBEFEN.clsWorkSpace(fd.FileName, True, "", "", "", OfflineDB, Nothing)
             If Not (WSZF Is Nothing) Then
                 ' Only form-of-study code 2 is accepted. On rejection, WSZF is reset to Nothing,
