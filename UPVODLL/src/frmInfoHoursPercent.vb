@@ -101,7 +101,6 @@ Public Class frmInfoHoursPercent
 
         Dim dV = New DataView(dTable)
 
-        Dim rowTemp() As DataRow = dTable.Select("Name='Предшкольная подготовка детей'")
         ' ClIsEmpty repeats this filter, so column sums match the rows on screen.
         dV.RowFilter = "(TypeObject=" & ComDiscHourObjTypes.FlowGr & " or TypeObject=" & ComDiscHourObjTypes.Discipline & ") and IsNotEmpty=true and " & fPlanMod.RUP.DefFilterOOPCode("IDProfil", 0)
 
