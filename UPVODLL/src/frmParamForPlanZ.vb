@@ -287,8 +287,6 @@ Public Class frmParamForPlanZ
     ''' </summary>
     Private Sub InfoAboutPlan()
         Dim I, II, sr, sm As Integer
-        Dim FirstCours As Object
-        FirstCours = MyRUPOch.Title
         sr = Main.GetValueIsDBNull(MyRUPOch.MyPlanRow("СрокОбучения"))
         sm = Main.GetValueIsDBNull(MyRUPOch.MyPlanRow("СрокОбученияМесяцев"))
         SrokObuch = sr + sm / 12
