@@ -147,7 +147,6 @@ Partial Public Class frmParamGlobalCheck
                                 Dim Row As dsSOLBEFEN.ООПRow = DirectCast(TryCast(dial.GridSpecControl.MainView, GridView).GetFocusedDataRow, dsSOLBEFEN.ООПRow)
                                 Dim title As String = ""
                                 If Not Row Is Nothing Then
-                                    Dim Shifr = Row.Код
                                     ' The title begins with "Специальность " for EduForm 1 and
                                     ' "Направление " otherwise. SpecCode2 is appended only below
                                     ' standard 3.5.
