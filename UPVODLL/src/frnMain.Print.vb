@@ -263,7 +263,6 @@ Partial Public Class frnMain
         Me.EndEdit()
         Dim dlg As DialogPrint = New DialogPrint(Me.DesRUP, Me.TabMain.SelectedTab.Name, 0, "")
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim electSign As Boolean = Me.myRUP.Settings.Print.flagElectSign
             CancelPrint = False
             Dim selTab As System.Windows.Forms.TabPage = Me.TabMain.SelectedTab
             Me.pPrintShow()
