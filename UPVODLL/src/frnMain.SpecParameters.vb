@@ -151,7 +151,6 @@ Partial Public Class frnMain
                 ' The plan already has a programme code, so the user must confirm first. Linked
                 ' competence data is discarded below.
                 If IsDBNull(myRUP.MyPlanRow("КодООП")) = False Then
-                    Dim news As dsSOLBEFEN.ПланыКомпетенцииRow() = myRUP.PlanDS.ПланыКомпетенции.Select()
                     If MsgBox("Изменение кода направления приведет к удалению информации о компетенциях и их закреплении. Вы действительно хотите изменить код направления?", MsgBoxStyle.YesNo, "Внимание!") = MsgBoxResult.Yes Then
                         UpdateOOP(oop_row.Код)
                     Else
