@@ -618,8 +618,6 @@ Partial Public Class frnMain
         Me.bbiRemoveHours.Caption = If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 1, _
                                        "Перевести в академические часы", "Перевести в астрономические часы")
 
-        Dim bHasTitleMELRADEX As Boolean = System.IO.File.Exists(Main.CorPath("Dat\TitleMELRADEX.frx"))
-
         ' --- выводим НАИМЕНОВАНИЕ КНОПКИ ВИД ДЕЯТЕЛЬНОСТИ --- '
         Me.linkVD.Text = "            " + myRUP.NameVD
 
