@@ -112,14 +112,13 @@ Public Class DialogNewModul
 #Region "Actions on Dialog"
     Private Sub OK_Button_Click(ByVal Sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
         DesignRUP.DPlanModule.MainGrid.BeginDataUpdate()
-        Dim lResult As DialogResult
         IDNewModule = 0
         ' An empty block choice is an error only when the list has rows. With an empty list,
         ' creation goes on without a block. Returning before DialogResult is set keeps the dialog
         ' open.
         If (IsDBNull(LookUpEditBlock.EditValue) Or LookUpEditBlock.EditValue Is Nothing) And CType(LookUpEditBlock.Properties.DataSource, DataView).Count > 0 Then
             FlagErr = True
-            lResult = MsgBox("Не выбран блок, в котором будет создан новый модуль.", MsgBoxStyle.Exclamation, "Предупреждение")
+            MsgBox("Не выбран блок, в котором будет создан новый модуль.", MsgBoxStyle.Exclamation, "Предупреждение")
             DesignRUP.DPlanModule.MainGrid.EndDataUpdate()
             Return
         End If
@@ -174,7 +173,7 @@ Public Class DialogNewModul
         ElseIf rbElectModInBlock.Checked Then
             If IsDBNull(LookUpEditElectBlock.EditValue) Or LookUpEditElectBlock.EditValue Is Nothing Then
                 FlagErr = True
-                lResult = MsgBox("Не указан элективный блок, в котором будет создан " & If(bComplex, "комплексный ", "") & "модуль по выбору.", MsgBoxStyle.Exclamation, "Предупреждение")
+                MsgBox("Не указан элективный блок, в котором будет создан " & If(bComplex, "комплексный ", "") & "модуль по выбору.", MsgBoxStyle.Exclamation, "Предупреждение")
                 DesignRUP.DPlanModule.MainGrid.EndDataUpdate()
                 Return
             End If
