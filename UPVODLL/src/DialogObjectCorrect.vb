@@ -71,9 +71,9 @@ Public Class DialogObjectCorrect
 
     End Sub
     Private Sub GridViewObject_CellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles GridViewObject.CellValueChanged
-        Dim с As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim зРоу As ПланыСтрокиRow = с.GetFocusedDataRow
-        зРоу.EndEdit()
+        Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
+        Dim row As ПланыСтрокиRow = view.GetFocusedDataRow
+        row.EndEdit()
 
     End Sub
 
