@@ -380,12 +380,12 @@ Public Class DialogNewProfil
             End If
 
         Else
-            Dim ddd() As SOLBEFEN.dsSOLBEFEN.ООПRow
+            Dim unnamedRows() As SOLBEFEN.dsSOLBEFEN.ООПRow
             ' This removes unnamed child rows left by the new-item row before the log is rolled
             ' back.
-            ddd = CType(RUP.PlanDS.ООП.Select("IsNull(КодРодительскогоООП,0)<>0 and (Название='' or Название is null)"), SOLBEFEN.dsSOLBEFEN.ООПRow())
-            For Each dd As SOLBEFEN.dsSOLBEFEN.ООПRow In ddd
-                dd.Delete()
+            unnamedRows = CType(RUP.PlanDS.ООП.Select("IsNull(КодРодительскогоООП,0)<>0 and (Название='' or Название is null)"), SOLBEFEN.dsSOLBEFEN.ООПRow())
+            For Each unnamedRow As SOLBEFEN.dsSOLBEFEN.ООПRow In unnamedRows
+                unnamedRow.Delete()
             Next
 
             ' Entries are rolled back in the order they were logged.
