@@ -511,9 +511,9 @@ Public Class DialogParamBlocks
         ' Deleted entries are keyed by the row's Код in IDRow, and FindNodeByKeyID can return
         ' Nothing for rows the tree no longer shows.
         For Each r As DataRow In TableChanges.Select("Status=" & UPVRecordStatus.Deleted, "Date ASC")
-            Dim ss = TreeList1.FindNodeByKeyID(r("IDRow"))
-            If ss IsNot Nothing Then
-                ss.Visible = False
+            Dim node = TreeList1.FindNodeByKeyID(r("IDRow"))
+            If node IsNot Nothing Then
+                node.Visible = False
             End If
         Next
     End Sub
