@@ -41,8 +41,8 @@ Public Class frmPersentKafed
             Dim dr As DataRow = Nothing
             If Not byKaf.TryGetValue(kaf, dr) Then
                 dr = dt.NewRow
-                Dim k As DataRow = If(kaf = 0, Nothing, fRUP.PlanDS.Кафедры.Rows.Find(kaf))
-                dr("Кафедра") = If(k Is Nothing, "(не указана)", GetStrValueIsDBNull(k("Название")))
+                Dim kafRow As DataRow = If(kaf = 0, Nothing, fRUP.PlanDS.Кафедры.Rows.Find(kaf))
+                dr("Кафедра") = If(kafRow Is Nothing, "(не указана)", GetStrValueIsDBNull(kafRow("Название")))
                 dr("Объектов") = 0 : dr("Часов") = 0D : dr("ЗЕТ") = 0D
                 byKaf.Add(kaf, dr)
                 dt.Rows.Add(dr)
