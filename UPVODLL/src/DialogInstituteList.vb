@@ -46,7 +46,7 @@ Public Class DialogInstituteList
         Dim Rows() As DataRow
         ' Status 3 marks a deletion logged by btnDelete; rows are only hidden until OK deletes
         ' them here, oldest first.
-        Rows = TableChanges.Select("Status=" & CStr(3), "Date ASC")
+        Rows = TableChanges.Select("Status=" & UPVRecordStatus.Deleted, "Date ASC")
         For Each Row As DataRow In Rows
             RUP.DeleteRow(TableChanges, CInt(Row("ID")))
         Next
@@ -99,22 +99,22 @@ Public Class DialogInstituteList
 
         If _row.RowState = DataRowState.Detached Then
             RUP.PlanDS.Филиалы.Rows.Add(_row)
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(_row("Код_филиала")), 1)
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(_row("Код_филиала")), UPVRecordStatus.Added)
         Else
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(_row("Код_филиала")), 2, e.Column.FieldName, _row(e.Column.FieldName, DataRowVersion.Current), _row(e.Column.FieldName))
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(_row("Код_филиала")), UPVRecordStatus.Modified, e.Column.FieldName, _row(e.Column.FieldName, DataRowVersion.Current), _row(e.Column.FieldName))
         End If
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Dim RowFiliali As DataRow = GridInstitute.GetFocusedDataRow
         If RowFiliali IsNot Nothing Then
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(RowFiliali("Код_филиала")), 3)
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Филиалы.TableName, CInt(RowFiliali("Код_филиала")), UPVRecordStatus.Deleted)
         End If
 
         Dim sFilterDell As String = ""
         ' Joins every logged deletion, e.g. "Код_филиала<>5 and Код_филиала<>7"; an empty filter
         ' shows all rows.
-        For Each RowDell As DataRow In TableChanges.Select("TableName='" & RUP.PlanDS.Филиалы.TableName & "' and Status=" & CStr(3))
+        For Each RowDell As DataRow In TableChanges.Select("TableName='" & RUP.PlanDS.Филиалы.TableName & "' and Status=" & UPVRecordStatus.Deleted)
             sFilterDell &= If(sFilterDell = "", "", " and ") & "Код_филиала<>" & RowDell("IDRow")
         Next
 
