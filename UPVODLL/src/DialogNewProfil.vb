@@ -102,13 +102,13 @@ Public Class DialogNewProfil
                 drGrid("Используется") = True     'не активный профиль не сохраняется в базе (в рамках этого плана)
                 ' The row is logged once as an insert. Later edits to it are not logged
                 ' separately, per the status 1 check below.
-                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drGrid("Код")), 1, "", Nothing, Nothing)
+                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drGrid("Код")), UPVRecordStatus.Added, "", Nothing, Nothing)
             End If
 
         Else
             'проверяем наличие записей в Changes учитывая параметры изменения (что именно изменялось, какое поле таблицы)
-            If TableChanges.Select("Status = " & CStr(1) & " AND IdRow = " & drGrid("Код")).Length = 0 Then
-                rowsChange = TableChanges.Select("Status = " & CStr(2) & " AND IdRow = " & drGrid("Код") & " AND TableName = 'ООП' AND FieldName = '" & e.Column.FieldName & "'")
+            If TableChanges.Select("Status = " & UPVRecordStatus.Added & " AND IdRow = " & drGrid("Код")).Length = 0 Then
+                rowsChange = TableChanges.Select("Status = " & UPVRecordStatus.Modified & " AND IdRow = " & drGrid("Код") & " AND TableName = 'ООП' AND FieldName = '" & e.Column.FieldName & "'")
                 ' There is one log entry per row and field. Repeated edits update it instead of
                 ' adding another.
                 If rowsChange.Length > 0 Then
@@ -117,7 +117,7 @@ Public Class DialogNewProfil
                 Else
                     'строки в Changes не было, т.е. первый раз меняем значение
                     ' - добавляем строку в Changes
-                    RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drGrid("Код")), 2, e.Column.FieldName, drGrid(e.Column.FieldName, DataRowVersion.Current), drGrid(e.Column.FieldName))
+                    RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drGrid("Код")), UPVRecordStatus.Modified, e.Column.FieldName, drGrid(e.Column.FieldName, DataRowVersion.Current), drGrid(e.Column.FieldName))
                 End If
             End If
         End If
@@ -132,11 +132,11 @@ Public Class DialogNewProfil
         If MsgBox(String.Concat(IIf(RUP.ModulPlan(1).Select("IDProfil=" & drOOP("Код") & " and IsNotEmpty=true").Length > 0, "Данный профиль содержит дисциплины/практики.  " & vbCrLf, ""), "Вы действительно хотите удалить профиль ", """" & drOOP("Название").ToString & """" & "?"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ' The row is not deleted here. It is only logged, and the real removal happens on OK
             ' in FormClosing.
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drOOP("Код")), 3, "", Nothing, Nothing)
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ООП.TableName, CInt(drOOP("Код")), UPVRecordStatus.Deleted, "", Nothing, Nothing)
             Dim strFilter As String = ""
             ' Every row marked for deletion so far is filtered out of the grid, not just the
             ' current one.
-            For Each foundChangesRow As DataRow In TableChanges.Select("TableName='" & RUP.PlanDS.ООП.TableName & "' and Status=" & CStr(3))
+            For Each foundChangesRow As DataRow In TableChanges.Select("TableName='" & RUP.PlanDS.ООП.TableName & "' and Status=" & UPVRecordStatus.Deleted)
                 strFilter &= IIf(strFilter = "", "", " and ") & "Код<>" & foundChangesRow("IDRow")
             Next
             Dim vw As New DataView(RUP.PlanDS.ООП)
@@ -194,7 +194,7 @@ Public Class DialogNewProfil
             'сначала проверяем профили на удаление
             '###################################################################################
 
-            Dim rowsChanges_plan() As DataRow = TableChanges.Select("Status=" & (3) & " OR (Status = " & (2) & " AND TableName = 'ООП' AND FieldName = 'IsSelect' AND OldValue = 1 AND NewValue = 0)", "Date ASC")   'такой фильтр требуется, т.к. вставки, пустые строки и удаленные строки не проверяются
+            Dim rowsChanges_plan() As DataRow = TableChanges.Select("Status=" & UPVRecordStatus.Deleted & " OR (Status = " & UPVRecordStatus.Modified & " AND TableName = 'ООП' AND FieldName = 'IsSelect' AND OldValue = 1 AND NewValue = 0)", "Date ASC")   'такой фильтр требуется, т.к. вставки, пустые строки и удаленные строки не проверяются
             Dim rowPlanProfils_Treks() As DataRow    'фильтр по трекам
             Dim rowPlanProfils() As DataRow    'фильтр по планам
             Dim strTreksSpec As String
@@ -332,7 +332,7 @@ Public Class DialogNewProfil
 
             rowsPlanVidDeyat = Nothing
             ' A null OldValue counts as unselected, so a first tick is treated as an addition.
-            Dim rowsChanges() As DataRow = TableChanges.Select("Status=" & (1) & " OR (Status = " & (2) & " AND TableName = 'ООП' AND FieldName = 'IsSelect' AND ISNULL(OldValue, 0) = 0 AND ISNULL(NewValue,0) = 1)", "Date ASC")    'такой фильтр требуется, т.к. вставки, пустые строки и удаленные строки не проверяются
+            Dim rowsChanges() As DataRow = TableChanges.Select("Status=" & UPVRecordStatus.Added & " OR (Status = " & UPVRecordStatus.Modified & " AND TableName = 'ООП' AND FieldName = 'IsSelect' AND ISNULL(OldValue, 0) = 0 AND ISNULL(NewValue,0) = 1)", "Date ASC")    'такой фильтр требуется, т.к. вставки, пустые строки и удаленные строки не проверяются
             For Each drChanges As DataRow In rowsChanges
                 drOOP = RUP.PlanDS.ООП.FindByКод(CInt(drChanges.Item("IDRow")))
 
