@@ -72,7 +72,7 @@ Public Class DialogKafList
         newRowKaf("Номер") = Main.GetValueIsDBNull(RUP.PlanDS.Кафедры.Compute("Count(Код)", "")) + 1
         newRowKaf("Название") = "Кафедра " & newRowKaf("Номер")
         RUP.PlanDS.Кафедры.Rows.Add(newRowKaf)
-        RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(newRowKaf("Код")), 1, "", Nothing, Nothing)
+        RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(newRowKaf("Код")), UPVRecordStatus.Added, "", Nothing, Nothing)
         Try
             ' Setting the plan's КодПрофКафедры to the new department is best effort. If it
             ' throws, the added row still stays.
@@ -95,7 +95,7 @@ Public Class DialogKafList
                     If selRowKaf.Item("Удалена") = True Then value = False
                     ' The toggle is logged before the value is written, so the logged old value is
                     ' the one before the click.
-                    RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(selRowKaf("Код")), 2, "Удалена", selRowKaf.Item("Удалена"), value)
+                    RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(selRowKaf("Код")), UPVRecordStatus.Modified, "Удалена", selRowKaf.Item("Удалена"), value)
                     selRowKaf.Item("Удалена") = value
                 End If
             End If
@@ -172,7 +172,7 @@ Public Class DialogKafList
 
         ' While the edit is open, the Current version still holds the pre-edit value and the
         ' default version holds the new one.
-        RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(row("Код")), 2, e.Column.FieldName, row.Item(e.Column.FieldName, DataRowVersion.Current), row(e.Column.FieldName))
+        RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.Кафедры.TableName, CInt(row("Код")), UPVRecordStatus.Modified, e.Column.FieldName, row.Item(e.Column.FieldName, DataRowVersion.Current), row(e.Column.FieldName))
         row.EndEdit()
 
 
