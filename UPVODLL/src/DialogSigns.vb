@@ -43,7 +43,7 @@ Public Class DialogSigns
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim drarr() As DataRow
         ' Status 3 entries are the deletions queued by bbiDelete. They are applied oldest first.
-        drarr = TableChanges.Select("Status=" & 3, "Date ASC")
+        drarr = TableChanges.Select("Status=" & UPVRecordStatus.Deleted, "Date ASC")
         For Each dr As DataRow In drarr
             Dim drDLPlan() As dsSOLBEFEN.ДолжЛица_ПланыRow
             ' Linked plan rows are deleted before the official they point to.
@@ -95,9 +95,9 @@ Public Class DialogSigns
                     RUP.ParamMng.AddNewDopDolgn(iCnt + 1, GetStrValueIsDBNull(dr("Должность")), "", "", False, False)
                 End If
                 RUP.PlanDS.ДолжностныеЛица.Rows.Add(dr)
-                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr("Код"), 1, "", Nothing, Nothing)
+                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr("Код"), UPVRecordStatus.Added, "", Nothing, Nothing)
             Else
-                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr("Код"), 2, e.[Column].FieldName, dr.Item(e.[Column].FieldName, DataRowVersion.Current), dr.Item(e.[Column].FieldName))
+                RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr("Код"), UPVRecordStatus.Modified, e.[Column].FieldName, dr.Item(e.[Column].FieldName, DataRowVersion.Current), dr.Item(e.[Column].FieldName))
             End If
         End If
     End Sub
@@ -166,7 +166,7 @@ Public Class DialogSigns
 
     Private Sub bbiApplyParam_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiApplyParam.ItemClick
         Dim drarr() As DataRow
-        drarr = TableChanges.Select("Status=" & 3, "Date ASC")
+        drarr = TableChanges.Select("Status=" & UPVRecordStatus.Deleted, "Date ASC")
         For Each dr As DataRow In drarr
             Dim drDLPlan() As dsSOLBEFEN.ДолжЛица_ПланыRow
             drDLPlan = RUP.PlanDS.ДолжЛица_Планы.Select("КодДолжЛица=" & dr("IDRow"))
@@ -217,13 +217,13 @@ Public Class DialogSigns
     Private Sub bbiDelete_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles bbiDelete.ItemClick
         Dim dr2 As DataRow = GridDL.GetFocusedDataRow
         If Not dr2 Is Nothing Then
-            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr2("Код"), 3, "", Nothing, Nothing)
+            RUP.AddRowChanges(TableChanges, RUP.PlanDS.DataSetName, RUP.PlanDS.ДолжностныеЛица.TableName, dr2("Код"), UPVRecordStatus.Deleted, "", Nothing, Nothing)
         End If
         Dim sFilter As String = ""
         Dim drTC As DataRow
         ' The row is only hidden here and is removed on OK. The filter excludes every queued
         ' deletion, e.g. "Код<>5 and Код<>8".
-        For Each drTC In TableChanges.Select("TableName='" & RUP.PlanDS.ДолжностныеЛица.TableName & "' and Status=" & 3)
+        For Each drTC In TableChanges.Select("TableName='" & RUP.PlanDS.ДолжностныеЛица.TableName & "' and Status=" & UPVRecordStatus.Deleted)
             sFilter &= IIf(sFilter = "", "", " and ") & "Код<>" & drTC("IDRow")
         Next
         Dim dv As DataView = New DataView(RUP.PlanDS.ДолжностныеЛица)
