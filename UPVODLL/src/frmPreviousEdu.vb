@@ -101,7 +101,7 @@ Public Class frmPreviousEdu
         Dim p As SOLBEFEN.dsSOLBEFEN.ПадежныеЗначенияRow
         ' Status 1 marks rows added in this session. Only these rows get the six case forms
         ' seeded.
-        foundRows = TableChanges.Select("Status=" & 1)
+        foundRows = TableChanges.Select("Status=" & UPVRecordStatus.Added)
         For i As Integer = 0 To foundRows.Length - 1
             Dim r1 As DataRow = foundRows(i)
             r = fRUP.PlanDS.ПредОбразование.FindByКод(r1("IDRow"))
@@ -142,7 +142,7 @@ Public Class frmPreviousEdu
 
         ' Only the document name and the issuing organization have stored case forms. Edits to
         ' other fields are not mirrored here.
-        foundRows = TableChanges.Select("Status=" & 2 & " AND TableName = 'ПредОбразование' AND (FieldName = 'НаименованиеДокумента' OR FieldName = 'ОбразоватОрганизация')")
+        foundRows = TableChanges.Select("Status=" & UPVRecordStatus.Modified & " AND TableName = 'ПредОбразование' AND (FieldName = 'НаименованиеДокумента' OR FieldName = 'ОбразоватОрганизация')")
         For i As Integer = 0 To foundRows.Length - 1
             Dim r1 As DataRow = foundRows(i)
             r = fRUP.PlanDS.ПредОбразование.FindByКод(r1("IDRow"))
@@ -157,7 +157,7 @@ Public Class frmPreviousEdu
 
         ' Deletions run after the loops above, so FindByКод in those loops still finds the rows.
         ' Delete removes a row added in this session outright; other rows are marked for deletion.
-        foundRows = TableChanges.Select("Status=" & 3)
+        foundRows = TableChanges.Select("Status=" & UPVRecordStatus.Deleted)
         For i As Integer = 0 To foundRows.Length - 1
             Dim r1 As DataRow = foundRows(i)
             r = fRUP.PlanDS.ПредОбразование.FindByКод(r1("IDRow"))
@@ -460,9 +460,9 @@ Public Class frmPreviousEdu
             ' A detached row is the grid's new-item row, which is not yet in the table, so there
             ' is nothing to log.
             If r.RowState <> DataRowState.Detached Then
-                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), 3, "", Nothing, Nothing)
+                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), UPVRecordStatus.Deleted, "", Nothing, Nothing)
                 Dim filter As String = ""
-                Dim rCh() As DataRow = TableChanges.Select("TableName='" & fRUP.PlanDS.ПредОбразование.TableName & "' and Status=" & 3)
+                Dim rCh() As DataRow = TableChanges.Select("TableName='" & fRUP.PlanDS.ПредОбразование.TableName & "' and Status=" & UPVRecordStatus.Deleted)
                 For Each rr As DataRow In rCh
                     ' Every pending deletion is excluded from the view. For example, pending IDs 5
                     ' and 7 give "Код<>5 and Код<>7".
@@ -494,21 +494,21 @@ Public Class frmPreviousEdu
         ' instead of being added to the table.
         If r.RowState = DataRowState.Detached Then
             If Trim(Main.GetStrValueIsDBNull(r("НаименованиеДокумента"))) = "" Then
-                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), 3, "", Nothing, Nothing)
+                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), UPVRecordStatus.Deleted, "", Nothing, Nothing)
             Else
                 fRUP.PlanDS.ПредОбразование.Rows.Add(r)
-                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), 1, "", Nothing, Nothing)
+                fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), UPVRecordStatus.Added, "", Nothing, Nothing)
             End If
         Else
             ' A row logged as added gets no field entries, because OK treats the whole row as new.
-            If TableChanges.Select("Status = " & 1 & " AND IdRow = " & r("Код")).Length = 0 Then
+            If TableChanges.Select("Status = " & UPVRecordStatus.Added & " AND IdRow = " & r("Код")).Length = 0 Then
                 ' Each field keeps a single Status 2 entry. Later edits update only its new value,
                 ' so the first old value is kept.
-                Dim r1() As DataRow = TableChanges.Select("Status = " & 2 & " AND IdRow = " & r("Код") & " AND TableName = 'ПредОбразование' AND FieldName = '" & e.Column.FieldName & "'")
+                Dim r1() As DataRow = TableChanges.Select("Status = " & UPVRecordStatus.Modified & " AND IdRow = " & r("Код") & " AND TableName = 'ПредОбразование' AND FieldName = '" & e.Column.FieldName & "'")
                 If r1.Length > 0 Then
                     r1(0)("NewValue") = r(e.Column.FieldName)
                 Else
-                    fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), 2, e.Column.FieldName, r(e.Column.FieldName, DataRowVersion.Current), r(e.Column.FieldName))
+                    fRUP.AddRowChanges(TableChanges, fRUP.PlanDS.DataSetName, fRUP.PlanDS.ПредОбразование.TableName, r("Код"), UPVRecordStatus.Modified, e.Column.FieldName, r(e.Column.FieldName, DataRowVersion.Current), r(e.Column.FieldName))
                 End If
             End If
         End If
