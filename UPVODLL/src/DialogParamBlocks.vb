@@ -561,7 +561,7 @@ Public Class DialogParamBlocks
 
 
     Private Sub TreeList1_CustomDrawNodeCell(ByVal sender As Object, ByVal e As DevExpress.XtraTreeList.CustomDrawNodeCellEventArgs) Handles TreeList1.CustomDrawNodeCell
-        Dim r As DataRow = CType(fModPlan.RUP.PlanDS.ПланыЦиклы, DataTable).Rows.Find(e.Node("Код"))
+        Dim r As DataRow = fModPlan.RUP.PlanDS.ПланыЦиклы.Rows.Find(e.Node("Код"))
         If e.Column.FieldName = "Идентификатор" And r("Факультативы") = True Then
             Dim r1 As Rectangle = e.Bounds
             ' Optional blocks get a green fill, a 3x3 crimson mark in the top-left corner, and
@@ -593,11 +593,11 @@ Public Class DialogParamBlocks
         End If
         Dim oldValue As Boolean = False
         ' A null flag counts as False, so the first toggle sets it to True.
-        If Not CType(currRow, DataRow).IsNull("Факультативы") Then
-            oldValue = CType(currRow, DataRow)("Факультативы")
+        If Not currRow.IsNull("Факультативы") Then
+            oldValue = currRow("Факультативы")
         End If
         currRow.Факультативы = Not oldValue
-        fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(CType(currRow, DataRow)("Код")), UPVRecordStatus.Modified, "Факультативы", oldValue, CType(currRow, DataRow)("Факультативы"))
+        fModPlan.RUP.AddRowChanges(TableChanges, fModPlan.RUP.PlanDS.DataSetName, fModPlan.RUP.PlanDS.ПланыЦиклы.TableName, CInt(currRow("Код")), UPVRecordStatus.Modified, "Факультативы", oldValue, currRow("Факультативы"))
         ' Direct children take the block's new value. UpdateFaculBlock passes every such journal
         ' entry on when OK is pressed.
         For Each r As DataRow In fModPlan.RUP.PlanDS.ПланыЦиклы.Select("КодРодителя = " & currRow("Код"))
