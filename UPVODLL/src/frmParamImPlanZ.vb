@@ -69,7 +69,7 @@ Public Class frmParamImPlanZ
         ' Positional pipe-separated fields after "&newz": OST, CountC, semesters, sessions,
         ' MaxCountD, EduForm, MagM3 and Military as 1/0, TypeHours. For example, session mode with
         ' 2 chosen gives semesters 1 and sessions 2.
-        Main.file_name = "&newz|" & FFormMain.myRUP.OST & "|" & FFormMain.myRUP.CountC & "|" & iSes.ToString & "|" & iMod.ToString & "|" & FFormMain.myRUP.GYP.MaxCountD & "|" & FFormMain.myRUP.EduForm & "|" & If(FFormMain.myRUP.Settings.MagM3, 1, 0).ToString & "|" & If(FFormMain.myRUP.Settings.Military, 1, 0).ToString & "|" & Main.GetValueIsDBNull(CType(FFormMain.myRUP.PlanParamRow, DataRow)("TypeHours"))
+        Main.file_name = "&newz|" & FFormMain.myRUP.OST & "|" & FFormMain.myRUP.CountC & "|" & iSes.ToString & "|" & iMod.ToString & "|" & FFormMain.myRUP.GYP.MaxCountD & "|" & FFormMain.myRUP.EduForm & "|" & If(FFormMain.myRUP.Settings.MagM3, 1, 0).ToString & "|" & If(FFormMain.myRUP.Settings.Military, 1, 0).ToString & "|" & Main.GetValueIsDBNull(FFormMain.myRUP.PlanParamRow("TypeHours"))
 
         FFormMainNew = New frnMain
 
@@ -80,7 +80,7 @@ Public Class frmParamImPlanZ
         MyRebuildPlan = New cRebuildPlanZ(RUP, NewRUP, Me)
         MyRebuildPlan.ImportInformationInRUPZ()
         NewRUP.ModulPlan.InitProgramName()
-        If Main.GetValueIsDBNull(CType(NewRUP.MyPlanRow, DataRow)("Сокращённое")) OrElse Main.GetValueIsDBNull(CType(NewRUP.MyPlanRow, DataRow)("Индивидуальный")) Then
+        If Main.GetValueIsDBNull(NewRUP.MyPlanRow("Сокращённое")) OrElse Main.GetValueIsDBNull(NewRUP.MyPlanRow("Индивидуальный")) Then
             FFormMainNew.ShowModule()
         End If
         FFormMainNew.SetDataSources(NewRUP)
