@@ -35,10 +35,10 @@ Partial Public Class frmParamGlobalCheck
         Me.numSrokOWeeks.Value = 0
         If fRup.asAspFGT2022 Then
             If Not fRup.MyPlanRow.ООПRowByООП_Планы Is Nothing Then
-                If Main.GetValueIsDBNull(CType(fRup.MyPlanRow.ООПRowByООП_Планы, DataRow).Item("СрокЛет")) > 0 Then
+                If Main.GetValueIsDBNull(fRup.MyPlanRow.ООПRowByООП_Планы.Item("СрокЛет")) > 0 Then
                     ' The year count comes from the linked ООП row, plus one year when not OchF. A
                     ' missing row or a value not above 0 keeps the year chosen by EduForm.
-                    Me.numSrokOYear.Value = Main.GetValueIsDBNull(CType(fRup.MyPlanRow.ООПRowByООП_Планы, DataRow).Item("СрокЛет")) + If(fRup.OchF, 0, 1)
+                    Me.numSrokOYear.Value = Main.GetValueIsDBNull(fRup.MyPlanRow.ООПRowByООП_Планы.Item("СрокЛет")) + If(fRup.OchF, 0, 1)
                 End If
             End If
             Me.numSrokOMonth.Value = 0
