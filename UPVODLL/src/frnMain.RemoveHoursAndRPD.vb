@@ -82,18 +82,18 @@ Partial Public Class frnMain
             DesRUP.DPivotTbl.Grid.Cell(DesRUP.DPivotTbl.iNumberKontNag, DesRUP.DPivotTbl.jNumberUchNag).Text = myRUP.LabelContactR(False) & " (" & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр.") & "час/год)"
 
             DesRUP.DCourse.Rebuild()
-            CType(DesRUP.DReduceNew.Grid.Columns("Name"), GridColumn).Summary(0).DisplayFormat = " Итого з.е./" & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр.") & "часов (без факультативов)"
+            DesRUP.DReduceNew.Grid.Columns("Name").Summary(0).DisplayFormat = " Итого з.е./" & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр.") & "часов (без факультативов)"
 
             DesRUP.DPrPreparing.Grid.Bands.Item("grPrPreparingBand").Caption = "Объем практической подготовки " & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "(акад. час)", "(астр. час)")
 
-            CType(DesRUP.DPlanModule.MainGridFooter.Columns("Name"), GridColumn).Summary(0).DisplayFormat = " Итого з.е./" & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "Акад.", "Астр.") & "часов (без факультативов)"
+            DesRUP.DPlanModule.MainGridFooter.Columns("Name").Summary(0).DisplayFormat = " Итого з.е./" & IIf(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "Акад.", "Астр.") & "часов (без факультативов)"
             If Not DesRUP.DPlanModule.VisInfoOnCourses Then
                 ' This swaps the previous unit label for the new one inside the existing format,
                 ' leaving the rest of the text as it is.
-                CType(DesRUP.DPlanModule.MainGridFooter.Columns("Name"), GridColumn).Summary(1).DisplayFormat = CType(DesRUP.DPlanModule.MainGridFooter.Columns("Name"), GridColumn).Summary(1).DisplayFormat.Replace(If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "астр.", "акад."), If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр."))
+                DesRUP.DPlanModule.MainGridFooter.Columns("Name").Summary(1).DisplayFormat = DesRUP.DPlanModule.MainGridFooter.Columns("Name").Summary(1).DisplayFormat.Replace(If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "астр.", "акад."), If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр."))
             End If
             If Not DesRUP.DPlanModule.VisInfoOnCourses Then
-                CType(DesRUP.DPlanModule.MainGridFooter.Columns("Name"), GridColumn).Summary(2).DisplayFormat = CType(DesRUP.DPlanModule.MainGridFooter.Columns("Name"), GridColumn).Summary(2).DisplayFormat.Replace(If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "астр.", "акад."), If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр."))
+                DesRUP.DPlanModule.MainGridFooter.Columns("Name").Summary(2).DisplayFormat = DesRUP.DPlanModule.MainGridFooter.Columns("Name").Summary(2).DisplayFormat.Replace(If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "астр.", "акад."), If(GetValueIsDBNull(myRUP.PlanParamRow.TypeHours) = 0, "акад.", "астр."))
             End If
 
             UcPlan1.UpdateHeadersHType()
