@@ -200,7 +200,7 @@ Public Class DialogKafList
         Next
         Dim tmpCod As Integer = 0
         For Each kafrow In arrKafs
-            tmpCod = Math.Max(tmpCod, Math.Max(CInt(kafrow.Код), CInt(kafrow.Номер)))
+            tmpCod = Math.Max(tmpCod, Math.Max(kafrow.Код, kafrow.Номер))
         Next
         For Each kafrow In arrKafs
             tmpCod += 1
