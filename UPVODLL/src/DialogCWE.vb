@@ -31,7 +31,7 @@ Public Class DialogCWE
 
     End Sub
 
-    Private Sub DialogStart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DialogCWE_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Codes other than 1, 2, 3 or 6, including the 0 stored by cancelling, open on half-week.
         ComboBoxItemsCount.Text = "полунеделя"

@@ -106,7 +106,7 @@ Partial Public Class DialogNewPlan
     End Sub
     '---------------------------------------------------------
 
-    Private Sub DialogStart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load '_________________________________ ЗАГРУЗКА
+    Private Sub DialogNewPlan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load '_________________________________ ЗАГРУЗКА
         ActionCode = 0
         GUI_Tuning()
     End Sub

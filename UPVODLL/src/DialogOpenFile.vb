@@ -36,7 +36,7 @@ Public Class DialogOpenFile
     Private FormType2 As Integer
     Public MinNewModAppVersion As Integer = 40000
 
-    Private Sub DialogStart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DialogOpenFile_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         animatedImage = New Bitmap(My.Resources.loading42)
         PictureEdit1.Visible = False
         PictureEdit1.Enabled = True

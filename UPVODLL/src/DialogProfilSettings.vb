@@ -16,7 +16,7 @@ Public Class DialogProfilSettings
         fRup = vRUP
     End Sub
 
-    Private Sub DialogCmptSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DialogProfilSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         With fRup.PlanParamRow
             rbtEqual.Checked = .IsEqualsCmpt
             rbtNotEqual.Checked = Not .IsEqualsCmpt

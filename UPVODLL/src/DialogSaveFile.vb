@@ -42,7 +42,7 @@ Public Class DialogSaveFile
             If RUP.FileName = "" Or s = "[DB]" Or s = "" Or s = "\" Then rbDB.Checked = True Else rbPathUsers.Checked = True
         End If
     End Sub
-    Private Sub DialogStart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DialogSaveFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If RUP.EduVPO Then
             ' When several flags are set, the later line decides which level stays checked.

@@ -41,7 +41,7 @@ Public Class DialogSpecListSPO
         Me.Close()
     End Sub
 
-    Private Sub DialogSpecList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub DialogSpecListSPO_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Label2.Text = "Выберите подходящую специальность/профессию или введите другой шифр в листе Титул и повторите проверку. Если нужная специальность/профессия отсутствует в списке, сообщите об этом разработчикам."
         If dt Is Nothing Then Exit Sub
         Dim Vpo As Integer, Spo As Single, Obr, ТипГос As Integer

@@ -63,7 +63,7 @@ Public Class DialogVidDeyat
         Me.Close()
     End Sub
 
-    Private Sub DialogSpecList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DialogVidDeyat_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim DV As New DataView(MyRUP.PlanDS.ВидыДеятельности)
         ' Only activities of the plan's own programme (КодООП) are listed.
         DV.RowFilter = "([КодООП]=" & GetValueIsDBNull(MyRUP.MyPlanRow("КодООП")) & ")"

@@ -50,7 +50,7 @@ Public Class frmParamDistributeZ
     ''' controls and shrinks the window; saved parameters are copied into the controls; otherwise
     ''' AutoParam resets the plan to defaults.
     ''' </summary>
-    Private Sub frmParamDistribute_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmParamDistributeZ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If (Not IsDistribute) Then
             Me.Text = "Редактор часов и з.е."
             Me.GroupBox4.Visible = False

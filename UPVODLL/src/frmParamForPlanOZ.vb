@@ -50,7 +50,7 @@ Public Class frmParamForPlanOZ
         End Set
     End Property
 
-    Private Sub frmParamForPlanZ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmParamForPlanOZ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The spinners start disabled because optSame is checked by default.
         UpDownSrokYear.Enabled = False
         UpDownSrokMongth.Enabled = False
