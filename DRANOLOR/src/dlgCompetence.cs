@@ -243,9 +243,9 @@ namespace DRANOLOR
             // Ticks are only added here, never removed. A competency chosen by any child
             // discipline becomes ticked.
             foreach (dsSOLBEFEN.ПланыСтрокиRow rowChildDisc in rowChildDiscs)
-                foreach (dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow rowСmptDisc in ws.plds.ПланыКомпетенцииДисциплины.Select("КодСтроки="
+                foreach (dsSOLBEFEN.ПланыКомпетенцииДисциплиныRow rowCmptDisc in ws.plds.ПланыКомпетенцииДисциплины.Select("КодСтроки="
                     + rowChildDisc.Код.ToString() + " and " + ws.DefFilterOOPCode("КодПрофиля", 0)))
-                    foreach (DataRow rowCmpt in dtable.Select("Код = " + rowСmptDisc.КодКомпетенции.ToString()))
+                    foreach (DataRow rowCmpt in dtable.Select("Код = " + rowCmptDisc.КодКомпетенции.ToString()))
                         rowCmpt["Select"] = true;
         }
         private void tsbSelAll_Click(object sender, EventArgs e)

@@ -58,8 +58,8 @@ namespace DRANOLOR
 
             // The sort order fixes the sibling order in the tree: level and standard type
             // descending, then qualification and code ascending.
-            SqlDataAdapter ada_ooп = new SqlDataAdapter(SOLBEFEN.Global.GetSelectCommand(ws.plds.ООП) + " ORDER BY УровеньОбразования DESC, ТипГОСа DESC, Квалификация ASC, Шифр ASC", Global.cnn);
-            ada_ooп.Fill(ws.plds.ООП);
+            SqlDataAdapter ada_oop = new SqlDataAdapter(SOLBEFEN.Global.GetSelectCommand(ws.plds.ООП) + " ORDER BY УровеньОбразования DESC, ТипГОСа DESC, Квалификация ASC, Шифр ASC", Global.cnn);
+            ada_oop.Fill(ws.plds.ООП);
             foreach (dsSOLBEFEN.ООПRow rw in ws.plds.ООП)
             {
                 // A missing Источник is derived from the key. Rows already in the database (Код >

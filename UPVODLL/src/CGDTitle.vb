@@ -805,16 +805,16 @@ Public Class CGDTitle
                     ' With groups and standards it is the template text plus ". Профессиональные
                     ' стандарты". With groups only, the template text stays unchanged.
                     If (Not flagGroupPS) Or flagPS Then
-                        Dim Сell200 As FastReport.Table.TableCell
-                        Сell200 = FR.FindObject("Cell200")
+                        Dim Cell200 As FastReport.Table.TableCell
+                        Cell200 = FR.FindObject("Cell200")
 
-                        If Сell200 IsNot Nothing Then
+                        If Cell200 IsNot Nothing Then
 
 
                             If Not flagGroupPS Then
-                                Сell200.Text = "Профессиональные стандарты"
+                                Cell200.Text = "Профессиональные стандарты"
                             Else
-                                Сell200.Text += ". Профессиональные стандарты"
+                                Cell200.Text += ". Профессиональные стандарты"
                             End If
 
                         End If

@@ -454,7 +454,7 @@ Public Class CImestr
         If ((lastcourse > 0) And (lastsemestr > 0)) Then
             lastsym = ParentGYP(lastcourse)(lastsemestr).LastSymbol
         End If
-        Dim NPDСount As Integer = 0
+        Dim NPDCount As Integer = 0
         For w As Integer = 1 To AllWeeks.Count
             Dim Curw As CWeekItem = Me(w)
             For d As Integer = 1 To Curw.CountD
@@ -462,19 +462,19 @@ Public Class CImestr
                     cursym = Curw(d).КодВидаДеятельности
                     If (cursym <> 15) Then
                         ' накапливаем данные
-                        SumNPD(sym_code, lastsym, cursym, NPDСount, val)
+                        SumNPD(sym_code, lastsym, cursym, NPDCount, val)
                         lastsym = cursym
-                        NPDСount = 0
+                        NPDCount = 0
                     Else
                         If Not Curw(d).Переаттестована Then
-                            NPDСount += Curw.WeightEl
+                            NPDCount += Curw.WeightEl
                         End If
                     End If
                 End If
             Next
         Next
         ' прибавляем накопившиеся дни НПД
-        If NPDСount > 0 Then
+        If NPDCount > 0 Then
             lastcourse = 0
             lastsemestr = 0
             If (Num = ParentGYP.CountI) AndAlso (ParentCourse.Num < ParentGYP.CountC) Then
@@ -489,7 +489,7 @@ Public Class CImestr
             Else
                 cursym = 13
             End If
-            SumNPD(sym_code, lastsym, cursym, NPDСount, val)
+            SumNPD(sym_code, lastsym, cursym, NPDCount, val)
         End If
         Return val
     End Function

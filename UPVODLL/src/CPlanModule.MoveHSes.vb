@@ -20,14 +20,14 @@ Partial Public Class CPlanModule
         End If
 
         Dim bMove As Boolean = False
-        ' This inverts the flat number. With CountS = 2 and NewNum = 6, newС = 5 \ 2 + 1 = 3 and
+        ' This inverts the flat number. With CountS = 2 and NewNum = 6, newC = 5 \ 2 + 1 = 3 and
         ' newIm = 6 - 2 * 2 = 2.
-        Dim newС As Integer = (NewNum - 1) \ CountS + 1
-        Dim newIm As Integer = NewNum - (newС - 1) * CountS
+        Dim newC As Integer = (NewNum - 1) \ CountS + 1
+        Dim newIm As Integer = NewNum - (newC - 1) * CountS
 
         ' The user is asked only when the target session total is filled. Otherwise bMove stays
         ' False and the source values replace the target.
-        If Not IsDBNull(vRow("ЧасовИтого_S" & CStr((newС - 1) * CountS + newIm))) Then
+        If Not IsDBNull(vRow("ЧасовИтого_S" & CStr((newC - 1) * CountS + newIm))) Then
             Dim i As Integer = MsgBox(If(iStep = 1, "Следующая", "Предыдущая") & " сессия не пустая. Выберите способ переноса данных " & vbNewLine & "(Да) суммировать данные, (Нет) заменить данные, (Отмена) отменить действие", MsgBoxStyle.YesNoCancel, "Перенос данных")
             Select Case i
                 Case MsgBoxResult.Cancel
@@ -101,9 +101,9 @@ Partial Public Class CPlanModule
             ' row. In the merge case the source row stays with Количество = 0.
             Dim rRows() As dsSOLBEFEN.ПланыНовыеЧасыRow = CType(RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & GetValueIsDBNull(vRow("ID")) & " and КодВидаРаботы=" & ctrlObj.Code & " and Курс=" & C & " and Сессия=" & Im), dsSOLBEFEN.ПланыНовыеЧасыRow())
             For Each rRow As dsSOLBEFEN.ПланыНовыеЧасыRow In rRows
-                nRows = CType(RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & GetValueIsDBNull(vRow("ID")) & " and КодВидаРаботы=" & ctrlObj.Code & " and Курс=" & newС & " and Сессия=" & newIm), dsSOLBEFEN.ПланыНовыеЧасыRow())
+                nRows = CType(RUP.PlanDS.ПланыНовыеЧасы.Select("КодОбъекта=" & GetValueIsDBNull(vRow("ID")) & " and КодВидаРаботы=" & ctrlObj.Code & " and Курс=" & newC & " and Сессия=" & newIm), dsSOLBEFEN.ПланыНовыеЧасыRow())
                 If nRows.Length = 0 Then
-                    rRow.Курс = CShort(newС)
+                    rRow.Курс = CShort(newC)
                     rRow.Сессия = CByte(newIm)
                 Else
                     ' When summing, the quantities are added; when replacing, the source quantity
@@ -115,7 +115,7 @@ Partial Public Class CPlanModule
             ' Control totals for this control type are recalculated for both the old and the new
             ' course.
             CorrectItogCtrl(C, CInt(GetValueIsDBNull(vRow("ID"))), ctrlObj.Code)
-            CorrectItogCtrl(newС, CInt(GetValueIsDBNull(vRow("ID"))), ctrlObj.Code)
+            CorrectItogCtrl(newC, CInt(GetValueIsDBNull(vRow("ID"))), ctrlObj.Code)
 
             ' Only course-level rows are used here, meaning Сессия null or 0 with a positive
             ' quantity, ordered by course. The short name gets GetStrImestrNum(Курс) repeated
@@ -161,7 +161,7 @@ Partial Public Class CPlanModule
         ' session hours left but still holds a course total, then ЧасовИтого or ZET (by
         ' IsWithoutZET), their Pj pair, Weeks and Days move to the new course and are cleared in
         ' the old one.
-        If (RUP.CountS > 0) And (newС <> C) Then
+        If (RUP.CountS > 0) And (newC <> C) Then
             Dim dSumH As Decimal = 0
             Dim dSumWithoutZet As Decimal = 0
             For i As Integer = 1 To RUP.CountS
@@ -177,24 +177,24 @@ Partial Public Class CPlanModule
             If dSumH = 0 And dSumWithoutZet > 0 Then
                 If bMove Then
                     If GetValueIsDBNull(vRow("IsWithoutZET")) Then
-                        vRow("ЧасовИтогоPj" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ЧасовИтогоPj" & CStr(newС))) + GetValueIsDBNull(vRow("ЧасовИтогоPj" & CStr(C))))
-                        vRow("ЧасовИтого" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ЧасовИтого" & CStr(newС))) + GetValueIsDBNull(vRow("ЧасовИтого" & CStr(C))))
+                        vRow("ЧасовИтогоPj" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ЧасовИтогоPj" & CStr(newC))) + GetValueIsDBNull(vRow("ЧасовИтогоPj" & CStr(C))))
+                        vRow("ЧасовИтого" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ЧасовИтого" & CStr(newC))) + GetValueIsDBNull(vRow("ЧасовИтого" & CStr(C))))
                     Else
-                        vRow("ZETPj" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ZETPj" & CStr(newС))) + GetValueIsDBNull(vRow("ZETPj" & CStr(C))))
-                        vRow("ZET" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ZET" & CStr(newС))) + GetValueIsDBNull(vRow("ZET" & CStr(C))))
+                        vRow("ZETPj" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ZETPj" & CStr(newC))) + GetValueIsDBNull(vRow("ZETPj" & CStr(C))))
+                        vRow("ZET" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("ZET" & CStr(newC))) + GetValueIsDBNull(vRow("ZET" & CStr(C))))
                     End If
-                    vRow("Weeks" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("Weeks" & CStr(newС))) + GetValueIsDBNull(vRow("Weeks" & CStr(C))))
-                    vRow("Days" & CStr(newС)) = SetValueIsDBNull(GetValueIsDBNull(vRow("Days" & CStr(newС))) + GetValueIsDBNull(vRow("Days" & CStr(C))))
+                    vRow("Weeks" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("Weeks" & CStr(newC))) + GetValueIsDBNull(vRow("Weeks" & CStr(C))))
+                    vRow("Days" & CStr(newC)) = SetValueIsDBNull(GetValueIsDBNull(vRow("Days" & CStr(newC))) + GetValueIsDBNull(vRow("Days" & CStr(C))))
                 Else
                     If GetValueIsDBNull(vRow("IsWithoutZET")) Then
-                        vRow("ЧасовИтого" & CStr(newС)) = vRow("ЧасовИтого" & CStr(C))
-                        vRow("ЧасовИтогоPj" & CStr(newС)) = vRow("ЧасовИтогоPj" & CStr(C))
+                        vRow("ЧасовИтого" & CStr(newC)) = vRow("ЧасовИтого" & CStr(C))
+                        vRow("ЧасовИтогоPj" & CStr(newC)) = vRow("ЧасовИтогоPj" & CStr(C))
                     Else
-                        vRow("ZET" & CStr(newС)) = vRow("ZET" & CStr(C))
-                        vRow("ZETPj" & CStr(newС)) = vRow("ZETPj" & CStr(C))
+                        vRow("ZET" & CStr(newC)) = vRow("ZET" & CStr(C))
+                        vRow("ZETPj" & CStr(newC)) = vRow("ZETPj" & CStr(C))
                     End If
-                    vRow("Weeks" & CStr(newС)) = vRow("Weeks" & CStr(C))
-                    vRow("Days" & CStr(newС)) = vRow("Days" & CStr(C))
+                    vRow("Weeks" & CStr(newC)) = vRow("Weeks" & CStr(C))
+                    vRow("Days" & CStr(newC)) = vRow("Days" & CStr(C))
                 End If
                 vRow("ZET" & CStr(C)) = DBNull.Value
                 vRow("ZETPj" & CStr(C)) = DBNull.Value
@@ -207,22 +207,22 @@ Partial Public Class CPlanModule
         End If
         ' Totals are rebuilt bottom-up: target session, then the whole row, then course ZET, which
         ' applies only when IsWithoutZET is not set.
-        FillSessionItogHours(CInt(vRow("ID")), CInt(vRow("Levelnum")), newС, newIm, False)
-        FillSessionItogHoursPj(CInt(vRow("ID")), CInt(vRow("Levelnum")), newС, newIm, False)
+        FillSessionItogHours(CInt(vRow("ID")), CInt(vRow("Levelnum")), newC, newIm, False)
+        FillSessionItogHoursPj(CInt(vRow("ID")), CInt(vRow("Levelnum")), newC, newIm, False)
 
         FillItogHours(vRow("ID"), vRow("Levelnum"))
 
         If Not GetValueIsDBNull(vRow("IsWithoutZET")) Then
             FillImestrItogHours(vRow("ID"), vRow("LevelNum"), C, 1)
-            FillImestrItogHours(vRow("ID"), vRow("LevelNum"), newС, 1)
+            FillImestrItogHours(vRow("ID"), vRow("LevelNum"), newC, 1)
         End If
 
         UpdateInformAboutDiscSes(vRow, C, Im, True)
-        UpdateInformAboutDiscSes(vRow, newС, newIm, True)
-        UpdateInformAboutDiscIm(vRow, newС, 1, True)
+        UpdateInformAboutDiscSes(vRow, newC, newIm, True)
+        UpdateInformAboutDiscIm(vRow, newC, 1, True)
         ' Practice distribution follows only when course-level values were actually moved.
         If (iToZET) Then
-            MoveDistrPractice(vRow, C, 1, newС, 1)
+            MoveDistrPractice(vRow, C, 1, newC, 1)
         End If
 
         ' The old course is refreshed after MoveDistrPractice, so it reflects what that call took
@@ -234,19 +234,19 @@ Partial Public Class CPlanModule
         If vRow("Levelnum") > 1 Then
             pr = Me(vRow("LevelNum") - 1).Rows.Find(vRow("IDParent"))
             UpdateInformAboutDiscSes(pr, C, Im, True)
-            UpdateInformAboutDiscSes(pr, newС, newIm, True)
+            UpdateInformAboutDiscSes(pr, newC, newIm, True)
             UpdateInformAboutDiscIm(pr, C, 1, True)
-            UpdateInformAboutDiscIm(pr, newС, 1, True)
+            UpdateInformAboutDiscIm(pr, newC, 1, True)
             For Each ctrlType As CControlType In ParentPlan.ControlsColl
                 UpdateControlsSesMod(ctrlType, pr, C, Im)
-                UpdateControlsSesMod(ctrlType, pr, newС, newIm)
+                UpdateControlsSesMod(ctrlType, pr, newC, newIm)
             Next
-            FillZETImestr(pr("ID"), pr("Levelnum"), newС, 1, False)
+            FillZETImestr(pr("ID"), pr("Levelnum"), newC, 1, False)
             FillZETImestr(pr("ID"), pr("Levelnum"), C, 1, False)
-            FillRowSession(pr("ID"), pr("Levelnum"), newС, newIm, False)
+            FillRowSession(pr("ID"), pr("Levelnum"), newC, newIm, False)
             FillRowSession(pr("ID"), pr("Levelnum"), C, Im, False)
         End If
-        C = newС
+        C = newC
         Im = newIm
 
         ' For a discipline whose alternatives must match, sibling rows under the same parent are

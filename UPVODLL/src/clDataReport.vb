@@ -602,10 +602,10 @@ Public Class clDataReport
                 Dim strTFReport As String = ""
                 Name1 = ""
                 ' A link qualifies when any of the standard, ОТФ or ТФ codes is set.
-                For Each rowПlanCompPS As ПланыКомпетенцииПрофСтандартыRow In fRUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(isNull(КодПС,0)>0 or isNull(КодОТФ,0)>0 or isNull(КодТФ,0)>0) and КодКомпетенции=" & rowПланыКомпетенции.Код)
-                    Dim PSRow As псСтандартыRow = rowПlanCompPS.псСтандартыRow
-                    Dim OTFRow As псОбобщенныеФункцииRow = rowПlanCompPS.псОбобщенныеФункцииRow
-                    Dim TFRow As псФункцииRow = rowПlanCompPS.псФункцииRow
+                For Each rowPlanCompPS As ПланыКомпетенцииПрофСтандартыRow In fRUP.PlanDS.ПланыКомпетенцииПрофСтандарты.Select("(isNull(КодПС,0)>0 or isNull(КодОТФ,0)>0 or isNull(КодТФ,0)>0) and КодКомпетенции=" & rowПланыКомпетенции.Код)
+                    Dim PSRow As псСтандартыRow = rowPlanCompPS.псСтандартыRow
+                    Dim OTFRow As псОбобщенныеФункцииRow = rowPlanCompPS.псОбобщенныеФункцииRow
+                    Dim TFRow As псФункцииRow = rowPlanCompPS.псФункцииRow
                     'ПС
                     If PSRow IsNot Nothing AndAlso Not ListTFFull.Contains(PSRow.Код) Then
                         Name1 &= If(Name1 = "", "", vbNewLine) & PSRow.НомерВГруппе & " " & fRUP.ZamenaBigOnSmall(GetStrValueIsDBNull(PSRow.Item("НаименованиеСтандарта")))
