@@ -110,7 +110,7 @@ namespace DevExpress.XtraGrid
             set { dataSource = value; columnsPending = true; MainView.OnDataSourceChanged(); DataSourceChanged?.Invoke(this, EventArgs.Empty); }
         }
         public string DataMember { get => dataMember; set { dataMember = value ?? ""; if (dataSource != null) MainView.OnDataSourceChanged(); } }
-        public new event EventHandler DataSourceChanged;
+        public event EventHandler DataSourceChanged;
 
         public BaseView MainView
         {

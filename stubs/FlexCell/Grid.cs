@@ -392,7 +392,7 @@ namespace FlexCell
             Select(area.Y, area.X, area.Bottom - 1, area.Right - 1);
         }
 
-        internal new void Select(int r1, int c1, int r2, int c2)
+        internal void Select(int r1, int c1, int r2, int c2)
         {
             Selection = new Range(this, r1, c1, r2, c2);
             SelChange?.Invoke(this, new SelChangeEventArgs(Selection.FirstRow, Selection.FirstCol, Selection.LastRow, Selection.LastCol));
