@@ -324,11 +324,12 @@ namespace SOLBEFEN
             }
             bool oldv = false;
             // Constraints are off during loading because rows are added before the rows they refer
-            // to. They are switched back on at the end, where any violation is reported instead of
-            // thrown.
+            // to. They are switched back on at the end (a failed title import returns before it),
+            // where any violation is reported instead of thrown.
             plds.EnforceConstraints = false;
             SOLBEFEN.Plan.clsPlans Plan = new SOLBEFEN.Plan.clsPlans(this,false);
             FError = !importPlans(xdoc, Plan, file_name, ref oldv);
+            if (FError) return false;
             // Standard types below 3.5 get the older block layout and the rest the newer one.
             if (Plan.dataR.ТипГОСа < 3.5f) { FillTableBlocksForFGOS3(Plan.dataR, false, Plan.MagM3); }
             else { FillTableBlocksForFGOS4(Plan.dataR, Plan.MagM3); }

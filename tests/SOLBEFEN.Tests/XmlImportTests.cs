@@ -75,6 +75,15 @@ namespace SOLBEFEN.Tests
         }
 
         [Fact]
+        public void ImportXML_VPO_FileWithoutTitleReturnsFalse()
+        {
+            var doc = new System.Xml.XmlDocument();
+            doc.LoadXml("<Документ><План><СтрокиПлана /></План></Документ>");
+            var ws = new clsWorkSpace(false, 2, 4f, "", "", "", true, null);
+            Assert.False(ws.ImportXML_VPO("plan.xml", doc));
+        }
+
+        [Fact]
         public void RUPInfoMini_ReadsCapitalisedPartTimeForm()
         {
             // The open dialog's file list reads plans with the mini read and filters them by form.
