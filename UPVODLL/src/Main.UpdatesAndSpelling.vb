@@ -6,7 +6,7 @@ Partial Module Main
         Dim nver As New _newVersionInfo
         Dim b As Boolean = False
         Try
-            Dim linkURL = "http://www.update-server.example/up_version.xml"
+            Dim linkURL = "https://www.update-server.example/up_version.xml"
             Dim xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
             xmlDoc.Load(linkURL)
@@ -147,7 +147,7 @@ Partial Module Main
         Dim o_news As cNews = Nothing
         Dim res As New SortedList(Of String, cNews)
         Try
-            Dim linkURL = "http://www.update-server.example/up_version.xml"
+            Dim linkURL = "https://www.update-server.example/up_version.xml"
             Dim xmlDoc = New XmlDocument()
             xmlDoc.XmlResolver = Nothing
             xmlDoc.Load(linkURL)
