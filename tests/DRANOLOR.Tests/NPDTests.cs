@@ -37,5 +37,30 @@ namespace DRANOLOR.Tests
                 File.Delete(file);
             }
         }
+
+        /// <summary>Without npduni.xml the old files are read: a row takes its own Тип, with or without a Статус,
+        /// else its file's type (npd.xml 0, npdr.xml 1).</summary>
+        [Fact]
+        public void OldFiles_TypeOfRowElseOfFile()
+        {
+            string dir = Path.Combine(SOLBEFEN.Global.GetInstallPath(), "Dat");
+            string npd = Path.Combine(dir, "npd.xml"), npdr = Path.Combine(dir, "npdr.xml");
+            try
+            {
+                Directory.CreateDirectory(dir);
+                File.WriteAllText(npd, "<Документ><НПД Дата=\"2025-01-01\" Наименование=\"Новый год\"/><НПД Дата=\"2025-01-02\" Наименование=\"Рабочий\" Тип=\"1\"/></Документ>");
+                File.WriteAllText(npdr, "<Документ><НПД Дата=\"2025-05-01\" Наименование=\"Праздник\" Статус=\"1\"/></Документ>");
+
+                var read = clsNPD.FillData(true);
+                Assert.Equal(0, read.Single(r => r.Наименование == "Новый год").Тип);
+                Assert.Equal(1, read.Single(r => r.Наименование == "Рабочий").Тип);
+                Assert.Equal(1, read.Single(r => r.Наименование == "Праздник").Тип);
+            }
+            finally
+            {
+                File.Delete(npd);
+                File.Delete(npdr);
+            }
+        }
     }
 }

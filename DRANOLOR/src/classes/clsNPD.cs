@@ -136,13 +136,13 @@ namespace DRANOLOR.classes
                         {
                             row.Тип = result;
                         }
-                        if ((node2.Attributes["Статус"] != null) && int.TryParse(node2.Attributes["Статус"].Value, out result))
-                        {
-                            row["Статус"] = result;
-                        }
                         else
                         {
                             row.Тип = type;
+                        }
+                        if ((node2.Attributes["Статус"] != null) && int.TryParse(node2.Attributes["Статус"].Value, out result))
+                        {
+                            row["Статус"] = result;
                         }
                         row.Примечание = node2.Attributes["Примечание"]?.Value;
                         npddt.AddНерабочиеПраздничныеДниRow(row);
