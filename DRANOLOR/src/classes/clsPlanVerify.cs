@@ -237,14 +237,14 @@ namespace DRANOLOR.classes
                         // with a different name is not reported.
                         if (podst.oldWS.plds.ПланыЦиклы.Select("Идентификатор = '" + row.Идентификатор + "'").Length == 0)
                         {
-                            AddError(podst.Name, "Соответствие структуры плана: в новом плане отсутствует блок '" + row.Идентификатор + " " + row.Цикл + "'", 2);
+                            AddError(podst.Name, "Соответствие структуры плана: в старом плане отсутствует блок '" + row.Идентификатор + " " + row.Цикл + "'", 2);
                         }
                     }
                     foreach (dsSOLBEFEN.ПланыЦиклыRow row in podst.oldWS.plds.ПланыЦиклы)
                     {
                         if (podst.newWS.plds.ПланыЦиклы.Select("Идентификатор = '" + row.Идентификатор + "'").Length == 0)
                         {
-                            AddError(podst.Name, "Соответствие структуры плана: в старом плане отсутствует блок '" + row.Идентификатор + " " + row.Цикл + "'", 2);
+                            AddError(podst.Name, "Соответствие структуры плана: в новом плане отсутствует блок '" + row.Идентификатор + " " + row.Цикл + "'", 2);
                         }
                     }
                 }
