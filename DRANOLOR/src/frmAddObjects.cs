@@ -536,7 +536,7 @@ namespace DRANOLOR
                         dict.Add(numCode36, countCode36 * 1000);
                         countCode36++;
                     }
-                    c.Номер = iNum + dict[numCode36];
+                    c.Номер = iNum++ + dict[numCode36];
                 }
             }
         }
