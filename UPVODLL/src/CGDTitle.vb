@@ -1981,10 +1981,13 @@ Public Class CGDTitle
                     ' 13 + addColEnd.
                     Dim strSign As Integer = If(asFENBEDOROst, 1 + addColStart, 13 + addColEnd)
                     Dim list As List(Of ApproveRow)
-                    ' Outside the military template, rows smesh+3 to smesh+9 are hidden.
-                    For zs As Integer = 3 To 9
-                        .Row(smesh + zs).Visible = False
-                    Next
+                    ' Outside the military template, rows smesh+3 to smesh+9 are hidden; the IO
+                    ' template keeps them, as its heading and approval are written there.
+                    If Not asFENBEDOROst Then
+                        For zs As Integer = 3 To 9
+                            .Row(smesh + zs).Visible = False
+                        Next
+                    End If
 
                     ' Signers restart rw at 0 and use the columns from strSign onward. So they
                     ' share rows with the activity block, which ends at column 11+addColEnd, and

@@ -82,4 +82,38 @@ Public Class EntryRowAndPrintTests
         Assert.Contains(frm.myRUP.Title.RUPText, previews(0))
         Assert.Contains("Календарный учебный график", previews(1))
     End Sub
+
+    <Fact>
+    Public Sub TitleOfAnOrdinaturaPlanOfFGOS3_ShowsItsHeadingAndApprover()
+        ' An ordinatura plan of ФГОС ВПО (3) prints on the IO template (laid as the plain grid); its approver, "Ректор" Иванов И.И.
+        Dim ord As frnMain = PlanWindow("&new", NewPlan("tpVO", "rbOrd", "rbGOS3"))
+        Dim rup As CRUP = ord.myRUP
+        Dim o = rup.PlanDS.ДолжностныеЛица.NewДолжностныеЛицаRow()
+        o.ФИО = "Иванов И.И." : o.Должность = "Ректор"
+        rup.PlanDS.ДолжностныеЛица.AddДолжностныеЛицаRow(o)
+        Dim s = rup.PlanDS.ДолжЛица_Планы.NewДолжЛица_ПланыRow()
+        s.КодПлана = rup.MyPlanRow.Код : s.КодДолжЛица = o.Код : s.Утвердил = True
+        rup.PlanDS.ДолжЛица_Планы.AddДолжЛица_ПланыRow(s)
+        Dim dat As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Dat")
+        Dim tpl As String = IO.Path.Combine(dat, "TitlePrintFormIO.flx")
+        Dim madeDat As Boolean = Not IO.Directory.Exists(dat), put As Boolean = Not IO.File.Exists(tpl)
+        IO.Directory.CreateDirectory(dat)
+        If put Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dat", "TitlePrintFormNew.flx"), tpl)
+        Dim preview As String = Nothing
+        Try
+            Answering(Function()
+                          ord.Designer.DTitle.Print(True, 0, "", 0)
+                          Return True
+                      End Function, Sub(f)
+                                        preview = String.Concat(f.Controls.OfType(Of TextBox)().Select(Function(t) t.Text))
+                                        f.Close()
+                                    End Sub)
+        Finally
+            If put Then IO.File.Delete(tpl)
+            If madeDat Then IO.Directory.Delete(dat)
+        End Try
+        Assert.True(rup.EduOrd_Int AndAlso rup.OST < 3.5)
+        Assert.Contains(rup.Title.RUPText, preview)
+        Assert.Contains("Иванов И.И.", preview)
+    End Sub
 End Class
