@@ -2083,11 +2083,11 @@ Public Class CGDTitle
                     For Each item As ApproveRow In list
                         If asFENBEDOROst Then
                             Try
-                                .Cell(smesh + 5, 18 + addColEnd).Text = item.Post
+                                .Cell(smesh + 4, 18 + addColEnd).Text = item.Post
                             Catch ex As Exception
-                                .Cell(smesh + 5, 18 + addColEnd).Text = ""
+                                .Cell(smesh + 4, 18 + addColEnd).Text = ""
                             End Try
-                            .Cell(smesh + 5, 18 + addColEnd).WrapText = True
+                            .Cell(smesh + 4, 18 + addColEnd).WrapText = True
                             Try
                                 .Cell(smesh + 6, 18 + addColEnd).Text = item.FIO
                             Catch ex As Exception

@@ -114,6 +114,7 @@ Public Class EntryRowAndPrintTests
         End Try
         Assert.True(rup.EduOrd_Int AndAlso rup.OST < 3.5)
         Assert.Contains(rup.Title.RUPText, preview)
+        Assert.Contains("Ректор", preview)
         Assert.Contains("Иванов И.И.", preview)
     End Sub
 End Class
