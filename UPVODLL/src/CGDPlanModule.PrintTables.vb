@@ -60,7 +60,7 @@ Partial Public Class CGDPlanModule
             Dim w As Integer = 0
             Dim n As Integer = 0
             Dim delta As Integer = If(fRUP.Settings.Print.Plan_RowAlignLeft, 0, print_adapt)
-            BandAnalisys(maxw, valueScale, repeat_bands, Me.MainGrid.Bands, delta, w, n)
+            BandAnalisys(maxw, valueScale, repeat_bands, Me.MainGrid.Bands, w, n, delta)
 
             AllGridEndUpdates(sbeg, False)
         End If
