@@ -166,8 +166,8 @@ Partial Public Class CPlanModule
             ' removed from the semester.
             If GetValueIsDBNull(dr("PzTypeControl")) <> PzType.ptПерезачет Then
               Dim mvCntrl As CControlType = fRUP.Plan(GetValueIsDBNull(dr("ControlType")))
-              ' The control field holds one-character marks per semester, or per course when
-              ' CountS is 0.
+              ' The control field holds one-character marks per semester; the mark looked for is the
+              ' semester's, or the course number when the plan has sessions (CountS above 0).
               Dim vIndMonth As String = If(fRUP.CountS = 0, GetStrImestrNum(dr("Imestr")), dr("Course"))
 
               If InStr(GetStrValueIsDBNull(mdRB(mvCntrl.ExtShortName)), vIndMonth) > 0 Then
