@@ -461,17 +461,20 @@ namespace SOLBEFEN
             return GetRegistryVolume("KafNameWithFaculty") == "True";
         }
 
-        /// <summary>Свертка строки (MD5, шестнадцатеричная) для хранения паролей.</summary>
+        /// <summary>Свертка строки для хранения паролей: MD5 байтов в кодировке 1251, прочитанный как текст в ней же,
+        /// как пароли пишет загрузка преподавателей (PrepsAdding).</summary>
         public static string CryptWord(string s)
         {
+            Encoding enc = Encoding.GetEncoding(1251);
             using (var md5 = MD5.Create())
-                return string.Concat(md5.ComputeHash(Encoding.UTF8.GetBytes(s ?? "")).Select(b => b.ToString("X2")));
+                return enc.GetString(md5.ComputeHash(enc.GetBytes(s ?? "")));
         }
 
-        /// <summary>Пароль учетной записи SQL по умолчанию для логина.</summary>
+        /// <summary>Пароль учетной записи SQL по умолчанию для логина (MD5, шестнадцатеричная).</summary>
         public static string DefP(string login)
         {
-            return CryptWord((login ?? "").ToLower()).Substring(0, 12);
+            using (var md5 = MD5.Create())
+                return string.Concat(md5.ComputeHash(Encoding.UTF8.GetBytes((login ?? "").ToLower())).Select(b => b.ToString("X2"))).Substring(0, 12);
         }
 
         /// <summary>SID текущего пользователя Windows; нет - "".</summary>
