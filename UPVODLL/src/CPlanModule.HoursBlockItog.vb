@@ -52,10 +52,10 @@ Partial Public Class CPlanModule
                     'подсчет часов СРС в неделях типового плана (для студентов)
                     For Each vz In RUP.Plan.CollVZInSes
                         'имя столбца в наборе данных для подсчета часов
-                        Dim ColumnName As String = GetColumnNameByVZ(vz, C, Im)
+                        Dim ColumnName As String = If((C > 0) And (Ses > 0), ColumnsVZColl(vz.ID).Name & "_S" & ((C - 1) * Me.CountS + Ses).ToString, GetColumnNameByVZ(vz, C, Im))
                         ' In SPO3pp plans, the hours of every lesson kind in CollVZInSes are taken
-                        ' back out of the total. They use the same level and filter as the sum
-                        ' just added.
+                        ' back out of the total. They use the same level, filter and course, term
+                        ' or session as the sum just added.
                         HoursBlockItog -= CDec(GetValueIsDBNull(Me.Item(i).Compute("Sum(" & ColumnName & ")", f)))
                     Next
                 End If

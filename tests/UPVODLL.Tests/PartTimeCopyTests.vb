@@ -92,6 +92,26 @@ Public Class PartTimeCopyTests
     End Sub
 
     <Fact>
+    Public Sub SPOExtramuralCopyBySessions_SessionTotalOfABlockLeavesOutThatSessionsExamHours()
+        ' A ФГОС СПО 3++ plan with 40 and 30 lecture hours of Основы философии in semesters 1 and 2, copied by courses
+        ' (3 sessions); 6 and 4 exam hours typed into sessions 2 and 3 of the copy's plan grid.
+        Dim full As CRUP = PlanWindow("&new", NewPlan("tpSPO", "rbSPO3pp")).myRUP
+        full.ModulPlan.AddNewObject(-4, -4, 0, full.MyPlanRow.Код, 2, 1, 1, "Основы философии", True, 0, 0)
+        full.ModulPlan.UpdateHours(full.ModulPlan.ID_Disc, 101, 40D, 1, 1)
+        full.ModulPlan.UpdateHours(full.ModulPlan.ID_Disc, 101, 30D, 1, 2)
+        Assert.True(Answering(Function() full.SaveToFile(file)))
+        Dim dlg As New frmParamForPlanZ(PlanWindow("&fopen" & file))
+        AddHandler dlg.Load, Sub() CType(dlg.Controls.Find("rbtCourse", True)(0), RadioButton).Checked = True
+        Dim made As frnMain = Copy(dlg)
+        Dim grid = made.Designer.DPlanModule.MainGrid
+        Dim row As DataRow = made.myRUP.ModulPlan(1).Select("Name='Основы философии'")(0)
+        Dim handle As Integer = Enumerable.Range(0, grid.RowCount).First(Function(h) grid.GetDataRow(h) Is row)
+        grid.SetRowCellValue(handle, grid.Columns("Экз_S2"), 6D)
+        grid.SetRowCellValue(handle, grid.Columns("Экз_S3"), 4D)
+        Assert.Equal({CDec(row("ЧасовИтого_S2")) - 6D, CDec(row("ЧасовИтого_S3")) - 4D}, {made.myRUP.ModulPlan.HoursBlockItog(-4, 1, 0, 2), made.myRUP.ModulPlan.HoursBlockItog(-4, 1, 0, 3)})
+    End Sub
+
+    <Fact>
     Public Sub EveningCopy_ShowsItsContactHoursPerSemester()
         Dim made As frnMain = Copy(New frmParamForPlanOZ(FullTimePlan()))
         For Each d In Disciplines
