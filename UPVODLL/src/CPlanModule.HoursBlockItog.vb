@@ -52,7 +52,7 @@ Partial Public Class CPlanModule
                     'подсчет часов СРС в неделях типового плана (для студентов)
                     For Each vz In RUP.Plan.CollVZInSes
                         'имя столбца в наборе данных для подсчета часов
-                        Dim ColumnName As String = If((C > 0) And (Ses > 0), ColumnsVZColl(vz.ID).Name & "_S" & ((C - 1) * Me.CountS + Ses).ToString, GetColumnNameByVZ(vz, C, Im))
+                        Dim ColumnName As String = GetColumnNameByVZ(vz, C, Im, Ses)
                         ' In SPO3pp plans, the hours of every lesson kind in CollVZInSes are taken
                         ' back out of the total. They use the same level, filter and course, term
                         ' or session as the sum just added.
@@ -268,10 +268,13 @@ Partial Public Class CPlanModule
     ''' <summary>
     ''' Возвращает название столбца для ВЗ последовательности
     ''' </summary>
-    Public Function GetColumnNameByVZ(ByVal vz As cVidZan, Optional ByVal C As Integer = 0, Optional ByVal Im As Integer = 0) As String
+    Public Function GetColumnNameByVZ(ByVal vz As cVidZan, Optional ByVal C As Integer = 0, Optional ByVal Im As Integer = 0, Optional ByVal Ses As Integer = 0) As String
         GetColumnNameByVZ = ""
-        ' Im is used only when C > 0. With C = 0, the whole-plan column is returned.
-        If (C > 0) And (Im > 0) Then
+        ' Im and Ses are used only when C > 0; Ses wins over Im, as in HoursBlockItog. With C = 0, the
+        ' whole-plan column is returned.
+        If (C > 0) And (Ses > 0) Then
+            GetColumnNameByVZ = ColumnsVZColl(vz.ID).Name & "_S" & ((C - 1) * Me.CountS + Ses).ToString
+        ElseIf (C > 0) And (Im > 0) Then
             ' This uses the same numbering as the term columns: course 2 term 1 with CountI = 2
             ' gives suffix 3.
             GetColumnNameByVZ = ColumnsVZColl(vz.ID).Name & ((C - 1) * Me.CountI + Im).ToString
