@@ -315,7 +315,7 @@ Public Class CRupSettings
                     If RUP Is Nothing OrElse RUP.MyPlanRow Is Nothing Then Exit Property
                     RUP.PlanDS.PreemInfo.Clear()
                     If value = True Then
-                        RUP.MyWS.AddPreemInfo(RUP.MyPlanRow.Код, RUP.MyPlanRow("КодАктивногоООП"), SOLBEFEN.Global.PreemInfo.Sokraschenie)
+                        RUP.MyWS.AddPreemInfo(RUP.MyPlanRow.Код, RUP.MyPlanRow("КодАктивногоООП"), SOLBEFEN.Global.PreemInfo.Индивидуальный)
                     End If
                 End If
             Catch

@@ -158,4 +158,25 @@ Public Class ReattestationTests
             Where(Function(r) Equals(r("Name"), "История")).Select(Function(r) Convert.ToString(r("Number"))).OrderBy(Function(n) n).ToArray()
         Assert.Equal({"1", "2"}, numbers)
     End Sub
+
+    <Fact>
+    Public Sub IndividualPlanTickedOnline_IsLinkedAsAnIndividualPlan()
+        ' With the program online, "Индивидуальный план" ticked on a new plan (Yes to the detailing) records
+        ' the plan's link as an individual plan (PreemInfo type 2, as the plan links list names it).
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Dim individual = CType(frm.Controls.Find("chkIndividPlan", True)(0), CheckBox)
+        Dim constants = GetType(frnMain).Assembly.GetType("UPVODLL.Constants").GetField("OfflineDB")
+        Try
+            constants.SetValue(Nothing, False)
+            Answering(Function()
+                          frm.Show()
+                          individual.Checked = True
+                          frm.chkIndividPlan_Click(individual, EventArgs.Empty)
+                          Return True
+                      End Function, Sub(f) f.DialogResult = DialogResult.Yes)
+        Finally
+            constants.SetValue(Nothing, True)
+        End Try
+        Assert.Equal({2}, frm.myRUP.PlanDS.PreemInfo.Select(Function(r) r.Type).ToArray())
+    End Sub
 End Class
