@@ -244,7 +244,7 @@ Partial Public Class DialogPrint
         GrHeadSettings.chkMinistery.Checked = GetPrintParamValue(dictionary, 159) = "1"
         GrHeadSettings.chkEduForm.Checked = GetPrintParamValue(dictionary, 160) = "1"
         GrHeadSettings.chkProfile.Checked = GetPrintParamValue(dictionary, 161) = "1"
-        GrHeadSettings.chkESign.Checked = GetPrintParamValue(dictionary, 161) = "1"
+        GrHeadSettings.chkESign.Checked = GetPrintParamValue(dictionary, 198) = "1"
         GrHeadSettings.chkOrg.Checked = GetPrintParamValue(dictionary, 162) = "1"
         GrHeadSettings.chkYearBegin.Checked = GetPrintParamValue(dictionary, 163) = "1"
         GrHeadSettings.chkYear.Checked = GetPrintParamValue(dictionary, 164) = "1"

@@ -333,13 +333,13 @@ Partial Public Class DialogPrint
         add(153, chkHideDateTime.Checked)
         add(154, chkHideUserName.Checked)
 
-        ' Шапки: 155-167 график (161 - профиль), 176-186 образовательная часть, 187-197 научная часть
+        ' Шапки: 155-167 график (161 - профиль), 198 - эл. подпись графика, 176-186 образовательная часть, 187-197 научная часть
         With GrHeadSettings
             add(155, .chkKolontitle.Checked) : add(156, .chkCaption.Checked) : add(157, .chkOOP.Checked)
             add(158, .chkApprove.Checked) : add(159, .chkMinistery.Checked) : add(160, .chkEduForm.Checked)
             add(161, .chkProfile.Checked) : add(162, .chkOrg.Checked) : add(163, .chkYearBegin.Checked)
             add(164, .chkYear.Checked) : add(165, .chkSigns.Checked) : add(166, .chkLegend.Checked)
-            add(167, .chkCoursesInPageHeader.Checked)
+            add(167, .chkCoursesInPageHeader.Checked) : add(198, .chkESign.Checked)
         End With
         Dim key_head As Integer = 176
         For Each head As ucPrintHeaderSettings In New ucPrintHeaderSettings() {EduPartSettings, NIRPartSettings}

@@ -86,4 +86,18 @@ Public Class DialogPrintTests
         Assert.False(again.Options.PrintTitle)
         Assert.True(again.Options.PrintGYP)
     End Sub
+
+    <Fact>
+    Public Sub ScheduleHeaderWithProfileAndApproval_OfferedNextTimeWithApprovalNotESign()
+        Dim dlg As New DialogPrint(frm.Designer, "tpTitle", 0, "")
+        ShowAndOK(dlg, Sub()
+                           Dim head = Find(dlg, "GrHeadSettings")
+                           CType(head.Controls.Find("chkProfile", True)(0), CheckBox).Checked = True
+                           CType(head.Controls.Find("chkApprove", True)(0), CheckBox).Checked = True
+                       End Sub)
+
+        Dim again = Find(New DialogPrint(frm.Designer, "tpTitle", 0, ""), "GrHeadSettings")
+        Assert.True(CType(again.Controls.Find("chkApprove", True)(0), CheckBox).Checked)
+        Assert.False(CType(again.Controls.Find("chkESign", True)(0), CheckBox).Checked)
+    End Sub
 End Class

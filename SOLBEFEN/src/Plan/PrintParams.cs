@@ -44,7 +44,6 @@ namespace SOLBEFEN.Plan
 
     /// <summary>
     /// Values are stored as text under their number, so changing a number orphans saved settings.
-    /// GYP_Head_Profil and GYP_Head_ESign share 161 and read and write the same stored row.
     /// </summary>
     public enum PrintParameterEnum
     {
@@ -110,7 +109,7 @@ namespace SOLBEFEN.Plan
       GYP_Head_Ministry = 159,
       GYP_Head_EduForm = 160,
       GYP_Head_Profil = 161,
-      GYP_Head_ESign = 161,
+      GYP_Head_ESign = 198,
       GYP_Head_Org = 162,
       GYP_Head_YearBegin = 163,
       GYP_Head_Years = 164,
