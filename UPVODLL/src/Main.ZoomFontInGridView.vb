@@ -81,6 +81,8 @@ Partial Module Main
                 Else
                     fntNew = GW.Columns(i).AppearanceCell.Font
                 End If
+                ' The largest font sets the row, header and footer heights below (twice its size).
+                If newHeadHeigt < fntNew.Size Then newHeadHeigt = fntNew.Size
 
 
                 ' The first visible column keeps its width. The others scale by Delta, so 100 *
