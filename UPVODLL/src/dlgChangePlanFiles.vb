@@ -33,12 +33,18 @@ Public Class dlgChangePlanFiles
             ucSelectFilesForChange.ProgressBar1.Value = CInt(iFilesCounter * 100 / iFiles)
             Me.Update()
 
-            Dim wsPlan As New SOLBEFEN.clsWorkSpace(filePath, False, "", "", "", Constants.OfflineDB, Nothing)
-            If Not wsPlan Is Nothing Then
-                DesRUP.DCmpt.CorrectCmptPS(filePath, wsPlan)
-            Else
+            ' A file that cannot be opened throws; a damaged one loads without a plan row. Either is
+            ' listed, and the next file is corrected.
+            Try
+                Dim wsPlan As New SOLBEFEN.clsWorkSpace(filePath, False, "", "", "", Constants.OfflineDB, Nothing)
+                If Not wsPlan.PRow Is Nothing Then
+                    DesRUP.DCmpt.CorrectCmptPS(filePath, wsPlan)
+                Else
+                    ErrorList = ErrorList & vbTab & "- " & System.IO.Path.GetFileName(filePath) & vbLf
+                End If
+            Catch ex As Exception
                 ErrorList = ErrorList & vbTab & "- " & System.IO.Path.GetFileName(filePath) & vbLf
-            End If
+            End Try
             iFilesCounter += 1
         Next
 

@@ -155,4 +155,34 @@ Public Class PlanFileJobsTests
             Assert.True(Answering(Function() opened.SaveToFile(file)))
         Next
     End Sub
+    <Fact>
+    Public Sub CorrectCmptPS_FilesThatDoNotLoad_AreListed_AndTheNextFileIsCorrected()
+        ' "Исправить компетенции ПС в файлах" (dlgChangePlanFiles) on three picked files: one gone since it
+        ' was picked, a damaged .plx, then a saved new bachelor plan, which the correction writes again.
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        Assert.True(Answering(Function() frm.myRUP.SaveToFile(file)))
+        IO.File.SetLastWriteTime(file, New Date(2000, 1, 1))
+        Dim gone As String = IO.Path.ChangeExtension(file, ".gone.plx")
+        Dim damaged As String = IO.Path.ChangeExtension(file, ".damaged.plx")
+        IO.File.WriteAllText(damaged, "<?xml version=""1.0""?><Document")
+        Dim dlg As New dlgChangePlanFiles(frm.Designer)
+        CType(dlg.Controls.Find("ucSelectFilesForChange", True)(0), ucSelectFiles).listFiles.AddRange({gone, damaged, file})
+        Dim messages As New List(Of String)
+        Try
+            Answering(Function()
+                          dlg.Show()
+                          CType(dlg.Controls.Find("OK_Button", True)(0), Button).PerformClick()
+                          Return True
+                      End Function, Sub(f)
+                                        messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                        f.Close()
+                                    End Sub)
+        Finally
+            IO.File.Delete(damaged)
+            dlg.Dispose()
+        End Try
+        Assert.Equal({"Ошибка при попытке проверить отличия в следующих файлах: " & vbLf & vbTab & "- " & IO.Path.GetFileName(gone) & vbLf &
+                      vbTab & "- " & IO.Path.GetFileName(damaged) & vbLf}, messages)
+        Assert.True(IO.File.GetLastWriteTime(file) > New Date(2000, 1, 1))
+    End Sub
 End Class
