@@ -41,7 +41,7 @@ Public Class clTrack
     ''' The department code comes before the track name, the reverse of field order. Both are
     ''' strings, so swapping them compiles silently.
     ''' </summary>
-    Public Sub New(ByVal vCodKaf As String, ByVal vName As String, ByVal vNameKaf As String, ByVal vFIOLeader As String, ByVal vDisc As clDiscOOP, ByVal vSfera As String, ByVal vDolg As String, ByVal vScience As String, ByVal vZUV As String, ByVal vDolFunction As String, ByVal vKaryera As String, ByVal vZarplata As String, ByVal vMaxStud As String, ByVal vContact As String, ByVal vInstitute As String)
+    Public Sub New(ByVal vCodKaf As String, ByVal vName As String, ByVal vNameKaf As String, ByVal vFIOLeader As String, ByVal vDisc As clDiscOOPFull, ByVal vSfera As String, ByVal vDolg As String, ByVal vScience As String, ByVal vZUV As String, ByVal vDolFunction As String, ByVal vKaryera As String, ByVal vZarplata As String, ByVal vMaxStud As String, ByVal vContact As String, ByVal vInstitute As String)
         name = vName
         CodKaf = vCodKaf
         NameKaf = vNameKaf
@@ -57,9 +57,8 @@ Public Class clTrack
         Contact = vContact
         Institute = vInstitute
         Disc = New List(Of clDiscOOPFull)
-        ' At run time vDisc must be a clDiscOOPFull or Nothing. A plain clDiscOOP throws
-        ' InvalidCastException here. Nothing is added as an entry.
-        Disc.Add(CType(vDisc, clDiscOOPFull))
+        ' The track keeps full disciplines (with their competences). Nothing leaves the list empty.
+        If vDisc IsNot Nothing Then Disc.Add(vDisc)
     End Sub
 
     Public Property КодКафедры() As String
