@@ -13,7 +13,7 @@ namespace SOLBEFEN
         public enum TypeHours { Audit = 1, Distant = 4, ET = 4, Interactive = 2, Normal = 1, PrPreparing = 5, ЗанятияСПреподавателем = 4, КонтактнаяРабота = 2, План = 1, ПрактическаяПодготовкаЧасы = 5, Часы = 1, Budget = 8, ПланУчебныхПоручений = 9 }
         public enum TypeCycle { ОбщепрофессиональнаяДисциплина = 1, ЦиклВыпускнойКвалификационнойРаботы = 2, ЦиклПереченьДисциплин = 3 }
         public enum TypeBlocks { Факультативные = 1 }
-        public enum PreemInfo { Sokraschenie = 1, Переход_От_Очного = 2, ПеревестиНаЗаочную = 3, Индивидуальный = 2 }
+        public enum PreemInfo { Sokraschenie = 1, Индивидуальный = 2, Переход_От_Очного = 3, ПеревестиНаЗаочную = 4 }
         public enum TypeZan { ВКР = 1 }
         public enum DisciplineType { ОбразовательнаяПрограмма = 1 }
         public enum PrType { НИР = 8, Учебная = 2 }
