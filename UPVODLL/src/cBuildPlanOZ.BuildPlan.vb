@@ -301,9 +301,8 @@ Partial Public Class cBuildPlanOZ
                 If Main.GetValueIsDBNull(row("ZET" + CStr((C - 1) * CountI + 1))) > 0 Then
                     For Each vz As cVidZan In RUPNew.Plan.CollVZ
                         If vz.IsAud And vz.InAudN And vz.TypeID <> 10 And vz.TypeID <> 11 Then
-                            If Main.GetValueIsDBNull(row(vz.AttrH + "_S" + CStr((C - 1) * RUPNew.CountS + S))) > hMax Then
-                                hMax = CInt(Main.GetValueIsDBNull(row(vz.AttrH + "_S" + CStr((C - 1) * RUPNew.CountS + S))))
-                            End If
+                            ' hMax is the hours of the chosen column, the last one set here.
+                            hMax = CInt(Main.GetValueIsDBNull(row(vz.AttrH + "_S" + CStr((C - 1) * RUPNew.CountS + S))))
                             iPr = vz.ID
                         End If
                     Next

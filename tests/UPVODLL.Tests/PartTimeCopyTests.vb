@@ -163,4 +163,30 @@ Public Class PartTimeCopyTests
         Assert.Equal(DialogResult.OK, dlg.DialogResult)
         Assert.Equal(CObj(72D), Cell(dlg.FFormMainNew, "Математика", "ЧасовАуд1"))
     End Sub
+
+    <Fact>
+    Public Sub ExtramuralCopyWithTwoSessions_ContactHoursOverTheMaximum_AreCutFromAPracticalClass()
+        ' 4 з.е. and 36 lecture hours each in semester 1, with 2 and 40 practical hours (work kind 103) for Математика and
+        ' Физика; copied with 2 sessions and 30 to 31 contact hours a course: the blocks' 20 % round up to 32 in session 1.
+        Dim rup As CRUP = PlanWindow("&new", AddressOf CreateBachelorPlan).myRUP
+        Dim block As DataRow = rup.PlanDS.ПланыЦиклы.Select("ТипБлока=2 and ТипОбъекта=2 and Факультативы=false")(0)
+        For Each d In {("Математика", 2D), ("Физика", 40D), ("Химия", 0D)}
+            rup.ModulPlan.AddNewObject(CLng(block("Код")), CInt(block("Код")), 0, rup.MyPlanRow.Код, 2, 1, 1, d.Item1, True, 0, 0)
+            rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 101, 36D, 1, 1)
+            rup.ModulPlan.UpdateHours(rup.ModulPlan.ID_Disc, 103, d.Item2, 1, 1)
+            Dim row As DataRow = rup.ModulPlan(1).Select("Name='" & d.Item1 & "'")(0)
+            row("ZET1") = 4D
+            rup.ModulPlan.ChangeZET("ZET1", row)
+        Next
+        Assert.True(Answering(Function() rup.SaveToFile(file)))
+        Dim dlg As New frmParamForPlanZ(PlanWindow("&fopen" & file))
+        AddHandler dlg.Load, Sub()
+                                 CType(dlg.Controls.Find("numCountS", True)(0), NumericUpDown).Value = 2
+                                 CType(dlg.Controls.Find("chkMinAudCh", True)(0), CheckBox).Checked = True
+                                 CType(dlg.Controls.Find("UpDownMinAudCh", True)(0), NumericUpDown).Value = 30
+                                 CType(dlg.Controls.Find("UpDownMaxAudCh", True)(0), NumericUpDown).Value = 31
+                             End Sub
+        ' Математика's 0 practical hours cannot give 2, so Физика's 8 give them.
+        Assert.Equal(6D, CDec(Copy(dlg).myRUP.ModulPlan(1).Select("Name='Физика'")(0)("Пр_S1")))
+    End Sub
 End Class
