@@ -258,7 +258,7 @@ Partial Public Class cBuildPlanOZ
         End If
         'Определяем количество часть на длину которой будем сдвигать
 
-        CountNedelNew = (((SrokObuch - Int(SrokObuch)) * 12 + CType(Me.FormOZ.UpDownSrokMongth.Value, Single)) * 4.333333333333333)
+        CountNedelNew = (((SrokObuch - Int(SrokObuch)) * 12 + CType(If(Me.FormOZ IsNot Nothing, Me.FormOZ.UpDownSrokMongth.Value, Me.FormZ.UpDownSrokMongth.Value), Single)) * 4.333333333333333)
         ParamSdvigS = 0
         Dim LastIndex, RetRow As Integer
         Dim simv As String = ""

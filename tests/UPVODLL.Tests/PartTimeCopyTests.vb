@@ -189,4 +189,57 @@ Public Class PartTimeCopyTests
         ' Математика's 0 practical hours cannot give 2, so Физика's 8 give them.
         Assert.Equal(6D, CDec(Copy(dlg).myRUP.ModulPlan(1).Select("Name='Физика'")(0)("Пр_S1")))
     End Sub
+
+    ''' <summary>
+    ''' A ФГОС СПО 3++ plan of 3 years 10 months, 40 lecture hours of Основы философии and theory weeks in semester 1 of each
+    ''' course; its заочная copy (by semesters, as the dialog sets for it, or by courses) with "Увеличить срок обучения" by
+    ''' 2 months, OK once: the titles of the messages it shows (closed) and the dialog's result.
+    ''' </summary>
+    Private Function SPOExtramuralCopyLengthenedByTwoMonths(byCourses As Boolean) As (Messages As List(Of String), Result As DialogResult)
+        Dim full As CRUP = PlanWindow("&new", NewPlan("tpSPO", "rbSPO3pp")).myRUP
+        full.ModulPlan.AddNewObject(-4, -4, 0, full.MyPlanRow.Код, 2, 1, 1, "Основы философии", True, 0, 0)
+        For course As Integer = 1 To full.CountC
+            full.ModulPlan.UpdateHours(full.ModulPlan.ID_Disc, 101, 40D, course, 1)
+        Next
+        For Each week In full.PlanDS.ПланыГрафикиЯчейки.Select("Семестр=1")
+            week("КодВидаДеятельности") = 1
+        Next
+        full.MyPlanRow.СрокОбучения = 3
+        full.MyPlanRow.СрокОбученияМесяцев = 10
+        Assert.True(Answering(Function() full.SaveToFile(file)))
+        Dim dlg As New frmParamForPlanZ(PlanWindow("&fopen" & file))
+        AddHandler dlg.Load, Sub()
+                                 If byCourses Then CType(dlg.Controls.Find("rbtCourse", True)(0), RadioButton).Checked = True
+                                 CType(dlg.Controls.Find("optUvelich", True)(0), RadioButton).Checked = True
+                                 CType(dlg.Controls.Find("UpDownSrokMongth", True)(0), NumericUpDown).Value = 2
+                             End Sub
+        Dim shown As New List(Of String), clicked As Boolean = False, done As Boolean = False
+        Answering(Function() dlg.ShowDialog(), Sub(f)
+                                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o IsNot dlg)
+                                                   If box IsNot Nothing Then
+                                                       shown.Add(box.Text)
+                                                       box.Close()
+                                                   ElseIf Not clicked Then
+                                                       clicked = True
+                                                       dlg.BeginInvoke(Sub()
+                                                                           Try
+                                                                               CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                                                                           Finally
+                                                                               done = True
+                                                                           End Try
+                                                                       End Sub)
+                                                   ElseIf done Then
+                                                       dlg.Close()
+                                                   End If
+                                               End Sub)
+        If dlg.FFormMainNew IsNot Nothing Then windows.Add(dlg.FFormMainNew)
+        Return (shown, dlg.DialogResult)
+    End Function
+
+    <Fact>
+    Public Sub SPOExtramuralCopy_OfThreeYearsTenMonthsLengthenedByTwoMonths_IsBuiltWithoutAnError()
+        Dim copy = SPOExtramuralCopyLengthenedByTwoMonths(False)
+        Assert.Empty(copy.Messages)
+        Assert.Equal(DialogResult.OK, copy.Result)
+    End Sub
 End Class
