@@ -282,8 +282,9 @@ Partial Public Class cBuildPlanOZ
                         " and Семестр=" & RUPOld.CountI - 1 & _
                         " and КодВидаДеятельности<>" & 13, _
                         "НомерНедели DESC"), ПланыГрафикиЯчейкиRow())
-        ' Needs at least one non-13 row in the second-last semester; an empty result throws on
-        ' index 0.
+        ' A course of one semester (a copy by courses), or a second-last semester with only code
+        ' 13, has no weeks to move.
+        If ArrowOldFirst.Length = 0 Then Exit Sub
         Dim FirstIndexOld As Integer = ArrowOldFirst(0).НомерНедели
         For Each RowFirstOld In ArrowOldFirst
             Dim NewRow() As ПланыГрафикиЯчейкиRow = CType(RUPNew.PlanDS.ПланыГрафикиЯчейки.Select("Курс=" & TekCourse & _

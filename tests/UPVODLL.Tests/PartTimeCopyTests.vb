@@ -242,4 +242,11 @@ Public Class PartTimeCopyTests
         Assert.Empty(copy.Messages)
         Assert.Equal(DialogResult.OK, copy.Result)
     End Sub
+
+    <Fact>
+    Public Sub SPOExtramuralCopyByCourses_OfThreeYearsTenMonthsLengthenedByTwoMonths_IsBuiltWithoutAnError()
+        Dim copy = SPOExtramuralCopyLengthenedByTwoMonths(True)
+        Assert.Empty(copy.Messages)
+        Assert.Equal(DialogResult.OK, copy.Result)
+    End Sub
 End Class
