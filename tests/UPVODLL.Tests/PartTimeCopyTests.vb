@@ -193,9 +193,12 @@ Public Class PartTimeCopyTests
     ''' <summary>
     ''' A ФГОС СПО 3++ plan of 3 years 10 months, 40 lecture hours of Основы философии and theory weeks in semester 1 of each
     ''' course; its заочная copy (by semesters, as the dialog sets for it, or by courses) with "Увеличить срок обучения" by
-    ''' 2 months, OK once: the titles of the messages it shows (closed) and the dialog's result.
+    ''' 2 months, OK once: it shows no message (each is closed) and the copy is built.
     ''' </summary>
-    Private Function SPOExtramuralCopyLengthenedByTwoMonths(byCourses As Boolean) As (Messages As List(Of String), Result As DialogResult)
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SPOExtramuralCopy_OfThreeYearsTenMonthsLengthenedByTwoMonths_IsBuiltWithoutAnError(byCourses As Boolean)
         Dim full As CRUP = PlanWindow("&new", NewPlan("tpSPO", "rbSPO3pp")).myRUP
         full.ModulPlan.AddNewObject(-4, -4, 0, full.MyPlanRow.Код, 2, 1, 1, "Основы философии", True, 0, 0)
         For course As Integer = 1 To full.CountC
@@ -233,20 +236,7 @@ Public Class PartTimeCopyTests
                                                    End If
                                                End Sub)
         If dlg.FFormMainNew IsNot Nothing Then windows.Add(dlg.FFormMainNew)
-        Return (shown, dlg.DialogResult)
-    End Function
-
-    <Fact>
-    Public Sub SPOExtramuralCopy_OfThreeYearsTenMonthsLengthenedByTwoMonths_IsBuiltWithoutAnError()
-        Dim copy = SPOExtramuralCopyLengthenedByTwoMonths(False)
-        Assert.Empty(copy.Messages)
-        Assert.Equal(DialogResult.OK, copy.Result)
-    End Sub
-
-    <Fact>
-    Public Sub SPOExtramuralCopyByCourses_OfThreeYearsTenMonthsLengthenedByTwoMonths_IsBuiltWithoutAnError()
-        Dim copy = SPOExtramuralCopyLengthenedByTwoMonths(True)
-        Assert.Empty(copy.Messages)
-        Assert.Equal(DialogResult.OK, copy.Result)
+        Assert.Empty(shown)
+        Assert.Equal(DialogResult.OK, dlg.DialogResult)
     End Sub
 End Class
