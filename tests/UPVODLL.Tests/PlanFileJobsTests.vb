@@ -155,6 +155,7 @@ Public Class PlanFileJobsTests
             Assert.True(Answering(Function() opened.SaveToFile(file)))
         Next
     End Sub
+
     <Fact>
     Public Sub CorrectCmptPS_FilesThatDoNotLoad_AreListed_AndTheNextFileIsCorrected()
         ' "Исправить компетенции ПС в файлах" (dlgChangePlanFiles) on three picked files: one gone since it
