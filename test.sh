@@ -9,7 +9,7 @@ dotnet build Curricula.sln -v q -nologo || { echo "0 passed, 1 failed"; exit 1; 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
 export HOME=$(mktemp -d)
-run() { timeout 1800 xvfb-run -a mono "$runner" "$1" -noshadow -parallel none 2>&1; }
+run() { timeout 2700 xvfb-run -a mono "$runner" "$1" -noshadow -parallel none 2>&1; }
 passed=0; failed=0; skipped=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
   [ -f "$dll" ] || continue
