@@ -42,7 +42,7 @@ Public Class dlgChangePlanFiles
                 Else
                     ErrorList = ErrorList & vbTab & "- " & System.IO.Path.GetFileName(filePath) & vbLf
                 End If
-            Catch ex As Exception
+            Catch
                 ErrorList = ErrorList & vbTab & "- " & System.IO.Path.GetFileName(filePath) & vbLf
             End Try
             iFilesCounter += 1
