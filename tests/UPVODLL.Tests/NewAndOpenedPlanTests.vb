@@ -207,6 +207,15 @@ Public Class NewAndOpenedPlanTests
     End Sub
 
     <Fact>
+    Public Sub AcademicYearWithAWrongSecondYear_IsCorrectedAndTheScheduleMarkedForRebuilding()
+        ' Титул of a new plan: the academic year typed as "2025-2027", which the editor corrects to "2025-2026".
+        Dim frm As frnMain = PlanWindow("&new", AddressOf CreateBachelorPlan)
+        CType(Part(frm, "txtUchYearEdit"), DevExpress.XtraEditors.TextEdit).EditValue = "2025-2027"
+        Assert.Equal("2025-2026", frm.myRUP.MyPlanRow.УчебныйГод)
+        Assert.True(frm.myRUP.needToUpdateGYP)
+    End Sub
+
+    <Fact>
     Public Sub ComplexControl_AddedOnAnOpenedPlan()
         ' A bachelor plan with one discipline, saved and opened; Спец. → Комплексные → Добавить: an exam
         ' (work kind 1) in course 1, semester 1 over that discipline, OK.
